@@ -1,0 +1,61 @@
+Imports System.Data.OleDb
+
+Namespace DataAccess
+Module OleDbLoader
+    Public Adapter As OleDbDataAdapter
+    Public Table As DataTable
+
+    Private Delegate Sub LoadHandler()
+    Public Sub LoadDataAsync()
+        Dim RanThread As New LoadHandler(AddressOf LoadData)
+        RanThread.BeginInvoke(Nothing, Nothing)
+    End Sub
+    Private Sub LoadData()
+        Dim command As OleDbCommandBuilder = New OleDbCommandBuilder
+
+        Dim query As String = StringResources.StringTable.GetString(23074)
+
+        Table = New DataTable
+
+        Adapter = New OleDbDataAdapter(query, AppInfo.AppConfig.GetConnection())
+
+        command = New OleDbCommandBuilder(Adapter)
+
+        Adapter.Fill(Table)
+    End Sub
+    Public Function RowExists(ByVal value As String) As Boolean
+
+        Dim m_index As System.Data.DataRow() = Table.Select(StringResources.StringTable.GetString(23336) &
+                                                 value & StringResources.StringTable.GetString(23368))
+
+        If m_index.Length > 0 Then Return True
+
+        Return False
+
+    End Function
+    Public Function ConcatenateColumnValues(ByVal fieldName As String) As String
+        Dim sql As String = ""
+        Dim adapter As OleDbDataAdapter
+        Dim resultTable As New DataTable
+        Dim result As String = ""
+
+        Try
+
+            sql = StringResources.StringTable.GetString(23374) & fieldName &
+                StringResources.StringTable.GetString(23618) &
+                fieldName & StringResources.StringTable.GetString(23698)
+
+            adapter = New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
+            adapter.Fill(resultTable)
+
+            For Each row As DataRow In resultTable.Rows
+                result = result & row(
+                   StringResources.StringTable.GetString(23706)) & StringResources.StringTable.GetString(23744)
+            Next
+            Return result
+        Catch
+            Return StringResources.StringTable.GetString(23750)
+        End Try
+    End Function
+End Module
+End Namespace

@@ -1,0 +1,85 @@
+Namespace EasyWareHouseManagement
+Partial Class frmAssembleDismountData
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnNewVoucher As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents btnEditVoucher As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents btnDeleteVoucher As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+ 
+    Friend WithEvents btnPost As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents btnUnPost As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+
+    Friend WithEvents strVoucherMaker As System.Windows.Forms.TextBox
+
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+
+    Friend WithEvents strRemark As System.Windows.Forms.TextBox
+
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+
+    Friend WithEvents strVoucherPoster As System.Windows.Forms.TextBox
+
+    Friend WithEvents strStockName As System.Windows.Forms.TextBox
+
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+
+    Friend WithEvents strStockVoucherID As System.Windows.Forms.TextBox
+
+	Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+
+	Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
+
+	Friend WithEvents btnExportToExcel As System.Windows.Forms.ToolStripButton
+
+	Friend WithEvents ContextMenuDGV As System.Windows.Forms.ContextMenuStrip
+
+	Friend WithEvents Label8 As System.Windows.Forms.Label
+
+	Friend WithEvents Label7 As System.Windows.Forms.Label
+
+	Friend WithEvents dtmVoucherDate As System.Windows.Forms.TextBox
+
+	Friend WithEvents strRelateEmployee As System.Windows.Forms.TextBox
+
+	Friend WithEvents dgvVoucherList As EasyWareHouseManagement.clsDataGridView_ex
+
+	Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+
+	Friend WithEvents Panel1 As System.Windows.Forms.Panel
+
+	Friend WithEvents dgvVoucherContent_after As EasyWareHouseManagement.clsDataGridView_ex
+
+	Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+
+	Friend WithEvents btnFilter As System.Windows.Forms.ToolStripButton
+
+	Friend WithEvents panelTotalRow_after As EasyWareHouseManagement.clsPanel_ex
+
+	Friend WithEvents txtTotalRow_after As System.Windows.Forms.TextBox
+
+	Friend WithEvents strCheckPerson As System.Windows.Forms.TextBox
+
+	Friend WithEvents Label10 As System.Windows.Forms.Label
+
+	Friend WithEvents Label12 As System.Windows.Forms.Label
+
+	Friend WithEvents Label9 As System.Windows.Forms.Label
+
+	Friend WithEvents panelTotalRow_before As EasyWareHouseManagement.clsPanel_ex
+
+	Friend WithEvents txtTotalRow_before As System.Windows.Forms.TextBox
+
+	Friend WithEvents dgvVoucherContent_before As EasyWareHouseManagement.clsDataGridView_ex
+End Class
+End Namespace

@@ -1,0 +1,64 @@
+Namespace EasyWareHouseManagement
+Partial Class frmInventoryProfitData
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNewVoucher As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEditVoucher As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnDeleteVoucher As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnPost As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnUnPost As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents strVoucherMaker As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents strRemark As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents strVoucherPoster As System.Windows.Forms.TextBox
+    Friend WithEvents strInStockName As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents strStockVoucherID As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExportToExcel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ContextMenuDGV As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents dtmVoucherDate As System.Windows.Forms.TextBox
+    Friend WithEvents strRelateEmployee As System.Windows.Forms.TextBox
+    Friend WithEvents dgvVoucherList As EasyWareHouseManagement.clsDataGridView_ex
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents dgvVoucherContent As EasyWareHouseManagement.clsDataGridView_ex
+    Friend WithEvents btnFilter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents panelTotalRow As EasyWareHouseManagement.clsPanel_ex
+    Friend WithEvents txtTotalRow As System.Windows.Forms.TextBox
+    Friend WithEvents strCheckPerson As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btnHelpTip As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSelectColumn As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents btnSC1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSC2 As System.Windows.Forms.ToolStripMenuItem
+#End Region
+
+    ''' <summary>
+    ''' Runs as the form closes and stores the grid layouts, control states and window placement so
+    ''' the next opening can restore them.
+    ''' </summary>
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        ' Each grid is stored by its own call, so a grid added to this form needs its own call
+        ' here to keep its layout.
+        AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
+        AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
+        AppUtilities.WarehouseHelpers.SaveControlStates(Me)
+        ' Bounds are stored only in the Normal state, because while the form is maximized or
+        ' minimized its Bounds describe that state's window and not the restorable size and
+        ' position. The last normal placement is kept instead.
+        If Me.WindowState = FormWindowState.Normal Then
+            AppUtilities.WarehouseHelpers.SaveFormBounds(Me)
+        End If
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,211 @@
+Namespace EasyWareHouseManagement
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmSMUserPermission_resetPassword
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnSave = New System.Windows.Forms.Button()
+        Me.btnCancel = New System.Windows.Forms.Button()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.TabPage1 = New System.Windows.Forms.TabPage()
+        Me.txtConfirmPassword = New EasyWareHouseManagement.clsTextBox_ex()
+        Me.ClsLabel_underLine3 = New EasyWareHouseManagement.clsLabel_underLine()
+        Me.txtPassword = New EasyWareHouseManagement.clsTextBox_ex()
+        Me.ClsLabel_underLine2 = New EasyWareHouseManagement.clsLabel_underLine()
+        Me.txtUserName = New EasyWareHouseManagement.clsTextBox_ex()
+        Me.ClsLabel_underLine1 = New EasyWareHouseManagement.clsLabel_underLine()
+        Me.labelCancel = New System.Windows.Forms.Label()
+        Me.labelSave = New System.Windows.Forms.Label()
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'btnSave
+        '
+        Me.btnSave.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnSave.Font = New System.Drawing.Font("", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btnSave.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btnSave.Location = New System.Drawing.Point(96, 143)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(50, 40)
+        Me.btnSave.TabIndex = 0
+        Me.btnSave.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btnSave.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.btnSave.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Font = New System.Drawing.Font("", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btnCancel.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btnCancel.Location = New System.Drawing.Point(152, 143)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(50, 40)
+        Me.btnCancel.TabIndex = 11
+        Me.btnCancel.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btnCancel.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Location = New System.Drawing.Point(4, 4)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(279, 120)
+        Me.TabControl1.TabIndex = 9
+        '
+        'TabPage1
+        '
+        Me.TabPage1.Controls.Add(Me.txtConfirmPassword)
+        Me.TabPage1.Controls.Add(Me.ClsLabel_underLine3)
+        Me.TabPage1.Controls.Add(Me.txtPassword)
+        Me.TabPage1.Controls.Add(Me.ClsLabel_underLine2)
+        Me.TabPage1.Controls.Add(Me.txtUserName)
+        Me.TabPage1.Controls.Add(Me.ClsLabel_underLine1)
+        Me.TabPage1.Location = New System.Drawing.Point(4, 24)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage1.Size = New System.Drawing.Size(271, 92)
+        Me.TabPage1.TabIndex = 0
+        Me.TabPage1.Text = ""
+        Me.TabPage1.UseVisualStyleBackColor = True
+        '
+        'txtConfirmPassword
+        '
+        Me.txtConfirmPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtConfirmPassword.Location = New System.Drawing.Point(97, 59)
+        Me.txtConfirmPassword.MaxLength = 20
+        Me.txtConfirmPassword.Multiline = True
+        Me.txtConfirmPassword.Name = "txtConfirmPassword"
+        Me.txtConfirmPassword.PasswordChar = "*"c
+        Me.txtConfirmPassword.Size = New System.Drawing.Size(163, 20)
+        Me.txtConfirmPassword.TabIndex = 1
+        Me.txtConfirmPassword.WordWrap = False
+        '
+        'ClsLabel_underLine3
+        '
+        Me.ClsLabel_underLine3.Location = New System.Drawing.Point(6, 61)
+        Me.ClsLabel_underLine3.Name = "ClsLabel_underLine3"
+        Me.ClsLabel_underLine3.Size = New System.Drawing.Size(91, 18)
+        Me.ClsLabel_underLine3.TabIndex = 4
+        Me.ClsLabel_underLine3.Text = ""
+        '
+        'txtPassword
+        '
+        Me.txtPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtPassword.Location = New System.Drawing.Point(97, 33)
+        Me.txtPassword.MaxLength = 20
+        Me.txtPassword.Multiline = True
+        Me.txtPassword.Name = "txtPassword"
+        Me.txtPassword.PasswordChar = "*"c
+        Me.txtPassword.Size = New System.Drawing.Size(163, 20)
+        Me.txtPassword.TabIndex = 0
+        Me.txtPassword.WordWrap = False
+        '
+        'ClsLabel_underLine2
+        '
+        Me.ClsLabel_underLine2.Location = New System.Drawing.Point(6, 35)
+        Me.ClsLabel_underLine2.Name = "ClsLabel_underLine2"
+        Me.ClsLabel_underLine2.Size = New System.Drawing.Size(91, 18)
+        Me.ClsLabel_underLine2.TabIndex = 2
+        Me.ClsLabel_underLine2.Text = ""
+        '
+        'txtUserName
+        '
+        Me.txtUserName.BackColor = System.Drawing.SystemColors.Control
+        Me.txtUserName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtUserName.Enabled = False
+        Me.txtUserName.Location = New System.Drawing.Point(97, 7)
+        Me.txtUserName.MaxLength = 20
+        Me.txtUserName.Multiline = True
+        Me.txtUserName.Name = "txtUserName"
+        Me.txtUserName.Size = New System.Drawing.Size(163, 20)
+        Me.txtUserName.TabIndex = 0
+        '
+        'ClsLabel_underLine1
+        '
+        Me.ClsLabel_underLine1.Location = New System.Drawing.Point(6, 9)
+        Me.ClsLabel_underLine1.Name = "ClsLabel_underLine1"
+        Me.ClsLabel_underLine1.Size = New System.Drawing.Size(91, 18)
+        Me.ClsLabel_underLine1.TabIndex = 0
+        Me.ClsLabel_underLine1.Text = ""
+        '
+        'labelCancel
+        '
+        Me.labelCancel.Font = New System.Drawing.Font("", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.labelCancel.Location = New System.Drawing.Point(152, 188)
+        Me.labelCancel.Name = "labelCancel"
+        Me.labelCancel.Size = New System.Drawing.Size(50, 13)
+        Me.labelCancel.TabIndex = 41
+        Me.labelCancel.Text = ""
+        Me.labelCancel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'labelSave
+        '
+        Me.labelSave.Font = New System.Drawing.Font("", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.labelSave.Location = New System.Drawing.Point(96, 188)
+        Me.labelSave.Name = "labelSave"
+        Me.labelSave.Size = New System.Drawing.Size(50, 13)
+        Me.labelSave.TabIndex = 40
+        Me.labelSave.Text = ""
+        Me.labelSave.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'frmSMUserPermission_resetPassword
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 15.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btnCancel
+        Me.ClientSize = New System.Drawing.Size(287, 204)
+        Me.Controls.Add(Me.labelCancel)
+        Me.Controls.Add(Me.labelSave)
+        Me.Controls.Add(Me.btnSave)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Font = New System.Drawing.Font("", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Margin = New System.Windows.Forms.Padding(4)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmSMUserPermission_resetPassword"
+        Me.ShowInTaskbar = False
+        Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = ""
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPage1.ResumeLayout(False)
+        Me.TabPage1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents txtConfirmPassword As EasyWareHouseManagement.clsTextBox_ex
+    Friend WithEvents ClsLabel_underLine3 As EasyWareHouseManagement.clsLabel_underLine
+    Friend WithEvents txtPassword As EasyWareHouseManagement.clsTextBox_ex
+    Friend WithEvents ClsLabel_underLine2 As EasyWareHouseManagement.clsLabel_underLine
+    Friend WithEvents txtUserName As EasyWareHouseManagement.clsTextBox_ex
+    Friend WithEvents ClsLabel_underLine1 As EasyWareHouseManagement.clsLabel_underLine
+    Friend WithEvents labelCancel As System.Windows.Forms.Label
+    Friend WithEvents labelSave As System.Windows.Forms.Label
+End Class
+End Namespace

@@ -1,0 +1,455 @@
+Namespace EasyWareHouseManagement
+Partial Class frmSellData_edit
+    Inherits System.Windows.Forms.Form
+
+    '注意:  以下为 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。  
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSellData_edit))
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.btnDeleteCurrentRow = New System.Windows.Forms.ToolStripButton()
+        Me.btnSave = New System.Windows.Forms.ToolStripButton()
+        Me.btnHelpTip = New System.Windows.Forms.ToolStripButton()
+        Me.btnSelectColumn = New System.Windows.Forms.ToolStripButton()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.strVoucherMaker = New System.Windows.Forms.TextBox()
+        Me.dgvMaterialList = New System.Windows.Forms.DataGridView()
+        Me.ContextMenuDGV = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.AToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.btnFindMaterialID = New System.Windows.Forms.Button()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.dgvContactList = New System.Windows.Forms.DataGridView()
+        Me.btnInputDate = New System.Windows.Forms.Button()
+        Me.panelTotalRow = New EasyWareHouseManagement.clsPanel_ex()
+        Me.txtTotalRow = New System.Windows.Forms.TextBox()
+        Me.strRemark = New EasyWareHouseManagement.clsTextBox_ex()
+        Me.strStockVoucherID = New EasyWareHouseManagement.clsTextBox_ex()
+        Me.dtmVoucherDate = New EasyWareHouseManagement.clsTextBox_ex()
+        Me.strRelateEmployee = New EasyWareHouseManagement.clsComboBox_ex()
+        Me.strOutTarget = New EasyWareHouseManagement.clsComboBox_ex()
+        Me.strOutStockName = New EasyWareHouseManagement.clsComboBox_ex()
+        Me.dgvVoucherContent = New EasyWareHouseManagement.clsDataGridView_ex()
+        Me.btnMoreOutTarget = New System.Windows.Forms.Button()
+        Me.btnMoveUp = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStrip1.SuspendLayout()
+        CType(Me.dgvMaterialList, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ContextMenuDGV.SuspendLayout()
+        CType(Me.dgvContactList, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.panelTotalRow.SuspendLayout()
+        CType(Me.dgvVoucherContent, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnMoveUp, Me.btnDeleteCurrentRow, Me.ToolStripSeparator1, Me.btnSave, Me.btnHelpTip, Me.btnSelectColumn})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(717, 25)
+        Me.ToolStrip1.TabIndex = 7
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'btnDeleteCurrentRow
+        '
+        Me.btnDeleteCurrentRow.Font = New System.Drawing.Font("SimSun", 12.0!)
+        Me.btnDeleteCurrentRow.Image = CType(resources.GetObject("btnDeleteCurrentRow.Image"), System.Drawing.Image)
+        Me.btnDeleteCurrentRow.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.btnDeleteCurrentRow.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnDeleteCurrentRow.Name = "btnDeleteCurrentRow"
+        Me.btnDeleteCurrentRow.Size = New System.Drawing.Size(108, 22)
+        Me.btnDeleteCurrentRow.Text = "删除当前行"
+        '
+        'btnSave
+        '
+        Me.btnSave.Font = New System.Drawing.Font("SimSun", 12.0!)
+        Me.btnSave.Image = CType(resources.GetObject("btnSave.Image"), System.Drawing.Image)
+        Me.btnSave.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.btnSave.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Size = New System.Drawing.Size(60, 22)
+        Me.btnSave.Text = "保存"
+        Me.btnSave.ToolTipText = "修改后保存起来"
+        '
+        'btnHelpTip
+        '
+        Me.btnHelpTip.Font = New System.Drawing.Font("SimSun", 12.0!)
+        Me.btnHelpTip.Image = CType(resources.GetObject("btnHelpTip.Image"), System.Drawing.Image)
+        Me.btnHelpTip.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.btnHelpTip.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnHelpTip.Name = "btnHelpTip"
+        Me.btnHelpTip.Size = New System.Drawing.Size(60, 22)
+        Me.btnHelpTip.Text = "帮助"
+        Me.btnHelpTip.ToolTipText = "帮助"
+        '
+        'btnSelectColumn
+        '
+        Me.btnSelectColumn.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btnSelectColumn.Image = CType(resources.GetObject("btnSelectColumn.Image"), System.Drawing.Image)
+        Me.btnSelectColumn.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnSelectColumn.Name = "btnSelectColumn"
+        Me.btnSelectColumn.Size = New System.Drawing.Size(23, 22)
+        Me.btnSelectColumn.Text = "选择要显示的字段"
+        '
+        'Label5
+        '
+        Me.Label5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label5.Location = New System.Drawing.Point(5, 489)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(63, 14)
+        Me.Label5.TabIndex = 17
+        Me.Label5.Text = "制单人："
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label4
+        '
+        Me.Label4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label4.Location = New System.Drawing.Point(5, 460)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(42, 14)
+        Me.Label4.TabIndex = 16
+        Me.Label4.Text = "摘要："
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label2
+        '
+        Me.Label2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label2.Location = New System.Drawing.Point(468, 92)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(67, 15)
+        Me.Label2.TabIndex = 14
+        Me.Label2.Text = "出库库房："
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label1
+        '
+        Me.Label1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label1.Font = New System.Drawing.Font("宋体", 16.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label1.Location = New System.Drawing.Point(2, 32)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(714, 28)
+        Me.Label1.TabIndex = 13
+        Me.Label1.Text = "产品出库单"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label3
+        '
+        Me.Label3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label3.Location = New System.Drawing.Point(468, 64)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(67, 15)
+        Me.Label3.TabIndex = 20
+        Me.Label3.Text = "出库单号："
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'strVoucherMaker
+        '
+        Me.strVoucherMaker.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.strVoucherMaker.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.strVoucherMaker.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.strVoucherMaker.Location = New System.Drawing.Point(72, 489)
+        Me.strVoucherMaker.Name = "strVoucherMaker"
+        Me.strVoucherMaker.ReadOnly = True
+        Me.strVoucherMaker.Size = New System.Drawing.Size(127, 16)
+        Me.strVoucherMaker.TabIndex = 21
+        Me.strVoucherMaker.TabStop = False
+        '
+        'dgvMaterialList
+        '
+        Me.dgvMaterialList.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvMaterialList.Location = New System.Drawing.Point(460, 482)
+        Me.dgvMaterialList.Name = "dgvMaterialList"
+        Me.dgvMaterialList.RowTemplate.Height = 18
+        Me.dgvMaterialList.Size = New System.Drawing.Size(55, 26)
+        Me.dgvMaterialList.TabIndex = 23
+        Me.dgvMaterialList.TabStop = False
+        Me.dgvMaterialList.Visible = False
+        '
+        'ContextMenuDGV
+        '
+        Me.ContextMenuDGV.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AToolStripMenuItem})
+        Me.ContextMenuDGV.Name = "ContextMenuDGV"
+        Me.ContextMenuDGV.Size = New System.Drawing.Size(77, 26)
+        '
+        'AToolStripMenuItem
+        '
+        Me.AToolStripMenuItem.Name = "AToolStripMenuItem"
+        Me.AToolStripMenuItem.Size = New System.Drawing.Size(76, 22)
+        Me.AToolStripMenuItem.Text = "cde"
+        '
+        'btnFindMaterialID
+        '
+        Me.btnFindMaterialID.Location = New System.Drawing.Point(592, 482)
+        Me.btnFindMaterialID.Name = "btnFindMaterialID"
+        Me.btnFindMaterialID.Size = New System.Drawing.Size(25, 24)
+        Me.btnFindMaterialID.TabIndex = 24
+        Me.btnFindMaterialID.TabStop = False
+        Me.btnFindMaterialID.UseVisualStyleBackColor = True
+        Me.btnFindMaterialID.Visible = False
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label6.Location = New System.Drawing.Point(5, 93)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(67, 15)
+        Me.Label6.TabIndex = 28
+        Me.Label6.Text = "出库日期："
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label7
+        '
+        Me.Label7.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label7.Location = New System.Drawing.Point(5, 432)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(42, 14)
+        Me.Label7.TabIndex = 27
+        Me.Label7.Text = "送往："
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label8
+        '
+        Me.Label8.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label8.Location = New System.Drawing.Point(317, 432)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(49, 14)
+        Me.Label8.TabIndex = 30
+        Me.Label8.Text = "经办人："
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'dgvContactList
+        '
+        Me.dgvContactList.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvContactList.Location = New System.Drawing.Point(521, 482)
+        Me.dgvContactList.Name = "dgvContactList"
+        Me.dgvContactList.RowTemplate.Height = 18
+        Me.dgvContactList.Size = New System.Drawing.Size(55, 26)
+        Me.dgvContactList.TabIndex = 31
+        Me.dgvContactList.TabStop = False
+        Me.dgvContactList.Visible = False
+        '
+        'btnInputDate
+        '
+        Me.btnInputDate.Location = New System.Drawing.Point(216, 89)
+        Me.btnInputDate.Name = "btnInputDate"
+        Me.btnInputDate.Size = New System.Drawing.Size(24, 21)
+        Me.btnInputDate.TabIndex = 1
+        Me.btnInputDate.TabStop = False
+        Me.btnInputDate.UseVisualStyleBackColor = True
+        '
+        'panelTotalRow
+        '
+        Me.panelTotalRow.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.panelTotalRow.BackColor = System.Drawing.Color.LightYellow
+        Me.panelTotalRow.Controls.Add(Me.txtTotalRow)
+        Me.panelTotalRow.Location = New System.Drawing.Point(4, 396)
+        Me.panelTotalRow.Name = "panelTotalRow"
+        Me.panelTotalRow.Size = New System.Drawing.Size(710, 25)
+        Me.panelTotalRow.TabIndex = 37
+        '
+        'txtTotalRow
+        '
+        Me.txtTotalRow.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtTotalRow.BackColor = System.Drawing.Color.LightYellow
+        Me.txtTotalRow.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtTotalRow.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.txtTotalRow.Location = New System.Drawing.Point(8, 5)
+        Me.txtTotalRow.Name = "txtTotalRow"
+        Me.txtTotalRow.ReadOnly = True
+        Me.txtTotalRow.Size = New System.Drawing.Size(678, 17)
+        Me.txtTotalRow.TabIndex = 8
+        Me.txtTotalRow.TabStop = False
+        Me.txtTotalRow.Text = "合计："
+        Me.txtTotalRow.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'strRemark
+        '
+        Me.strRemark.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.strRemark.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.strRemark.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.strRemark.Location = New System.Drawing.Point(72, 454)
+        Me.strRemark.MaxLength = 250
+        Me.strRemark.Multiline = True
+        Me.strRemark.Name = "strRemark"
+        Me.strRemark.Size = New System.Drawing.Size(642, 20)
+        Me.strRemark.TabIndex = 6
+        Me.strRemark.WordWrap = False
+        '
+        'strStockVoucherID
+        '
+        Me.strStockVoucherID.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.strStockVoucherID.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.strStockVoucherID.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.strStockVoucherID.Location = New System.Drawing.Point(538, 61)
+        Me.strStockVoucherID.MaxLength = 20
+        Me.strStockVoucherID.Multiline = True
+        Me.strStockVoucherID.Name = "strStockVoucherID"
+        Me.strStockVoucherID.Size = New System.Drawing.Size(176, 21)
+        Me.strStockVoucherID.TabIndex = 8
+        Me.strStockVoucherID.TabStop = False
+        Me.strStockVoucherID.WordWrap = False
+        '
+        'dtmVoucherDate
+        '
+        Me.dtmVoucherDate.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.dtmVoucherDate.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.dtmVoucherDate.ImeMode = System.Windows.Forms.ImeMode.Disable
+        Me.dtmVoucherDate.Location = New System.Drawing.Point(74, 89)
+        Me.dtmVoucherDate.MaxLength = 50
+        Me.dtmVoucherDate.Multiline = True
+        Me.dtmVoucherDate.Name = "dtmVoucherDate"
+        Me.dtmVoucherDate.Size = New System.Drawing.Size(140, 21)
+        Me.dtmVoucherDate.TabIndex = 0
+        Me.dtmVoucherDate.WordWrap = False
+        '
+        'strRelateEmployee
+        '
+        Me.strRelateEmployee.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.strRelateEmployee.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.strRelateEmployee.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.strRelateEmployee.FormattingEnabled = True
+        Me.strRelateEmployee.Location = New System.Drawing.Point(369, 428)
+        Me.strRelateEmployee.Name = "strRelateEmployee"
+        Me.strRelateEmployee.Size = New System.Drawing.Size(114, 21)
+        Me.strRelateEmployee.TabIndex = 4
+        '
+        'strOutTarget
+        '
+        Me.strOutTarget.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.strOutTarget.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.strOutTarget.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.strOutTarget.FormattingEnabled = True
+        Me.strOutTarget.Location = New System.Drawing.Point(72, 428)
+        Me.strOutTarget.Name = "strOutTarget"
+        Me.strOutTarget.Size = New System.Drawing.Size(185, 21)
+        Me.strOutTarget.TabIndex = 3
+        '
+        'strOutStockName
+        '
+        Me.strOutStockName.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.strOutStockName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.strOutStockName.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.strOutStockName.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.strOutStockName.FormattingEnabled = True
+        Me.strOutStockName.Location = New System.Drawing.Point(538, 88)
+        Me.strOutStockName.Name = "strOutStockName"
+        Me.strOutStockName.Size = New System.Drawing.Size(176, 23)
+        Me.strOutStockName.TabIndex = 1
+        '
+        'dgvVoucherContent
+        '
+        Me.dgvVoucherContent.AllowUserToOrderColumns = True
+        Me.dgvVoucherContent.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgvVoucherContent.BackgroundColor = System.Drawing.Color.Gainsboro
+        Me.dgvVoucherContent.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvVoucherContent.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
+        Me.dgvVoucherContent.Location = New System.Drawing.Point(4, 117)
+        Me.dgvVoucherContent.MultiSelect = False
+        Me.dgvVoucherContent.Name = "dgvVoucherContent"
+        Me.dgvVoucherContent.RowTemplate.Height = 23
+        Me.dgvVoucherContent.Size = New System.Drawing.Size(710, 280)
+        Me.dgvVoucherContent.TabIndex = 2
+        '
+        'btnMoreOutTarget
+        '
+        Me.btnMoreOutTarget.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnMoreOutTarget.Location = New System.Drawing.Point(259, 428)
+        Me.btnMoreOutTarget.Name = "btnMoreOutTarget"
+        Me.btnMoreOutTarget.Size = New System.Drawing.Size(24, 21)
+        Me.btnMoreOutTarget.TabIndex = 38
+        Me.btnMoreOutTarget.TabStop = False
+        Me.btnMoreOutTarget.UseVisualStyleBackColor = True
+        '
+        'btnMoveUp
+        '
+        Me.btnMoveUp.Font = New System.Drawing.Font("SimSun", 12.0!)
+        Me.btnMoveUp.Image = CType(resources.GetObject("btnMoveUp.Image"), System.Drawing.Image)
+        Me.btnMoveUp.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
+        Me.btnMoveUp.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btnMoveUp.Name = "btnMoveUp"
+        Me.btnMoveUp.Size = New System.Drawing.Size(92, 22)
+        Me.btnMoveUp.Text = "上移当前行"
+        Me.btnMoveUp.ToolTipText = "上移当前行到上一行"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 25)
+        '
+        'frmSellData_edit
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(717, 510)
+        Me.Controls.Add(Me.btnMoreOutTarget)
+        Me.Controls.Add(Me.dgvContactList)
+        Me.Controls.Add(Me.panelTotalRow)
+        Me.Controls.Add(Me.strRemark)
+        Me.Controls.Add(Me.strStockVoucherID)
+        Me.Controls.Add(Me.dtmVoucherDate)
+        Me.Controls.Add(Me.strRelateEmployee)
+        Me.Controls.Add(Me.strOutTarget)
+        Me.Controls.Add(Me.btnInputDate)
+        Me.Controls.Add(Me.strOutStockName)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.btnFindMaterialID)
+        Me.Controls.Add(Me.dgvVoucherContent)
+        Me.Controls.Add(Me.dgvMaterialList)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.strVoucherMaker)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.Label2)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.KeyPreview = True
+        Me.Margin = New System.Windows.Forms.Padding(4)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmSellData_edit"
+        Me.ShowInTaskbar = False
+        Me.Text = "30122_修改现有信息"
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        CType(Me.dgvMaterialList, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ContextMenuDGV.ResumeLayout(False)
+        CType(Me.dgvContactList, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.panelTotalRow.ResumeLayout(False)
+        Me.panelTotalRow.PerformLayout()
+        CType(Me.dgvVoucherContent, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class
+End Namespace
