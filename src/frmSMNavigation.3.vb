@@ -275,10 +275,10 @@ Partial Public Class frmSMNavigation
             ' LoadLicenseStatus have run.
             Licensing.LicenseValidator.CheckLicense()
             Licensing.LicenseValidator.LoadLicenseStatus()
-            ' The stored status is compared with the EncryptText output of resource 235548, not
+            ' The stored status is compared with the Encode output of resource 235548, not
             ' with the plain resource text. Any other value, including an empty one, opens the
             ' registration dialog.
-            If Licensing.LicenseValidator.GetStatusMessage() <> Constants.PasswordHasher.EncryptText(StringResources.StringTable.GetString(235548)) Then
+            If Licensing.LicenseValidator.GetStatusMessage() <> Constants.PasswordHasher.Encode(StringResources.StringTable.GetString(235548)) Then
                 ' This is the same dialog that Button55 opens, but here it appears without any
                 ' user action.
                 Dim ob As New frmSMRegisterPay()

@@ -147,7 +147,7 @@ Public Class frmSMUserDataFile_new
             If dataTable.Rows.Count = 0 Then MessageBox.Show(StringResources.StringTable.GetString(327580), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return False
             ' OleDbCommandBuilder can only generate the update command if the query selects a key
             ' column, so Update depends on the template table's shape.
-            dataTable.Rows(0)(StringResources.StringTable.GetString(327612)) = txtUserName.Text : dataTable.Rows(0)(StringResources.StringTable.GetString(327638)) = Global.Constants.PasswordHasher.Encrypt(txtPassword.Text, StringResources.StringTable.GetString(327664)) : dataTable.Rows(0)(StringResources.StringTable.GetString(327714)) = StringResources.StringTable.GetString(327736) : dataTableAdapter.Update(dataTable) : dataConn.Close() : Application.DoEvents() : Return True
+            dataTable.Rows(0)(StringResources.StringTable.GetString(327612)) = txtUserName.Text : dataTable.Rows(0)(StringResources.StringTable.GetString(327638)) = Global.Constants.PasswordHasher.EncodePassword(txtPassword.Text, StringResources.StringTable.GetString(327664)) : dataTable.Rows(0)(StringResources.StringTable.GetString(327714)) = StringResources.StringTable.GetString(327736) : dataTableAdapter.Update(dataTable) : dataConn.Close() : Application.DoEvents() : Return True
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(327746), MessageBoxIcon.Exclamation, False)
             MessageBox.Show(StringResources.StringTable.GetString(327786), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return False

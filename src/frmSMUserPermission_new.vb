@@ -36,7 +36,7 @@ Public Class frmSMUserPermission_new
             drow = dt1.NewRow
 
             drow.Item("User_Name") = txtUserName.Text
-            drow.Item("User_Pwd") = Constants.PasswordHasher.encrypt(txtPassword.Text, "YOUR_ENCRYPTION_KEY")
+            drow.Item("User_Pwd") = Constants.PasswordHasher.EncodePassword(txtPassword.Text, "YOUR_ENCRYPTION_KEY")
             drow.Item("User_Remark") = txtRemark.Text
 
             dt1.Rows.Add(drow)

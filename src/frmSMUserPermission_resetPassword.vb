@@ -45,7 +45,7 @@ Public Class frmSMUserPermission_resetPassword
 
             ' If no account row has this user name, Rows.Item(0) throws, the catch logs the error,
             ' and nothing is saved.
-            dt.Rows.Item(0).Item("PASSWORD") = Constants.PasswordHasher.hfEncryptText(txtPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
+            dt.Rows.Item(0).Item("PASSWORD") = Constants.PasswordHasher.EncodePassword(txtPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
             ' Update runs the UPDATE that cmdBuilder generates, which requires the table's key
             ' column among the selected ones.
             da.Update(dt)

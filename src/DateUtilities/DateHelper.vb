@@ -124,7 +124,7 @@ Module DateHelper
         ' Right keeps the last two digits of the year.
         Return Right(Year(dDate), 2) & StringTable.GetString(9116) & _
                Format(Month(dDate), StringTable.GetString(9122)) & StringTable.GetString(9130) & _
-               Format(Day(dDate), StringTable.GetString(9136))
+               Format(DateAndTime.Day(dDate), StringTable.GetString(9136))
     End Function
     Public Function GetMonthsBetween(ByVal sDate1 As Date, ByVal sDate2 As Date) As Int32
         ' DateDiff counts month boundaries crossed, so the last day of a month and the first day

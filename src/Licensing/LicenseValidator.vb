@@ -206,7 +206,7 @@ Module LicenseValidator
             UsageCount = GetShopCount()
 
             Dim sql As String = "select * from AuthInfo"
-            Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetDbConnection())
+            Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim table As New DataTable
             adapter.Fill(table)
 
@@ -292,7 +292,7 @@ Module LicenseValidator
             randomText = RandomDigit() + RandomDigit() + RandomDigit() + RandomDigit() + RandomDigit() + RandomDigit() + RandomDigit() + RandomDigit()
 
             sql = "select * from AuthInfo"
-            Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetDbConnection())
+            Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim table As New DataTable
             adapter.Fill(table)
 
