@@ -30,7 +30,7 @@ Public Class frmFRVoucher_design
         ' first column descending makes row 0, whose Subject becomes the title, the row with the
         ' highest first-column value.
         Dim cmd As String = "select * from " & mReportName & " order by 1 desc"
-        Dim mDataAdapterRpt As New OleDb.OleDbDataAdapter(cmd, AppInfo.AppConfig.CN())
+        Dim mDataAdapterRpt As New OleDb.OleDbDataAdapter(cmd, AppInfo.AppConfig.GetConnection())
         Dim mtblRpt As New DataTable
         mDataAdapterRpt.Fill(mtblRpt)
         If mtblRpt.Rows.Count = 0 Then
@@ -47,14 +47,14 @@ Public Class frmFRVoucher_design
         End If
         Try
             cmd = "Select * From Voucher_Miter_Trailer"
-            Dim MdaRpt As New OleDb.OleDbDataAdapter(cmd, AppInfo.AppConfig.CN())
+            Dim MdaRpt As New OleDb.OleDbDataAdapter(cmd, AppInfo.AppConfig.GetConnection())
             Dim mtblData As New DataTable
             MdaRpt.Fill(mtblData)
             Dim rpt As Report = New Report()
             rpt.Load(cFile)
             ' The template must hold at least one connection; the first is repointed at the
             ' application's database.
-            rpt.Dictionary.Connections(0).ConnectionString = AppInfo.AppConfig.ConStr
+            rpt.Dictionary.Connections(0).ConnectionString = AppInfo.AppConfig.ConnectionString
             rpt.RegisterData(mtblData, "TblDB")
             rpt.ReportInfo.Name = ""
             DesignerControl1.Report = rpt

@@ -68,7 +68,7 @@ Public Class frmFRVoucher_preview
         End If
         strReportFile = My.Computer.FileSystem.ReadAllText(strReportPath)
         Dim strSQL As String = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
         adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
         ' The command builder supplies the UPDATE that adoCom.Update runs. Without it, Update
         ' throws on the modified row.
@@ -91,7 +91,7 @@ Public Class frmFRVoucher_preview
             WarehouseHelpers.ShowWaitingForm("រៀបចំចាប់ផ្ដើមពន្លាក់")
             Dim strSQL As String
             strSQL = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-            Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+            Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
             adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
             Dim cbr As OleDb.OleDbCommandBuilder = New OleDb.OleDbCommandBuilder(adoCom)
             Dim dt As DataTable = New DataTable
@@ -129,7 +129,7 @@ Public Class frmFRVoucher_preview
         Try
             Dim strSQL As String
             strSQL = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-            Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+            Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
             adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
             Dim cbr As OleDb.OleDbCommandBuilder = New OleDb.OleDbCommandBuilder(adoCom)
             Dim dt As DataTable = New DataTable
@@ -151,7 +151,7 @@ Public Class frmFRVoucher_preview
         Try
             Dim strSQL As String
             strSQL = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-            Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+            Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
             adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
             Dim cbr As OleDb.OleDbCommandBuilder = New OleDb.OleDbCommandBuilder(adoCom)
             Dim dt As DataTable = New DataTable
@@ -229,7 +229,7 @@ Public Class frmFRVoucher_preview
 
         '======save new format for future use=======
         Dim strSQL As String = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
         adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
         Dim cbr As OleDb.OleDbCommandBuilder = New OleDb.OleDbCommandBuilder(adoCom)
         Dim dt As DataTable = New DataTable
@@ -251,7 +251,7 @@ Public Class frmFRVoucher_preview
         strID = strVoucherID
         '----check if the print format exists
         Dim strSQL As String = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
         adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
         Dim dt As DataTable = New DataTable
         adoCom.Fill(dt)
@@ -282,7 +282,7 @@ Public Class frmFRVoucher_preview
         '======voucher printing work -- specific for report format
         '----check if the report format exists
         Dim strSQL As String = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"
-        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetDataConnection())
+        Dim adoCom As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
         adoCom.SelectCommand.Parameters.AddWithValue("@PrintFormatName", strPrintFormat)
         Dim dtPrintFormat As DataTable = New DataTable
         adoCom.Fill(dtPrintFormat)
@@ -321,7 +321,7 @@ Public Class frmFRVoucher_preview
             ' The whole staging table is read, with no filter; it must contain only the rows
             ' CheckDataConnection just built.
             strSelectCommand = "SELECT * FROM ReportPrintView"
-            Dim adoComm As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSelectCommand, AppConfig.GetDataConnection())
+            Dim adoComm As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSelectCommand, AppConfig.GetConnection())
             Dim dt As DataTable = New DataTable
             adoComm.Fill(dt)
 
@@ -329,7 +329,7 @@ Public Class frmFRVoucher_preview
             report.Load(strPath)
             ' The layout must define at least one connection, or this index throws and the error
             ' is logged.
-            report.Dictionary.Connections(0).ConnectionString = AppConfig.ReportConnectionString
+            report.Dictionary.Connections(0).ConnectionString = AppConfig.ConnectionString
             report.RegisterData(dt, "dt")
             report.Preview = PreviewControl1
             report.Show()
@@ -351,7 +351,7 @@ Public Class frmFRVoucher_preview
         Dim strCurrentVoucherId As String = strID
         Dim gc_adoConnectionCheck As OleDb.OleDbConnection
         gc_adoConnectionCheck = New OleDb.OleDbConnection
-        gc_adoConnectionCheck = AppConfig.GetDataConnection()
+        gc_adoConnectionCheck = AppConfig.GetConnection()
 
         Dim gc_adoConnectionAutoNumberCheck As OleDb.OleDbConnection
         gc_adoConnectionAutoNumberCheck = New OleDb.OleDbConnection

@@ -14,7 +14,7 @@ Public Class frmMoney_payableReceivable
         stSql = "Update Object_money Set OM_PR_show_columns = @param1 " & _
                 "Where OM_PR_form_name = 'frmMoney_payableReceivable' " & _
                 "AND OM_PR_dataGridview_name ='dgvDataList' "
-        OleDbHelper.TryExecuteCommand(stSql, AppConfig.CN())
+        OleDbHelper.TryExecuteCommand(stSql, AppConfig.GetConnection())
 
         WarehouseHelpers.SaveGridChanges(Me, dgvDataList)
         ' Only the normal-state size is stored, so a maximized or minimized window does not
@@ -58,7 +58,7 @@ Public Class frmMoney_payableReceivable
         Try
 
             stSql = "Select OM.* From Object_money OM "
-            adapter = New OleDbDataAdapter(stSql, AppConfig.CN())
+            adapter = New OleDbDataAdapter(stSql, AppConfig.GetConnection())
             dataTable = New DataTable
             adapter.Fill(dataTable)
             dgvDataList.DataSource = dataTable
@@ -71,7 +71,7 @@ Public Class frmMoney_payableReceivable
             WarehouseHelpers.ShowWaitingForm("")
             Dim stSql As String
             stSql = ""
-            OleDbHelper.TryExecuteCommand(stSql, AppConfig.CN())
+            OleDbHelper.TryExecuteCommand(stSql, AppConfig.GetConnection())
             ' The column aliases are reused as keys when reading these rows and in the detail
             ' handlers, so renaming an alias means changing every place that reads it.
             stSql = "Select Distinct (OM.OM_ID) as 'Số đối tượng', " & _
@@ -92,7 +92,7 @@ Public Class frmMoney_payableReceivable
             Dim adap As OleDbDataAdapter
             Dim dt As DataTable
             stSql = "Select * From Object_money "
-            adap = New OleDbDataAdapter(stSql, AppConfig.CN())
+            adap = New OleDbDataAdapter(stSql, AppConfig.GetConnection())
             ' The command builder derives the INSERT from the "Select * From Object_money" text,
             ' so that query must stay a single-table select that includes the key column.
             Dim commBuil As New OleDbCommandBuilder(adap)

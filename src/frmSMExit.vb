@@ -38,7 +38,7 @@ Public Class frmSMExit
             ' Only the row with ID 'A01' is read. If there is no such row, Rows(0) throws and the
             ' catch falls back to the Desktop folder.
             Dim sql As String = "SELECT cDISK FROM tblLocationOfBackupFILE WHERE ID='A01'"
-            Dim da As New Data.OleDb.OleDbDataAdapter(sql, AppConfig.cn())
+            Dim da As New Data.OleDb.OleDbDataAdapter(sql, AppConfig.GetConnection())
             Dim dt As New Data.DataTable
             da.Fill(dt)
             txtBackupPath.Text = dt.Rows(0).Item("cDISK")
@@ -155,7 +155,7 @@ Public Class frmSMExit
             ' This runs whether or not the copy succeeded, so the folder is remembered even after
             ' a failed backup.
             Dim sql As String = "SELECT * FROM tblLocationOfBackupFILE"
-            Dim dat As New OleDbDataAdapter(sql, AppConfig.cn())
+            Dim dat As New OleDbDataAdapter(sql, AppConfig.GetConnection())
             Dim dbComObj As New OleDb.OleDbCommandBuilder(dat)
             Dim dt As New DataTable
             dat.Fill(dt)

@@ -113,7 +113,7 @@ Public Class frmSMUserDataFile_new
             ' Single quotes in the path are doubled because the path is embedded in a SQL string
             ' literal.
             Dim sqlStr As String = StringResources.StringTable.GetString(326758) & txtDataFile.Text.Replace("'", "''") & StringResources.StringTable.GetString(326954)
-            Dim dataTableAdapter As New OleDb.OleDbDataAdapter(sqlStr, AppInfo.AppConfig.DBConn()) : Dim dataCommandBuilder As New System.Data.OleDb.OleDbCommandBuilder(dataTableAdapter)
+            Dim dataTableAdapter As New OleDb.OleDbDataAdapter(sqlStr, AppInfo.AppConfig.GetConnectionSQL()) : Dim dataCommandBuilder As New System.Data.OleDb.OleDbCommandBuilder(dataTableAdapter)
             ' Fill loads the table's schema, so NewRow gets the columns the field names below
             ' refer to; the command builder supplies the insert command Update needs.
             Dim dataTable As New DataTable : dataTableAdapter.Fill(dataTable) : Dim dataRow As DataRow = dataTable.NewRow

@@ -28,7 +28,7 @@ Public Class frmStockCurrentInventory
             ' DoEvents lets the waiting form paint before the queries block the UI thread.
             Application.DoEvents()
             WarehouseHelpers.ShowWaitingForm("Querying data ...")
-            OleDbHelper.TryExecuteCommand("SELECT [Serial] FROM [DM_FORMULA] ", AppConfig.GetMainConnection())
+            OleDbHelper.TryExecuteCommand("SELECT [Serial] FROM [DM_FORMULA] ", AppConfig.GetConnection())
 
             'Kiem tra xem ngay lam viec
             Dim SQLString As String = "SELECT distinct [Date] FROM DM_WORKING "
@@ -57,7 +57,7 @@ Public Class frmStockCurrentInventory
             Dim dtb_STOCK_TODAY_HISTORY As New DataTable
             ' This table is read from the main connection with a command builder, so Update can
             ' write the carried-forward rows back.
-            Dim adp_DM_STOCK_TODAY_HISTORY As OleDbDataAdapter = New OleDbDataAdapter(SQLString, AppConfig.GetMainConnection())
+            Dim adp_DM_STOCK_TODAY_HISTORY As OleDbDataAdapter = New OleDbDataAdapter(SQLString, AppConfig.GetConnection())
             Dim cmb_DM_STOCK_TODAY_HISTORY As OleDbCommandBuilder = New OleDbCommandBuilder(adp_DM_STOCK_TODAY_HISTORY)
             adp_DM_STOCK_TODAY_HISTORY.Fill(dtb_STOCK_TODAY_HISTORY)
             Dim total_export_quantity, total_import_quantity As Double
@@ -238,7 +238,7 @@ Public Class frmStockCurrentInventory
             ' The whole history is re-read here, independent of the tree filter.
             Dim SQLString As String = "SELECT * FROM [DM_STOCK_HISTORY]" _
         & " ORDER BY MaVat ASC "
-            dapDanhMuc = New OleDbDataAdapter(SQLString, AppConfig.GetMainConnection())
+            dapDanhMuc = New OleDbDataAdapter(SQLString, AppConfig.GetConnection())
             Dim cmb_DM_SUPPLIER As OleDbCommandBuilder = New OleDbCommandBuilder(dapDanhMuc)
             dtbDanhMuc = New DataTable
             dapDanhMuc.Fill(dtbDanhMuc)

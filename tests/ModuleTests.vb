@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class ModuleTests
     <Fact>
     Public Sub ReadFlag_AnswersTheSnapshotsFlag_AndNoForAMissingColumn()

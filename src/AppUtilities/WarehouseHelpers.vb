@@ -80,7 +80,7 @@ Module WarehouseHelpers
     Public Function LoadMainData() As Boolean
         Try
             MainDataTable = New DataTable
-            MainDataAdapter = New OleDbDataAdapter(GetString(23756), AppConfig.GetConnectionString())
+            MainDataAdapter = New OleDbDataAdapter(GetString(23756), AppConfig.ConnectionString)
             MainDataAdapter.Fill(MainDataTable)
 
             Return True
@@ -368,7 +368,7 @@ Module WarehouseHelpers
             GridLineColor = Color.DimGray
 
             Dim dt As New DataTable
-            Dim da As New OleDbDataAdapter(GetString(25606), AppConfig.GetConnectionString())
+            Dim da As New OleDbDataAdapter(GetString(25606), AppConfig.ConnectionString)
             da.Fill(dt)
             If dt.Rows.Count > 0 Then
                 ' The background image goes first. SetMdiBackground swallows its own errors, so a
@@ -408,7 +408,7 @@ Module WarehouseHelpers
     Public Function LoadSettingsData() As Boolean
         Try
             SettingsDataSet = New DataSet
-            SettingsDataAdapter = New OleDbDataAdapter(GetString(25966), AppConfig.GetConnectionString())
+            SettingsDataAdapter = New OleDbDataAdapter(GetString(25966), AppConfig.ConnectionString)
             SettingsDataAdapter.Fill(SettingsDataSet, GetString(26028))
 
             Return True
@@ -533,7 +533,7 @@ Module WarehouseHelpers
     Public Function LoadControlStateData() As Boolean
         Try
             ControlStateDataTable = New DataTable
-            ControlStateDataAdapter = New OleDbDataAdapter(GetString(26416), AppConfig.GetConnectionString())
+            ControlStateDataAdapter = New OleDbDataAdapter(GetString(26416), AppConfig.ConnectionString)
             ControlStateDataAdapter.Fill(ControlStateDataTable)
 
             Return True

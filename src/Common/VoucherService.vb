@@ -577,7 +577,7 @@ Module VoucherService
     Private Function ResetFlowAmounts(ByVal voucherNo As String) As Boolean
         Try
             ' ?????д˿??ɹ???û?ִ?У?
-            Dim conn As OleDb.OleDbConnection = AppConfig.ConnectionString
+            Dim conn As OleDb.OleDbConnection = AppConfig.GetConnection()
             Dim os As String = "select * from flowdata where ?? = ? order by ??"
             Dim da As New OleDb.OleDbDataAdapter(os, conn)
             da.SelectCommand.Parameters.AddWithValue("?", voucherNo)
