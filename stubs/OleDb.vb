@@ -70,6 +70,10 @@ Public Class OleDbConnection
     Public Overrides Sub Close()
         If Inner IsNot Nothing Then Inner.Close()
     End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then Close()
+        MyBase.Dispose(disposing)
+    End Sub
     Public Overrides Sub ChangeDatabase(ByVal databaseName As String)
         Throw New NotSupportedException("An Access file holds one database.")
     End Sub
