@@ -415,11 +415,12 @@ Friend Module AccessSql
             ElseIf t = "(" Then
                 depth += 1
             ElseIf t = ")" OrElse t = ";" Then
-                If t = ")" Then depth -= 1
-                If limits.ContainsKey(depth + If(t = ")", 1, 0)) Then
-                    result.Append(limits(depth + If(t = ")", 1, 0)))
-                    limits.Remove(depth + If(t = ")", 1, 0))
+                ' The SELECT at this depth ends here.
+                If limits.ContainsKey(depth) Then
+                    result.Append(limits(depth))
+                    limits.Remove(depth)
                 End If
+                If t = ")" Then depth -= 1
             ElseIf t = "&" Then
                 t = "||"
             ElseIf t.StartsWith("@") Then
