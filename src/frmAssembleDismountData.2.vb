@@ -5,7 +5,7 @@ Partial Public Class frmAssembleDismountData
     Inherits System.Windows.Forms.Form
 
 #Region " Form Ribbon Event"
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent_after)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent_before)
@@ -16,7 +16,7 @@ Partial Public Class frmAssembleDismountData
         End If
     End Sub
 
-    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
         AppUtilities.WarehouseHelpers.RestoreControlStates(Me)
@@ -135,11 +135,11 @@ Partial Public Class frmAssembleDismountData
         AppUtilities.WarehouseHelpers.ApplyReadOnlyGridStyle(dgvVoucherList)
         _isLoading = True
 
-        With mBin_voucher
+        With mBindingSource_voucherMain
             .DataSource = mDT_voucherMain
             .Sort = StringResources.StringTable.GetString(394598)
         End With
-        dgvVoucherList.DataSource = mBin_voucher
+        dgvVoucherList.DataSource = mBindingSource_voucherMain
 
         AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvVoucherList)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)

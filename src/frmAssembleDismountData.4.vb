@@ -26,7 +26,7 @@ Partial Public Class frmAssembleDismountData
             Next
 
             frm = New frmFRVoucher_preview
-            frm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            frm.MdiParent = My.Forms.frmMain
             frm.Show()
             Call frm.ShowVoucher("Осн. требование", lDocNum)
 

@@ -44,6 +44,13 @@ Partial Public Class frmAssembleDismountData
 
     Private _activeGrid As DataGridView
 
+    Private Const sHelpTipContent As String = "Nhấp chuột phải vào tiêu đề cột để ẩn hoặc hiện cột đó."
+
+    ' gvls(n) reads the program's hidden string heap, as StringResources.StringTable does.
+    Private Function gvls(ByVal id As Integer) As String
+        Return StringResources.StringTable.GetString(id)
+    End Function
+
     ''' <summary>
     ''' InitializeComponent must run first: until it does, every WithEvents control field is Nothing
     ''' and its Handles clauses are not attached.

@@ -11,17 +11,17 @@ Partial Public Class frmAssembleDismountData_edit
 #Region " 窗体事件 "
 
     Private Sub HandleFormClosing(ByVal sender As Object, _
-                                  ByVal e As System.Windows.Forms.FormClosingEventArgs)
+                                  ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The layouts of all four grids are saved before the form settings.
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherContent_after)
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvMaterialList_after)
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherContent_before)
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvMaterialList_before)
-        Call WarehouseHelpers.SaveSystemSet(Me)
+        Call WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
     Private Sub HandleFormLoad(ByVal sender As System.Object, _
-                                       ByVal e As System.EventArgs)
+                                       ByVal e As System.EventArgs) Handles Me.Load
         Try
             WarehouseHelpers.RestoreFormLocation(Me)
             System.Windows.Forms.Application.DoEvents()

@@ -92,7 +92,7 @@ Partial Public Class frmAssembleDismountData_edit
 				Exit Function
 			End If
 
-			If StringHelper.ContainsAnyChar(strStockVoucherID.Text, constSTOCKVOUCHER_ID) Then
+			If StringHelper.ContainsAnyChar(strStockVoucherID.Text, QuoteChars) Then
 				MessageBox.Show("Số chứng từ này đã tồn tại. Vui lòng nhập số chứng từ khác", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 				strStockVoucherID.Focus()
 				ValidateInput = False

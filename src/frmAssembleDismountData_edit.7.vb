@@ -132,15 +132,15 @@ Partial Public Class frmAssembleDismountData_edit
             Next i
             Dim newTS As ToolStripMenuItem
             Dim rsList() As DataRow
-            rsList = AppUtilities.WarehouseHelpers.MainDataTable.Select("strObjectName ='" & FrmName & "' And strDGVName = '" & DGVName & "'")
+            rsList = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName='" & FrmName & "' And DataGridView='" & DGVName & "'")
             For i = 0 To rsList.Length - 1
 
                 newTS = New ToolStripMenuItem
-                newTS.Name = rsList(i).Item("strDGVColumnHeaderHiden")
+                newTS.Name = rsList(i).Item("Column")
                 newTS.CheckOnClick = True
-                ' strkey holds the saved visible state of the column.
-                newTS.Checked = rsList(i).Item("strkey")
-                newTS.Text = rsList(i).Item("strDGVColumnHeaderText")
+                ' Display holds the saved visible state of the column.
+                newTS.Checked = rsList(i).Item("Display")
+                newTS.Text = rsList(i).Item("Caption")
                 ' The Tag keeps the settings row ID so OnColumnMenuItemChecked can find the row
                 ' again.
                 newTS.Tag = rsList(i).Item("ID")
@@ -154,12 +154,12 @@ Partial Public Class frmAssembleDismountData_edit
         Try
             Dim ts As ToolStripMenuItem = sender
             Dim rsList() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID =" & ts.Tag)
-            rsList(0).Item("strkey") = ts.Checked
+            rsList(0).Item("Display") = ts.Checked
             ' The database update must run before AcceptChanges, or the adapter would find no
             ' pending change on the row.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             rsList(0).AcceptChanges()
-            ' The item's Name holds the strDGVColumnHeaderHiden value, used as the column name in
+            ' The item's Name holds the Column value, used as the column name in
             ' whichever grid was last right-clicked.
             _activeGrid.Columns(ts.Name).Visible = ts.Checked
         Catch ex As Exception

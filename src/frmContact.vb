@@ -21,7 +21,7 @@ Public Class frmContact
         If Me.WindowState = FormWindowState.Normal Then
             ' Only normal bounds are stored, so a maximized or minimized size is never restored on
             ' the next load.
-            WarehouseHelpers.SaveFormsSizeLocation(Me)
+            WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
 

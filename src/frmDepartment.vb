@@ -16,7 +16,7 @@ Public Class frmDepartment
         Call WarehouseHelpers.SaveGridChanges(Me, dgvDBList)
         ' Bounds are saved only in the normal state, so a maximized or minimized size never
         ' overwrites the stored layout.
-        If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormSetting(Me)
+        If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormLocation(Me)
 
     End Sub
 
@@ -63,9 +63,9 @@ Public Class frmDepartment
 
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        ' Add, edit and delete permissions share the name of frmDeclaration_cod, with "EDIT" or
-        ' "DELETE" appended for the latter two.
-        If Not FlagTable.ReadFlag(frmDeclaration_cod.Name) Then
+        ' Add, edit and delete permissions share the form's name, with "EDIT" or "DELETE" appended
+        ' for the latter two.
+        If Not FlagTable.ReadFlag(Me.Name) Then
             MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_add, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -77,7 +77,7 @@ Public Class frmDepartment
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        If Not FlagTable.ReadFlag(frmDeclaration_cod.Name & "EDIT") Then
+        If Not FlagTable.ReadFlag(Me.Name & "EDIT") Then
             MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_edit, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -92,7 +92,7 @@ Public Class frmDepartment
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If Not FlagTable.ReadFlag(frmDeclaration_cod.Name & "DELETE") Then
+        If Not FlagTable.ReadFlag(Me.Name & "DELETE") Then
             MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_delete, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

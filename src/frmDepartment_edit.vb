@@ -13,6 +13,8 @@ Public Class frmDepartment_edit
     ''' rejected on save.
     ''' </summary>
     Const cStrListSpecialChacracterNotAllow As String = "'" & Chr(34)
+    ''' <summary>Where a failed save is logged, after the form's name.</summary>
+    Const ClsNVL_Error As String = " > EDIT BOPHAN > SAVE"
     Private Sub frmDepartment_edit_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim DROW As DataGridViewRow
         Try

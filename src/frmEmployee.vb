@@ -12,7 +12,7 @@ Public Class frmEmployee
         WarehouseHelpers.SaveGridChanges(Me, dgvDBList)
         ' Maximized or minimized sizes are never stored.
         If WindowState = FormWindowState.Normal Then
-            WarehouseHelpers.SaveFormSize(Me)
+            WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
 

@@ -10,6 +10,13 @@ Namespace EasyWareHouseManagement
 ''' </summary>
 Public Class frmFRReport_design
     Dim strTemplateName As String
+    ''' <summary>
+    ''' The layout that frmFRReport_preview writes out before it opens this designer
+    ''' (Resource\_TEMP_CRP_&lt;name&gt;.frx); the designer opens it.
+    ''' </summary>
+    Private Const sReportTemplatePath As String = "\Resource\_TEMP_CRP_"
+    Private Const CL_TB_INVALID_DATA As String = "Không tìm thấy báo cáo này trong bảng Report."
+    Private Const CL_TB_INVALID_REPORT_PATH As String = "Không tìm thấy tệp mẫu của báo cáo."
     Public Sub New(ByVal strReportName As String)
 
         ' This call is required by the Windows Form Designer.
@@ -24,9 +31,8 @@ Public Class frmFRReport_design
         ' Ask to save the changes when closing
         Select Case MessageBox.Show("Do you want to save report ?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNoCancel)
             Case DialogResult.Yes
-                ' This path is built the same way as in DesignReport, so saving overwrites the
-                ' template that was opened.
-                Dim strPath As String = Application.StartupPath & sReportTemplatePath & strTemplateName & ".frx"
+                ' Saved where frmFRReport_preview reads the designed format when this dialog closes.
+                Dim strPath As String = Application.StartupPath & "\Resource\ReportFormat\" & strTemplateName & ".txt"
                 DesignerControl1.Report.Save(strPath)
             Case DialogResult.No
             Case DialogResult.Cancel

@@ -188,7 +188,7 @@ Public Class frmFRReport_preview
         strFileName = ""
 
         Try
-            dlg2.InitialDirectory = Environment2.PathHelper.GetLastFolderLocation(True)
+            dlg2.InitialDirectory = Environment2.PathHelper.GetDirectory(True)
             dlg2.Filter = "EWHM Report Format files (*.erf)|*.erf|All files (*.*)|*.*"
             dlg2.FileName = "*.erf"
 
@@ -242,7 +242,7 @@ ExitHere:
         Dim strMySQL As String
 
         Try
-            dlg.InitialDirectory = Environment2.PathHelper.GetLastFolderLocation(False)
+            dlg.InitialDirectory = Environment2.PathHelper.GetDirectory(False)
             dlg.Filter = "EWHM Report Format (*.erf)|*.erf|All files|*.*"
             If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Dim s As String

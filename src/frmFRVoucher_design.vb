@@ -9,10 +9,10 @@ Public Class frmFRVoucher_design
     End Sub
     Private Sub frmFRVoucher_design_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancel keeps the designer open; Yes overwrites the template at the same path it was
-        ' loaded from.
+        ' loaded from, which frmFRVoucher_preview wrote and reads back when this dialog closes.
         Select Case MessageBox.Show("Do you want to save changes?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNoCancel)
             Case System.Windows.Forms.DialogResult.Yes
-                Dim fl As String = Application.StartupPath & "\Reports____\" & mReportName & ".frx"
+                Dim fl As String = Application.StartupPath & "\English\Report\" & mReportName & ".frx"
                 Me.DesignerControl1.Report.Save(fl)
             Case System.Windows.Forms.DialogResult.No
             Case System.Windows.Forms.DialogResult.Cancel
@@ -39,7 +39,7 @@ Public Class frmFRVoucher_design
             Exit Sub
         End If
         Me.Text = CStr(mtblRpt.Rows(0)("Subject"))
-        Dim cFile As String = Application.StartupPath & "\Reports____\" & mReportName & ".frx"
+        Dim cFile As String = Application.StartupPath & "\English\Report\" & mReportName & ".frx"
         ' A missing template only warns; the load below then fails inside the Try and is just
         ' logged.
         If Not FileAndText.FileHelper.FileExists(cFile) Then

@@ -32,7 +32,7 @@ Public Class frmFRVoucher_preview
 
     Private Sub frmFRVoucher_preview_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Saved only in the Normal state, so minimised or maximised bounds are never recorded.
-        If WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveUISetting(Me)
+        If WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
     Private Sub frmFRVoucher_preview_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -179,7 +179,7 @@ Public Class frmFRVoucher_preview
 
         fileName = ""
         Try
-            saveFileDialog.InitialDirectory = PathHelper.GetUserPath(True)
+            saveFileDialog.InitialDirectory = PathHelper.GetDirectory(True)
             saveFileDialog.Filter = "FastReport File (*.frx)|*.frx"
             saveFileDialog.FileName = "Expr"
             ' No overwrite prompt, because an existing target is refused below instead.
@@ -210,7 +210,7 @@ Public Class frmFRVoucher_preview
         Dim strReportPath As String = ""
         Dim openFileDialog As New OpenFileDialog
         Try
-            openFileDialog.InitialDirectory = PathHelper.GetUserPath(False)
+            openFileDialog.InitialDirectory = PathHelper.GetDirectory(False)
             openFileDialog.Filter = "FastReport File (*.frx)|*.frx"
             If (openFileDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
                 strReportPath = openFileDialog.FileName

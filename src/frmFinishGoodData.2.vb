@@ -8,18 +8,18 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmFinishGoodData
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveLayoutOnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '#Save gird column
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         WarehouseHelpers.SaveControlStates(Me)
         If Me.WindowState = FormWindowState.Normal Then
-            WarehouseHelpers.SaveFormFormatDesign(Me)
+            WarehouseHelpers.SaveFormLocation(Me)
         End If
 
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         WarehouseHelpers.RestoreFormLocation(Me)
         WarehouseHelpers.RestoreControlStates(Me)
         Application.DoEvents()

@@ -2,7 +2,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmFinishGoodData_edit
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormLoad(sender As Object, e As EventArgs)
+    Private Sub FormLoad(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Call AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
             System.Windows.Forms.Application.DoEvents()
@@ -40,7 +40,7 @@ Partial Public Class frmFinishGoodData_edit
             strCheckPerson.ValueMember = "strEmployeeID"
             strCheckPerson.Text = ""
 
-            strInSource.DataSource = SourceStore.AccessTableLoader.LoadedTable
+            strInSource.DataSource = DataAccess2.AccessTableLoader.LoadedTable
             strInSource.DisplayMember = "strSourceName"
             strInSource.ValueMember = "strSourceID"
             strInSource.Text = ""
@@ -115,8 +115,8 @@ Partial Public Class frmFinishGoodData_edit
         btnFindMaterialID.Height = dgvVoucherContent.Rows(dgvVoucherContent.NewRowIndex).Height - 1
         btnFindMaterialID.Width = 22
         ' These two images are outside any Try, so a missing file raises out of FormLoad.
-        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "\Images\CommonButton\findSample.png")
-        btnInputDate.Image = Image.FromFile(Application.StartupPath & "\Images\CommonButton\dateTime.png")
+        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "/Images/CommonButton/findSample.png")
+        btnInputDate.Image = Image.FromFile(Application.StartupPath & "/Images/CommonButton/dateTime.png")
         btnFindMaterialID.BringToFront()
         btnFindMaterialID.Visible = False
     End Sub

@@ -34,9 +34,9 @@ Partial Public Class frmFinishGoodData_edit
 
             '保存主表
 
-            Sql = "Select * from voucherMain where stockVoucherID='XXXXXXX'"
+            Sql = "Select * from tblStockVoucherMain where stockVoucherID='XXXXXXX'"
             ' The ID in this query matches no voucher, so Fill returns only the table's columns
-            ' and NewRow gets the voucherMain layout with no existing rows.
+            ' and NewRow gets the tblStockVoucherMain layout with no existing rows.
             iDa = New OleDbDataAdapter(Sql, iCn)
             ' OleDb rejects commands on a connection with a pending transaction unless they are
             ' bound to it, so the adapter's commands must carry iTran.
@@ -64,7 +64,7 @@ Partial Public Class frmFinishGoodData_edit
             iDa.Update(dt)
 
             '保存明细表
-            Sql = "select * from voucherDetail where stockVoucherID='XXXXX'"   '初始为一个不存在的值，一则可读出表结构，二则新增一个空行
+            Sql = "select * from tblStockVoucherSub where stockVoucherID='XXXXX'"   '初始为一个不存在的值，一则可读出表结构，二则新增一个空行
             iDa = New OleDbDataAdapter(Sql, iCn)
             Call DataHelpers.ConversionUtilities.ConfigureAdapterCommands(iDa, Sql, iCn, iTran)
             dt = New DataTable
@@ -103,7 +103,7 @@ Partial Public Class frmFinishGoodData_edit
             iTran.Commit()
 
             '每次存入数据库才更新displayX表
-            Call EmployeeData.EmployeeNotifier.Update_ResignName_Table(strRelateEmployee.Text)
+            Call EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
 
 
         Catch ex As Exception
@@ -184,7 +184,7 @@ Partial Public Class frmFinishGoodData_edit
 
             '保存主表
 
-            Sql = "select * from voucherMain where stockVoucherID='" & AppUtilities.WarehouseHelpers.FinishGoodDataForm.strStockVoucherID.Text.Replace("'", "''") & "'"
+            Sql = "select * from tblStockVoucherMain where stockVoucherID='" & AppUtilities.WarehouseHelpers.FinishGoodDataForm.strStockVoucherID.Text.Replace("'", "''") & "'"
             ' The lookup uses the ID shown on FinishGoodDataForm, the voucher as it was before
             ' editing, so the number may be changed on this form.
             iDa = New OleDbDataAdapter(Sql, iCn)
@@ -199,8 +199,8 @@ Partial Public Class frmFinishGoodData_edit
             ' stockVoucherID.
             iDa.Update(dt)
 
-            ' dt keeps its column layout after the delete, so NewRow still builds a voucherMain
-            ' row.
+            ' dt keeps its column layout after the delete, so NewRow still builds a
+            ' tblStockVoucherMain row.
             iRow = dt.NewRow
 
             iRow("stockVoucherID") = strStockVoucherID.Text            '单号
@@ -219,7 +219,7 @@ Partial Public Class frmFinishGoodData_edit
             iDa.Update(dt)
 
             '保存明细表
-            Sql = "select * from voucherDetail where stockVoucherID='XXXXX'"
+            Sql = "select * from tblStockVoucherSub where stockVoucherID='XXXXX'"
             iDa = New OleDbDataAdapter(Sql, iCn)
             Call DataHelpers.ConversionUtilities.ConfigureAdapterCommands(iDa, Sql, iCn, iTran)
             dt = New DataTable
@@ -253,7 +253,7 @@ Partial Public Class frmFinishGoodData_edit
             iTran.Commit()
 
             '每次存入数据库才更新displayX表
-            Call EmployeeData.EmployeeNotifier.Update_ResignName_Table(strRelateEmployee.Text)
+            Call EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
 
         Catch ex As Exception
 

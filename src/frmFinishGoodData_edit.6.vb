@@ -9,13 +9,34 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmFinishGoodData_edit
     Inherits System.Windows.Forms.Form
 
-    Private Property CellEditor As System.Windows.Forms.DataGridViewTextBoxEditingControl
+    ' The line columns this part names, joined to the columns of the lines the grid is bound to
+    ' (tblStockVoucherSub) and of the material list (InventoryData.StockTable).
+    Private colItemCode As New DataGridViewTextBoxColumn With {.Name = "strMaterialID"}
+    Private colItemCode_Ref As New DataGridViewTextBoxColumn With {.Name = "strMaterialID"}
+    Private colItemNameVi As New DataGridViewTextBoxColumn With {.Name = "strMaterialName"}
+    Private colItemNameVi_Ref As New DataGridViewTextBoxColumn With {.Name = "strMaterialName"}
+    Private colItemNameEn As New DataGridViewTextBoxColumn With {.Name = "strDescription"}
+    Private colVoucherSerial As New DataGridViewTextBoxColumn With {.Name = "colVoucherSerial"}
+    Private colPONumber As New DataGridViewTextBoxColumn With {.Name = "colPONumber"}
+    Private colBuffalo As New DataGridViewTextBoxColumn With {.Name = "colBuffalo"}
+    Private colBale As New DataGridViewTextBoxColumn With {.Name = "colBale"}
+    Private colUnitWeight As New DataGridViewTextBoxColumn With {.Name = "colUnitWeight"}
+    Private colBoxCount As New DataGridViewTextBoxColumn With {.Name = "colBoxCount"}
+    Private colHopDongSo As New DataGridViewTextBoxColumn With {.Name = "colHopDongSo"}
+    Private colSONumber As New DataGridViewTextBoxColumn With {.Name = "colSONumber"}
+    Private colQty_Start As New DataGridViewTextBoxColumn With {.Name = "colQty_Start"}
+    Private colQty_End As New DataGridViewTextBoxColumn With {.Name = "colQty_End"}
+    Private colQty_Stock As New DataGridViewTextBoxColumn With {.Name = "colQty_Stock"}
+    Private colQty_Adj As New DataGridViewTextBoxColumn With {.Name = "colQty_Adj"}
+    Private colQty_Over As New DataGridViewTextBoxColumn With {.Name = "colQty_Over"}
+    Private colUnitPrice_Std As New DataGridViewTextBoxColumn With {.Name = "colUnitPrice_Std"}
+    Private colVerify As New DataGridViewTextBoxColumn With {.Name = "colVerify"}
 
 #Region "DGVVoucherContent"
 
     Private Sub UpdateLookupPosition(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.CellEnter
         Try
-            If e.ColumnIndex <> dgvVoucherContent.Columns.Item("colItemCode").Index Then
+            If e.ColumnIndex <> dgvVoucherContent.Columns.Item(colItemCode.Name).Index Then
                 dgvMaterialList.Visible = False
             End If
             ' An empty current cell hides the list whatever the column.
@@ -321,7 +342,7 @@ Partial Public Class frmFinishGoodData_edit
     End Sub
 #End Region
 #Region "Phím tắt thêm dòng và xóa dòng và lưu"
-    Private Sub OnSaveShortcut(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnSaveShortcut(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F7 Then
             ' F7 and Ctrl+S both save; the sender and event args are new placeholder objects.
             SaveVoucher(New Object, New System.EventArgs)

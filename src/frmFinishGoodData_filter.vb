@@ -115,9 +115,10 @@ Public Class frmFinishGoodData_filter
             Return
         End If
 
-        ' The base clause ends in "AND " like every appended clause, so the single trim below
-        ' works whether or not criteria are added.
-        Dim FilterString As String = "STATUS = 2 AND "
+        ' The list appends the condition to its FROM clause, so it starts with WHERE. The base
+        ' clause ends in "AND " like every appended clause, so the single trim below works whether
+        ' or not criteria are added.
+        Dim FilterString As String = "WHERE STATUS = 2 AND "
 
         ' The current-data option adds nothing, leaving only the STATUS = 2 condition.
         If Me.rbAll.Checked = True Then
@@ -160,8 +161,8 @@ Public Class frmFinishGoodData_filter
         End If
 
         ' Every clause, including the base one, ends in "AND ", so dropping the last four
-        ' characters removes the dangling connector; with no criteria "STATUS = 2 AND " (15
-        ' characters) becomes "STATUS = 2 " (11).
+        ' characters removes the dangling connector; with no criteria "WHERE STATUS = 2 AND " (21
+        ' characters) becomes "WHERE STATUS = 2 " (17).
         FilterString = Global.Text.StringHelper.TakeLeft(FilterString, FilterString.Length - 4)
         ' The voucher list is reloaded with the expression before the dialog closes.
         AppUtilities.WarehouseHelpers.FinishGoodDataForm.LoadParameterVoucher(FilterString)

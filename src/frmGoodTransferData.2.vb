@@ -3,13 +3,13 @@ Partial Public Class frmGoodTransferData
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         AppUtilities.WarehouseHelpers.SaveControlStates(Me)
-        If Me.WindowState = FormWindowState.Normal Then AppUtilities.WarehouseHelpers.SaveFormSize(Me)
+        If Me.WindowState = FormWindowState.Normal Then AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
     End Sub
-    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
         AppUtilities.WarehouseHelpers.RestoreControlStates(Me)

@@ -12,7 +12,7 @@ Partial Public Class frmGoodTransferData
         ' exists and is not posted.
         Dim v_form As New frmGoodTransferData_edit
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        If Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("post").Value)) = "True" Then
+        If Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) = "True" Then
             MessageBox.Show("Phiếu số " & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & " đã vào sổ. Không thể sửa được!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -43,7 +43,7 @@ Partial Public Class frmGoodTransferData
             Exit Sub
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        If Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("post").Value)) = "True" Then
+        If Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) = "True" Then
             MessageBox.Show("Phiếu số " & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & " đã vào sổ. Không thể xóa được!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -95,7 +95,7 @@ Partial Public Class frmGoodTransferData
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         ' Statuses other than "True" (posted) and "9" (cancelled) fall through and are posted.
-        Select Case Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("post").Value))
+        Select Case Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value))
             Case "True"
                 MessageBox.Show("Phiếu số " & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & _
                 " đã vào sổ rồi.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -106,7 +106,7 @@ Partial Public Class frmGoodTransferData
                 Exit Sub
         End Select
         AppUtilities.WarehouseHelpers.ShowWaitingForm("GoodTransferData")
-        If Common.VoucherService.PostVoucher(CStr(Me.dgvVoucherList.CurrentRow.Cells("post").Value)) Then
+        If Common.VoucherService.PostVoucher(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) Then
             ' The filter quotes the code as text, e.g. code PX01 gives "voucher_code='PX01'". Only
             ' the first matching row is updated.
             Dim v_DR() As DataRow = mDT_voucherMain.Select("voucher_code='" & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & "'")
@@ -128,7 +128,7 @@ Partial Public Class frmGoodTransferData
             Exit Sub
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        Select Case Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("post").Value))
+        Select Case Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value))
             Case "False"
                 MessageBox.Show("Phiếu số " & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & _
                 " đã bỏ duyệt rồi.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -139,7 +139,7 @@ Partial Public Class frmGoodTransferData
                 Exit Sub
         End Select
         AppUtilities.WarehouseHelpers.ShowWaitingForm("GoodTransferData")
-        If Common.VoucherService.UnpostVoucher(CStr(Me.dgvVoucherList.CurrentRow.Cells("post").Value)) Then
+        If Common.VoucherService.UnpostVoucher(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) Then
             Dim v_DR() As DataRow = mDT_voucherMain.Select("voucher_code='" & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & "'")
             ' An empty "post" value marks the cached row as unposted again.
             v_DR(0)("post") = ""
@@ -165,7 +165,7 @@ Partial Public Class frmGoodTransferData
             Next
             Dim frm_ As New frmFRVoucher_preview
             ' The parent must be set before Show so the preview opens inside the main window.
-            frm_.MdiParent = CType(MyAppServices.MyFacade.Forms.GetMainForm(), Form)
+            frm_.MdiParent = My.Forms.frmMain
             frm_.Show()
             ' The report is loaded after the form is shown, using the selected codes.
             frm_.ShowVoucher("GoodTransferData.frx", v_strVoucherList)

@@ -14,50 +14,6 @@ Partial Public Class frmGoodTransferData
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Assigning a WithEvents field detaches the Handles handlers from the old control and attaches
-    ''' them to the new one, so replacing a control at run time carries its handlers across.
-    ''' </summary>
-    Friend WithEvents _mainToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents _newVoucherButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _editVoucherButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _deleteVoucherButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _separator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _postButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _unPostButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _voucherMakerLabel As System.Windows.Forms.Label
-    Friend WithEvents _voucherIdLabel As System.Windows.Forms.Label
-    Friend WithEvents _inStockLabel As System.Windows.Forms.Label
-    Friend WithEvents _makerTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _relateEmployeeLabel As System.Windows.Forms.Label
-    Friend WithEvents _remarkTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _posterLabel As System.Windows.Forms.Label
-    Friend WithEvents _posterTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _inStockNameTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _stockNameLabel As System.Windows.Forms.Label
-    Friend WithEvents _stockVoucherIdTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _separator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _printButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _exportToExcelButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _contextMenuDgv As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents _remarkLabel As System.Windows.Forms.Label
-    Friend WithEvents _dateLabel As System.Windows.Forms.Label
-    Friend WithEvents _dateTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _relateEmployeeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _voucherListGrid As clsDataGridView_ex
-    Friend WithEvents _splitter As System.Windows.Forms.Splitter
-    Friend WithEvents _panel1 As System.Windows.Forms.Panel
-    Friend WithEvents _voucherContentGrid As clsDataGridView_ex
-    Friend WithEvents _filterButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _totalRowPanel As clsPanel_ex
-    Friend WithEvents _checkPersonTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _outStockNameLabel As System.Windows.Forms.Label
-    Friend WithEvents _outStockNameTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _helpTipButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _selectColumnSplitButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents _selectColumn1MenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _selectColumn2MenuItem As System.Windows.Forms.ToolStripMenuItem
-
     Dim _isEditing As Boolean
 
     'DA, DT

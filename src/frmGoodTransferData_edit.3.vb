@@ -10,7 +10,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmGoodTransferData_edit
     Inherits Form
 
-    Private Sub frmGoodTransferData_edit_Load(sender As Object, e As System.EventArgs)
+    Private Sub frmGoodTransferData_edit_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Dim oColumn As DataGridViewColumn
         Try
             Call WarehouseHelpers.RestoreFormLocation(Me)
@@ -165,7 +165,7 @@ Partial Public Class frmGoodTransferData_edit
 
 
     '儲存單據內容
-    Private Sub SaveVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click, btnHelpTip.Click
+    Private Sub SaveVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim mStrOperation As String
 
         Try

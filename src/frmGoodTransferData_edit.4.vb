@@ -111,7 +111,7 @@ Partial Public Class frmGoodTransferData_edit
             stmTransaction.Commit()
             ' This runs after Commit. If it throws, the voucher stays saved, but the method still
             ' exits through the catch and skips the log, list and reset.
-            Call EmployeeData.EmployeeNotifier.DepSubEmployeeSet(strRelateEmployee.Text)
+            Call EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex
             Try
                 ' A failing rollback is ignored so that the save error is the one logged.

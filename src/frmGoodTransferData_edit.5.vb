@@ -118,7 +118,7 @@ Partial Public Class frmGoodTransferData_edit
             mTransaction_main.Commit()
             ' This runs after Commit, so if it throws, the data stays saved. The Rollback below
             ' then fails silently, and the method returns without closing the form.
-            Call EmployeeData.EmployeeNotifier.UpdateEmployee(strRelateEmployee.Text)
+            Call EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
 
         Catch ex As Exception
             ' Rollback has its own guard so that a failing rollback does not stop the error from

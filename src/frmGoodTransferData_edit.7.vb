@@ -4,7 +4,7 @@ Partial Public Class frmGoodTransferData_edit
 
 
 #Region "Display Material stock when Edit voucher"
-    Private WithEvents mdgvTextBox As DataGridViewTextBoxEditingControl
+    ' The grid's editing text box is .6's editingTextBox.
 #End Region
 
 
@@ -71,9 +71,9 @@ Partial Public Class frmGoodTransferData_edit
     Private Sub dgvVoucherContent_CellLeave(sender As Object, e As DataGridViewCellEventArgs) Handles dgvVoucherContent.CellLeave
         Try
             ' Detaching a handler that was not attached does nothing. The Try also covers
-            ' mdgvTextBox being Nothing, where RemoveHandler throws.
-            RemoveHandler mdgvTextBox.TextChanged, AddressOf FilterMaterialList
-            RemoveHandler mdgvTextBox.KeyDown, AddressOf mdgvTextBox_KeyDown
+            ' editingTextBox being Nothing, where RemoveHandler throws.
+            RemoveHandler editingTextBox.TextChanged, AddressOf FilterMaterialList
+            RemoveHandler editingTextBox.KeyDown, AddressOf mdgvTextBox_KeyDown
         Catch
         End Try
     End Sub
@@ -328,7 +328,7 @@ Partial Public Class frmGoodTransferData_edit
     ''' <summary>
     ''' F7 and Ctrl+S both call the same save routine with placeholder sender and event arguments.
     ''' </summary>
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.F7 Then
             SaveVoucher(New System.Object, New System.EventArgs)
         ElseIf e.Control And e.KeyCode = System.Windows.Forms.Keys.S Then

@@ -35,7 +35,7 @@ Partial Public Class frmGoodTransferData_edit
             ' added to place the menu in grid coordinates. For example, a left edge of 150 and a
             ' click at 30 shows the menu at 182.
             colX = _contentGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
-            SetContextStripMenu(Me.Name, _contentGrid.Name)
+            RefreshColumnMenu(Me.Name, _contentGrid.Name)
             Me.ContextMenuDGV.Show(_contentGrid, CInt(colX + e.Location.X + 2), e.Location.Y + 2)
         End If
     End Sub

@@ -2,10 +2,7 @@ Namespace EasyWareHouseManagement
 Partial Class frmInventoryLossData
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' This has no Handles clause, so it runs only when attached to FormClosing elsewhere.
-    ''' </summary>
-    Private Sub SaveLayoutOnClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveLayoutOnClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Each grid's layout is saved separately. A grid added to this screen needs its own call
         ' here.
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
@@ -16,7 +13,7 @@ Partial Class frmInventoryLossData
         ' window at the wrong size or place. If the form closes while maximized or minimized, the
         ' last saved bounds are kept.
         If WindowState = System.Windows.Forms.FormWindowState.Normal Then
-            AppUtilities.WarehouseHelpers.SaveWindowBounds(Me)
+            AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
 End Class

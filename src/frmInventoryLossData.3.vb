@@ -6,7 +6,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmInventoryLossData
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
 
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
         AppUtilities.WarehouseHelpers.RestoreControlStates(Me)
@@ -328,7 +328,7 @@ Partial Public Class frmInventoryLossData
             Exit Sub
         End If
 
-        mOperation = "EDIT"
+        mOperation = "修改"
         frm.ShowDialog(Me)
 
     End Sub
@@ -344,7 +344,7 @@ Partial Public Class frmInventoryLossData
         End If
 
         Dim frm As New frmInventoryLossData_edit
-        mOperation = "NEW"
+        mOperation = "新增"
         frm.ShowDialog(Me)
 
     End Sub

@@ -162,7 +162,7 @@ Partial Public Class frmInventoryLossData
             Next
             Dim ObjFRVoucher As New frmFRVoucher_preview
             ' The preview opens as an MDI child of the main form.
-            ObjFRVoucher.MdiParent = CType(MyAppServices.MyFacade.Forms.GetMainForm(), Form)
+            ObjFRVoucher.MdiParent = My.Forms.frmMain
             ObjFRVoucher.Show()
             ''add thong tin vao noi dung phieu
             ObjFRVoucher.ShowVoucher(ResourceStrings.StringTable.GetString(513906), strListVoucher)

@@ -19,7 +19,7 @@ Public Class frmInventoryLossData_edit
     Private Sub frmInventoryLossData_edit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherContent)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, Me.dgvMaterialList)
-        AppUtilities.WarehouseHelpers.SaveFormInfo(Me)
+        AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
 
     End Sub
 
@@ -268,13 +268,14 @@ Public Class frmInventoryLossData_edit
             mAdapterSUBShipped.Fill(mDT_SUB_Shipped)
 
             For mRowNum = 0 To mDT_VoucherSUB_Temp.Rows.Count - 1
-                ' Lines with an empty IndexID are skipped, so blank grid rows are never saved.
-                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("IndexID")) = False Then
+                ' Lines with no material are skipped, so blank grid rows are never saved. The material
+                ' picked into MaterialsID is stored as the line's IndexID.
+                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("MaterialsID")) = False Then
                     mRowStocked = mDT_SUB_Shipped.NewRow()
                     mRowStocked("StockVoucherID") = Me.strStockVoucherID.Text
                     mRowStocked("ShippingDate") = CDate(Me.dtmVoucherDate.Text)
                     mRowStocked("OutStockName") = Me.strOutStockName.Text
-                    mRowStocked("IndexID") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("IndexID")
+                    mRowStocked("IndexID") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("MaterialsID")
                     mRowStocked("VoucherType") = gstrLossVoucherName
                     mRowStocked("Category") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("Category")
                     mRowStocked("Type") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("Type")
@@ -294,7 +295,7 @@ Public Class frmInventoryLossData_edit
             ' failure in either leaves neither in the database.
             mTrans.Commit()
             '-----------------------------------将供货人员数据更新至BS_DATA-----------
-            EmployeeData.EmployeeNotifier.AddEmployeeIfNew(Me.strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(Me.strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 ' Rollback is wrapped because the transaction may already be finished or the
@@ -394,12 +395,12 @@ Public Class frmInventoryLossData_edit
             Dim mRowNum As Integer
 
             For mRowNum = 0 To mDT_VoucherSUB_Temp.Rows.Count - 1
-                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("IndexID")) = False Then
+                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("MaterialsID")) = False Then
                     mRowStocked = mDT_SUB_Shipped.NewRow()
                     mRowStocked("StockVoucherID") = Me.strStockVoucherID.Text
                     mRowStocked("ShippingDate") = CDate(Me.dtmVoucherDate.Text)
                     mRowStocked("OutStockName") = Me.strOutStockName.Text
-                    mRowStocked("IndexID") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("IndexID")
+                    mRowStocked("IndexID") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("MaterialsID")
                     mRowStocked("VoucherType") = gstrLossVoucherName
                     mRowStocked("Category") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("Category")
                     mRowStocked("Type") = Me.mDT_VoucherSUB_Temp.Rows(mRowNum)("Type")
@@ -417,7 +418,7 @@ Public Class frmInventoryLossData_edit
 
             mTrans.Commit()
             '-----------------------------------将供货人员数据更新至BS_DATA-----------
-            EmployeeData.EmployeeNotifier.AddEmployeeIfNew(Me.strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(Me.strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 mTrans.Rollback()
@@ -1005,17 +1006,17 @@ Public Class frmInventoryLossData_edit
             '================================================================================================================================
             Dim tmRow() As DataRow
             ' Each matching row becomes one checkable item. Name holds the grid column, and Tag
-            ' holds the ColumnName04 key used to find the row again.
-            tmRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName= '" & formName & "' and DataGridViewName= '" & dgvName & "'")
+            ' holds the ID key used to find the row again.
+            tmRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName= '" & formName & "' and DataGridView= '" & dgvName & "'")
             '================================================================================================================================
             Dim tmMenuItem As System.Windows.Forms.ToolStripMenuItem
             For i = 0 To tmRow.Length - 1
                 tmMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-                tmMenuItem.Name = tmRow(i)("DataGridViewColumn")
+                tmMenuItem.Name = tmRow(i)("Column")
                 tmMenuItem.CheckOnClick = True
-                tmMenuItem.Checked = tmRow(i)("SelectOK")
-                tmMenuItem.Text = tmRow(i)("ColumnName")
-                tmMenuItem.Tag = tmRow(i)("ColumnName04")
+                tmMenuItem.Checked = tmRow(i)("Display")
+                tmMenuItem.Text = tmRow(i)("Caption")
+                tmMenuItem.Tag = tmRow(i)("ID")
                 AddHandler tmMenuItem.CheckedChanged, AddressOf tmMenuItem_CheckChanged
                 Me.ContextMenuDGV.Items.Add(tmMenuItem)
             Next
@@ -1031,11 +1032,11 @@ Public Class frmInventoryLossData_edit
             tmItem = CType(sender, System.Windows.Forms.ToolStripMenuItem)
             '-------------
             Dim tmRow() As DataRow
-            ' Tag goes into the filter without quotes; only a numeric ColumnName04 value forms a
+            ' Tag goes into the filter without quotes; only a numeric ID value forms a
             ' valid comparison here.
-            tmRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ColumnName04 = " & tmItem.Tag)
+            tmRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID = " & tmItem.Tag)
             '-----------------修改后的check状态
-            tmRow(0)("SelectOK") = tmItem.Checked
+            tmRow(0)("Display") = tmItem.Checked
             ' The new visibility is written to the database before the column is shown or hidden.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             '-----记录在table中-------------

@@ -47,7 +47,7 @@ Partial Class frmInventoryProfitData
     ''' Runs as the form closes and stores the grid layouts, control states and window placement so
     ''' the next opening can restore them.
     ''' </summary>
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Each grid is stored by its own call, so a grid added to this form needs its own call
         ' here to keep its layout.
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
@@ -57,7 +57,7 @@ Partial Class frmInventoryProfitData
         ' minimized its Bounds describe that state's window and not the restorable size and
         ' position. The last normal placement is kept instead.
         If Me.WindowState = FormWindowState.Normal Then
-            AppUtilities.WarehouseHelpers.SaveFormBounds(Me)
+            AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
 End Class

@@ -14,7 +14,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmInventoryProfitData
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmInventoryProfitData_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmInventoryProfitData_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Call WarehouseHelpers.RestoreFormLocation(Me)
         Call WarehouseHelpers.RestoreControlStates(Me)
         Application.DoEvents()
@@ -51,7 +51,7 @@ Partial Public Class frmInventoryProfitData
 
             '' MARCH
             file = New FileStream(Application.StartupPath & cnMarch, FileMode.Open)
-            iconMar = Image.FromStream(file)
+            _image3 = Image.FromStream(file)
             file.Close()
 
             '' APRIL
@@ -281,7 +281,7 @@ Partial Public Class frmInventoryProfitData
                     Case 2
                         e.Graphics.DrawImage(_image2, New Point(3, e.CellBounds.Top + 6))
                     Case 3
-                        e.Graphics.DrawImage(iconMar, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_image3, New Point(3, e.CellBounds.Top + 6))
                     Case 4
                         e.Graphics.DrawImage(_image4, New Point(3, e.CellBounds.Top + 6))
                     Case 5
@@ -334,7 +334,7 @@ Partial Public Class frmInventoryProfitData
             If dgvVoucherList.RowCount = 0 Then
                 Exit Sub
             End If
-            If VoucherService.GetRecordStatus(dgvVoucherList.CurrentRow.Cells("ID").Value) = "" Then
+            If VoucherService.GetRecordStatus(dgvVoucherList.CurrentRow.Cells("ID").Value) = Str_POSTED Then
                 MessageBox.Show("Phiếu số " & dgvVoucherList.CurrentRow.Cells("ID").Value & " đã " & cnPosted & " , Không thể Sửa !", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Else

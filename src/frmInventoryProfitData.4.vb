@@ -33,13 +33,13 @@ Partial Public Class frmInventoryProfitData
         If (dgvVoucherList.RowCount = 0) Then Exit Sub
 
         ' A posted voucher is rejected before the user is asked to confirm.
-        If Common.VoucherService.GetRecordStatus(CStr(dgvVoucherList.CurrentRow.Cells("voucherNo").Value)) = Str_POSTED Then 'Status = Posted
-            MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "' is posted, cannot be deleted!",
+        If Common.VoucherService.GetRecordStatus(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) = Str_POSTED Then 'Status = Posted
+            MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "' is posted, cannot be deleted!",
                             AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If MessageBox.Show("Delete the voucher No." & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & " ?", AppInfo.AppConfig.AppTitle,
+        If MessageBox.Show("Delete the voucher No." & dgvVoucherList.CurrentRow.Cells("ID").Value & " ?", AppInfo.AppConfig.AppTitle,
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
 
         Me.Cursor = Cursors.WaitCursor
@@ -50,9 +50,9 @@ Partial Public Class frmInventoryProfitData
         Try
             ' OLE DB binds "?" placeholders by position. The "@vouchernumber" name below is not
             ' used to match them.
-            Dim mSQL As String = "select * from " & CommonDatabaseTable.V_INV_PROFIT_HEAD_TABLE & " where vouchernumber = ?"
+            Dim mSQL As String = "select * from " & CommonDatabaseTable.V_INV_PROFIT_HEAD_TABLE & " where ID = ?"
             mDA = New OleDbDataAdapter(mSQL, AppInfo.AppConfig.GetConnection())
-            mDA.SelectCommand.Parameters.AddWithValue("@vouchernumber", dgvVoucherList.CurrentRow.Cells("voucherNo").Value)
+            mDA.SelectCommand.Parameters.AddWithValue("@vouchernumber", dgvVoucherList.CurrentRow.Cells("ID").Value)
             ' The command builder generates the DELETE used by Update from this single-table
             ' select. The select must return a key column for that to work.
             mDAreader = New OleDbCommandBuilder(mDA)
@@ -70,7 +70,7 @@ Partial Public Class frmInventoryProfitData
 
         ' This is reached only after Update succeeds. It must run before the grid row is removed,
         ' because it reads CurrentRow.
-        Logging.DatabaseHelper.InsertRecord("Delete voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "'")
+        Logging.DatabaseHelper.InsertRecord("Delete voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
 
         mDT_voucherSub.Rows.Clear()
         dgvVoucherList.Rows.Remove(dgvVoucherList.CurrentRow)
@@ -96,30 +96,30 @@ Partial Public Class frmInventoryProfitData
         If (dgvVoucherList.RowCount = 0) Then Exit Sub
 
         ' There is no Case Else, so any status other than posted or pending goes on to posting.
-        Select Case Common.VoucherService.GetRecordStatus(CStr(dgvVoucherList.CurrentRow.Cells("voucherNo").Value)) 'Get voucher status
+        Select Case Common.VoucherService.GetRecordStatus(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) 'Get voucher status
             Case Str_POSTED 'Posted
-                MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "' is aleady posted!",
+                MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "' is aleady posted!",
                                 AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Case Str_PENDING 'Pending
-                MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "' is pending, cannot be posted!",
+                MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "' is pending, cannot be posted!",
                                 AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
         End Select
 
         AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(539638))
 
-        If Common.VoucherService.PostVoucher(CStr(dgvVoucherList.CurrentRow.Cells("voucherNo").Value)) = True Then
+        If Common.VoucherService.PostVoucher(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) = True Then
             'Get the row index in the mDT_voucherMain
-            Dim mDR() As DataRow = mDT_voucherMain.Select("voucherNo = '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "'")
+            Dim mDR() As DataRow = mDT_voucherMain.Select("ID = '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
             ' The cached row is updated so the list shows the new status without re-querying.
-            mDR(0)("status") = Security.FlagTable.Status
+            mDR(0)("VoucherPoster") = Security.FlagTable.Status
 
             ' Accepting the change keeps this local edit from being treated as a pending database
             ' change.
             mDT_voucherMain.AcceptChanges()
 
-            Logging.DatabaseHelper.InsertRecord("Post voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "'")
+            Logging.DatabaseHelper.InsertRecord("Post voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
         End If
 
         AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -140,28 +140,28 @@ Partial Public Class frmInventoryProfitData
 
         ' There is no Case Else, so any status other than unposted or pending goes on to
         ' unposting.
-        Select Case Common.VoucherService.GetRecordStatus(CStr(dgvVoucherList.CurrentRow.Cells("voucherNo").Value)) 'Get voucher's status
+        Select Case Common.VoucherService.GetRecordStatus(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) 'Get voucher's status
             Case Str_UNPOSTED 'Unpost
-                MessageBox.Show("Voucher No. '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "' is already unpost !",
+                MessageBox.Show("Voucher No. '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "' is already unpost !",
                                 AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Case Str_PENDING 'Pending
-                MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "' is pending, cannot be unpost!",
+                MessageBox.Show("Voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "' is pending, cannot be unpost!",
                                 AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
         End Select
 
         AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(540186))
 
-        If Common.VoucherService.UnpostVoucher(CStr(dgvVoucherList.CurrentRow.Cells("voucherNo").Value)) = True Then
+        If Common.VoucherService.UnpostVoucher(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) = True Then
             'Get the row index in the mDT_voucherMain
-            Dim mDR() As DataRow = mDT_voucherMain.Select("voucherNo = '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "'")
+            Dim mDR() As DataRow = mDT_voucherMain.Select("ID = '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
             ' The status is cleared locally only after UnpostVoucher reports success.
-            mDR(0)("status") = ""
+            mDR(0)("VoucherPoster") = ""
 
             mDT_voucherMain.AcceptChanges()
 
-            Logging.DatabaseHelper.InsertRecord("Unpost voucher '" & dgvVoucherList.CurrentRow.Cells("voucherNo").Value & "'")
+            Logging.DatabaseHelper.InsertRecord("Unpost voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
         End If
 
         AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -180,7 +180,7 @@ Partial Public Class frmInventoryProfitData
             For Each mDGVR As DataGridViewRow In dgvVoucherList.SelectedRows
                 ' Only selected rows are collected, each followed by ";". For example, two rows
                 ' give "V001;V002;". With no selection the string stays empty.
-                mSelectedVoucherNumber = mSelectedVoucherNumber & mDGVR.Cells("voucherNo").Value & ";"
+                mSelectedVoucherNumber = mSelectedVoucherNumber & mDGVR.Cells("ID").Value & ";"
             Next
             Dim mFrm As New frmFRVoucher_preview
             ' MdiParent must be set before Show for the preview to open inside the main window.

@@ -15,50 +15,6 @@ Partial Public Class frmInventoryProfitData
     Private _components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' WithEvents lets Handles clauses bind to these fields; assigning a new object to one of them
-    ''' detaches the handlers from the old object and attaches them to the new one.
-    ''' </summary>
-    Friend WithEvents _toolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents _newVoucherButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _editVoucherButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _deleteVoucherButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _separator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _postButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _unpostButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _label1 As System.Windows.Forms.Label
-    Friend WithEvents _label2 As System.Windows.Forms.Label
-    Friend WithEvents _label5 As System.Windows.Forms.Label
-    Friend WithEvents _voucherMakerBox As System.Windows.Forms.TextBox
-    Friend WithEvents _label4 As System.Windows.Forms.Label
-    Friend WithEvents _remarkBox As System.Windows.Forms.TextBox
-    Friend WithEvents _label6 As System.Windows.Forms.Label
-    Friend WithEvents _voucherPosterBox As System.Windows.Forms.TextBox
-    Friend WithEvents _inStockNameBox As System.Windows.Forms.TextBox
-    Friend WithEvents _label3 As System.Windows.Forms.Label
-    Friend WithEvents _stockVoucherIdBox As System.Windows.Forms.TextBox
-    Friend WithEvents _separator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _printButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _exportToExcelButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _gridContextMenu As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents _label8 As System.Windows.Forms.Label
-    Friend WithEvents _label7 As System.Windows.Forms.Label
-    Friend WithEvents _voucherDateBox As System.Windows.Forms.TextBox
-    Friend WithEvents _relatedEmployeeBox As System.Windows.Forms.TextBox
-    Friend WithEvents _voucherListGrid As EasyWareHouseManagement.clsDataGridView_ex
-    Friend WithEvents _splitter As System.Windows.Forms.Splitter
-    Friend WithEvents _panel1 As System.Windows.Forms.Panel
-    Friend WithEvents _voucherContentGrid As EasyWareHouseManagement.clsDataGridView_ex
-    Friend WithEvents _filterButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _totalRowPanel As EasyWareHouseManagement.clsPanel_ex
-    Friend WithEvents _totalRowBox As System.Windows.Forms.TextBox
-    Friend WithEvents _checkPersonBox As System.Windows.Forms.TextBox
-    Friend WithEvents _label10 As System.Windows.Forms.Label
-    Friend WithEvents _helpTipButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _selectColumnButton As System.Windows.Forms.ToolStripSplitButton
-    Friend WithEvents _selectColumnItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _selectColumnItem2 As System.Windows.Forms.ToolStripMenuItem
-
-    ''' <summary>
     ''' Nothing until assigned, so check it before use.
     ''' </summary>
     Private _gridView As DataGridView

@@ -32,7 +32,7 @@ Public Class frmInventoryProfitData_edit
     Private Sub frmInventoryProfitData_edit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         WarehouseHelpers.SaveGridChanges(Me, dgvMaterialList)
-        WarehouseHelpers.DisposeCurrentForm(Me)
+        WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
     Private Sub frmInventoryProfitData_edit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -383,7 +383,7 @@ Public Class frmInventoryProfitData_edit
             ' The employee is registered only after Commit succeeds. A failed save leaves the
             ' employee list as it was.
             MyTrans.Commit()
-            EmployeeData.EmployeeNotifier.RegisterEmployee(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 ' Rollback has its own Try so a failing rollback still lets the error be logged
@@ -511,7 +511,7 @@ Public Class frmInventoryProfitData_edit
             adp_voucherSub.Update(dt_voucherSub)
 
             MyTrans.Commit()
-            EmployeeData.EmployeeNotifier.RegisterEmployee(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 MyTrans.Rollback()
@@ -1229,16 +1229,16 @@ Public Class frmInventoryProfitData_edit
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
 
-            drs = WarehouseHelpers.MainDataTable.Select("formName='" & strFormName & "' and dgvName='" & strDgvName & "'")
+            drs = WarehouseHelpers.MainDataTable.Select("FormName='" & strFormName & "' and DataGridView='" & strDgvName & "'")
 
             For i = 0 To drs.Length - 1
                 menuItem = New ToolStripMenuItem
-                menuItem.Name = CStr(drs(i).Item("columnName"))
+                menuItem.Name = CStr(drs(i).Item("Column"))
                 menuItem.CheckOnClick = True
-                menuItem.Checked = CBool(drs(i).Item("visible"))
-                menuItem.Text = CStr(drs(i).Item("headerText"))
+                menuItem.Checked = CBool(drs(i).Item("Display"))
+                menuItem.Text = CStr(drs(i).Item("Caption"))
                 ' The id in Tag is how CheckedChanged finds the settings row to update.
-                menuItem.Tag = drs(i).Item("id")
+                menuItem.Tag = drs(i).Item("ID")
                 AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 ContextMenuDGV.Items.Add(menuItem)
             Next
@@ -1250,10 +1250,10 @@ Public Class frmInventoryProfitData_edit
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            Dim drs() As DataRow = WarehouseHelpers.MainDataTable.Select("id=" & menuItem.Tag)
+            Dim drs() As DataRow = WarehouseHelpers.MainDataTable.Select("ID=" & menuItem.Tag)
             ' The setting is written to the database before the column is shown or hidden. If
             ' Update throws, the grid stays as it was.
-            drs(0).Item("visible") = menuItem.Checked
+            drs(0).Item("Display") = menuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
             drs(0).AcceptChanges()
             dgvVoucherContent.Columns(menuItem.Name).Visible = menuItem.Checked

@@ -13,7 +13,7 @@ Public Class frmMaterial
         ' Bounds are stored only in the normal state, so a maximized or minimized size is never
         ' saved.
         If Me.WindowState = FormWindowState.Normal Then
-            AppUtilities.WarehouseHelpers.SaveWindowSize(Me)
+            AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
     ''' <summary>

@@ -18,7 +18,12 @@ Namespace EasyWareHouseManagement
 Public Class frmMaterialLotDetail
 
 #Region " Member Variables "
-
+    ' The table and the condition that every added "And ..." filter follows.
+    Private Const gc_strSQLForMaterialLot As String = "t_MatLotList Where 1=1"
+    ' The "all stocks" value of the lot screens' stock lists.
+    Private Const cs_AllString As String = "不指定"
+    Private Const str_HelpKeyTip As String = "Double-click a row or press Open Voucher: opens the row's voucher." & vbCrLf & _
+        "Refresh: runs the query again." & vbCrLf & "Export: sends the list to Excel."
 #End Region
 
 #Region " Constructors "
@@ -86,7 +91,6 @@ Public Class frmMaterialLotDetail
             strQuery &= " And t_MatLotList.LotID like ?"
             lstParams.Add(Me.strLotID)
 
-            If strQuery.Length > 4 Then strQuery = "" & Global.Text.StringHelper.TakeLeft(strQuery, strQuery.Length - 4)
             strQuery = "Select * From " & strQuery
             da = New OleDbDataAdapter(strQuery, AppInfo.AppConfig.GetConnection())
             For Each strParam As String In lstParams
@@ -123,7 +127,7 @@ Public Class frmMaterialLotDetail
         ' Only the normal-state size is saved, so a minimized or maximized form does not overwrite
         ' the stored bounds.
         If Me.WindowState = FormWindowState.Normal Then
-            AppUtilities.WarehouseHelpers.SaveFormSize(Me)
+            AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
 

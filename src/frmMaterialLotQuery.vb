@@ -43,16 +43,16 @@ Public Class frmMaterialLotQuery
             Dim tmpDataTable As New System.Data.DataTable
             Dim strSql As String = ""
             Dim lstParameters As New List(Of String)
-            ' Chr(1) as the lot argument means any lot, so no lot condition is added.
-            If mLotID = Chr(1) Then
+            ' The filter's "不指定" as the lot argument means any lot, so no lot condition is added.
+            If mLotID = "不指定" Then
             Else
                 ' Every condition ends in "and ", so the clause can be trimmed once at the end.
                 strSql = "批號=? and "
                 lstParameters.Add(mLotID)
             End If
-            ' An empty store name or Chr(1) adds no store condition. An empty material ID adds
+            ' An empty store name or "不指定" adds no store condition. An empty material ID adds
             ' none either.
-            If mStockName.Length > 0 AndAlso mStockName <> Chr(1) Then
+            If mStockName.Length > 0 AndAlso mStockName <> "不指定" Then
                 strSql = strSql & "庫別=? and "
                 lstParameters.Add(mStockName)
             End If
@@ -311,7 +311,7 @@ Public Class frmMaterialLotQuery
         Call WarehouseHelpers.SaveControlStates(Me)
         ' Layout is saved only while the window is in its normal state.
         If Me.WindowState = FormWindowState.Normal Then
-            Call WarehouseHelpers.SaveUserCustomize(Me)
+            Call WarehouseHelpers.SaveFormLocation(Me)
         End If
 
     End Sub

@@ -32,6 +32,11 @@ Public Class frmMaterialLotQuery_filter
     End Sub
 
 
+    ' The "not specified" entry that heads both lists; the query reads it as "any".
+    Private Const UNDIFINED_STRING As String = "不指定"
+    ' The lot table that the unfiltered list reads.
+    Private Const TABLE_MLS As String = "Material_Lot_Stock"
+
     Private m_SelectedLotID As String = ""
     Private m_SelectedStockName As String = UNDIFINED_STRING
     Private m_defaultMaterialID As String = ""
@@ -140,7 +145,7 @@ Public Class frmMaterialLotQuery_filter
             If Not ConversionUtilities.ActivateChildWindow("") Then
                 WarehouseHelpers.ShowWaitingForm("")
                 WarehouseHelpers.MaterialLotQueryForm = New frmMaterialLotQuery
-                WarehouseHelpers.MaterialLotQueryForm.MdiParent = My.Forms.frmWareHouse2012
+                WarehouseHelpers.MaterialLotQueryForm.MdiParent = My.Forms.frmMain
                 WarehouseHelpers.MaterialLotQueryForm.Show()
                 WarehouseHelpers.HideWaitingForm()
             End If

@@ -9,6 +9,10 @@ Imports WarehouseData
 
 Namespace EasyWareHouseManagement
 Public Class frmMaterialRequisitionCost_filter
+    ' Button images, under the program folder.
+    Private Const strCaseIcon As String = "\filter.png"
+    Private Const strCancelIcon As String = "\cancel.png"
+    Private Const strFindObjectIcon As String = "\searchMaterialID.png"
 
     ''' <summary>
     ''' Remembered criteria from the last run. They default to empty, so the parameterless
@@ -212,16 +216,16 @@ Public Class frmMaterialRequisitionCost_filter
             ' under the main MDI form. Either way it is recalculated below.
             If Not ConversionUtilities.ActivateChildWindow("frmMaterialRequisitionCost") Then
                 WarehouseHelpers.ShowWaitingForm("正在载入...")
-                WarehouseHelpers.frmMaterialRequisitionCostShow = New frmMaterialRequisitionCost
-                WarehouseHelpers.frmMaterialRequisitionCostShow.MdiParent = My.Forms.frmMain
+                WarehouseHelpers.MaterialRequisitionCostForm = New frmMaterialRequisitionCost
+                WarehouseHelpers.MaterialRequisitionCostForm.MdiParent = My.Forms.frmMain
 
-                WarehouseHelpers.frmMaterialRequisitionCostShow.Show()
+                WarehouseHelpers.MaterialRequisitionCostForm.Show()
 
                 WarehouseHelpers.HideWaitingForm()
             End If
 
             ' Combo text is passed as is, so the blank first rows send empty criteria.
-            WarehouseHelpers.frmMaterialRequisitionCostShow.CalcShowResult(strStartDate, strEndDate, comboOutTarget.Text, comboRelateEmployee.Text, comboStockName.Text, txtMaterialID.Text)
+            WarehouseHelpers.MaterialRequisitionCostForm.CalcShowResult(strStartDate, strEndDate, comboOutTarget.Text, comboRelateEmployee.Text, comboStockName.Text, txtMaterialID.Text)
 
             ' Reached only on success. After an error the dialog stays open with its inputs.
             Me.Close()

@@ -12,15 +12,15 @@ Partial Public Class frmMaterialRequisitionData
     Inherits System.Windows.Forms.Form
 
 #Region "CÁC THAO TÁC TRÊN FORM"
-    Private Sub SaveGridLayoutOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveGridLayoutOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Luu vi tri, kich thuoc, trang thai form
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         WarehouseHelpers.SaveControlStates(Me)
-        If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveDisplayLocationMDIChild(Me)
+        If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
-    Private Sub InitializeIcons(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitializeIcons(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         WarehouseHelpers.RestoreFormLocation(Me)
         WarehouseHelpers.RestoreControlStates(Me)
         Application.DoEvents()

@@ -17,7 +17,7 @@ Public Class frmMaterialRequisitionData_edit
         ' Grid layouts and form size are stored on close and restored in Load.
         Call WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         Call WarehouseHelpers.SaveGridChanges(Me, dgvMaterialList)
-        Call WarehouseHelpers.SaveFormSize(Me)
+        Call WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
 #Region " Private Variables "
@@ -137,8 +137,8 @@ Public Class frmMaterialRequisitionData_edit
         btnFindMaterialID.Width = 22
         ' Unlike the toolbar icons, these two images are loaded without a guard, so a missing file
         ' raises out of Load.
-        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "\Resources\FindMaterial.png")
-        btnInputDate.Image = Image.FromFile(Application.StartupPath & "\Resources\Calendar.png")
+        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "/Resources/FindMaterial.png")
+        btnInputDate.Image = Image.FromFile(Application.StartupPath & "/Resources/Calendar.png")
         btnFindMaterialID.BringToFront()
         btnFindMaterialID.Visible = False
 
@@ -290,7 +290,7 @@ Public Class frmMaterialRequisitionData_edit
         Try
             'Insert data into voucherMain
 
-            StrSQL = "SELECT * from voucherMain "
+            StrSQL = "SELECT * from StockVoucher_13_VAT_OutStock_Main "
             Dim daVoucherMain As New OleDb.OleDbDataAdapter(StrSQL, conn)
             ConversionUtilities.ConfigureAdapterCommands(daVoucherMain, StrSQL, conn, sTrans)
             Dim dtVoucherMain As New DataTable
@@ -310,7 +310,7 @@ Public Class frmMaterialRequisitionData_edit
             dtVoucherMain.Rows.Add(nrM)
             daVoucherMain.Update(dtVoucherMain)
 
-            StrSQL = "Select * FROM voucher "
+            StrSQL = "Select * FROM StockVoucher_14_VAT_OutStock_Sub "
             Dim daVoucher As New OleDb.OleDbDataAdapter(StrSQL, conn)
             ConversionUtilities.ConfigureAdapterCommands(daVoucher, StrSQL, conn, sTrans)
             Dim dtVoucher As New DataTable
@@ -405,7 +405,7 @@ Public Class frmMaterialRequisitionData_edit
             'Delete in voucherMain
 
 
-            StrSQL = "Select * FROM voucherMain WHERE strStockVoucherID = '" & Replace(WarehouseHelpers.MaterialRequisitionDataForm.strStockVoucherID.Text, "'", "''") & "'"
+            StrSQL = "Select * FROM StockVoucher_13_VAT_OutStock_Main WHERE strStockVoucherID = '" & Replace(WarehouseHelpers.MaterialRequisitionDataForm.strStockVoucherID.Text, "'", "''") & "'"
             Dim daVoucherMain As New OleDb.OleDbDataAdapter(StrSQL, conn)
             ConversionUtilities.ConfigureAdapterCommands(daVoucherMain, StrSQL, conn, sTrans)
             Dim dtVoucherMain As New DataTable
@@ -437,7 +437,7 @@ Public Class frmMaterialRequisitionData_edit
             daVoucherMain.Update(dtVoucherMain)
 
 
-            StrSQL = "Select * FROM voucher "
+            StrSQL = "Select * FROM StockVoucher_14_VAT_OutStock_Sub "
             Dim daVoucher As New OleDb.OleDbDataAdapter(StrSQL, conn)
             ConversionUtilities.ConfigureAdapterCommands(daVoucher, StrSQL, conn, sTrans)
             Dim dtVoucher As New DataTable

@@ -7,7 +7,7 @@ Partial Public Class frmMaterial_edit
     ''' branches that show an existing record read the current grid row, so the list must have a
     ''' current row when they open.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub OnFormLoad(ByVal e As Object, ByVal m As EventArgs) Handles MyBase.Load
         ' If a button image is missing or can't be loaded, the error is swallowed and the form
         ' still opens, just without those icons.
         Try

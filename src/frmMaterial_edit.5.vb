@@ -58,7 +58,7 @@ Partial Public Class frmMaterial_edit
 
             If InsertMaterial() = True Then
               '更新 Material Unit Table
-              a.UnitCatalog.UpdateMaterialUnitTable(strUnit.Text)
+              UnitCatalog.UpdateMaterialUnitTable(strUnit.Text)
 
               ' After a successful add the form stays open for the next entry. The ID is either
               ' prefilled with a suggested code or cleared, and the other fields are cleared. On
@@ -127,7 +127,7 @@ Partial Public Class frmMaterial_edit
 
             If UpdateMaterial() = True Then
               '更新 Material Unit Table
-              a.UnitCatalog.UpdateMaterialUnitTable(strUnit.Text)
+              UnitCatalog.UpdateMaterialUnitTable(strUnit.Text)
 
               ' Edit mode closes only on success, so a failed save leaves the entered values on
               ' screen.

@@ -92,7 +92,7 @@ Partial Public Class frmMaterial_edit
         End If
     End Sub
 
-    Private Sub LockButtons(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LockButtons(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         ' An upper bound of 1 gives two slots, one for each button.
         Dim thisControl(1) As System.Windows.Forms.Control
         thisControl(0) = btnSave

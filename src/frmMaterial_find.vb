@@ -121,7 +121,7 @@ Public Class frmMaterial_find
             If materialData("materialTypeID") = MaterialTypeId Then
 
                 Dim tNode As New TreeNode
-                tNode.Tag = "M:" & materialData("materialTypeID")
+                tNode.Tag = cls_materialNode & materialData("materialID")
                 tNode.Text = materialData("materialName") & String_Double_Space & materialData("materialID") & String_Double_Space & materialData("materialUnit")
                 ' 3 marks accounted materials and 4 unaccounted ones, matching the ImageList
                 ' order.

@@ -1,5 +1,7 @@
 Namespace EasyWareHouseManagement
 Public Class frmMoneyInOutList
+    ''' <summary>Shown when the user's permissions do not include the button pressed.</summary>
+    Private Const str_NoRight As String = "Bạn không có quyền thực hiện chức năng này."
     Private Sub frmMoneyInOutList_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvDataList)
         ' Location is saved only in the Normal state, so maximized or minimized bounds are never

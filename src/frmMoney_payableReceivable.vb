@@ -20,7 +20,7 @@ Public Class frmMoney_payableReceivable
         ' Only the normal-state size is stored, so a maximized or minimized window does not
         ' overwrite the saved dimensions.
         If Me.WindowState = FormWindowState.Normal Then
-            WarehouseHelpers.SaveFormSize(Me)
+            WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
     Private Sub frmMoney_payableReceivable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -17,7 +17,7 @@ Public Class frmMoney_payableReceivable_detail
 
         ' Settings are saved only in the Normal state, so maximized or minimized bounds are never
         ' stored.
-        If WindowState = FormWindowState.Normal Then Call WarehouseHelpers.SaveFormSetting(Me)
+        If WindowState = FormWindowState.Normal Then Call WarehouseHelpers.SaveFormLocation(Me)
 
     End Sub
 

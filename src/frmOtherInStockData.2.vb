@@ -29,7 +29,7 @@ Partial Public Class frmOtherInStockData
     Friend WithEvents btnSelectColumn As ToolStripSplitButton
     Friend WithEvents btnSC2 As ToolStripMenuItem
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
 
@@ -39,7 +39,7 @@ Partial Public Class frmOtherInStockData
             AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
-    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
         AppUtilities.WarehouseHelpers.RestoreControlStates(Me)
         Application.DoEvents()

@@ -162,7 +162,7 @@ Partial Public Class frmOtherInStockData
             Next
 
             Dim cFrm As New frmFRVoucher_preview
-            cFrm.MdiParent = mdiMain
+            cFrm.MdiParent = My.Forms.frmMain
             cFrm.Show()
             cFrm.ShowVoucher(StringTable.GetString(598398), tmpvouchers)
         Catch ex As Exception

@@ -6,8 +6,6 @@ Partial Public Class frmOtherInStockData
     'Windows 窗体设计器所必需的
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents SecondColumnMenuItem As System.Windows.Forms.ToolStripMenuItem
-
     ''' <summary>
     ''' Defaults to False when the form is constructed.
     ''' </summary>
@@ -40,6 +38,31 @@ Partial Public Class frmOtherInStockData
     Dim CopyIcon As Image
     Dim SelectColumnIcon As Image
     Dim RefreshIcon As Image
+
+    ' Tool strip and month icons under the program folder, where the sibling lists load them.
+    Private Const g_Invoice_Normal As String = "\resources\images\new60.png"
+    Private Const g_Invoice_Copy As String = "\resources\images\copy60.png"
+    Private Const g_Invoice_Edit As String = "\resources\images\open60.png"
+    Private Const g_Invoice_Delete As String = "\resources\images\Trash.png"
+    Private Const g_Invoice_Filter As String = "\resources\images\filter16.png"
+    Private Const g_Invoice_Post As String = "\resources\images\timing16.png"
+    Private Const g_Invoice_UnPost As String = "\resources\images\cancel16.png"
+    Private Const g_Invoice_Print As String = "\resources\images\print60.png"
+    Private Const g_Invoice_ExporttoExcel As String = "\resources\images\excel16.png"
+    Private Const g_Invoice_Help As String = "\resources\images\tips.png"
+    Private Const g_Invoice_SelectColumn As String = "\resources\images\SelectColumn.png"
+    Private Const g_Invoice_MonthIcon1 As String = "\resources\images\1.jpg"
+    Private Const g_Invoice_MonthIcon2 As String = "\resources\images\2.jpg"
+    Private Const g_Invoice_MonthIcon3 As String = "\resources\images\3.jpg"
+    Private Const g_Invoice_MonthIcon4 As String = "\resources\images\4.jpg"
+    Private Const g_Invoice_MonthIcon5 As String = "\resources\images\5.jpg"
+    Private Const g_Invoice_MonthIcon6 As String = "\resources\images\6.jpg"
+    Private Const g_Invoice_MonthIcon7 As String = "\resources\images\7.jpg"
+    Private Const g_Invoice_MonthIcon8 As String = "\resources\images\8.jpg"
+    Private Const g_Invoice_MonthIcon9 As String = "\resources\images\9.jpg"
+    Private Const g_Invoice_MonthIcon10 As String = "\resources\images\10.jpg"
+    Private Const g_Invoice_MonthIcon11 As String = "\resources\images\11.jpg"
+    Private Const g_Invoice_MonthIcon12 As String = "\resources\images\12.jpg"
 
     ''' <summary>
     ''' Declared without WithEvents, so Handles clauses cannot attach to this grid; handlers must be

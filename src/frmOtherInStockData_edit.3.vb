@@ -2,7 +2,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmOtherInStockData_edit
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleFormLoad(sender As Object, e As System.EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As System.EventArgs) Handles Me.Load
         Try
             AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
             Windows.Forms.Application.DoEvents()

@@ -79,7 +79,7 @@ Partial Public Class frmOtherInStockData_edit
             trans.Commit()
             ' This runs only after the commit succeeds, so it never sees a voucher that was rolled
             ' back.
-            EmployeeData.EmployeeNotifier.AddBalanceData(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 ' A failing rollback is ignored so that the original error, held in Err, is still
@@ -188,7 +188,7 @@ Partial Public Class frmOtherInStockData_edit
             Next
             daSub.Update(dtSub)
             trans.Commit()
-            EmployeeData.EmployeeNotifier.AddBalanceData(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 trans.Rollback()

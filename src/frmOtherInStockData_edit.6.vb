@@ -6,7 +6,6 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmOtherInStockData_edit
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents mdgvTextBox As System.Windows.Forms.DataGridViewTextBoxEditingControl
     Private Sub HandleVoucherCellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.CellEnter
         Try
             'hide combobox list when selecting new cell
@@ -57,8 +56,8 @@ Partial Public Class frmOtherInStockData_edit
         Try
             ' The grid reuses one editing control across cells, so these handlers are removed when
             ' a cell is left. Errors, such as no editing control yet, are ignored.
-            RemoveHandler mdgvTextBox.TextChanged, AddressOf FilterMaterialList
-            RemoveHandler mdgvTextBox.KeyDown, AddressOf HandleEditingKeyDown
+            RemoveHandler _gridTextBoxEditor.TextChanged, AddressOf FilterMaterialList
+            RemoveHandler _gridTextBoxEditor.KeyDown, AddressOf HandleEditingKeyDown
         Catch
 
         End Try

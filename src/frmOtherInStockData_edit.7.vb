@@ -44,7 +44,7 @@ Partial Public Class frmOtherInStockData_edit
         AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub OnKeyDownShortcut(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDownShortcut(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F7 Then
             SaveVoucher(New Object(), New System.EventArgs())
         ElseIf e.Control And e.KeyCode = Keys.S Then
@@ -56,13 +56,13 @@ Partial Public Class frmOtherInStockData_edit
         Try
             Dim mContextMenu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             Dim strWhereClause As DataRow() = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(618046) & mContextMenu.Tag)
-            strWhereClause(0)("bolVisible") = mContextMenu.Checked
+            strWhereClause(0)("Display") = mContextMenu.Checked
 
             ' Update must run before AcceptChanges. Accepting first would mark the row unchanged,
             ' and Update would then write nothing.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             strWhereClause(0).AcceptChanges()
-            ' The menu item's Name came from objName, so it must match a column name in this grid.
+            ' The menu item's Name came from Column, so it must match a column name in this grid.
             dgvVoucherContent.Columns(mContextMenu.Name).Visible = mContextMenu.Checked
         Catch
         End Try
@@ -78,20 +78,20 @@ Partial Public Class frmOtherInStockData_edit
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
             Dim drMenu As DataRow()
-            drMenu = AppUtilities.WarehouseHelpers.MainDataTable.Select("strFormName='" & strFormName & "' and strGridName = '" & strdgvName & "'")
+            drMenu = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName='" & strFormName & "' And DataGridView='" & strdgvName & "'")
             Dim mContextMenu As ToolStripMenuItem
             Dim i As Int16
             ' If no settings rows match, the loop does not run and the menu stays empty.
             For i = 0 To CInt(drMenu.Length - 1)
                 mContextMenu = New ToolStripMenuItem
-                mContextMenu.Name = drMenu(i).Item("objName")
+                mContextMenu.Name = drMenu(i).Item("Column")
                 mContextMenu.CheckOnClick = True
                 ' Checked is set before the handler is attached, so loading the stored state does
                 ' not trigger a save.
-                mContextMenu.Checked = drMenu(i).Item("bolVisible")
-                mContextMenu.Text = drMenu(i).Item("strContextMenuName")
+                mContextMenu.Checked = drMenu(i).Item("Display")
+                mContextMenu.Text = drMenu(i).Item("Caption")
                 ' OnColumnMenuItemChecked uses this key to find the settings row.
-                mContextMenu.Tag = drMenu(i).Item("pkeyID")
+                mContextMenu.Tag = drMenu(i).Item("ID")
                 AddHandler mContextMenu.CheckedChanged, AddressOf OnColumnMenuItemChecked
                 ContextMenuDGV.Items.Add(mContextMenu)
             Next

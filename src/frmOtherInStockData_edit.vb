@@ -59,6 +59,25 @@ Partial Public Class frmOtherInStockData_edit
     Private _materialBindingSource As New BindingSource
     Private _activeGrid As DataGridView
 
+    ' Columns of the line grid (BH21_OS_Sub rows): the material code is typed or picked into
+    ' MaterialID, and ProductID holds its description, as the list form shows it; the material
+    ' list (InventoryData.StockTable) keeps the code in MaterialID too.
+    Private Const cstrMaterialCode As String = "MaterialID"
+    Private Const cstrMaterialName As String = "ProductID"
+    Private Const cstrMaterialClassName As String = "MaterialID"
+    Private Const cstrMaterialClass As String = "MaterialClass"
+    Private Const cstrMaterialUnit As String = "MaterialUnit"
+    Private Const cstrMaterialType As String = "MaterialType"
+    Private Const cstrMaterialLocation As String = "MaterialLocation"
+    Private Const cstrMaterialNumber As String = "MaterialNumber"
+    Private Const cstrLotNumber As String = "LotNumber"
+    Private Const cstrDescribe As String = "Describe"
+    Private Const cstrReceiPerson As String = "ReceiPerson"
+    Private Const cstrRealValue As String = "RealValue"
+    Private Const cstrMoney As String = "Money"
+    Private Const cstrTaxRate As String = "TaxRate"
+    Private Const cstrVATValue As String = "VATValue"
+
     ''' <summary>
     ''' The WithEvents control fields stay Nothing until InitializeComponent assigns them, so no
     ''' control may be used before this call.

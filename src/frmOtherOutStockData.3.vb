@@ -6,7 +6,7 @@ Partial Public Class frmOtherOutStockData
     Inherits System.Windows.Forms.Form
 
     Private Sub OnFormLoad(ByVal sender As Object, _
-    ByVal e As System.EventArgs)
+    ByVal e As System.EventArgs) Handles Me.Load
         Call AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
         Call AppUtilities.WarehouseHelpers.RestoreControlStates(Me)
         Call Application.DoEvents()

@@ -193,7 +193,7 @@ Partial Public Class frmOtherOutStockData
             Next
 
             Dim frm As New frmFRVoucher_preview
-            frm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            frm.MdiParent = My.Forms.frmMain
             frm.Show()
 
             'ShowVoucher need these parameter to process:

@@ -51,7 +51,7 @@ Partial Public Class frmOtherOutStockData
     Friend WithEvents btnSC1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnSC2 As System.Windows.Forms.ToolStripMenuItem
 
-    Dim mbLoadOK As Boolean
+    Dim blnBindByCode As Boolean
     ''' <summary>
     ''' The main adapter and table pair with the sub pair below; both are Public, so they can be
     ''' read and changed from outside this form.

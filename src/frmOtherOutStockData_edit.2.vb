@@ -42,12 +42,12 @@ Partial Class frmOtherOutStockData_edit
     ''' closing always goes ahead whatever the close reason, and the layouts are stored each time
     ''' this runs.
     ''' </summary>
-    Private Sub CleanUpOnClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub CleanUpOnClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Both grids are passed together with Me, so each layout is stored against this form. The
         ' grids are saved before the form's own state.
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvMaterialList)
-        AppUtilities.WarehouseHelpers.SaveFormState(Me)
+        AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
 End Class

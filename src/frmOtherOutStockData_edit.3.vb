@@ -18,7 +18,7 @@ Partial Class frmOtherOutStockData_edit
     ''' Builds the form from the parent list form: mOperation picks new, repeated or edit mode, and
     ''' the header fields and rows are taken from that form's controls and mDT_voucherSub.
     ''' </summary>
-    Private Sub LoadVoucherForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LoadVoucherForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Call WarehouseHelpers.RestoreFormLocation(Me)
             Application.DoEvents()

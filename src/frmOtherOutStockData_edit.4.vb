@@ -92,7 +92,7 @@ Partial Public Class frmOtherOutStockData_edit
             trans.Commit()
 
             'Recode the buy or sell person to table "Employee"
-            EmployeeData.EmployeeNotifier.SetEmployeeBuyOrSell(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
 
         Catch myex As Exception
             Try
@@ -218,7 +218,7 @@ Partial Public Class frmOtherOutStockData_edit
             trans.Commit()
 
             'recode the buy or sell person to table "Employee"
-            EmployeeData.EmployeeNotifier.SetEmployeeBuyOrSell(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
 
         Catch myex As Exception
             Try

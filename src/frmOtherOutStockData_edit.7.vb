@@ -33,7 +33,7 @@ Partial Public Class frmOtherOutStockData_edit
         MessageBox.Show(ResourceStrings.StringTable.GetString(645548), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub HandleShortcutKeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleShortcutKeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' F7 and Ctrl+S both save.
         If e.KeyCode = Keys.F7 Then
             SaveVoucher(New Object, New System.EventArgs)

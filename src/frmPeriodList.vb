@@ -9,7 +9,7 @@ Public Class frmPeriodList
         WarehouseHelpers.SaveGridChanges(Me, dgvPeriodList)
         ' Bounds are saved only in the Normal state, so closing while maximized or minimized keeps
         ' the last normal size.
-        If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormLayout(Me)
+        If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
     Private Sub frmPeriodList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -72,7 +72,7 @@ Public Class frmPeriodList
             If ConversionUtilities.ActivateChildWindow("frmStockGeneralLedger") = False Then
                 WarehouseHelpers.ShowWaitingForm("")
                 WarehouseHelpers.StockGeneralLedgerForm = New frmStockGeneralLedger
-                WarehouseHelpers.StockGeneralLedgerForm.MdiParent = MyAppServices.MyFacade.Forms.MainForm
+                WarehouseHelpers.StockGeneralLedgerForm.MdiParent = My.Forms.frmMain
                 WarehouseHelpers.StockGeneralLedgerForm.Show()
                 WarehouseHelpers.HideWaitingForm()
             End If
@@ -98,7 +98,7 @@ Public Class frmPeriodList
             If ConversionUtilities.ActivateChildWindow("frmStockGeneralLedger") = False Then
                 WarehouseHelpers.ShowWaitingForm("")
                 WarehouseHelpers.StockGeneralLedgerForm = New frmStockGeneralLedger
-                WarehouseHelpers.StockGeneralLedgerForm.MdiParent = MyAppServices.MyFacade.Forms.MainForm
+                WarehouseHelpers.StockGeneralLedgerForm.MdiParent = My.Forms.frmMain
                 WarehouseHelpers.StockGeneralLedgerForm.Show()
                 WarehouseHelpers.HideWaitingForm()
             End If

@@ -12,14 +12,14 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmPurchaseData
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveGridLayoutOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveGridLayoutOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherList)
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherContent)
         Call WarehouseHelpers.SaveControlStates(Me)
-        If Me.WindowState = FormWindowState.Normal Then Call WarehouseHelpers.SaveFormSizeLocation(Me)
+        If Me.WindowState = FormWindowState.Normal Then Call WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
-    Private Sub LoadButtonIcons(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadButtonIcons(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Call WarehouseHelpers.RestoreFormLocation(Me)
         Call WarehouseHelpers.RestoreControlStates(Me)
 

@@ -32,7 +32,7 @@ Partial Public Class frmPurchaseData_edit
             End If
 
             '檢查'進貨單號'欄位值是否有引號
-            If Global.Text.StringHelper.ContainsAnyChar(strStockVoucherID.Text, w.進貨單號) Then
+            If Global.Text.StringHelper.ContainsAnyChar(strStockVoucherID.Text, _quoteChars) Then
                 MessageBox.Show(w.進貨單號 + w.欄位值 + w.不可 + w.包含單引號 + "(')", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 strStockVoucherID.Focus()
                 Return False
@@ -40,9 +40,8 @@ Partial Public Class frmPurchaseData_edit
 
             '檢查進貨單號是否已存在
             Select Case AppUtilities.WarehouseHelpers.PurchaseDataForm.mOperation
-                Case wMode.btnType_Edit_Add_StockVoucherData, wMode.btnType_Edit_Edit_StockVoucherData
-                    ' In both add and edit mode, any existing voucher with this number blocks the
-                    ' save.
+                Case wMode.btnType_Edit_Add_StockVoucherData, wMode.btnType_Edit_Copy_StockVoucherData
+                    ' In add and copy mode, any existing voucher with this number blocks the save.
                     If Common.VoucherService.RecordExists(strStockVoucherID.Text) Then
                         MessageBox.Show(w.進貨單號 + strStockVoucherID.Text + w.已被使用, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         strStockVoucherID.Focus()
@@ -137,7 +136,7 @@ Partial Public Class frmPurchaseData_edit
             ' Commit happens only after both updates succeed; any earlier failure goes to the
             ' Catch and rolls back.
             SQLTran.Commit()
-            EmployeeData.EmployeeNotifier.SqlSub_DepartmentToEmployee(strRelateEmployee.Text) '看看部門內員工有無變動
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex As Exception
             Try
                 ' The rollback has its own Try so that a failing rollback cannot stop the error

@@ -96,7 +96,7 @@ Partial Public Class frmPurchaseData_edit
             trans.Commit()
             ' This runs after Commit but is still inside the Try. If it throws, the rollback fails
             ' silently, and the log, sound and close are skipped even though the data is saved.
-            EmployeeData.EmployeeNotifier.fnCheckProjectAchieve(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
         Catch ex As Exception
             'Rollback the data if anything goes wrong
             Try

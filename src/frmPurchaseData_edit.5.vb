@@ -277,7 +277,7 @@ Partial Public Class frmPurchaseData_edit
         MessageBox.Show(sHelpTip, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub HandleShortcutKeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleShortcutKeys(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F7 Then
             OnSaveOrCloseClick(New Object(), New EventArgs)
         ElseIf e.Control And e.KeyCode = Keys.S Then

@@ -15,13 +15,13 @@ Partial Public Class frmPurchaseData_edit
     ''' <summary>
     ''' Stores the settings of all three grids and the form layout on every close.
     ''' </summary>
-    Private Sub FormClosingCleanup(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FormClosingCleanup(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         Call WarehouseHelpers.SaveGridChanges(Me, dgvMaterialList)
         Call WarehouseHelpers.SaveGridChanges(Me, dgvContactList)
-        Call WarehouseHelpers.SaveLayout(Me)
+        Call WarehouseHelpers.SaveFormLocation(Me)
     End Sub
-    Private Sub InitializeForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitializeForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Call WarehouseHelpers.RestoreFormLocation(Me)
             ' Lets the form repaint at its restored location before the data is bound.

@@ -54,7 +54,7 @@ Partial Class frmPurchaseData_filter
         Me.rbAll.AutoSize = True
         Me.rbAll.Checked = True
         Me.rbAll.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.rbAll.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.rbAll.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.rbAll.Location = New System.Drawing.Point(8, 7)
         Me.rbAll.Name = "rbAll"
         Me.rbAll.Size = New System.Drawing.Size(129, 19)
@@ -67,7 +67,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.rbSelected.AutoSize = True
         Me.rbSelected.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.rbSelected.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.rbSelected.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.rbSelected.Location = New System.Drawing.Point(8, 32)
         Me.rbSelected.Name = "rbSelected"
         Me.rbSelected.Size = New System.Drawing.Size(84, 19)
@@ -78,7 +78,7 @@ Partial Class frmPurchaseData_filter
         'btnFilter
         '
         Me.btnFilter.Anchor = System.Windows.Forms.AnchorStyles.Bottom
-        Me.btnFilter.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.btnFilter.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.btnFilter.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.btnFilter.Location = New System.Drawing.Point(92, 283)
         Me.btnFilter.Name = "btnFilter"
@@ -92,7 +92,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.btnCancel.Anchor = System.Windows.Forms.AnchorStyles.Bottom
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.btnCancel.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.btnCancel.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.btnCancel.Location = New System.Drawing.Point(148, 283)
         Me.btnCancel.Name = "btnCancel"
@@ -159,7 +159,7 @@ Partial Class frmPurchaseData_filter
         '
         'ClsLabel_underLine6
         '
-        Me.ClsLabel_underLine6.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.ClsLabel_underLine6.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ClsLabel_underLine6.Location = New System.Drawing.Point(22, 209)
         Me.ClsLabel_underLine6.Name = "ClsLabel_underLine6"
         Me.ClsLabel_underLine6.Size = New System.Drawing.Size(79, 18)
@@ -170,7 +170,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.txtEndDate.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtEndDate.Enabled = False
-        Me.txtEndDate.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.txtEndDate.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.txtEndDate.Location = New System.Drawing.Point(101, 86)
         Me.txtEndDate.Multiline = True
         Me.txtEndDate.Name = "txtEndDate"
@@ -180,7 +180,7 @@ Partial Class frmPurchaseData_filter
         '
         'ClsLabel_underLine5
         '
-        Me.ClsLabel_underLine5.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.ClsLabel_underLine5.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ClsLabel_underLine5.Location = New System.Drawing.Point(22, 181)
         Me.ClsLabel_underLine5.Name = "ClsLabel_underLine5"
         Me.ClsLabel_underLine5.Size = New System.Drawing.Size(79, 18)
@@ -191,7 +191,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.txtStartDate.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtStartDate.Enabled = False
-        Me.txtStartDate.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.txtStartDate.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.txtStartDate.Location = New System.Drawing.Point(101, 57)
         Me.txtStartDate.Multiline = True
         Me.txtStartDate.Name = "txtStartDate"
@@ -201,7 +201,7 @@ Partial Class frmPurchaseData_filter
         '
         'ClsLabel_underLine4
         '
-        Me.ClsLabel_underLine4.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.ClsLabel_underLine4.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ClsLabel_underLine4.Location = New System.Drawing.Point(22, 151)
         Me.ClsLabel_underLine4.Name = "ClsLabel_underLine4"
         Me.ClsLabel_underLine4.Size = New System.Drawing.Size(79, 18)
@@ -213,7 +213,7 @@ Partial Class frmPurchaseData_filter
         Me.comboInStock.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.comboInStock.Enabled = False
         Me.comboInStock.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.comboInStock.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.comboInStock.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.comboInStock.FormattingEnabled = True
         Me.comboInStock.Location = New System.Drawing.Point(101, 116)
         Me.comboInStock.Name = "comboInStock"
@@ -224,7 +224,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.txtRemark.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtRemark.Enabled = False
-        Me.txtRemark.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.txtRemark.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.txtRemark.Location = New System.Drawing.Point(101, 206)
         Me.txtRemark.Multiline = True
         Me.txtRemark.Name = "txtRemark"
@@ -234,7 +234,7 @@ Partial Class frmPurchaseData_filter
         '
         'ClsLabel_underLine1
         '
-        Me.ClsLabel_underLine1.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.ClsLabel_underLine1.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ClsLabel_underLine1.Location = New System.Drawing.Point(22, 60)
         Me.ClsLabel_underLine1.Name = "ClsLabel_underLine1"
         Me.ClsLabel_underLine1.Size = New System.Drawing.Size(79, 18)
@@ -243,7 +243,7 @@ Partial Class frmPurchaseData_filter
         '
         'ClsLabel_underLine3
         '
-        Me.ClsLabel_underLine3.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.ClsLabel_underLine3.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ClsLabel_underLine3.Location = New System.Drawing.Point(22, 121)
         Me.ClsLabel_underLine3.Name = "ClsLabel_underLine3"
         Me.ClsLabel_underLine3.Size = New System.Drawing.Size(79, 18)
@@ -254,7 +254,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.comboInSource.Enabled = False
         Me.comboInSource.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.comboInSource.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.comboInSource.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.comboInSource.FormattingEnabled = True
         Me.comboInSource.Location = New System.Drawing.Point(101, 146)
         Me.comboInSource.Name = "comboInSource"
@@ -265,7 +265,7 @@ Partial Class frmPurchaseData_filter
         '
         Me.comboRelateEmployee.Enabled = False
         Me.comboRelateEmployee.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.comboRelateEmployee.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.comboRelateEmployee.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.comboRelateEmployee.FormattingEnabled = True
         Me.comboRelateEmployee.Location = New System.Drawing.Point(101, 176)
         Me.comboRelateEmployee.Name = "comboRelateEmployee"
@@ -274,7 +274,7 @@ Partial Class frmPurchaseData_filter
         '
         'ClsLabel_underLine2
         '
-        Me.ClsLabel_underLine2.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.ClsLabel_underLine2.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.ClsLabel_underLine2.Location = New System.Drawing.Point(22, 89)
         Me.ClsLabel_underLine2.Name = "ClsLabel_underLine2"
         Me.ClsLabel_underLine2.Size = New System.Drawing.Size(79, 18)
@@ -283,7 +283,7 @@ Partial Class frmPurchaseData_filter
         '
         'labelCancel
         '
-        Me.labelCancel.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.labelCancel.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.labelCancel.Location = New System.Drawing.Point(149, 328)
         Me.labelCancel.Name = "labelCancel"
         Me.labelCancel.Size = New System.Drawing.Size(50, 13)
@@ -293,7 +293,7 @@ Partial Class frmPurchaseData_filter
         '
         'labelFilter
         '
-        Me.labelFilter.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Global.Microsoft.VisualBasic.ChrW(134))
+        Me.labelFilter.Font = New System.Drawing.Font(My.Resources.Resource.strSysF, 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.labelFilter.Location = New System.Drawing.Point(92, 328)
         Me.labelFilter.Name = "labelFilter"
         Me.labelFilter.Size = New System.Drawing.Size(50, 13)

@@ -140,8 +140,13 @@ Public Class frmPurchaseData_filter
             End If
         End If
         ' Each condition ends in " AND ", so cutting the last four characters drops "AND ". For
-        ' example, "Where  x='1' AND " becomes "Where  x='1' ".
-        strWhere = Global.Text.StringHelper.TakeLeft(strWhere, strWhere.Length - 4)
+        ' example, "Where  x='1' AND " becomes "Where  x='1' ". With no condition ("all") no WHERE
+        ' clause is passed.
+        If strWhere.EndsWith(" AND ") Then
+            strWhere = Global.Text.StringHelper.TakeLeft(strWhere, strWhere.Length - 4)
+        Else
+            strWhere = ""
+        End If
         'Load data
         AppUtilities.WarehouseHelpers.PurchaseDataForm.LoadParameterVoucher(strWhere)
         ' The dialog closes only after the purchase list has been reloaded.

@@ -64,15 +64,15 @@ Public Class frmSMCalc
                     ' Math.Round on Decimal rounds halves to even: 2.345 gives 2.34 and 2.355
                     ' gives 2.36.
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
-                    txtRMBUpperCase.Text = NumberWordConverter.ConvertToRMBUpperCase(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.ConvertToRMBUpperCase_E(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
                 Else
                     ' If the evaluator returns text that is not a number, CDec below throws and
                     ' the Catch blanks all four boxes.
                     txtValue.Text = (ConversionUtilities.EvaluateExpressionOrText(txtFormula.Text))
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
-                    txtRMBUpperCase.Text = NumberWordConverter.ConvertToRMBUpperCase(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.ConvertToRMBUpperCase_E(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
                 End If
             End If
         Catch ex As Exception
@@ -104,7 +104,7 @@ Public Class frmSMCalc
     Private Sub frmSMCalc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         WarehouseHelpers.RestoreFormLocation(Me)
         Application.DoEvents()
-        btnExit.Image = Image.FromFile(Application.StartupPath & "\flclose3.ico")
+        btnExit.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "flclose3.ico"))
     End Sub
 
     '数值输入事件处理
@@ -246,13 +246,13 @@ Public Class frmSMCalc
                 If IsNumeric(txtFormula.Text) = True Then
                     txtValue.Text = txtFormula.Text
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
-                    txtRMBUpperCase.Text = NumberWordConverter.ConvertToRMBUpperCase(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.ConvertToRMBUpperCase_E(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
                 Else
                     txtValue.Text = (ConversionUtilities.EvaluateExpressionOrText(txtFormula.Text))
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
-                    txtRMBUpperCase.Text = NumberWordConverter.ConvertToRMBUpperCase(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.ConvertToRMBUpperCase_E(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
                 End If
             End If
             Exit Sub

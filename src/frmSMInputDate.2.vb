@@ -91,12 +91,12 @@ Partial Public Class frmSMInputDate
     End Sub
 
 
-    Private Sub OnDayLabelClick(ByVal e As System.Object, ByVal m As System.EventArgs) Handles D01.DoubleClick, D02.DoubleClick, D03.DoubleClick, D04.DoubleClick, D05.DoubleClick, D06.DoubleClick, D07.DoubleClick,
-            D14.DoubleClick, D13.DoubleClick, D12.DoubleClick, D11.DoubleClick, D10.DoubleClick, D09.DoubleClick, D08.DoubleClick,
-            D21.DoubleClick, D20.DoubleClick, D19.DoubleClick, D18.DoubleClick, D17.DoubleClick, D16.DoubleClick, D15.DoubleClick,
-            D42.DoubleClick, D41.DoubleClick, D40.DoubleClick, D39.DoubleClick, D38.DoubleClick, D37.DoubleClick, D36.DoubleClick,
-            D35.DoubleClick, D34.DoubleClick, D33.DoubleClick, D32.DoubleClick, D31.DoubleClick, D30.DoubleClick, D29.DoubleClick,
-            D28.DoubleClick, D27.DoubleClick, D26.DoubleClick, D25.DoubleClick, D24.DoubleClick, D23.DoubleClick, D22.DoubleClick,
+    Private Sub OnDayLabelClick(ByVal e As System.Object, ByVal m As System.EventArgs) Handles DateLabel01.DoubleClick, DateLabel02.DoubleClick, DateLabel03.DoubleClick, DateLabel04.DoubleClick, DateLabel05.DoubleClick, DateLabel06.DoubleClick, DateLabel07.DoubleClick,
+            DateLabel14.DoubleClick, DateLabel13.DoubleClick, DateLabel12.DoubleClick, DateLabel11.DoubleClick, DateLabel10.DoubleClick, DateLabel09.DoubleClick, DateLabel08.DoubleClick,
+            DateLabel21.DoubleClick, DateLabel20.DoubleClick, DateLabel19.DoubleClick, DateLabel18.DoubleClick, DateLabel17.DoubleClick, DateLabel16.DoubleClick, DateLabel15.DoubleClick,
+            DateLabel42.DoubleClick, DateLabel41.DoubleClick, DateLabel40.DoubleClick, DateLabel39.DoubleClick, DateLabel38.DoubleClick, DateLabel37.DoubleClick, DateLabel36.DoubleClick,
+            DateLabel35.DoubleClick, DateLabel34.DoubleClick, DateLabel33.DoubleClick, DateLabel32.DoubleClick, DateLabel31.DoubleClick, DateLabel30.DoubleClick, DateLabel29.DoubleClick,
+            DateLabel28.DoubleClick, DateLabel27.DoubleClick, DateLabel26.DoubleClick, DateLabel25.DoubleClick, DateLabel24.DoubleClick, DateLabel23.DoubleClick, DateLabel22.DoubleClick,
             DayCellLabel49.DoubleClick, DayCellLabel48.DoubleClick, DayCellLabel47.DoubleClick, DayCellLabel46.DoubleClick,
             DayCellLabel45.DoubleClick, DayCellLabel44.DoubleClick, DayCellLabel43.DoubleClick
         Try

@@ -154,13 +154,13 @@ Partial Public Class frmSMInputDate
         ' grid by exactly one row.
         BuildCalendar(DateAdd("d", -7, CDate(DateLabel01.Tag)), True)
     End Sub
-    Private Sub OnNextWeekClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles N7.Click
+    Private Sub OnNextWeekClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomArrowLabel.Click
         BuildCalendar(DateAdd("d", 7, CDate(DateLabel01.Tag)), True)
     End Sub
     Private Sub OnPreviousTwoWeeksClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ArrowColorLabel.DoubleClick
         BuildCalendar(DateAdd("d", -14, CDate(DateLabel01.Tag)), True)
     End Sub
-    Private Sub OnNextTwoWeeksClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles N7.DoubleClick
+    Private Sub OnNextTwoWeeksClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomArrowLabel.DoubleClick
         BuildCalendar(DateAdd("d", 14, CDate(DateLabel01.Tag)), True)
     End Sub
     Private Sub OnResetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudDay.DoubleClick
@@ -204,7 +204,7 @@ Partial Public Class frmSMInputDate
         Catch : End Try
     End Sub
 
-    Private Sub OnDayLabelClick2(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateLabel01.Click, D02.Click, D03.Click, D04.Click, D05.Click, D06.Click, D07.Click, D14.Click, D13.Click, D12.Click, D11.Click, D10.Click, D09.Click, D08.Click, D21.Click, D20.Click, D19.Click, D18.Click, D17.Click, D16.Click, D15.Click, D42.Click, D41.Click, D40.Click, D39.Click, D38.Click, D37.Click, D36.Click, D35.Click, D34.Click, D33.Click, D32.Click, D31.Click, D30.Click, D29.Click, D28.Click, D27.Click, D26.Click, D25.Click, D24.Click, D23.Click, DateLabel22.Click, D49.Click, D48.Click, D47.Click, D46.Click, D45.Click, D44.Click, DayCellLabel43.Click
+    Private Sub OnDayLabelClick2(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateLabel01.Click, DateLabel02.Click, DateLabel03.Click, DateLabel04.Click, DateLabel05.Click, DateLabel06.Click, DateLabel07.Click, DateLabel14.Click, DateLabel13.Click, DateLabel12.Click, DateLabel11.Click, DateLabel10.Click, DateLabel09.Click, DateLabel08.Click, DateLabel21.Click, DateLabel20.Click, DateLabel19.Click, DateLabel18.Click, DateLabel17.Click, DateLabel16.Click, DateLabel15.Click, DateLabel42.Click, DateLabel41.Click, DateLabel40.Click, DateLabel39.Click, DateLabel38.Click, DateLabel37.Click, DateLabel36.Click, DateLabel35.Click, DateLabel34.Click, DateLabel33.Click, DateLabel32.Click, DateLabel31.Click, DateLabel30.Click, DateLabel29.Click, DateLabel28.Click, DateLabel27.Click, DateLabel26.Click, DateLabel25.Click, DateLabel24.Click, DateLabel23.Click, DateLabel22.Click, DayCellLabel49.Click, DayCellLabel48.Click, DayCellLabel47.Click, DayCellLabel46.Click, DayCellLabel45.Click, DayCellLabel44.Click, DayCellLabel43.Click
         Try
             Dim lbDate As Label = CType(sender, Label)
             _isInitializing = False
@@ -223,7 +223,7 @@ Partial Public Class frmSMInputDate
         SetSelectedDate(Today, True)
     End Sub
 
-    Private Sub OnCalendarMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnCalendarMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         Try
             ' A positive Delta (wheel up) moves back one week, and any other value moves forward
             ' one week.
@@ -235,7 +235,7 @@ Partial Public Class frmSMInputDate
         Catch : End Try
     End Sub
 
-    Private Sub OnDayLabelMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DateLabel01.MouseMove, D02.MouseMove, D03.MouseMove, D04.MouseMove, D05.MouseMove, D06.MouseMove, D07.MouseMove, D14.MouseMove, D13.MouseMove, D12.MouseMove, D11.MouseMove, D10.MouseMove, D09.MouseMove, D08.MouseMove, D21.MouseMove, D20.MouseMove, D19.MouseMove, D18.MouseMove, D17.MouseMove, D16.MouseMove, D15.MouseMove, D42.MouseMove, D41.MouseMove, D40.MouseMove, D39.MouseMove, D38.MouseMove, D37.MouseMove, D36.MouseMove, D35.MouseMove, D34.MouseMove, D33.MouseMove, D32.MouseMove, D31.MouseMove, D30.MouseMove, D29.MouseMove, D28.MouseMove, D27.MouseMove, D26.MouseMove, D25.MouseMove, D24.MouseMove, D23.MouseMove, DateLabel22.MouseMove, D49.MouseMove, D48.MouseMove, D47.MouseMove, D46.MouseMove, D45.MouseMove, D44.MouseMove, DayCellLabel43.MouseMove
+    Private Sub OnDayLabelMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DateLabel01.MouseMove, DateLabel02.MouseMove, DateLabel03.MouseMove, DateLabel04.MouseMove, DateLabel05.MouseMove, DateLabel06.MouseMove, DateLabel07.MouseMove, DateLabel14.MouseMove, DateLabel13.MouseMove, DateLabel12.MouseMove, DateLabel11.MouseMove, DateLabel10.MouseMove, DateLabel09.MouseMove, DateLabel08.MouseMove, DateLabel21.MouseMove, DateLabel20.MouseMove, DateLabel19.MouseMove, DateLabel18.MouseMove, DateLabel17.MouseMove, DateLabel16.MouseMove, DateLabel15.MouseMove, DateLabel42.MouseMove, DateLabel41.MouseMove, DateLabel40.MouseMove, DateLabel39.MouseMove, DateLabel38.MouseMove, DateLabel37.MouseMove, DateLabel36.MouseMove, DateLabel35.MouseMove, DateLabel34.MouseMove, DateLabel33.MouseMove, DateLabel32.MouseMove, DateLabel31.MouseMove, DateLabel30.MouseMove, DateLabel29.MouseMove, DateLabel28.MouseMove, DateLabel27.MouseMove, DateLabel26.MouseMove, DateLabel25.MouseMove, DateLabel24.MouseMove, DateLabel23.MouseMove, DateLabel22.MouseMove, DayCellLabel49.MouseMove, DayCellLabel48.MouseMove, DayCellLabel47.MouseMove, DayCellLabel46.MouseMove, DayCellLabel45.MouseMove, DayCellLabel44.MouseMove, DayCellLabel43.MouseMove
         Try
             Dim lbHover As Label = CType(sender, Label)
             ' The loop below runs only when the pointer enters a different cell, not on every
@@ -252,7 +252,7 @@ Partial Public Class frmSMInputDate
             lbHover.BorderStyle = BorderStyle.FixedSingle
         Catch : End Try
     End Sub
-    Private Sub OnDayLabelMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles N6.MouseMove, N5.MouseMove, N4.MouseMove, N3.MouseMove, N2.MouseMove, ArrowColorLabel.MouseMove, W0.MouseMove, W6.MouseMove, W5.MouseMove, W4.MouseMove, W3.MouseMove, W2.MouseMove, W1.MouseMove, DownArrowLabel.MouseMove, MonthLabel2.MouseMove, FirstMonthBar.MouseMove, N7.MouseMove
+    Private Sub OnDayLabelMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RowLabel6.MouseMove, RowLabel5.MouseMove, RowLabel4.MouseMove, RowLabel3.MouseMove, RowLabel2.MouseMove, ArrowColorLabel.MouseMove, WeekLabel0.MouseMove, WeekLabel6.MouseMove, WeekdayLabel5.MouseMove, WeekdayLabel4.MouseMove, WeekdayLabel3.MouseMove, WeekdayLabel2.MouseMove, WeekdayLabel1.MouseMove, DownArrowLabel.MouseMove, MonthLabel2.MouseMove, FirstMonthBar.MouseMove, BottomArrowLabel.MouseMove
         Try
             ' Moving onto a non-day label clears the hover border once, and later moves exit early
             ' until a day cell is entered again.

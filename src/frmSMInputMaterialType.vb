@@ -9,7 +9,7 @@ Public Class frmSMInputMaterialType
     End Sub
     
     Private Sub Form_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Call AppUtilities.WarehouseHelpers.UnLoadForm(Me)
+        Call AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click, labelCancel.Click

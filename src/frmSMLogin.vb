@@ -11,10 +11,10 @@ Public Class frmSMLogin
         ' Images and texts are loaded in their own Try, so a missing picture file does not stop
         ' the list from loading.
         Try
-            My.Forms.frmMDI.MenuStrip1.Visible = False
-            My.Forms.frmMDI.ToolStrip1.Visible = False
-            My.Forms.frmMDI.ShowStatusLeft("userDataFile ??ang ???????c m???. ")
-            My.Forms.frmMDI.ShowStatusRight("Ch??a K???t N???i")
+            My.Forms.frmMain.MenuStrip1.Visible = False
+            My.Forms.frmMain.ToolStrip1.Visible = False
+            My.Forms.frmMain.ShowStatusLeft("userDataFile ??ang ???????c m???. ")
+            My.Forms.frmMain.ShowStatusRight("Ch??a K???t N???i")
             pictureWindow.Image = Image.FromFile(Application.StartupPath + AppInfo.AppConfig.FILE_NAME_PICTURE_LOGO)
             btnLogin.Image = Image.FromFile(Application.StartupPath + AppInfo.AppConfig.FILE_NAME_ICON_L)
             btnExit.Image = Image.FromFile(Application.StartupPath + AppInfo.AppConfig.FILE_NAME_ICON_EXIT)
@@ -97,8 +97,11 @@ Public Class frmSMLogin
         ' matches.
         Global.Security.FlagTable.Status = ""
 
+        ' The chosen file becomes the user data file in use: the users are read from it, and the
+        ' operation log and every screen after the login work on it.
+        AppInfo.AppConfig.ConnectionString = AppInfo.AppConfig.PROVIDER_ACE + dbFilename + AppInfo.AppConfig.PROVIDER_ACE_password_UNLOCK
         sSQL = "SELECT * FROM USER_LIST WHERE USER_NAME=?"
-        cnt = New OleDb.OleDbDataAdapter(sSQL, AppInfo.AppConfig.UserDataConnection)
+        cnt = New OleDb.OleDbDataAdapter(sSQL, AppInfo.AppConfig.ConnectionString)
         ' OLE DB binds the ? placeholders by position, so the parameter name is not used and the
         ' order of AddWithValue calls must follow the placeholders.
         cnt.SelectCommand.Parameters.AddWithValue("@USER_NAME", txtUserName.Text)
@@ -128,8 +131,8 @@ Public Class frmSMLogin
         ' dt holds the single row that matched the user name.
         Global.Security.FlagTable.LoadSnapshot(dt)
 
-        My.Forms.frmMDI.ShowStatusRight(txtUserName.Text + " ???????c K???t N???i. " + Now.ToString("dd MMM,yyyy") + " " + Now.ToShortTimeString)
-        My.Forms.frmMDI.ShowStatusLeft(AppInfo.AppConfig.ProgramDescription)
+        My.Forms.frmMain.ShowStatusRight(txtUserName.Text + " ???????c K???t N???i. " + Now.ToString("dd MMM,yyyy") + " " + Now.ToShortTimeString)
+        My.Forms.frmMain.ShowStatusLeft(AppInfo.AppConfig.ProgramDescription)
 
         '?????y d??? li???u ng?????i s??? d???ng ????ng nh???p.
         Try
@@ -150,7 +153,7 @@ Public Class frmSMLogin
             ' The navigation form is created only when ActivateChildWindow returns False.
             AppUtilities.WarehouseHelpers.ShowWaitingForm(AppInfo.AppConfig.RAD_CONTEXTMENU_CAPTIONTRAY)
             AppUtilities.WarehouseHelpers.SMNavigationForm = New frmSMNavigation()
-            AppUtilities.WarehouseHelpers.SMNavigationForm.MdiParent = My.Forms.frmMDI
+            AppUtilities.WarehouseHelpers.SMNavigationForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.SMNavigationForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If

@@ -24,9 +24,9 @@ Partial Public Class frmSMNavigation
             ' The shared field in WarehouseHelpers is overwritten with the new instance. Any other
             ' code that reads InitialDataForm works with this instance from now on.
             AppUtilities.WarehouseHelpers.InitialDataForm = New frmInitialData
-            ' MdiParent is set before Show so the form first appears as a child of frmMdiMain
+            ' MdiParent is set before Show so the form first appears as a child of frmMain
             ' rather than as its own top-level window.
-            AppUtilities.WarehouseHelpers.InitialDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.InitialDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.InitialDataForm.Show()
             ' This runs after Show, so the parameter is applied to a form that already exists and
             ' is visible.
@@ -48,7 +48,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(231070)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(231112))
             AppUtilities.WarehouseHelpers.GoodTransferDataForm = New frmGoodTransferData
-            AppUtilities.WarehouseHelpers.GoodTransferDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.GoodTransferDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.GoodTransferDataForm.Show()
             AppUtilities.WarehouseHelpers.GoodTransferDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(231126))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -67,7 +67,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(231294)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(231344))
             AppUtilities.WarehouseHelpers.AssembleDismountDataForm = New frmAssembleDismountData
-            AppUtilities.WarehouseHelpers.AssembleDismountDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.AssembleDismountDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.AssembleDismountDataForm.Show()
             AppUtilities.WarehouseHelpers.AssembleDismountDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(231358))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -86,7 +86,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(231510)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(231544))
             AppUtilities.WarehouseHelpers.PurchaseDataForm = New frmPurchaseData
-            AppUtilities.WarehouseHelpers.PurchaseDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.PurchaseDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.PurchaseDataForm.Show()
             AppUtilities.WarehouseHelpers.PurchaseDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(231554))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -105,7 +105,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(231710)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(231748))
             AppUtilities.WarehouseHelpers.FinishGoodDataForm = New frmFinishGoodData
-            AppUtilities.WarehouseHelpers.FinishGoodDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.FinishGoodDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.FinishGoodDataForm.Show()
             AppUtilities.WarehouseHelpers.FinishGoodDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(231762))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -124,7 +124,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(231922)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(231964))
             AppUtilities.WarehouseHelpers.OtherInStockDataForm = New frmOtherInStockData
-            AppUtilities.WarehouseHelpers.OtherInStockDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.OtherInStockDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.OtherInStockDataForm.Show()
             AppUtilities.WarehouseHelpers.OtherInStockDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(231978))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -143,7 +143,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(232144)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(232192))
             AppUtilities.WarehouseHelpers.InventoryProfitDataForm = New frmInventoryProfitData
-            AppUtilities.WarehouseHelpers.InventoryProfitDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.InventoryProfitDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.InventoryProfitDataForm.Show()
             AppUtilities.WarehouseHelpers.InventoryProfitDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(232206))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -162,7 +162,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(232350)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(232376))
             AppUtilities.WarehouseHelpers.SellDataForm = New frmSellData
-            AppUtilities.WarehouseHelpers.SellDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.SellDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.SellDataForm.Show()
             AppUtilities.WarehouseHelpers.SellDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(232386))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -181,7 +181,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(232560)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(232616))
             AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm = New frmMaterialRequisitionData
-            AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm.Show()
             AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(232630))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -200,7 +200,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(232792)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(232836))
             AppUtilities.WarehouseHelpers.OtherOutStockDataForm = New frmOtherOutStockData
-            AppUtilities.WarehouseHelpers.OtherOutStockDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.OtherOutStockDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.OtherOutStockDataForm.Show()
             AppUtilities.WarehouseHelpers.OtherOutStockDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(232850))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -219,7 +219,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(233012)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(233056))
             AppUtilities.WarehouseHelpers.InventoryLossDataForm = New frmInventoryLossData
-            AppUtilities.WarehouseHelpers.InventoryLossDataForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.InventoryLossDataForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.InventoryLossDataForm.Show()
             AppUtilities.WarehouseHelpers.InventoryLossDataForm.LoadParameterVoucher(StringResources.StringTable.GetString(233070))
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -238,7 +238,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(233216)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(233244))
             AppUtilities.WarehouseHelpers.StockInfoForm = New frmStockInfo
-            AppUtilities.WarehouseHelpers.StockInfoForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.StockInfoForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.StockInfoForm.Show()
             ' With no voucher load, Show is the last step the wait notice covers.
             AppUtilities.WarehouseHelpers.HideWaitingForm()
@@ -257,7 +257,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(233344)) = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(233370))
             AppUtilities.WarehouseHelpers.MaterialForm = New frmMaterial
-            AppUtilities.WarehouseHelpers.MaterialForm.MdiParent = frmMdiMain
+            AppUtilities.WarehouseHelpers.MaterialForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.MaterialForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If

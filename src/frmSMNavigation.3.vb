@@ -27,7 +27,7 @@ Partial Public Class frmSMNavigation
             AppUtilities.WarehouseHelpers.DepartmentForm = New frmDepartment()
             ' MdiParent must be set before Show so the form opens inside the main window and not
             ' as a separate top-level window.
-            AppUtilities.WarehouseHelpers.DepartmentForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.DepartmentForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.DepartmentForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -40,7 +40,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow("frmUnit") = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(233626))
             AppUtilities.WarehouseHelpers.UnitForm = New frmUnit()
-            AppUtilities.WarehouseHelpers.UnitForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.UnitForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.UnitForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -53,7 +53,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow("frmContact") = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(233748))
             AppUtilities.WarehouseHelpers.ContactForm = New frmContact()
-            AppUtilities.WarehouseHelpers.ContactForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.ContactForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.ContactForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -67,7 +67,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow("frmEmployee") = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(233862))
             AppUtilities.WarehouseHelpers.EmployeeForm = New frmEmployee()
-            AppUtilities.WarehouseHelpers.EmployeeForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.EmployeeForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.EmployeeForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -81,7 +81,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow("frmSMOperationLog") = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(234012))
             AppUtilities.WarehouseHelpers.SMOperationLogForm = New frmSMOperationLog()
-            AppUtilities.WarehouseHelpers.SMOperationLogForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.SMOperationLogForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.SMOperationLogForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -95,7 +95,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow("frmSMSysError") = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(234146))
             AppUtilities.WarehouseHelpers.SMSysErrorForm = New frmSMSysError()
-            AppUtilities.WarehouseHelpers.SMSysErrorForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.SMSysErrorForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.SMSysErrorForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -129,7 +129,7 @@ Partial Public Class frmSMNavigation
         If DataHelpers.ConversionUtilities.ActivateChildWindow("frmStockCurrentInventory") = False Then
             AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(234478))
             AppUtilities.WarehouseHelpers.StockCurrentInventoryForm = New frmStockCurrentInventory()
-            AppUtilities.WarehouseHelpers.StockCurrentInventoryForm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+            AppUtilities.WarehouseHelpers.StockCurrentInventoryForm.MdiParent = My.Forms.frmMain
             AppUtilities.WarehouseHelpers.StockCurrentInventoryForm.Show()
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
@@ -247,7 +247,7 @@ Partial Public Class frmSMNavigation
         End If
         ' This form is held only in a local variable and is not stored in WarehouseHelpers.
         Dim frm As New frmPeriodList
-        frm.MdiParent = MyAppServices.MyFacade.Forms.GetMainForm()
+        frm.MdiParent = My.Forms.frmMain
         frm.Show()
 
     End Sub
@@ -287,7 +287,7 @@ Partial Public Class frmSMNavigation
         End If
     End Sub
 
-    Private Sub HandleLogout(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleLogout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         ' The form passed here is this panel itself.
         Call AppUtilities.WarehouseHelpers.SnapFormToEdges(Me)
     End Sub

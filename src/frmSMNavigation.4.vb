@@ -6,7 +6,7 @@ Partial Public Class frmSMNavigation
 
 
 #Region "tien trong - tien trong quy - gui ngan hang"
-    Private Sub OpenMoneyInOutList(ByVal e As Object, ByVal m As EventArgs) Handles pb2.Click
+    Private Sub OpenMoneyInOutList(ByVal e As Object, ByVal m As EventArgs) Handles SecondPicture.Click
         ' On a false result the user only gets a warning and nothing is opened or activated.
         If Security.FlagTable.ReadFlag("101,102,103,104,200,204,205,206,208,5000") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)

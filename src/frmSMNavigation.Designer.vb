@@ -34,7 +34,7 @@ Partial Class frmSMNavigation
     Friend WithEvents Button52 As System.Windows.Forms.Button
     Friend WithEvents Button42 As System.Windows.Forms.Button
     Friend WithEvents Button01 As System.Windows.Forms.Button
-    Friend WithEvents button492 As System.Windows.Forms.Button
+    Friend WithEvents button49 As System.Windows.Forms.Button
     Friend WithEvents Button48 As System.Windows.Forms.Button
     Friend WithEvents Button47 As System.Windows.Forms.Button
     Friend WithEvents Button31 As System.Windows.Forms.Button
@@ -56,14 +56,14 @@ Partial Class frmSMNavigation
     Friend WithEvents Arrow11 As System.Windows.Forms.PictureBox
     Friend WithEvents Arrow13 As System.Windows.Forms.PictureBox
     Friend WithEvents Arrow12 As System.Windows.Forms.PictureBox
-    Friend WithEvents panelEx1 As clsPanel_ex
+    Friend WithEvents ClsPanel_ex1 As clsPanel_ex
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents panelEx2 As clsPanel_ex
+    Friend WithEvents ClsPanel_ex2 As clsPanel_ex
     Friend WithEvents Button54 As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents panelEx4 As clsPanel_ex
-    Friend WithEvents pictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ClsPanel_ex4 As clsPanel_ex
+    Friend WithEvents pb1 As System.Windows.Forms.PictureBox
     Friend WithEvents Button81 As System.Windows.Forms.Button
     Friend WithEvents Button83 As System.Windows.Forms.Button
     Friend WithEvents Button88 As System.Windows.Forms.Button

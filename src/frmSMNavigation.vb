@@ -18,7 +18,7 @@ Partial Public Class frmSMNavigation
     Friend WithEvents labelContactUs As System.Windows.Forms.Label
 
 #Region "V2014092301"
-    Private Sub OnActivated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Me.Activate()
     End Sub
 #End Region
@@ -32,12 +32,12 @@ Partial Public Class frmSMNavigation
     ''' skips every later step. A missing icon file, for example, means no locale setup, no log
     ''' record and no version or advert items.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             Me.Left = 0
             Me.Top = 0
-            frmSMMDIMDI.MenuStrip1.Visible = True
-            frmSMMDIMDI.ToolStrip1.Visible = True
+            My.Forms.frmMain.MenuStrip1.Visible = True
+            My.Forms.frmMain.ToolStrip1.Visible = True
 
             AppInfo.AppConfig.IsPopupMessage = False
             Call AppInfo.AppConfig.SetWindowTitle()
@@ -47,7 +47,7 @@ Partial Public Class frmSMNavigation
             WarehouseData.InventoryData.LoadDataAsync()
 
 
-            a.UnitCatalog.ReConnect()
+            UnitCatalog.LoadUnitTable()
             AppServices.ContactRefresher.ReconnectOrCreate()
 
 
@@ -64,7 +64,7 @@ Partial Public Class frmSMNavigation
             ' icons and remote-config steps that follow.
             Try
                 AppUtilities.WarehouseHelpers.SMSysNoticeForm = New frmSMSysNotice
-                AppUtilities.WarehouseHelpers.SMSysNoticeForm.MdiParent = frmSMMDIMDI
+                AppUtilities.WarehouseHelpers.SMSysNoticeForm.MdiParent = My.Forms.frmMain
                 AppUtilities.WarehouseHelpers.SMSysNoticeForm.Show()
                 ' Lets the notice form paint before the remaining load work runs on the UI thread.
                 System.Windows.Forms.Application.DoEvents()
@@ -136,7 +136,7 @@ Partial Public Class frmSMNavigation
             ' "I.T Department".
             If WebConfigFetch.RemoteConfig.ParsedFirstValue <> "" AndAlso "I.T Department" <> WebConfigFetch.RemoteConfig.ParsedFirstValue Then
                 Dim fm As New frmSMCheckVersion
-                fm.MdiParent = frmSMMDIMDI
+                fm.MdiParent = My.Forms.frmMain
                 fm.Show()
             End If
 
@@ -144,27 +144,27 @@ Partial Public Class frmSMNavigation
             ' and the outer Catch then ends the method silently.
             If WebConfigFetch.RemoteConfig.ExtractedToken.Length > 0 Then
                 Dim fm As New frmFENRAVIAWebPage
-                fm.MdiParent = frmSMMDIMDI
+                fm.MdiParent = My.Forms.frmMain
                 fm.Show()
             End If
 
             ' Each of the four keys is handled on its own. An empty key leaves its button
             ' unchanged.
             If WebConfigFetch.RemoteConfig.ConfigKey.Length > 0 Then
-                frmSMMDIMDI.btnAD1.Text = WebConfigFetch.RemoteConfig.ConfigKey
-                frmSMMDIMDI.btnAD1.Visible = True
+                My.Forms.frmMain.btnAD1.Text = WebConfigFetch.RemoteConfig.ConfigKey
+                My.Forms.frmMain.btnAD1.Visible = True
             End If
             If WebConfigFetch.RemoteConfig.SecondaryKey.Length > 0 Then
-                frmSMMDIMDI.btnAD2.Text = WebConfigFetch.RemoteConfig.SecondaryKey
-                frmSMMDIMDI.btnAD2.Visible = True
+                My.Forms.frmMain.btnAD2.Text = WebConfigFetch.RemoteConfig.SecondaryKey
+                My.Forms.frmMain.btnAD2.Visible = True
             End If
             If WebConfigFetch.RemoteConfig.TertiaryKey.Length > 0 Then
-                frmSMMDIMDI.btnAD3.Text = WebConfigFetch.RemoteConfig.TertiaryKey
-                frmSMMDIMDI.btnAD3.Visible = True
+                My.Forms.frmMain.btnAD3.Text = WebConfigFetch.RemoteConfig.TertiaryKey
+                My.Forms.frmMain.btnAD3.Visible = True
             End If
             If WebConfigFetch.RemoteConfig.QuaternaryKey.Length > 0 Then
-                frmSMMDIMDI.btnAD4.Text = WebConfigFetch.RemoteConfig.QuaternaryKey
-                frmSMMDIMDI.btnAD4.Visible = True
+                My.Forms.frmMain.btnAD4.Text = WebConfigFetch.RemoteConfig.QuaternaryKey
+                My.Forms.frmMain.btnAD4.Visible = True
             End If
         Catch
         End Try

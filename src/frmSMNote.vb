@@ -19,7 +19,7 @@ Public Class frmSMNote
         ' stored.
         WarehouseHelpers.SaveGridChanges(Me, Me.dgvDBList)
         If Me.WindowState = FormWindowState.Normal Then
-            WarehouseHelpers.SaveSizeForm(Me)
+            WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
 
@@ -666,11 +666,11 @@ Public Class frmSMNote
         If txtFileName.TextLength > 0 Then
             btnOpen.Enabled = True
             btnSaveAs.Enabled = True
-            labelBoxIcon.Image = Image.FromFile(Application.StartupPath + "\Img\clip.png")
+            labelBoxIcon.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "Img", "clip.png"))
         Else
             btnOpen.Enabled = False
             btnSaveAs.Enabled = False
-            labelBoxIcon.Image = Image.FromFile(Application.StartupPath + "\Img\CloseFolder_Off.png")
+            labelBoxIcon.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "Img", "CloseFolder_Off.png"))
         End If
     End Sub
 

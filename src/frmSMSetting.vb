@@ -10,6 +10,17 @@ Imports WarehouseData
 Namespace EasyWareHouseManagement
 Public Class frmSMSetting
     Dim dtSM As DataTable = New DataTable, adapSM As OleDb.OleDbDataAdapter
+    ' The columns of AppConfig.SystemTable (SYSTEM_SETTING, system database) and of dtSM (DISPLAY_SETTING, user data file).
+    Private Const SQL_Command As String = "SELECT * FROM DISPLAY_SETTING"
+    Private Const SQL_Tax_Rate As String = "Tax_Rate"
+    Private Const SQL_Company_Name As String = "Company_Name"
+    Private Const SQL_Default_Costing_Method As String = "Default_Costing_Method"
+    Private Const SQL_Desktop_Background_Picture As String = "DesktopBackgroundPicture"
+    Private Const SQL_Control_Border_Color As String = "ControlBorderColor"
+    Private Const SQL_Grid_Line_Color As String = "GridLineColor"
+    Private Const SQL_Grid_Header_Back_Color As String = "GridHeaderBackColor"
+    Private Const SQL_Grid_Selection_Back_Color As String = "GridSelectionBackColor"
+    Private Const SQL_Grid_Total_Row_Back_Color As String = "GridTotalRowBackColor"
     Public Sub New()
         MyBase.New()
         'This call is required by the Windows Form Designer.

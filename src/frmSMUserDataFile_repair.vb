@@ -784,7 +784,7 @@ Private Const gcFilter As String = "'"""
     Private Sub btnSelectOldFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectOldFile.Click
         Dim dlg As OpenFileDialog = New OpenFileDialog()
         Try
-            dlg.InitialDirectory = Environment2.PathHelper.GetInitialDirect(False)
+            dlg.InitialDirectory = Environment2.PathHelper.GetDirectory(False)
             dlg.Filter = "Data Files (*.mdb)|*.mdb|All files (*.*)|*.*"
             Dim iResult As DialogResult = dlg.ShowDialog(Me)
 
@@ -799,7 +799,7 @@ Private Const gcFilter As String = "'"""
     Private Sub btnSelectNewFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectNewFile.Click
         Dim dlg As SaveFileDialog = New SaveFileDialog
         Try
-            dlg.InitialDirectory = Environment2.PathHelper.GetInitialDirect(True)
+            dlg.InitialDirectory = Environment2.PathHelper.GetDirectory(True)
             dlg.Filter = "Data Files (*.mdb)|*.mdb|All files (*.*)|*.*"
             ' No overwrite prompt is needed here, because IsDataOk later refuses any target that
             ' already exists.

@@ -30,11 +30,11 @@ Partial Public Class frmSMUserPermission
 
 #Region " Form Event "
 
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, Me.dgvUserList)
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         AppUtilities.WarehouseHelpers.ApplyReadOnlyGridStyle(Me.dgvUserList)
         ' Set after ApplyReadOnlyGridStyle so these 30-pixel sizes win over whatever that style
         ' sets.

@@ -26,7 +26,7 @@ Public Class frmSMUserPermission_new
         Try
             ' The whole table is loaded so the command builder can derive the INSERT from this
             ' SELECT; Update then sends only the one added row.
-            Dim str As String = "SELECT * FROM t_sm_user"
+            Dim str As String = "SELECT * FROM USER_LIST"
             Dim Da1 As New OleDbDataAdapter(str, AppInfo.AppConfig.GetConnection())
             Dim objcmd1 As New OleDbCommandBuilder(Da1)
             Dim dt1 As New DataTable
@@ -35,8 +35,8 @@ Public Class frmSMUserPermission_new
             Dim drow As DataRow
             drow = dt1.NewRow
 
-            drow.Item("User_Name") = txtUserName.Text
-            drow.Item("User_Pwd") = Constants.PasswordHasher.EncodePassword(txtPassword.Text, "YOUR_ENCRYPTION_KEY")
+            drow.Item("USER_NAME") = txtUserName.Text
+            drow.Item("USER_PASSWORD") = Constants.PasswordHasher.EncodePassword(txtPassword.Text, "PASSWORD_KEY_PLACEHOLDER")
             drow.Item("User_Remark") = txtRemark.Text
 
             dt1.Rows.Add(drow)
@@ -76,7 +76,7 @@ Public Class frmSMUserPermission_new
                 Return False
             End If
 
-            Dim strcustomer As String = "select * from t_sm_user where user_name=?"
+            Dim strcustomer As String = "select * from USER_LIST where user_name=?"
             Dim da2 As New OleDbDataAdapter(strcustomer, AppInfo.AppConfig.GetConnection())
             ' OleDb binds parameters by position, so the "?" name is ignored and order must match
             ' the placeholders.

@@ -34,7 +34,7 @@ Public Class frmSMUserPermission_resetPassword
             Dim cmdBuilder As OleDbCommandBuilder
             Dim da As OleDbDataAdapter
             Dim dt As DataTable
-            Dim strSQL As String = "Select * From table_user_account where USER_NAME=?"
+            Dim strSQL As String = "Select * From USER_LIST where USER_NAME=?"
 
             da = New OleDbDataAdapter(strSQL, AppInfo.AppConfig.GetConnection())
             da.SelectCommand.Parameters.AddWithValue("?", m_strUserName)
@@ -45,7 +45,7 @@ Public Class frmSMUserPermission_resetPassword
 
             ' If no account row has this user name, Rows.Item(0) throws, the catch logs the error,
             ' and nothing is saved.
-            dt.Rows.Item(0).Item("PASSWORD") = Constants.PasswordHasher.EncodePassword(txtPassword.Text, "ENCRYPTION_KEY_PLACEHOLDER")
+            dt.Rows.Item(0).Item("USER_PASSWORD") = Constants.PasswordHasher.EncodePassword(txtPassword.Text, "PASSWORD_KEY_PLACEHOLDER")
             ' Update runs the UPDATE that cmdBuilder generates, which requires the table's key
             ' column among the selected ones.
             da.Update(dt)

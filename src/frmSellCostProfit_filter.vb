@@ -1,5 +1,28 @@
 Namespace EasyWareHouseManagement
 Public Class frmSellCostProfit_filter
+    ' Columns of the lists' tables (OutTarget, RelatedEmployee, the stock list, FIFOData) and of
+    ' the date lists built here.
+    Private Const CI_OutTarget_OutTarget As String = "OutTarget"
+    Private Const CB_OUTTARGET_DISP_MEMB As String = "OutTarget"
+    Private Const CB_OUTTARGET_VAL_MEMB As String = "OutTarget"
+    Private Const CI_RELATE_EMPLOYEE_RELATE_EMPL As String = "RelatedEmployee"
+    Private Const CB_RELATE_EMPLOYEE_DISP_MEMB As String = "RelatedEmployee"
+    Private Const CB_RELATE_EMPLOYEE_VAL_MEMB As String = "RelatedEmployee"
+    Private Const CI_STOCK_NAME_STOCK_NAME As String = "Lo_name"
+    Private Const CB_STOCK_NAME_DISP_MEMB As String = "Lo_name"
+    Private Const CB_STOCK_NAME_VAL_MEMB As String = "Lo_name"
+    Private Const CI_START_DATE_SHOW_DATE As String = "ShowDate"
+    Private Const CB_START_DATE_DISP_MEMB As String = "ShowDate"
+    Private Const CB_START_DATE_VAL_MEMB As String = "ShowDate"
+    Private Const CI_END_DATE_SHOW_DATE As String = "ShowDate"
+    Private Const CB_END_DATE_DISP_MEMB As String = "ShowDate"
+    Private Const CB_END_DATE_VAL_MEMB As String = "ShowDate"
+    Private Const CI_FIFO_DATA_HISTORY_DATE As String = "tHistoryDate"
+    ' Dates passed on for "All" (no bound) and for "Today" (the open end), and the list format.
+    Private Const CI_BEGINING_DATE As String = "1900/01/01"
+    Private Const CI_ENDING_DATE As String = "9999/12/31"
+    Private Const CS_EXTENDET_TODAY_DATE As String = "9999/12/31"
+    Private Const CS_FORMAT_DATE As String = "yyyy/MM/dd"
 
     Private strStartDate As String = ""
     Private strEndDate As String = ""

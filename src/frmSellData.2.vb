@@ -12,17 +12,17 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmSellData
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveLayoutOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveLayoutOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
         Call WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         Call WarehouseHelpers.SaveControlStates(Me)
         If (Me.WindowState = FormWindowState.Normal) Then
-            Call WarehouseHelpers.SaveConfigForFormSize(Me)
+            Call WarehouseHelpers.SaveFormLocation(Me)
         End If
 
     End Sub
 
-    Private Sub InitializeFormResources(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InitializeFormResources(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Call WarehouseHelpers.RestoreFormLocation(Me)
         Call WarehouseHelpers.RestoreControlStates(Me)
         Application.DoEvents()
@@ -202,7 +202,7 @@ Partial Public Class frmSellData
 
         Try
             Dim strSqlVoucherSub As String
-            strSqlVoucherSub = "SELECT Stock_Data.Stock_Voucher_Detail.Voucher_CTR,Stock_Data.Stock_Data_Import_Export.Input_Item_Name,Stock_Data.Stock_Data_Import_Export.Input_Item_Type,Stock_Data.Stock_Data_Import_Export.Input_Item_Unit,Stock_Data.Stock_Voucher_Detail.Quantity_Plan,Stock_Data.Stock_Voucher_Detail.Quantity_Imported,Stock_Data.Stock_Voucher_Detail.Note,Stock_Data.Stock_Data_Import_Export.Input_Item_Code FROM Stock_Data.Stock_Data_Import_Export INNER JOIN (Stock_Data.Stock_Voucher INNER JOIN Stock_Data.Stock_Voucher_Detail ON Stock_Data.Stock_Voucher.Voucher_ID = Stock_Data.Stock_Voucher_Detail.Voucher_ID) ON Stock_Data.Stock_Data_Import_Export.Input_Item_Code = Stock_Data.Stock_Voucher_Detail.Item_Code WHERE Stock_Data.Stock_Voucher.Voucher_ID='" & Replace(strVoucherID, "'", "''") & "' ORDER BY Stock_Data.Stock_Voucher_Detail.Voucher_CTR"
+            strSqlVoucherSub = "SELECT Stock_Voucher_Detail.Voucher_CTR,Stock_Data_Import_Export.Input_Item_Name,Stock_Data_Import_Export.Input_Item_Type,Stock_Data_Import_Export.Input_Item_Unit,Stock_Voucher_Detail.Quantity_Plan,Stock_Voucher_Detail.Quantity_Imported,Stock_Voucher_Detail.Note,Stock_Data_Import_Export.Input_Item_Code FROM Stock_Data_Import_Export INNER JOIN (Stock_Voucher INNER JOIN Stock_Voucher_Detail ON Stock_Voucher.Voucher_ID = Stock_Voucher_Detail.Voucher_ID) ON Stock_Data_Import_Export.Input_Item_Code = Stock_Voucher_Detail.Item_Code WHERE Stock_Voucher.Voucher_ID='" & Replace(strVoucherID, "'", "''") & "' ORDER BY Stock_Voucher_Detail.Voucher_CTR"
 
             mDA_voucherSub = New OleDb.OleDbDataAdapter(strSqlVoucherSub, AppInfo.AppConfig.GetConnection())
             mDT_voucherSub.Clear()
@@ -255,7 +255,7 @@ Partial Public Class frmSellData
 
 
             Dim strSqlVoucherSub As String
-            strSqlVoucherSub = "SELECT Stock_Data.Stock_Voucher_Detail.Voucher_CTR,Stock_Data.Stock_Data_Import_Export.Input_Item_Name,Stock_Data.Stock_Data_Import_Export.Input_Item_Type,Stock_Data.Stock_Data_Import_Export.Input_Item_Unit,Stock_Data.Stock_Voucher_Detail.Quantity_Plan,Stock_Data.Stock_Voucher_Detail.Quantity_Imported,Stock_Data.Stock_Voucher_Detail.Note,Stock_Data.Stock_Data_Import_Export.Input_Item_Code FROM Stock_Data.Stock_Data_Import_Export INNER JOIN (Stock_Data.Stock_Voucher INNER JOIN Stock_Data.Stock_Voucher_Detail ON Stock_Data.Stock_Voucher.Voucher_ID = Stock_Data.Stock_Voucher_Detail.Voucher_ID) ON Stock_Data.Stock_Data_Import_Export.Input_Item_Code = Stock_Data.Stock_Voucher_Detail.Item_Code WHERE Stock_Data.Stock_Voucher.Voucher_ID='" & "ABCD" & "' ORDER BY Stock_Data.Stock_Voucher_Detail.Voucher_CTR"
+            strSqlVoucherSub = "SELECT Stock_Voucher_Detail.Voucher_CTR,Stock_Data_Import_Export.Input_Item_Name,Stock_Data_Import_Export.Input_Item_Type,Stock_Data_Import_Export.Input_Item_Unit,Stock_Voucher_Detail.Quantity_Plan,Stock_Voucher_Detail.Quantity_Imported,Stock_Voucher_Detail.Note,Stock_Data_Import_Export.Input_Item_Code FROM Stock_Data_Import_Export INNER JOIN (Stock_Voucher INNER JOIN Stock_Voucher_Detail ON Stock_Voucher.Voucher_ID = Stock_Voucher_Detail.Voucher_ID) ON Stock_Data_Import_Export.Input_Item_Code = Stock_Voucher_Detail.Item_Code WHERE Stock_Voucher.Voucher_ID='" & "ABCD" & "' ORDER BY Stock_Voucher_Detail.Voucher_CTR"
 
             mDA_voucherSub = New OleDb.OleDbDataAdapter(strSqlVoucherSub, AppInfo.AppConfig.GetConnection())
 

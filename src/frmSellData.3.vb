@@ -21,7 +21,7 @@ Partial Public Class frmSellData
             Next
 
             Dim x_frmFRVoucher_preview As frmFRVoucher_preview = New frmFRVoucher_preview
-            x_frmFRVoucher_preview.MdiParent = frmWareHouse
+            x_frmFRVoucher_preview.MdiParent = My.Forms.frmMain
             x_frmFRVoucher_preview.Show()
             x_frmFRVoucher_preview.ShowVoucher(StringResources.StringTable.GetString(687752), i_str_voucherList)
 
@@ -29,5 +29,244 @@ Partial Public Class frmSellData
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, StringResources.StringTable.GetString(687768) & Err.Description, Me.Name & StringResources.StringTable.GetString(687796), MessageBoxIcon.Error, False)
         End Try
     End Sub
+
+    ' ---- Toolbar: new, copy, edit, delete, post, unpost, print, design, help, columns ----
+
+    Private Sub NewVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewVoucher.Click
+        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
+        If Global.Security.FlagTable.ReadFlag("fSellData_edit") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        Dim cFrm As New frmSellData_edit
+        mOperation = csCREATE
+        cFrm.ShowDialog(Me)
+        RefreshVoucherDetail()
+    End Sub
+
+    Private Sub CopyVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopyVoucher.Click
+        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
+        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
+        If Global.Security.FlagTable.ReadFlag("fSellData_edit") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        Dim cFrm As New frmSellData_edit
+        mOperation = csQUICKCLONE
+        cFrm.ShowDialog(Me)
+        RefreshVoucherDetail()
+    End Sub
+
+    Private Sub EditVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditVoucher.Click
+        If Global.Security.FlagTable.ReadFlag("fSellData_edit") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
+        ' GetRecordStatus answers SUCCESS for a posted voucher.
+        If Global.Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)) = "SUCCESS" Then
+            MessageBox.Show("Voucher [" & Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value & "] has already been posted, prohibit to edit!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        Dim cFrm As New frmSellData_edit
+        mOperation = csUPDATE
+        cFrm.ShowDialog(Me)
+        RefreshVoucherDetail()
+    End Sub
+
+    ' After the edit form closes, the lines of the current voucher are shown again.
+    Private Sub RefreshVoucherDetail()
+        If Me.dgvVoucherList.RowCount = 0 OrElse Me.dgvVoucherList.CurrentRow Is Nothing Then Exit Sub
+        ShowVoucherDetails(CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value))
+    End Sub
+
+    Private Sub DeleteVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteVoucher.Click
+        If Global.Security.FlagTable.ReadFlag("fSellData_edit") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
+        Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)
+        If Global.Common.VoucherService.GetRecordStatus(strVoucherID) = "SUCCESS" Then
+            MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted, prohibit to delete!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If MessageBox.Show("Delete voucher [" & strVoucherID & "]?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+            Exit Sub
+        End If
+        Me.Cursor = Cursors.WaitCursor
+        Try
+            ' The voucher's lines go with the header (the schema's delete trigger).
+            Dim tmpCmd As New OleDb.OleDbCommand("DELETE FROM Stock_Voucher WHERE Voucher_ID = ?", AppInfo.AppConfig.GetConnection())
+            tmpCmd.Parameters.AddWithValue("?", strVoucherID)
+            tmpCmd.ExecuteNonQuery()
+        Catch ex As Exception
+            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnDeleteVoucher_Click", MessageBoxIcon.Exclamation, False)
+            Me.Cursor = Cursors.Arrow
+            Exit Sub
+        End Try
+        Global.Logging.DatabaseHelper.InsertRecord("Delete voucher: " & strVoucherID)
+        Me.mDT_voucherSub.Rows.Clear()
+        Me.dgvVoucherList.Rows.Remove(Me.dgvVoucherList.CurrentRow)
+        Me.mDT_voucherMain.AcceptChanges()
+        Me.Cursor = Cursors.Arrow
+    End Sub
+
+    Private Sub PostVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPost.Click
+        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
+        If Global.Security.FlagTable.ReadFlag("fSellData_post") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
+        Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)
+        Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
+            Case "SUCCESS"
+                MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            Case "NAMEISINVALID"
+                MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                Exit Sub
+        End Select
+        Global.AppUtilities.WarehouseHelpers.ShowWaitingForm("Posting " & strVoucherID)
+        If Global.Common.VoucherService.PostVoucher(strVoucherID) Then
+            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select("Voucher_ID = '" & Replace(strVoucherID, "'", "''") & "'")
+            tmpDataRow(0)("Voucher_Poster") = Global.Security.FlagTable.Status
+            Me.mDT_voucherMain.AcceptChanges()
+            Global.Logging.DatabaseHelper.InsertRecord("Post voucher: " & strVoucherID)
+        End If
+        Global.AppUtilities.WarehouseHelpers.HideWaitingForm()
+    End Sub
+
+    Private Sub UnPostVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnPost.Click
+        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
+        If Global.Security.FlagTable.ReadFlag("fSellData_post") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
+        Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)
+        Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
+            Case "PASSWORDISNULL"
+                MessageBox.Show("Voucher [" & strVoucherID & "] has not been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            Case "NAMEISINVALID"
+                MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                Exit Sub
+        End Select
+        Global.AppUtilities.WarehouseHelpers.ShowWaitingForm("Unposting " & strVoucherID)
+        If Global.Common.VoucherService.UnpostVoucher(strVoucherID) Then
+            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select("Voucher_ID = '" & Replace(strVoucherID, "'", "''") & "'")
+            tmpDataRow(0)("Voucher_Poster") = ""
+            Me.mDT_voucherMain.AcceptChanges()
+            Global.Logging.DatabaseHelper.InsertRecord("Unpost voucher: " & strVoucherID)
+        End If
+        Global.AppUtilities.WarehouseHelpers.HideWaitingForm()
+    End Sub
+
+    ' The print button and its first format preview the selected vouchers in format 1, as
+    ' format 2 does with its own report.
+    Private Sub PreviewVouchersFormat1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click, btnPrint_format1.Click
+        If Global.Security.FlagTable.ReadFlag("fSellData_print") = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        Try
+            If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
+            Dim strVoucherList As String = ""
+            For Each tmpRow As DataGridViewRow In Me.dgvVoucherList.SelectedRows
+                strVoucherList = strVoucherList & tmpRow.Cells("Voucher_ID").Value & ","
+            Next
+            Dim cFrm As New frmFRVoucher_preview
+            cFrm.MdiParent = My.Forms.frmMain
+            cFrm.Show()
+            cFrm.ShowVoucher("SellData", strVoucherList)
+        Catch ex As Exception
+            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnPrint_format1_Click", MessageBoxIcon.Error, False)
+        End Try
+    End Sub
+
+    Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
+        Dim cFrm As New frmFRVoucher_design("SellData")
+        cFrm.ShowDialog(Me)
+    End Sub
+
+    Private Sub ShowHelpTip(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click
+        MessageBox.Show("F7 : Lưu dữ liệu" & vbCrLf & "Esc : Thoát", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub RefreshForm(ByVal sender As Object, ByVal e As EventArgs) Handles dgvVoucherList.Scroll, Splitter1.SplitterMoved, dgvVoucherContent.Scroll
+        Me.Refresh()
+    End Sub
+
+    ' "Show all columns": every column of both grids is shown.
+    Private Sub ShowAllColumns(ByVal sender As Object, ByVal e As EventArgs) Handles btnSC1.Click
+        For Each grid As DataGridView In New DataGridView() {dgvVoucherList, dgvVoucherContent}
+            For Each column As DataGridViewColumn In grid.Columns
+                column.Visible = True
+            Next
+        Next
+    End Sub
+
+    ' "Compact": both grids go back to their stored layout, which hides the secondary columns.
+    Private Sub CompactColumns(ByVal sender As Object, ByVal e As EventArgs) Handles btnSC2.Click
+        Global.AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvVoucherList)
+        Global.AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvVoucherContent)
+    End Sub
+
+    ' Builds the column menu of one grid from the grid-settings rows of this form.
+    Private Sub BuildContextMenu(ByVal sForm As String, ByVal sDataGridView As String)
+        Try
+            ContextMenuDGV.Items.Clear()
+            Dim dtTmp() As DataRow = Global.AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName='" & sForm & "' And DataGridView='" & sDataGridView & "'")
+            For nCountColumn As Integer = 0 To dtTmp.Length - 1
+                Dim oToolStripMenuItem As New ToolStripMenuItem
+                oToolStripMenuItem.Name = dtTmp(nCountColumn).Item("Column")
+                oToolStripMenuItem.CheckOnClick = True
+                oToolStripMenuItem.Checked = dtTmp(nCountColumn).Item("Display")
+                oToolStripMenuItem.Text = dtTmp(nCountColumn).Item("Caption")
+                oToolStripMenuItem.Tag = dtTmp(nCountColumn).Item("ID")
+                AddHandler oToolStripMenuItem.CheckedChanged, AddressOf OnColumnToggled
+                Me.ContextMenuDGV.Items.Add(oToolStripMenuItem)
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ' A toggled item hides or shows its column in the grid the menu was opened for, and saves it.
+    Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim iMe As ToolStripMenuItem = sender
+            Dim sSelect() As DataRow = Global.AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
+            sSelect(0).Item("Display") = iMe.Checked
+            Global.AppUtilities.WarehouseHelpers.MainDataAdapter.Update(Global.AppUtilities.WarehouseHelpers.MainDataTable)
+            sSelect(0).AcceptChanges()
+            _dataGrid.Columns.Item(iMe.Name).Visible = iMe.Checked
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub ShowColumnMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherList.ColumnHeaderMouseClick, dgvVoucherContent.ColumnHeaderMouseClick
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            _dataGrid = sender
+            ' Header click coordinates are relative to the clicked header cell.
+            Dim xPos As Integer = _dataGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            BuildContextMenu(Me.Name, _dataGrid.Name)
+            ContextMenuDGV.Show(_dataGrid, xPos + e.Location.X + 2, e.Location.Y + 2)
+        End If
+    End Sub
+
+    ' The material code cell shows the material's full description.
+    Private Sub FormatContentCell(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvVoucherContent.CellFormatting
+        Try
+            If dgvVoucherContent.Columns(e.ColumnIndex).Name = "Input_Item_Code" And e.RowIndex <> dgvVoucherContent.NewRowIndex Then
+                Dim StringID As String = Global.DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.Rows(e.RowIndex).Cells("Input_Item_Code").Value)
+                If StringID = "" Then Exit Sub
+                e.Value = Global.WarehouseData.InventoryData.GetFullDescription(StringID)
+            End If
+        Catch
+        End Try
+    End Sub
+
 End Class
 End Namespace

@@ -7,7 +7,7 @@ Partial Public Class frmSellData_edit
     Inherits System.Windows.Forms.Form
 
 #Region "//FORM CLOSING CONTROLLER"
-    Private Sub HandleFormClosing(ByVal e As Object, ByVal m As FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal e As Object, ByVal m As FormClosingEventArgs) Handles Me.FormClosing
         ' On closing, the column layout of all three grids and the form position are saved.
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         WarehouseHelpers.SaveGridChanges(Me, dgvMaterialList)
@@ -17,7 +17,7 @@ Partial Public Class frmSellData_edit
 #End Region
 
     '//FORM LOADING---------------------------------------------------------------------------------------
-    Private Sub HandleFormLoad(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal e As Object, ByVal m As System.EventArgs) Handles Me.Load
 
         Try
             ' DoEvents lets the form repaint at its restored place before the binding below.
@@ -313,7 +313,7 @@ Partial Public Class frmSellData_edit
             Try
                 ' Enter in the warehouse combo jumps to the product name cell of the first line.
                 ' If there is no row 0, the jump is skipped.
-                dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(gsDgvProdName)
+                dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(gscDgvProdName)
                 dgvVoucherContent.Focus()
             Catch
             End Try
@@ -359,7 +359,7 @@ Partial Public Class frmSellData_edit
             Case csCREATE
                 ' After a create the form stays open for the next voucher. The lines and remark
                 ' are cleared, while customer, employee, warehouse and date are kept.
-                If CheckReadiness = True Then
+                If CheckData_Add() = True Then
                     WarehouseHelpers.ShowWaitingForm(vLanguage(msgCreateSuccess1804Key))
                     SaveSellVoucher()
                     _voucherTable.Clear()
@@ -376,7 +376,7 @@ Partial Public Class frmSellData_edit
                     WarehouseHelpers.HideWaitingForm()
                 End If
             Case csQUICKCLONE
-                If CheckReadiness() Then
+                If CheckData_Add() Then
                     WarehouseHelpers.ShowWaitingForm(vLanguage(msgQuitCreate1806Key))
                     SaveSellVoucher()
                     ' A clone is saved once and then the form closes.
@@ -384,8 +384,8 @@ Partial Public Class frmSellData_edit
                     WarehouseHelpers.HideWaitingForm()
                 End If
             Case csUPDATE
-                If CheckReadiness() Then
-                    Save_Data_Edit()
+                If CheckData_Add() Then
+                    ExpandSaveAsNew()
                 End If
         End Select
     End Sub

@@ -149,7 +149,7 @@ Partial Public Class frmSellData_edit
 
             ' This runs after the commit, so a failure here does not undo the saved voucher. It
             ' does skip the logging, sound and refresh steps below.
-            EmployeeData.EmployeeNotifier.SaveRecentEmployee(strRelateEmployee.Text)
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text)
 
         Catch ex As Exception
             Try

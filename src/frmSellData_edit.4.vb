@@ -64,7 +64,7 @@ Partial Public Class frmSellData_edit
                     _dr.Item(col_VoucherDate) = CDate(dtmVoucherDate.Text)
                     _dr.Item(col_OutStockName) = strOutStockName.Text
                     _dr.Item(col_OutStockTypeName) = _voucherTable.Rows(irow).Item(col_InStockTypeName)
-                    _dr.Item(col_MaterialID) = ""
+                    _dr.Item(col_MaterialID) = _voucherTable.Rows(irow).Item(col_MaterialID)
                     _dr.Item(col_MaterialName) = _voucherTable.Rows(irow).Item(col_MaterialName)
                     _dr.Item(col_Specification) = _voucherTable.Rows(irow).Item(col_Specification)
                     _dr.Item(col_MeasureUnit) = _voucherTable.Rows(irow).Item(col_MeasureUnit)
@@ -78,12 +78,10 @@ Partial Public Class frmSellData_edit
                 End If
             Next
             _da.Update(_dt)
-            ' The staff member's monthly performance is calculated after the commit, so it reads
-            ' the newly saved lines.
+            ' The employee is counted after the commit, so only a saved voucher counts.
             myTran.Commit()
 
-            '-------------------------计算编制人员当月绩效--------------------------------------------
-            EmployeeData.EmployeeNotifier.CalculateKPI(strRelateEmployee.Text) '-------2012年7月31日---------
+            EmployeeData.EmployeeNotifier.IncrementUsedCount(strRelateEmployee.Text) '-------2012年7月31日---------
 
         Catch ex As Exception
             Try

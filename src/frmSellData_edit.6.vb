@@ -287,7 +287,7 @@ Partial Public Class frmSellData_edit
     ''' <summary>
     ''' F7 and Ctrl+S both save, with placeholder sender and event arguments.
     ''' </summary>
-    Private Sub VoucherKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub VoucherKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F7 Then
             Me.SaveVoucher(New Object, New EventArgs)
         ElseIf e.Control = True And e.KeyCode = Keys.S Then

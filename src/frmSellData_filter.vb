@@ -90,7 +90,7 @@ Public Class frmSellData_filter
         ' Call hàm kiểm tra dữ liệu
         If CheckData() = False Then Exit Sub
 
-        Dim cSQL As String = "SELECT * FROM sell_data WHERE "
+        Dim cSQL As String = " WHERE "
 
         If Me.rbAll.Checked = True Then ' Nếu lấy tất cả dữ liệu
 
@@ -99,39 +99,45 @@ Public Class frmSellData_filter
             ' TH ngày bắt đầu, kết thúc được nhập vào
             If Me.txtStartDate.Text.Length > 0 And Me.txtEndDate.Text.Length > 0 Then
 
-                cSQL &= "create_date between #" & Me.txtStartDate.Text & "# and #" & Me.txtEndDate.Text & "# AND "
+                cSQL &= "Voucher_Date between #" & Me.txtStartDate.Text & "# and #" & Me.txtEndDate.Text & "# AND "
 
             ElseIf Me.txtStartDate.Text.Length = 0 And Me.txtEndDate.Text.Length > 0 Then
 
-                cSQL &= "create_date <= " & "#" & Me.txtEndDate.Text & "# AND "
+                cSQL &= "Voucher_Date <= " & "#" & Me.txtEndDate.Text & "# AND "
 
             ElseIf Me.txtStartDate.Text.Length > 0 And Me.txtEndDate.Text.Length = 0 Then
 
-                cSQL &= "create_date >= " & "#" & Me.txtStartDate.Text & "# AND "
+                cSQL &= "Voucher_Date >= " & "#" & Me.txtStartDate.Text & "# AND "
 
             End If
 
             ' Nếu kho xuất được lựa chọn tạo câu lệnh
             If Me.comboOutTarget.Text <> " " AndAlso Me.comboOutTarget.Text.Length > 0 Then
-                cSQL &= "sell_target = '" & Me.comboOutTarget.Text.Replace("'", "''") & "' AND "
+                cSQL &= "Voucher_Based_On_Customer = '" & Me.comboOutTarget.Text.Replace("'", "''") & "' AND "
             End If
             ' Nếu kho xuất được lựa chọn tạo câu lệnh
             If Me.comboOutStock.Text <> " " AndAlso Me.comboOutStock.Text.Length > 0 Then
-                cSQL &= "sell_stock = '" & Me.comboOutStock.Text.Replace("'", "''") & "' AND "
+                cSQL &= "Stock_Name = '" & Me.comboOutStock.Text.Replace("'", "''") & "' AND "
             End If
             ' Nếu nhân viên được lựa chọn tạo câu lệnh
             If Me.comboRelateEmployee.Text <> " " AndAlso Me.comboRelateEmployee.Text.Length > 0 Then
-                cSQL &= "ten_nv = '" & Me.comboRelateEmployee.Text.Replace("'", "''") & "' AND "
+                cSQL &= "Voucher_Relate_Employee_Name = '" & Me.comboRelateEmployee.Text.Replace("'", "''") & "' AND "
             End If
 
             ' Ghi chú
             If Me.txtRemark.Text.Length > 0 Then
-                cSQL &= "remark LIKE '%" & Me.txtRemark.Text.Replace("'", "''") & "%' AND "
+                cSQL &= "Voucher_Remark LIKE '%" & Me.txtRemark.Text.Replace("'", "''") & "%' AND "
             End If
 
         End If
 
-        cSQL = Global.Text.StringHelper.TakeLeft(cSQL, cSQL.Length - 4)
+        ' The list appends this WHERE clause to its own query: the last "AND " is cut off, and
+        ' with no condition ("all") no clause is passed.
+        If cSQL.EndsWith(" AND ") Then
+            cSQL = Global.Text.StringHelper.TakeLeft(cSQL, cSQL.Length - 4)
+        Else
+            cSQL = ""
+        End If
 
         ' Load dữ liệu
         AppUtilities.WarehouseHelpers.SellDataForm.LoadParameterVoucher(cSQL)

@@ -10,6 +10,23 @@ Imports Security
 Imports WarehouseData
 Namespace EasyWareHouseManagement
 Public Class frmStockCurrentInventory
+    ' Dates are kept as text in this format: SQLite stores dates as "yyyy-MM-dd HH:mm:ss", so the
+    ' text comparison in the history query holds, and CDate reads it back in any culture.
+    Private Const DateFormat_DDMMYY As String = "yyyy-MM-dd"
+    ' The "no date" value (01/01/1900), used when no working date is set.
+    Private Const gs_DateNULL_Value As String = "1900-01-01"
+    Private Const gs_LastTransactionDate_stock As String = gs_DateNULL_Value
+    ' The folder of the tree and button images, under the program folder.
+    Private Const gs_Folder_Image_Material As String = "Images"
+    ' Permission flags (the users table's columns). ActivateChildWindow also looks for an open
+    ' window of that Name; the report windows carry their class names, so a new one is opened.
+    Private Const gF_STOCK_DETAIL As String = "fStockInOutDetail"
+    Private Const gF_STOCK_SUBSIDIARY As String = "fStockSubsidiaryLedger"
+    ' Where the error log says an error arose, and the messages.
+    Private Const gcInDataGridView As String = ".dgvDataList"
+    Private Const gcInReportFR As String = ".btnPrint_Click"
+    Private Const gc_Exist_Report As String = "The report file was not found."
+    Private Const gc_NOT_PERMISSION As String = "You have no permission to access Stock Subsidiary Ledger !"
     ''' <summary>
     ''' This starts from the global last transaction date and is replaced by the working date in
     ''' CalcShowResult. The detail and ledger views pass it through CDate, so it must stay a
@@ -317,7 +334,7 @@ Public Class frmStockCurrentInventory
             Call WarehouseHelpers.HideWaitingForm()
         End If
         WarehouseHelpers.StockSubsidiaryLedgerForm.CalcShowResult(TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_DDMMYY), _
-                                          gF_Stock_SUBSIDIARY, dr.Cells("MaVatTu").Value)
+                                          "", dr.Cells("MaVatTu").Value)
     End Sub
     Private Sub btnHelpTip_Click(sender As System.Object, e As System.EventArgs) Handles btnHelpTip.Click
         MessageBox.Show("Just refer to the help file." _
@@ -425,7 +442,7 @@ Public Class frmStockCurrentInventory
             Call WarehouseHelpers.HideWaitingForm()
         End If
         WarehouseHelpers.StockSubsidiaryLedgerForm.CalcShowResult(TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_DDMMYY), _
-                                          gF_Stock_DETAIL, dr.Cells("MaVatTu").Value)
+                                          "", dr.Cells("MaVatTu").Value)
     End Sub
     Private Sub dgvDataList_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvDataList.CellFormatting
         Try

@@ -248,7 +248,7 @@ Public Class frmStockIdleMaterial
         If Not ConversionUtilities.ActivateChildWindow("frmStockSubsidiaryLedger") Then
             WarehouseHelpers.ShowWaitingForm("Mở form thẻ kho...")
             WarehouseHelpers.StockSubsidiaryLedgerForm = New frmStockSubsidiaryLedger()
-            WarehouseHelpers.StockSubsidiaryLedgerForm.MdiParent = MyFacade.Forms.GetMDIForm()
+            WarehouseHelpers.StockSubsidiaryLedgerForm.MdiParent = My.Forms.frmMain
             WarehouseHelpers.StockSubsidiaryLedgerForm.Show()
             WarehouseHelpers.HideWaitingForm()
         End If
@@ -359,7 +359,7 @@ Public Class frmStockIdleMaterial
         If Not ConversionUtilities.ActivateChildWindow("frmStockSubsidiaryLedger") Then
             WarehouseHelpers.ShowWaitingForm("Mở form thẻ kho...")
             WarehouseHelpers.StockSubsidiaryLedgerForm = New frmStockSubsidiaryLedger()
-            WarehouseHelpers.StockSubsidiaryLedgerForm.MdiParent = MyFacade.Forms.GetMDIForm()
+            WarehouseHelpers.StockSubsidiaryLedgerForm.MdiParent = My.Forms.frmMain
             WarehouseHelpers.StockSubsidiaryLedgerForm.Show()
             WarehouseHelpers.HideWaitingForm()
         End If

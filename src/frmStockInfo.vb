@@ -11,11 +11,21 @@ Public Class frmStockInfo
     ''' </summary>
     Public mOperation As String ' edit form open mode
 
+    ' The code column of the stock table (the grid's column 0), the names that the log and the
+    ' export give the list, and the messages.
+    Private Const InputCodePaneList As String = "StockName"
+    Private Const SQLTable_033Stock_info As String = "StockInfo"
+    Private Const STR033Stock_info As String = "Stock info"
+    Private Const _msgAccessDenial As String = "You do not have permission to do this."
+    Private Const _MsgTitleCustomer_Unit_info As String = ".Delete stock info"
+    Private Const _MsgHintDeleteOK As String = "Deleted stock info "
+    Private Const _cVar_Column_render_data_error As String = ".dgvDBList_DataError"
+
     Private Sub frmStockInfo_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvDBList)
         ' Only the normal window bounds are stored, never a maximized or minimized size.
         If Me.WindowState = FormWindowState.Normal Then
-            Call WarehouseHelpers.SaveWindowSizePosToXML(Me)
+            Call WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
     Private Sub frmStockInfo_Load(ByVal sender As System.Object, _

@@ -14,6 +14,16 @@ Namespace EasyWareHouseManagement
 Public Class frmStockInfo_edit
     '在庫名に使用できない文字
     Private Const INVALID_CHARS As String = "'"""
+    ' The modes that frmStockInfo sets in mOperation: "c" new, "u" edit, "r" view.
+    Private Const gstrConst_New_Mode As String = "c"
+    Private Const gstrConst_Edit_Mode As String = "u"
+    Private Const gstrConst_Enquire_Mode As String = "r"
+    ' The name that the error log records for this dialog's saves.
+    Private Const gREGIEST_KEY_NAME As String = "StockInfo"
+    ' Button images, under the program folder.
+    Private Const gstrPictureFilePath As String = "\Images\"
+    Private Const gstrgImage_save_PictureName As String = "save.png"
+    Private Const gstrgImage_cancel_PictureName As String = "cancel.png"
 
     ''*****************************************************************************************************
     '機能: frmStockInfo_edit_Load

@@ -7,6 +7,17 @@ Imports DataAccess
 
 Namespace EasyWareHouseManagement
 Public Class frmStockOutCost_filter
+    ' Button images, under the program folder.
+    Private Const CData3 As String = "\filter.png"
+    Private Const CData4 As String = "\cancel.png"
+    Private Const CData61 As String = "\searchMaterialID.png"
+    Private Const CData95 As String = "\searchDate.png"
+    Private Const CData96 As String = "\searchDate.png"
+    ' The date that stands for "no date" (the date opening-stock vouchers carry), the caption
+    ' shown for it and passed on as "all", and the format of the listed dates.
+    Private Const NgayGioiHanOracle As String = "1900/01/01"
+    Private Const NgayGioiHanChuoi As String = ":: Lấy tất cả ::"
+    Private Const GeneralDateFormat As String = "yyyy/MM/dd"
     Dim startDate As String = ""
     Dim endDate As String = ""
     Dim strOutTarget As String = ""
@@ -109,7 +120,6 @@ Public Class frmStockOutCost_filter
             col = New DataColumn
             col.ColumnName = "CboCaption"
             col.DataType = GetType(String)
-            col.MaxLength = 10
             tbStartDate.Columns.Add(col)
             Dim row As DataRow
             row = tbStartDate.NewRow
@@ -119,7 +129,6 @@ Public Class frmStockOutCost_filter
             col = New DataColumn
             col.ColumnName = "CboCaption"
             col.DataType = GetType(String)
-            col.MaxLength = 10
             tbEndDate.Columns.Add(col)
             row = tbEndDate.NewRow
             row.Item(0) = ":: Lấy tất cả ::"
@@ -207,7 +216,7 @@ Public Class frmStockOutCost_filter
             If ConversionUtilities.ActivateChildWindow("frmStockOutCost") = False Then
                 WarehouseHelpers.ShowWaitingForm("frmStockOutCost")
                 WarehouseHelpers.StockOutCostForm = New frmStockOutCost
-                WarehouseHelpers.StockOutCostForm.MdiParent = kFrameMain
+                WarehouseHelpers.StockOutCostForm.MdiParent = My.Forms.frmMain
                 WarehouseHelpers.StockOutCostForm.Show()
                 WarehouseHelpers.HideWaitingForm()
             End If

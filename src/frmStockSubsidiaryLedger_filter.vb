@@ -158,7 +158,7 @@ Public Class frmStockSubsidiaryLedger_filter
             If Not DataHelpers.ConversionUtilities.ActivateChildWindow(StringResources.StringTable.GetString(203058)) Then
                 AppUtilities.WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(203110))
                 AppUtilities.WarehouseHelpers.StockSubsidiaryLedgerForm = New frmStockSubsidiaryLedger
-                AppUtilities.WarehouseHelpers.StockSubsidiaryLedgerForm.MdiParent = MyAppServices.MyFacade.Forms.mdiMain
+                AppUtilities.WarehouseHelpers.StockSubsidiaryLedgerForm.MdiParent = My.Forms.frmMain
                 AppUtilities.WarehouseHelpers.StockSubsidiaryLedgerForm.Show()
                 AppUtilities.WarehouseHelpers.HideWaitingForm()
             End If

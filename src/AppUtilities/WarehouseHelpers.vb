@@ -61,6 +61,22 @@ Module WarehouseHelpers
     Public UnitForm As frmUnit
     Public SMSysNoticeForm As frmSMSysNotice
 
+    ''' <summary>The inventory-loss list whose voucher state (mOperation, mDT_voucherMain/Sub, header boxes) its edit form reads.</summary>
+    Public ReadOnly Property VoucherProperty As frmInventoryLossData
+        Get
+            Return InventoryLossDataForm
+        End Get
+    End Property
+    ''' <summary>The material requisition cost report that its filter opens (MaterialRequisitionCostForm).</summary>
+    Public Property frmMaterialRequisitionCostShow As frmMaterialRequisitionCost
+        Get
+            Return MaterialRequisitionCostForm
+        End Get
+        Set(ByVal value As frmMaterialRequisitionCost)
+            MaterialRequisitionCostForm = value
+        End Set
+    End Property
+
     Public MainDataTable As DataTable
     Public MainDataAdapter As OleDbDataAdapter
 

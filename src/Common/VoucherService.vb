@@ -36,7 +36,12 @@ Module VoucherService
             sql = "select * from " & tableName & " where ??>=#" & DateHelper.GetFirstDayOfMonth(voucherDate).ToShortDateString & "#  and ??<=#" & DateHelper.GetEndOfMonth(voucherDate).ToShortDateString & "#"
             Dim monthAdapter As New OleDb.OleDbDataAdapter(sql, AppConfig.GetConnection())
             Dim monthTable As New DataTable
-            monthAdapter.Fill(monthTable)
+            ' Most callers pass the number's prefix, not a table: a month that cannot be read
+            ' counts as one without numbers, so it starts at 0001.
+            Try
+                monthAdapter.Fill(monthTable)
+            Catch
+            End Try
             If monthTable.Rows.Count = 0 Then
                 Dim prefix As String = ""
                 Dim upperName As String = tableName.ToUpper
@@ -61,7 +66,7 @@ Module VoucherService
                 ElseIf upperName = "KCKS" Then
                     prefix = "ZKS"
                 Else
-                    prefix = "ZT"
+                    prefix = If(tableName.Length > 0, tableName, "ZT")
                 End If
                 BuildDocumentNumber = prefix & StringTable.GetString(370866) & StringHelper.TakeRight(voucherDate.Year.ToString, 2) & voucherDate.Month.ToString("00") & "0001"
             Else
@@ -128,12 +133,15 @@ Module VoucherService
 
     End Function
     '?????????????????
-    Public Function RecordExists(ByVal dateText As String) As Boolean
+    Public Function RecordExists(ByVal voucherNo As String) As Boolean
         Try
             ' ????֪ÿ????У???Ƿ??Ѿ???????ջ??????ִ?????б??????????????ģ????򷵻ؼ١?
+            ' The edit forms ask whether a voucher number is already taken, so the vouchers are
+            ' looked up by number where GetRecordStatus finds them.
             Dim dt As New DataTable
-            Dim os As String = "select * from inventory where ?? = #" & dateText & "#"
+            Dim os As String = "select * from transfer where ?????? = ?"
             Dim da As New OleDb.OleDbDataAdapter(os, AppConfig.GetConnection())
+            da.SelectCommand.Parameters.AddWithValue("?", voucherNo)
             da.Fill(dt)
             If dt.Rows.Count > 0 Then Return True
             Return False
@@ -145,22 +153,24 @@ Module VoucherService
     Public Function GetRecordStatus(ByVal voucherNo As String) As String
         Try
             Dim dt As New DataTable
-            Dim os As String = "select * from users where ?????? = ?"
+            ' The voucher's posting state is kept where PostVoucher and UnpostVoucher set it.
+            Dim os As String = "select * from transfer where ?????? = ?"
             Dim da As New OleDb.OleDbDataAdapter(os, AppConfig.GetConnection())
             da.SelectCommand.Parameters.AddWithValue("?", voucherNo)
             da.Fill(dt)
             If dt.Rows.Count = 1 Then
-                Dim pw As String = ConversionUtilities.ToDecimalOrDefault(dt.Rows(0)("??????"), "")
+                Dim pw As String = ConversionUtilities.ToStringOrEmpty(dt.Rows(0)("??????"))
+                ' "True": posted, "False": not posted, "": no such voucher or no answer.
                 If pw.Length > 0 Then
-                    Return "SUCCESS"
+                    Return "True"
                 Else
-                    Return "PASSWORDISNULL" ' ?????룬Ҳ???
+                    Return "False" ' ?????룬Ҳ???
                 End If
             Else
-                Return "NAMEISINVALID" '???ܻ???????????
+                Return "" '???ܻ???????????
             End If
         Catch ex2 As Exception
-            Return "ERROR" '???ܻ????????кܶ????
+            Return "" '???ܻ????????кܶ????
         End Try
     End Function
     '???˾???з?????
@@ -183,9 +193,9 @@ Module VoucherService
     Public Function PostVoucher(ByVal voucherNo As String) As Boolean
         ' ??ԭ?е??۳???????ࡢ???????????Ϊ0;???²??????????????
         Dim s1 As String = GetRecordStatus(voucherNo)
-        If s1 = "SUCCESS" Then  '?Ҳ????û???? ?????????ɹ?  ?????˳?
+        If s1 = "True" Then  '?Ҳ????û???? ?????????ɹ?  ?????˳?
             Return True
-        ElseIf s1 = "NAMEISINVALID" Then
+        ElseIf s1 = "" Then
             Return False
         End If
         Dim tranPointObj As OleDb.OleDbTransaction
@@ -610,9 +620,9 @@ Module VoucherService
     Public Function UnpostVoucher(ByVal voucherNo As String) As Boolean
         ' ???ԭ?е??۳?
         Dim s1 As String = GetRecordStatus(voucherNo)
-        If s1 = "PASSWORDISNULL" Then
+        If s1 = "False" Then
             Return True
-        ElseIf s1 = "NAMEISINVALID" Then
+        ElseIf s1 = "" Then
             Return False
         End If
         Dim tranPointObj As OleDb.OleDbTransaction

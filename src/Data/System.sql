@@ -10,3 +10,15 @@ CREATE TABLE USERDATAFILE (
     LAST_LOGIN_BY TEXT,
     LAST_LOGIN_WHEN DATETIME
 );
+
+-- SYSTEM_SETTING: the main window's start fills AppConfig.SystemTable from it (the VAT rate becomes
+-- VoucherService.DefaultRate, the company name AppConfig.Company_Name, the costing method
+-- InventoryData.SelectedItemCode); frmSMSetting writes it back through AppConfig.SystemAdapter.
+-- One row.
+CREATE TABLE SYSTEM_SETTING (
+    SETTING_ID INTEGER PRIMARY KEY,
+    Tax_Rate DOUBLE DEFAULT 0,
+    Company_Name TEXT DEFAULT '',
+    Default_Costing_Method TEXT DEFAULT 'FIFO'
+);
+INSERT INTO SYSTEM_SETTING (SETTING_ID) VALUES (1);

@@ -5,6 +5,8 @@
 -- DATETIME DateTime, BOOLEAN Boolean, BLOB Byte().
 -- A column named AutoNumber is a key that the code never shows; it is added because the command
 -- builder needs a primary key to write rows.
+-- The application id marks a data file of this program (AppConfig.CheckFileMD5Hash).
+PRAGMA application_id = 20140923;
 
 ------------------------------------------------------------------------------------------------
 -- Users and permissions
@@ -45,6 +47,7 @@ CREATE TABLE USER_LIST (
     [E] BOOLEAN DEFAULT 1,
     [INVENTORYLOSS.F05] BOOLEAN DEFAULT 1,
     [INVENTORYPROFIT.F05] BOOLEAN DEFAULT 1,
+    [INVENTORYPROFIT.F10] BOOLEAN DEFAULT 1,
     IsAdmin BOOLEAN DEFAULT 1,
     [MATERIALREQ.F05] BOOLEAN DEFAULT 1,
     Manager BOOLEAN DEFAULT 1,
@@ -68,114 +71,104 @@ CREATE TABLE USER_LIST (
     [c] BOOLEAN DEFAULT 1,
     [d] BOOLEAN DEFAULT 1,
     [u] BOOLEAN DEFAULT 1,
-    frmDeclaration_cod BOOLEAN DEFAULT 1,
-    frmDeclaration_codEDIT BOOLEAN DEFAULT 1,
-    frmDeclaration_codDELETE BOOLEAN DEFAULT 1,
+    frmDepartment BOOLEAN DEFAULT 1,
+    frmDepartmentEDIT BOOLEAN DEFAULT 1,
+    frmDepartmentDELETE BOOLEAN DEFAULT 1,
     [庫存流水帳查詢] BOOLEAN DEFAULT 1,
-    [设备管理后台系统] BOOLEAN DEFAULT 1
-);
-
--- Users: frmSMUserPermission.3.vb, Common/VoucherService.vb (as "users")
-CREATE TABLE Users (
-    -- "Users" and "users" are one table (names are case-insensitive); the columns that
-    -- Common/VoucherService.vb uses were lost to "??". Each flag is one permission checkbox.
-    UserName TEXT PRIMARY KEY,
-    fSMSecurityUser BOOLEAN,
-    fSMChangePassword BOOLEAN,
-    fSMRegisterPay BOOLEAN,
-    fSMOperationLog_view BOOLEAN,
-    fSMOperationLog_clear BOOLEAN,
-    fSMSysError_view BOOLEAN,
-    fSMSysError_clear BOOLEAN,
-    fSMSMRestoreImportData BOOLEAN,
-    fSMSetting BOOLEAN,
-    fMaterial_view BOOLEAN,
-    fMaterial_edit BOOLEAN,
-    fMaterialType_edit BOOLEAN,
-    fStockInfo_view BOOLEAN,
-    fStockInfo_edit BOOLEAN,
-    fDepartment_view BOOLEAN,
-    fDepartment_edit BOOLEAN,
-    fContact_view BOOLEAN,
-    fContact_edit BOOLEAN,
-    fEmployee BOOLEAN,
-    fMeasureUnit BOOLEAN,
-    fInitialData_view BOOLEAN,
-    fInitialData_Edit BOOLEAN,
-    fInitialData_post BOOLEAN,
-    fInitialData_print BOOLEAN,
-    fGoodTransferData_view BOOLEAN,
-    fGoodTransferData_edit BOOLEAN,
-    fGoodTransferData_post BOOLEAN,
-    fGoodTransferData_print BOOLEAN,
-    fAssembleDismountData_view BOOLEAN,
-    fAssembleDismountData_edit BOOLEAN,
-    fAssembleDismountData_post BOOLEAN,
-    fAssembleDismountData_print BOOLEAN,
-    fPurchaseData_view BOOLEAN,
-    fPurchaseData_edit BOOLEAN,
-    fPurchaseData_post BOOLEAN,
-    fPurchaseData_print BOOLEAN,
-    fSellData_view BOOLEAN,
-    fSellData_edit BOOLEAN,
-    fSellData_post BOOLEAN,
-    fSellData_print BOOLEAN,
-    fFinishGoodData_view BOOLEAN,
-    fFinishGoodData_edit BOOLEAN,
-    fFinishGoodData_post BOOLEAN,
-    fFinishGoodData_print BOOLEAN,
-    fMaterialRequisitionData_view BOOLEAN,
-    fMaterialRequisitionData_edit BOOLEAN,
-    fMaterialRequisitionData_post BOOLEAN,
-    fMaterialRequisitionData_print BOOLEAN,
-    fOtherInStockData_view BOOLEAN,
-    fOtherInStockData_edit BOOLEAN,
-    fOtherInStockData_post BOOLEAN,
-    fOtherInStockData_print BOOLEAN,
-    fOtherOutStockData_view BOOLEAN,
-    fOtherOutStockData_edit BOOLEAN,
-    fOtherOutStockData_post BOOLEAN,
-    fOtherOutStockData_print BOOLEAN,
-    fInventoryProfitData_view BOOLEAN,
-    fInventoryProfitData_edit BOOLEAN,
-    fInventoryProfitData_post BOOLEAN,
-    fInventoryProfitData_print BOOLEAN,
-    fInventoryLossData_view BOOLEAN,
-    fInventoryLossData_edit BOOLEAN,
-    fInventoryLossData_post BOOLEAN,
-    fInventoryLossData_print BOOLEAN,
-    fPeriodList BOOLEAN,
-    fCurrentInventory BOOLEAN,
-    fStockGeneralLedger BOOLEAN,
-    fStockSubsidiaryLedger BOOLEAN,
-    fStockInOutDetail BOOLEAN,
-    fSellCostProfit BOOLEAN,
-    fMaterialRequisitionCost BOOLEAN,
-    fStockOutCost BOOLEAN,
-    fMaterialLotQuery BOOLEAN,
-    fStockIdleMaterial BOOLEAN,
-    fMoneyInOut_edit BOOLEAN,
-    fMoneyInOut_report BOOLEAN,
-    fMoneyInOut_view BOOLEAN
-);
-
--- table_user_account: frmSMUserPermission_resetPassword.vb
-CREATE TABLE table_user_account (
-    USER_NAME TEXT PRIMARY KEY,
-    [PASSWORD] TEXT
-);
-
--- t_sm_user: frmSMUserPermission_new.vb
-CREATE TABLE t_sm_user (
-    User_Name TEXT PRIMARY KEY,
-    User_Pwd TEXT,
+    [设备管理后台系统] BOOLEAN DEFAULT 1,
+    -- The permissions that frmSMUserPermission edits, one checkbox each.
+    fSMSecurityUser BOOLEAN DEFAULT 1,
+    fSMChangePassword BOOLEAN DEFAULT 1,
+    fSMRegisterPay BOOLEAN DEFAULT 1,
+    fSMOperationLog_view BOOLEAN DEFAULT 1,
+    fSMOperationLog_clear BOOLEAN DEFAULT 1,
+    fSMSysError_view BOOLEAN DEFAULT 1,
+    fSMSysError_clear BOOLEAN DEFAULT 1,
+    fSMSMRestoreImportData BOOLEAN DEFAULT 1,
+    fSMSetting BOOLEAN DEFAULT 1,
+    fMaterial_view BOOLEAN DEFAULT 1,
+    fMaterial_edit BOOLEAN DEFAULT 1,
+    fMaterialType_edit BOOLEAN DEFAULT 1,
+    fStockInfo_view BOOLEAN DEFAULT 1,
+    fStockInfo_edit BOOLEAN DEFAULT 1,
+    fDepartment_view BOOLEAN DEFAULT 1,
+    fDepartment_edit BOOLEAN DEFAULT 1,
+    fContact_view BOOLEAN DEFAULT 1,
+    fContact_edit BOOLEAN DEFAULT 1,
+    fEmployee BOOLEAN DEFAULT 1,
+    fMeasureUnit BOOLEAN DEFAULT 1,
+    fInitialData_view BOOLEAN DEFAULT 1,
+    fInitialData_Edit BOOLEAN DEFAULT 1,
+    fInitialData_post BOOLEAN DEFAULT 1,
+    fInitialData_print BOOLEAN DEFAULT 1,
+    fGoodTransferData_view BOOLEAN DEFAULT 1,
+    fGoodTransferData_edit BOOLEAN DEFAULT 1,
+    fGoodTransferData_post BOOLEAN DEFAULT 1,
+    fGoodTransferData_print BOOLEAN DEFAULT 1,
+    fAssembleDismountData_view BOOLEAN DEFAULT 1,
+    fAssembleDismountData_edit BOOLEAN DEFAULT 1,
+    fAssembleDismountData_post BOOLEAN DEFAULT 1,
+    fAssembleDismountData_print BOOLEAN DEFAULT 1,
+    fPurchaseData_view BOOLEAN DEFAULT 1,
+    fPurchaseData_edit BOOLEAN DEFAULT 1,
+    fPurchaseData_post BOOLEAN DEFAULT 1,
+    fPurchaseData_print BOOLEAN DEFAULT 1,
+    fSellData_view BOOLEAN DEFAULT 1,
+    fSellData_edit BOOLEAN DEFAULT 1,
+    fSellData_post BOOLEAN DEFAULT 1,
+    fSellData_print BOOLEAN DEFAULT 1,
+    fFinishGoodData_view BOOLEAN DEFAULT 1,
+    fFinishGoodData_edit BOOLEAN DEFAULT 1,
+    fFinishGoodData_post BOOLEAN DEFAULT 1,
+    fFinishGoodData_print BOOLEAN DEFAULT 1,
+    fMaterialRequisitionData_view BOOLEAN DEFAULT 1,
+    fMaterialRequisitionData_edit BOOLEAN DEFAULT 1,
+    fMaterialRequisitionData_post BOOLEAN DEFAULT 1,
+    fMaterialRequisitionData_print BOOLEAN DEFAULT 1,
+    fOtherInStockData_view BOOLEAN DEFAULT 1,
+    fOtherInStockData_edit BOOLEAN DEFAULT 1,
+    fOtherInStockData_post BOOLEAN DEFAULT 1,
+    fOtherInStockData_print BOOLEAN DEFAULT 1,
+    fOtherOutStockData_view BOOLEAN DEFAULT 1,
+    fOtherOutStockData_edit BOOLEAN DEFAULT 1,
+    fOtherOutStockData_post BOOLEAN DEFAULT 1,
+    fOtherOutStockData_print BOOLEAN DEFAULT 1,
+    fInventoryProfitData_view BOOLEAN DEFAULT 1,
+    fInventoryProfitData_edit BOOLEAN DEFAULT 1,
+    fInventoryProfitData_post BOOLEAN DEFAULT 1,
+    fInventoryProfitData_print BOOLEAN DEFAULT 1,
+    fInventoryLossData_view BOOLEAN DEFAULT 1,
+    fInventoryLossData_edit BOOLEAN DEFAULT 1,
+    fInventoryLossData_post BOOLEAN DEFAULT 1,
+    fInventoryLossData_print BOOLEAN DEFAULT 1,
+    fPeriodList BOOLEAN DEFAULT 1,
+    fCurrentInventory BOOLEAN DEFAULT 1,
+    fStockGeneralLedger BOOLEAN DEFAULT 1,
+    fStockSubsidiaryLedger BOOLEAN DEFAULT 1,
+    fStockInOutDetail BOOLEAN DEFAULT 1,
+    fSellCostProfit BOOLEAN DEFAULT 1,
+    fMaterialRequisitionCost BOOLEAN DEFAULT 1,
+    fStockOutCost BOOLEAN DEFAULT 1,
+    fMaterialLotQuery BOOLEAN DEFAULT 1,
+    fStockIdleMaterial BOOLEAN DEFAULT 1,
+    fMoneyInOut_edit BOOLEAN DEFAULT 1,
+    fMoneyInOut_report BOOLEAN DEFAULT 1,
+    fMoneyInOut_view BOOLEAN DEFAULT 1,
     User_Remark TEXT
 );
 
--- View_OperatorLog: frmSMOperationLog.vb
+-- Users (frmSMUserPermission.3.vb; "users" in Common/VoucherService.vb), t_sm_user
+-- (frmSMUserPermission_new.vb) and table_user_account (frmSMUserPermission_resetPassword.vb) are
+-- USER_LIST under other names: the two that write name USER_LIST in their SQL; Users reads it here.
+CREATE VIEW Users AS SELECT USER_NAME AS UserName, * FROM USER_LIST;
+
+-- View_OperatorLog: frmSMOperationLog.vb (reads, deletes), Logging/DatabaseHelper.vb (InsertRecord writes)
 CREATE TABLE View_OperatorLog (
-    -- A table, not a view: the form deletes its rows. UserSN is the only column the code names.
-    UserSN INTEGER PRIMARY KEY AUTOINCREMENT
+    -- A table, not a view: the form deletes its rows. UserSN is the only column the form names.
+    UserSN INTEGER PRIMARY KEY AUTOINCREMENT,
+    UserName TEXT,
+    OperateTime DATETIME,
+    Operation TEXT
 );
 
 ------------------------------------------------------------------------------------------------
@@ -208,6 +201,19 @@ CREATE TABLE ClientSoftUseLd (
 ------------------------------------------------------------------------------------------------
 -- Settings, printing and reports
 ------------------------------------------------------------------------------------------------
+
+-- DISPLAY_SETTING: frmSMSetting.vb (SQL_Command; its Load reads DesktopBackgroundPicture by name, its
+-- Save writes the picture and the five colours as ARGB integers). One row.
+CREATE TABLE DISPLAY_SETTING (
+    SETTING_ID INTEGER PRIMARY KEY,
+    DesktopBackgroundPicture TEXT DEFAULT '',
+    ControlBorderColor INTEGER,
+    GridLineColor INTEGER,
+    GridHeaderBackColor INTEGER,
+    GridSelectionBackColor INTEGER,
+    GridTotalRowBackColor INTEGER
+);
+INSERT INTO DISPLAY_SETTING (SETTING_ID) VALUES (1);
 
 -- tblLocationOfBackupFILE: frmSMExit.vb
 CREATE TABLE tblLocationOfBackupFILE (
@@ -321,11 +327,9 @@ CREATE TABLE tblCRPFormatManagement (
     DefaultMetaData TEXT
 );
 
--- Report: frmFRReport_design.vb
-CREATE TABLE Report (
-    ReportName TEXT PRIMARY KEY,
-    CommandText TEXT
-);
+-- Report: frmFRReport_design.vb. The designer opens the reports that frmFRReport_preview shows, whose
+-- query tblCRPFormatManagement keeps (QueryMySQL).
+CREATE VIEW Report AS SELECT ReportName, QueryMySQL AS CommandText FROM tblCRPFormatManagement;
 
 -- Period: frmPeriodList.vb
 CREATE TABLE Period (
@@ -382,6 +386,28 @@ CREATE TABLE bill_buy (
     Bill_swap_toMoney CURRENCY
 );
 
+-- Contact: AppServices/ContactRefresher.vb (frmContact, frmContact_edit; the voucher forms' in-source /
+-- out-target lists). Vouchers keep the contact's name (tb_voucherMain.strInSource, voucherMain.strOutTarget).
+CREATE TABLE Contact (
+    -- The key is numbered by ContactRefresher (one past the highest), so a new row knows it at once.
+    Contact_ID INT PRIMARY KEY,
+    ContactName TEXT,
+    ContactPersonMethod TEXT,
+    Address TEXT,
+    ReMark TEXT,
+    Receivable CURRENCY DEFAULT 0,
+    Payable CURRENCY DEFAULT 0,
+    CreateDate DATETIME,
+    PastUsedCount INT DEFAULT 0
+);
+
+-- Employee: EmployeeData/EmployeeNotifier.vb (frmEmployee; the voucher forms' employee lists, whose
+-- saves count the employee in UsedCount).
+CREATE TABLE Employee (
+    EmployeeName TEXT PRIMARY KEY,
+    UsedCount INT DEFAULT 0
+);
+
 ------------------------------------------------------------------------------------------------
 -- Notes
 ------------------------------------------------------------------------------------------------
@@ -420,7 +446,9 @@ CREATE TABLE tb_voucherMain (
     strCheckPerson TEXT,
     SerialNum TEXT,
     strRemark TEXT,
-    enterdate DATETIME
+    enterdate DATETIME,
+    -- The poster that frmPurchaseData's post and unpost set and clear.
+    VoucherPoster TEXT
 );
 
 -- tb_StockVoucherDetail: frmPurchaseData_edit.2.vb
@@ -486,7 +514,10 @@ CREATE TABLE Stock_Voucher (
     Voucher_Remark TEXT,
     Voucher_Maker TEXT,
     Voucher_Poster TEXT,
-    dataGridViewTextBoxColumn2 DATETIME
+    dataGridViewTextBoxColumn2 DATETIME,
+    -- Written by frmSellData_edit.4 (ExpandSaveAsNew, the edit save) under SellEditConstants' col_* names.
+    OutStockTypeName TEXT,
+    CreateDateTime DATETIME
 );
 
 -- Stock_Voucher_Detail: frmSellData.2.vb
@@ -497,8 +528,29 @@ CREATE TABLE Stock_Voucher_Detail (
     Item_Code TEXT,
     Quantity_Plan DOUBLE,
     Quantity_Imported DOUBLE,
-    Note TEXT
+    Note TEXT,
+    -- Written by frmSellData_edit.4 (ExpandSaveAsNew) under SellEditConstants' col_* names.
+    Voucher_Date DATETIME,
+    Voucher_Based_On_Customer TEXT,
+    OutStockTypeName TEXT,
+    Input_Item_Code TEXT,
+    Input_Item_Name TEXT,
+    Specification TEXT,
+    Input_Item_Unit TEXT,
+    UnitPrice CURRENCY,
+    TotalAmount CURRENCY,
+    SimpleBarCode TEXT,
+    BarCode TEXT,
+    CreateDateTime DATETIME
 );
+
+-- frmSellData_edit.4 saves a line's material under the list's line name (Input_Item_Code); the list
+-- (frmSellData.2) joins the line to its material by Item_Code.
+CREATE TRIGGER Stock_Voucher_Detail_item_code AFTER INSERT ON Stock_Voucher_Detail
+WHEN NEW.Item_Code IS NULL
+BEGIN
+    UPDATE Stock_Voucher_Detail SET Item_Code = NEW.Input_Item_Code WHERE AutoNumber = NEW.AutoNumber;
+END;
 
 CREATE TRIGGER Stock_Voucher_delete_lines AFTER DELETE ON Stock_Voucher
 BEGIN
@@ -522,16 +574,6 @@ CREATE TABLE Stock_Fix (
 -- Customer_Data: frmSellData.2.vb
 CREATE TABLE Customer_Data (
     Customer_ID TEXT PRIMARY KEY
-);
-
--- sell_data: frmSellData_filter.vb
-CREATE TABLE sell_data (
-    AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
-    create_date DATETIME,
-    sell_target TEXT,
-    sell_stock TEXT,
-    ten_nv TEXT,
-    remark TEXT
 );
 
 ------------------------------------------------------------------------------------------------
@@ -569,6 +611,18 @@ CREATE TABLE tblStockVoucherMain (
     strOperateDate DATETIME
 );
 
+-- frmFinishGoodData_edit.4 saves a voucher under its own names (voucherDate ... strEmployee); the list
+-- (frmFinishGoodData.2) shows and its filter selects the same voucher under theirs.
+CREATE TRIGGER tblStockVoucherMain_list_names AFTER INSERT ON tblStockVoucherMain
+WHEN NEW.voucherDate IS NOT NULL
+BEGIN
+    UPDATE tblStockVoucherMain SET InVoucherDate = NEW.voucherDate, InStockName = NEW.stockSpaceName,
+        InSource = NEW.supplier, StaffName = NEW.ResignEmployee, ObjectName = NEW.checkPerson,
+        Remark = NEW.strRemark, VoucherMaker = NEW.strEmployee, FINISH_DATE = NEW.voucherDate,
+        SOURCE = NEW.supplier, IN_STOCK_NAME = NEW.stockSpaceName, RELATE = NEW.ResignEmployee
+    WHERE StockVoucherID = NEW.StockVoucherID;
+END;
+
 -- tblStockVoucherSub: frmFinishGoodData.2.vb, frmFinishGoodData_edit.3/.4/.5/.6.vb
 CREATE TABLE tblStockVoucherSub (
     -- The edit form's grid is bound to a copy of these rows, so its cells are columns here.
@@ -600,7 +654,29 @@ CREATE TABLE tblStockVoucherSub (
     qty DOUBLE,
     totalPrice CURRENCY,
     matterRemark TEXT,
-    strEmployee TEXT
+    strEmployee TEXT,
+    -- The line columns frmFinishGoodData_edit.6 names (its colVoucherSerial ... colVerify fields).
+    colVoucherSerial TEXT,
+    colPONumber TEXT,
+    colBuffalo TEXT,
+    colBale TEXT,
+    colUnitWeight DOUBLE,
+    colBoxCount DOUBLE,
+    colHopDongSo TEXT,
+    colSONumber TEXT,
+    colQty_Start DOUBLE,
+    colQty_End DOUBLE,
+    colQty_Stock DOUBLE,
+    colQty_Adj DOUBLE,
+    colQty_Over DOUBLE,
+    colUnitPrice_Std CURRENCY,
+    colVerify TEXT,
+    -- The other line columns that frmFinishGoodData_edit.4 saves.
+    voucherDate DATETIME,
+    stockSpaceName TEXT,
+    inOutQtyCode TEXT,
+    unitPrice CURRENCY,
+    strOperateDate DATETIME
 );
 
 CREATE TRIGGER tblStockVoucherMain_delete_lines AFTER DELETE ON tblStockVoucherMain
@@ -626,7 +702,7 @@ CREATE TABLE ESYS_ENTERPRISE (
 -- Shared voucher tables: voucherMain with its line tables
 ------------------------------------------------------------------------------------------------
 
--- voucherMain: frmMaterialRequisitionData_edit.vb, frmFinishGoodData_edit.4.vb, frmGoodTransferData.2/.3.vb, frmGoodTransferData_edit.4.vb, frmInventoryProfitData_edit.vb, frmOtherOutStockData_edit.4.vb
+-- voucherMain: frmGoodTransferData.2/.3.vb, frmGoodTransferData_edit.4.vb, frmInventoryProfitData_edit.vb, frmOtherOutStockData_edit.4.vb
 CREATE TABLE voucherMain (
     -- Shared by several forms, each with its own columns and its own id column
     -- (strStockVoucherID, strVoucherID, stockVoucherID, voucherID), so the key is an AutoNumber.
@@ -672,10 +748,14 @@ CREATE TABLE voucherMain (
     dtmDateTime DATETIME,
     strOperateDate DATETIME,
     creationTime DATETIME,
-    lastOperateDateTime DATETIME
+    lastOperateDateTime DATETIME,
+    -- frmOtherOutStockData_edit.4.vb (clsVoucherData names)
+    strVoucherClass TEXT,
+    strInputEmployee TEXT,
+    dtmKeyInTime DATETIME
 );
 
--- voucherDetail: frmFinishGoodData_edit.4.vb, frmOtherOutStockData_edit.4.vb (strStockVoucherID)
+-- voucherDetail: frmOtherOutStockData_edit.4.vb (strStockVoucherID)
 CREATE TABLE voucherDetail (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     stockVoucherID TEXT,
@@ -692,7 +772,21 @@ CREATE TABLE voucherDetail (
     matterRemark TEXT,
     qty DOUBLE,
     strEmployee TEXT,
-    strOperateDate DATETIME
+    strOperateDate DATETIME,
+    -- frmOtherOutStockData_edit.4.vb (clsVoucherData / clsStrStock names)
+    dtmVoucherDate DATETIME,
+    strOutStockName TEXT,
+    strStockCode TEXT,
+    strVoucherClass TEXT,
+    dblOutStockQuantity DOUBLE,
+    strOutUint TEXT,
+    strSpec TEXT,
+    dblPackingQuantity DOUBLE,
+    strPackingUint TEXT,
+    dblWHTaxUnitPrice CURRENCY,
+    strOutNote TEXT,
+    strSerialNumber TEXT,
+    dtmKeyInTime DATETIME
 );
 
 -- voucherSub: frmGoodTransferData.2.vb, frmGoodTransferData_edit.4/.6.vb
@@ -723,25 +817,6 @@ CREATE TABLE voucherSub (
     InLotNoNotes3 TEXT,
     LotNo TEXT,
     DrillHubCode TEXT
-);
-
--- voucher: frmMaterialRequisitionData_edit.vb
-CREATE TABLE voucher (
-    AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
-    strStockVoucherID TEXT,
-    dtmVoucherDate DATETIME,
-    strOutStockName TEXT,
-    strProductID TEXT,
-    strProductName TEXT,
-    strProductCategoryID TEXT,
-    strProductRegID TEXT,
-    strProductUnit TEXT,
-    curOutPrice CURRENCY,
-    curOutTotalPrice CURRENCY,
-    intIn_Count INT,
-    intOut_Count INT,
-    strRemark TEXT,
-    dtmDateTime DATETIME
 );
 
 -- dataStockCardInfoSub: frmInventoryProfitData_edit.vb
@@ -816,8 +891,40 @@ CREATE TABLE StockVoucher_14_VAT_OutStock_Sub (
     curOutPrice CURRENCY,
     curOutTotalPrice CURRENCY,
     intOut_Count INT,
-    strRemark TEXT
+    strRemark TEXT,
+    -- The other line columns of the edit form's grid (MaterialRequisitionConstants' clm* names).
+    strProductName TEXT,
+    strProductCategoryName TEXT,
+    strProductMarkID TEXT,
+    strProductMarkName TEXT,
+    curProductLastPrice CURRENCY,
+    dtmVoucherDate DATETIME,
+    strOutStockName TEXT,
+    strVoucherMaker TEXT,
+    -- The rest of what frmMaterialRequisitionData_edit saves into a line.
+    strStockVoucherID TEXT,
+    intIn_Count INT,
+    dtmDateTime DATETIME
 );
+
+-- frmMaterialRequisitionData_edit saves a voucher under its own names (strStockVoucherID ...); the list
+-- (frmMaterialRequisitionData.2) reads the same voucher under its names (VoucherID ...).
+CREATE TRIGGER StockVoucher_13_VAT_OutStock_Main_list_names AFTER INSERT ON StockVoucher_13_VAT_OutStock_Main
+WHEN NEW.strStockVoucherID IS NOT NULL
+BEGIN
+    UPDATE StockVoucher_13_VAT_OutStock_Main SET VoucherID = NEW.strStockVoucherID,
+        VoucherDate = NEW.dtmVoucherDate, LastEditDate = NEW.dtmDateTime, OutStockName = NEW.strOutStockName,
+        OutTarget = NEW.strOutTarget, EmployeeID = NEW.strRelateEmployee, Remark = NEW.strRemark,
+        LastEditUser = NEW.strVoucherMaker
+    WHERE rowid = NEW.rowid;
+END;
+
+CREATE TRIGGER StockVoucher_14_VAT_OutStock_Sub_list_names AFTER INSERT ON StockVoucher_14_VAT_OutStock_Sub
+WHEN NEW.strStockVoucherID IS NOT NULL
+BEGIN
+    UPDATE StockVoucher_14_VAT_OutStock_Sub SET VoucherID = NEW.strStockVoucherID, MaterialID = NEW.strProductID
+    WHERE AutoNumber = NEW.AutoNumber;
+END;
 
 CREATE TRIGGER StockVoucher_13_VAT_OutStock_Main_delete_lines AFTER DELETE ON StockVoucher_13_VAT_OutStock_Main
 BEGIN
@@ -979,7 +1086,20 @@ CREATE TABLE BH21_OS_Sub (
     MaterialID TEXT,
     [序号] INT,
     [代码] TEXT,
-    [数量] DOUBLE
+    [数量] DOUBLE,
+    -- the other line columns frmOtherInStockData_edit.6.vb reads and computes (cstr* names)
+    MaterialClass TEXT,
+    MaterialUnit TEXT,
+    MaterialType TEXT,
+    MaterialLocation TEXT,
+    MaterialNumber TEXT,
+    LotNumber TEXT,
+    Describe TEXT,
+    ReceiPerson TEXT,
+    RealValue DOUBLE,
+    Money CURRENCY,
+    TaxRate DOUBLE,
+    VATValue CURRENCY
 );
 
 CREATE TRIGGER BH21_OS_Main_delete_lines AFTER DELETE ON BH21_OS_Main
@@ -1023,7 +1143,14 @@ CREATE TABLE tb_AssembleAndDismount_voucher_Content (
     strDepot TEXT,
     strShelfName TEXT,
     strlayerName TEXT,
-    tmCreated DATETIME
+    tmCreated DATETIME,
+    -- also written by frmAssembleDismountData_edit.3.vb (SaveVoucherToDatabase)
+    strNoUM TEXT,
+    strYear TEXT,
+    monAmount CURRENCY,
+    strRef TEXT,
+    strStockCdSys TEXT,
+    strRemark TEXT
 );
 
 CREATE TRIGGER tb_AssembleAndDismount_voucher_delete_lines AFTER DELETE ON tb_AssembleAndDismount_voucher
@@ -1035,18 +1162,38 @@ END;
 -- Initial stock
 ------------------------------------------------------------------------------------------------
 
--- Kho_phieuNK: frmInitialData_edit.vb
+-- Kho_phieuNK: frmInitialData_edit.vb, frmInitialData.vb (columns: WarehouseData/InitialDataColumns.vb)
 CREATE TABLE Kho_phieuNK (
-    -- Its other column names are held in constants that the source does not declare.
-    StockVoucherID TEXT PRIMARY KEY
+    StockVoucherID TEXT PRIMARY KEY,
+    VoucherDate DATETIME,
+    InSource TEXT,
+    VoucherType TEXT,
+    InStockName TEXT,
+    VoucherMaker TEXT,
+    Remark TEXT,
+    MakeTime DATETIME
 );
 
--- Kho_phieuNK_chitiet: frmInitialData_edit.vb
+-- Kho_phieuNK_chitiet: frmInitialData_edit.vb, frmInitialData.vb; the edit form's grid is bound
+-- to a copy of these rows, so its cells are columns here.
 CREATE TABLE Kho_phieuNK_chitiet (
-    -- Its column names are held in constants that the source does not declare. StockVoucherID
-    -- is the header's voucher id column, taken as the column both share for the trigger.
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
-    StockVoucherID TEXT
+    StockVoucherID TEXT,
+    VoucherDate DATETIME,
+    InStockName TEXT,
+    MaterialID TEXT,
+    OperationLog TEXT,
+    PackageQty DOUBLE,
+    DetailName TEXT,
+    Qty DOUBLE,
+    UnitPrice CURRENCY,
+    Amount CURRENCY,
+    Custom11 TEXT,
+    Custom12 TEXT,
+    Custom13 TEXT,
+    Custom14 TEXT,
+    Custom15 TEXT,
+    EnterTime DATETIME
 );
 
 CREATE TRIGGER Kho_phieuNK_delete_lines AFTER DELETE ON Kho_phieuNK
@@ -1079,6 +1226,11 @@ CREATE TABLE tbl_Material_BasicInfo (
     Remark TEXT,
     PhotoPath TEXT,
     UserDate DATETIME
+);
+
+-- MaterialUnit: MasterData/UnitCatalog.vb (frmMaterial_edit's unit list, frmUnit)
+CREATE TABLE MaterialUnit (
+    UnitName TEXT PRIMARY KEY
 );
 
 -- materials: frmMaterial.vb
@@ -1250,13 +1402,64 @@ CREATE TABLE vReportStockIdleMaterial (
     MaterialTypeID TEXT
 );
 
--- view_inventoryLossData: frmInventoryLossData.5.vb
-CREATE TABLE view_inventoryLossData (
-    -- A plain table, not a view: the inventory loss voucher tables are named only through
-    -- constants the source does not declare, so nothing evident feeds it.
-    AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
-    VoucherId TEXT
+-- InventoryLossVoucherMain / InventoryLossVoucherSub: frmInventoryLossData_edit.vb
+-- (gSQLString_VoucherMain / gSQLString_VoucherSUB, declared in frmInventoryLossData_edit.2.vb)
+CREATE TABLE InventoryLossVoucherMain (
+    StockVoucherID TEXT PRIMARY KEY,
+    ShippingDate DATETIME,
+    OutStockName TEXT,
+    RelateStockName TEXT,
+    VoucherType TEXT,
+    RelateEmployeeName TEXT,
+    VoucherMakerName TEXT,
+    VoucherPoster TEXT,
+    Remark TEXT,
+    insert_time DATETIME
 );
+
+CREATE TABLE InventoryLossVoucherSub (
+    DetailID INTEGER PRIMARY KEY AUTOINCREMENT,
+    StockVoucherID TEXT,
+    ShippingDate DATETIME,
+    OutStockName TEXT,
+    IndexID TEXT,
+    VoucherType TEXT,
+    Category TEXT,
+    Type TEXT,
+    UnitName TEXT,
+    AddShippedNum DOUBLE,
+    InventoryNum DOUBLE,
+    UnitPriceBasic CURRENCY,
+    CostPriceSell CURRENCY,
+    Remark TEXT,
+    insert_time DATETIME,
+    -- The edit form's grid is bound to a copy of these rows, so its other cells are columns here.
+    MaterialsSpecGridID TEXT,
+    VarietyType TEXT,
+    Postion TEXT,
+    ShippedNum DOUBLE,
+    SupplyPriceRate DOUBLE,
+    CurrencyRate CURRENCY
+);
+
+-- An edit deletes the header row and writes the lines again.
+CREATE TRIGGER InventoryLossVoucherMain_delete_lines AFTER DELETE ON InventoryLossVoucherMain
+BEGIN
+    DELETE FROM InventoryLossVoucherSub WHERE StockVoucherID = OLD.StockVoucherID;
+END;
+
+-- view_inventoryLossData: the list (frmInventoryLossData.3.vb, VoucherTable) and its export
+-- (frmInventoryLossData.5.vb) read the vouchers the edit form writes, one row per line, under
+-- the list's column names; its lines feed the edit form's grid under the names it saves (the
+-- material picked into MaterialsID is stored as IndexID).
+CREATE VIEW view_inventoryLossData AS
+SELECT s.DetailID, m.StockVoucherID, m.StockVoucherID AS VoucherId,
+       m.ShippingDate AS StockVoucherDate, m.OutStockName AS LossWarehouse,
+       m.RelateEmployeeName AS RelateEmployee, m.VoucherMakerName AS VoucherMaker, m.VoucherPoster,
+       s.IndexID, s.IndexID AS MaterialsID, s.VoucherType, s.Category, s.Type, s.UnitName,
+       s.UnitName AS ProductUOM, s.InventoryNum, s.UnitPriceBasic, s.CostPriceSell, s.Remark,
+       s.MaterialsSpecGridID, s.VarietyType, s.Postion, s.ShippedNum, s.SupplyPriceRate, s.CurrencyRate
+FROM InventoryLossVoucherMain m LEFT JOIN InventoryLossVoucherSub s ON s.StockVoucherID = m.StockVoucherID;
 
 -- tblOutTarget: frmMaterialRequisitionCost_filter.vb
 CREATE TABLE tblOutTarget (
@@ -1293,6 +1496,75 @@ CREATE TABLE FIFOData (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     tHistoryDate DATETIME
 );
+
+------------------------------------------------------------------------------------------------
+-- StockMovement: the stock reports (frmStockGeneralLedger, frmStockSubsidiaryLedger,
+-- frmStockInOutDetail, frmStockOutCost, frmSellCostProfit, frmMaterialRequisitionCost) read
+-- every voucher line as one movement into (InQty) or out of (OutQty) one warehouse, from the
+-- line tables that the voucher edit forms write, with their headers for source, target,
+-- employee and poster (a posted voucher has a poster).
+------------------------------------------------------------------------------------------------
+CREATE VIEW StockMovement AS
+-- purchase in-stock (frmPurchaseData_edit.2)
+SELECT 'PURCHASE' AS VoucherType, d.strStockVoucherID AS VoucherID, d.dtmQTDate AS VoucherDate,
+    d.strInStockName AS StockName, d.QTNO AS MaterialID, d.ProductName AS MaterialName, d.Unit AS Unit,
+    d.Quantity AS InQty, 0 AS OutQty, 0 AS Price, 0 AS Amount,
+    m.strInSource AS InSource, '' AS OutTarget, m.strRelateEmployee AS Employee, NULL AS Poster
+FROM tb_StockVoucherDetail d LEFT JOIN tb_voucherMain m ON m.strStockVoucherID = d.strStockVoucherID
+UNION ALL
+-- finished-goods in-stock (frmFinishGoodData_edit.4): inOutQtyCode tells the side
+SELECT 'FINISHGOOD', d.stockVoucherID, d.voucherDate, d.stockSpaceName, d.sparePartID, d.sparePartName, d.unitID,
+    CASE WHEN d.inOutQtyCode = 'IN' THEN d.qty ELSE 0 END, CASE WHEN d.inOutQtyCode = 'IN' THEN 0 ELSE d.qty END,
+    d.unitPrice, d.totalPrice, m.supplier, '', m.ResignEmployee, m.VoucherPoster
+FROM tblStockVoucherSub d LEFT JOIN tblStockVoucherMain m ON m.StockVoucherID = d.stockVoucherID
+UNION ALL
+-- sell out-stock (frmSellData_edit.4; columns Constants/VoucherFormConstants.vb: the out-stock is
+-- Voucher_Based_On_Customer, the quantity Quantity_Plan)
+SELECT 'SELL', d.Voucher_ID, COALESCE(d.Voucher_Date, h.Voucher_Date), d.Voucher_Based_On_Customer,
+    COALESCE(NULLIF(d.Input_Item_Code, ''), d.Item_Code), d.Input_Item_Name, d.Input_Item_Unit,
+    0, d.Quantity_Plan, d.UnitPrice, d.TotalAmount, '', h.Voucher_Sell_Target, h.Voucher_Relate_Employee_Name, h.Voucher_Poster
+FROM Stock_Voucher_Detail d LEFT JOIN Stock_Voucher h ON h.Voucher_ID = d.Voucher_ID
+UNION ALL
+-- other out-stock (frmOtherOutStockData_edit.4; columns Constants/OtherOutStockNames.vb)
+SELECT 'OTHEROUT', d.strStockVoucherID, d.dtmVoucherDate, d.strOutStockName, d.strStockCode, '', d.strOutUint,
+    0, d.dblOutStockQuantity, d.dblWHTaxUnitPrice, d.dblOutStockQuantity * d.dblWHTaxUnitPrice,
+    '', m.strOutTarget, m.strRelateEmployee, m.strVoucherPoster
+FROM voucherDetail d LEFT JOIN voucherMain m ON m.strStockVoucherID = d.strStockVoucherID
+WHERE d.strStockVoucherID IS NOT NULL
+UNION ALL
+-- material requisition (frmMaterialRequisitionData_edit)
+SELECT 'MATERIALREQ', v.strStockVoucherID, v.dtmVoucherDate, v.strOutStockName, v.strProductID, v.strProductName, v.strProductUnit,
+    v.intIn_Count, v.intOut_Count, v.curOutPrice, v.curOutTotalPrice, '', m.strOutTarget, m.strRelateEmployee, m.strVoucherPoster
+FROM voucher v LEFT JOIN voucherMain m ON m.strStockVoucherID = v.strStockVoucherID
+UNION ALL
+-- goods transfer (frmGoodTransferData_edit.4): each line is written as 支出 from the out-stock and 收入 into the in-stock
+SELECT 'TRANSFER', b.voucherID, b.voucherDate, CASE WHEN b.transType = '收入' THEN b.inStockName ELSE b.outStockName END,
+    b.goodID, b.goodName, b.unit,
+    CASE WHEN b.transType = '收入' THEN b.quantity ELSE 0 END, CASE WHEN b.transType = '收入' THEN 0 ELSE b.quantity END,
+    b.price, b.amount, CASE WHEN b.transType = '收入' THEN h.outStockName ELSE '' END,
+    CASE WHEN b.transType = '收入' THEN '' ELSE h.inStockName END, h.relateEmployee, NULL
+FROM BUS_stockVoucher_body_Transfer b LEFT JOIN BUS_stockVoucher_head_Transfer h ON h.voucherID = b.voucherID
+UNION ALL
+-- inventory profit (frmInventoryProfitData_edit)
+SELECT 'INVENTORYPROFIT', s.stockVoucherID, s.accountVoucherID, s.inStockName, s.stockCardName, s.stockCardName, '',
+    s.stockCardQuantity, 0, s.stockCardPrice, s.subTotal, '', '', m.personA, m.strVoucherPoster
+FROM dataStockCardInfoSub s LEFT JOIN voucherMain m ON m.stockVoucherID = s.stockVoucherID
+UNION ALL
+-- assemble / dismount (frmAssembleDismountData_edit.4): "before" lines leave the stock, "after" lines enter it
+SELECT 'ASSEMBLE', c.strStockVoucherID, c.dtmVoucherDate, c.strStockName, c.strMaterialID, c.strMaterialName, c.strItemUnit,
+    CASE WHEN c.strCustom01 = 'after' THEN c.monQuantity ELSE 0 END, CASE WHEN c.strCustom01 = 'after' THEN 0 ELSE c.monQuantity END,
+    c.monItemPrice, c.monItemPrice * c.monQuantity, '', '', h.strRelateEmployee, NULL
+FROM tb_AssembleAndDismount_voucher_Content c LEFT JOIN tb_AssembleAndDismount_voucher h ON h.strStockVoucherID = c.strStockVoucherID
+UNION ALL
+-- initial stock (frmInitialData_edit; its lines are dated 1900/01/01, before any period)
+SELECT 'INITIAL', d.StockVoucherID, d.VoucherDate, d.InStockName, d.MaterialID, d.DetailName, '',
+    d.Qty, 0, d.UnitPrice, d.Amount, m.InSource, '', '', NULL
+FROM Kho_phieuNK_chitiet d LEFT JOIN Kho_phieuNK m ON m.StockVoucherID = d.StockVoucherID
+UNION ALL
+-- inventory loss (frmInventoryLossData_edit)
+SELECT 'INVENTORYLOSS', s.StockVoucherID, s.ShippingDate, s.OutStockName, s.IndexID, s.Category, s.UnitName,
+    0, s.InventoryNum, s.UnitPriceBasic, s.InventoryNum * s.UnitPriceBasic, '', m.RelateStockName, m.RelateEmployeeName, m.VoucherPoster
+FROM InventoryLossVoucherSub s LEFT JOIN InventoryLossVoucherMain m ON m.StockVoucherID = s.StockVoucherID;
 
 ------------------------------------------------------------------------------------------------
 -- Cost flow (Common/VoucherService.vb). Every column these tables use there was lost to "??"

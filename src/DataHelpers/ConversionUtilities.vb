@@ -130,7 +130,7 @@ Module ConversionUtilities
     End Function
 
     Public Function ActivateChildWindow(ByVal CaptionForm As String) As Boolean
-        For Each frm As Form In My.Forms.MainForm.MdiChildren
+        For Each frm As Form In My.Forms.frmMain.MdiChildren
             ' Matches on the form's Name, not its caption, and activates only the first match.
             If frm.Name = CaptionForm Then
                 frm.Activate()

@@ -36,6 +36,33 @@ Module PathHelper
         End Try
         CurrentState = "Nothing"
     End Sub
+    ''' <summary>
+    ''' The folder that the data-file dialogs open in: the program's Data folder, made first when
+    ''' createIfMissing is True (a dialog that saves a new file).
+    ''' </summary>
+    Public Function GetDirectory(ByVal createIfMissing As Boolean) As String
+        Dim folder As String = IO.Path.Combine(Application.StartupPath, "Data")
+        If createIfMissing AndAlso Not IO.Directory.Exists(folder) Then IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+    ''' <summary>
+    ''' The folder that the report forms' export and import dialogs open in (frmFRReport_preview):
+    ''' the same Data folder, made first when createIfMissing is True.
+    ''' </summary>
+    Public Function GetLastFolderLocation(ByVal createIfMissing As Boolean) As String
+        Return GetDirectory(createIfMissing)
+    End Function
+    ''' <summary>
+    ''' The folder that the voucher layout export and import dialogs open in (frmFRVoucher_preview):
+    ''' the same Data folder, made first when createIfMissing is True.
+    ''' </summary>
+    Public Function GetUserPath(ByVal createIfMissing As Boolean) As String
+        Return GetDirectory(createIfMissing)
+    End Function
+    ''' <summary>The type of the drive that a path ("E:") lies on: 2 removable, 3 fixed, 4 network, 5 CD (IO.DriveType).</summary>
+    Public Function GetDriveType(ByVal path As String) As Integer
+        Return CInt(New IO.DriveInfo(path).DriveType)
+    End Function
     ''' <summary>The text after the first "name:" line of the file, or its first line when name is "".</summary>
     Private Function ReadProcFileValue(ByVal path As String, ByVal name As String) As String
         If Not IO.File.Exists(path) Then Return ""

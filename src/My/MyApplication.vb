@@ -15,7 +15,7 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = My.Forms.MainForm
+            Me.MainForm = My.Forms.frmMain
         End Sub
 
     End Class

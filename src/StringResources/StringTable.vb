@@ -9,3 +9,15 @@ Module StringTable
     End Function
 End Module
 End Namespace
+
+Namespace EasyWareHouseManagement.ResourceStrings
+''' <summary>
+''' A second entry to the same hidden string heap (EasyWareHouseManagement.ResourceStrings.StringTable):
+''' every id answers an empty string.
+''' </summary>
+Module StringTable
+    Public Function GetString(ByVal id As Integer) As String
+        Return ""
+    End Function
+End Module
+End Namespace

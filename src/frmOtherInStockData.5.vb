@@ -1,0 +1,73 @@
+Namespace EasyWareHouseManagement
+Partial Public Class frmOtherInStockData
+    Inherits System.Windows.Forms.Form
+
+    Private Const sHelpTipContent As String = "Nhấp chuột phải vào tiêu đề cột để ẩn hoặc hiện cột đó."
+
+    Private Sub ShowInfoMessage(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click
+        MessageBox.Show(sHelpTipContent, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub RefreshForm(ByVal sender As Object, ByVal e As EventArgs) Handles dgvVoucherList.Scroll, dgvVoucherContent.Scroll
+        Me.Refresh()
+    End Sub
+
+    ' Builds the column menu of one grid from the grid-settings rows of this form.
+    Private Sub BuildContextMenu(ByVal sForm As String, ByVal sDataGridView As String)
+        Try
+            ContextMenuDGV.Items.Clear()
+            Dim dtTmp() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName='" & sForm & "' And DataGridView='" & sDataGridView & "'")
+            Dim oToolStripMenuItem As ToolStripMenuItem
+            For nCountColumn As Integer = 0 To dtTmp.Length - 1
+                oToolStripMenuItem = New ToolStripMenuItem
+                oToolStripMenuItem.Name = dtTmp(nCountColumn).Item("Column")
+                oToolStripMenuItem.CheckOnClick = True
+                oToolStripMenuItem.Checked = dtTmp(nCountColumn).Item("Display")
+                oToolStripMenuItem.Text = dtTmp(nCountColumn).Item("Caption")
+                oToolStripMenuItem.Tag = dtTmp(nCountColumn).Item("ID")
+                AddHandler oToolStripMenuItem.CheckedChanged, AddressOf OnColumnToggled
+                Me.ContextMenuDGV.Items.Add(oToolStripMenuItem)
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ' A toggled item hides or shows its column in the grid the menu was opened for, and saves it.
+    Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim iMe As ToolStripMenuItem = sender
+            Dim sSelect() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
+            sSelect(0).Item("Display") = iMe.Checked
+            AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
+            sSelect(0).AcceptChanges()
+            DetailGrid.Columns.Item(iMe.Name).Visible = iMe.Checked
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub ShowColumnMenu(ByVal grid As DataGridView, ByVal x As Integer, ByVal y As Integer)
+        DetailGrid = grid
+        BuildContextMenu(Me.Name, DetailGrid.Name)
+        ContextMenuDGV.Show(DetailGrid, x, y)
+    End Sub
+
+    Private Sub OnGridHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherList.ColumnHeaderMouseClick, dgvVoucherContent.ColumnHeaderMouseClick
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            Dim grid As DataGridView = sender
+            ' Header click coordinates are relative to the clicked header cell.
+            ShowColumnMenu(grid, grid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left + e.Location.X + 2, e.Location.Y + 2)
+        End If
+    End Sub
+
+    ' The two drop-down items of btnSelectColumn open the column menu of the voucher list and of
+    ' the voucher lines.
+    Private Sub SelectListColumns(ByVal sender As Object, ByVal e As EventArgs) Handles btnSC1.Click
+        ShowColumnMenu(dgvVoucherList, 2, 2)
+    End Sub
+
+    Private Sub SelectContentColumns(ByVal sender As Object, ByVal e As EventArgs) Handles btnSC2.Click
+        ShowColumnMenu(dgvVoucherContent, 2, 2)
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,75 @@
+Namespace EasyWareHouseManagement
+Partial Public Class frmOtherOutStockData
+    Inherits System.Windows.Forms.Form
+
+    Private Const sHelpTipContent As String = "Nhấp chuột phải vào tiêu đề cột để ẩn hoặc hiện cột đó."
+
+    Private Sub ShowInfoMessage(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click
+        MessageBox.Show(sHelpTipContent, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub RefreshForm(ByVal sender As Object, ByVal e As EventArgs) Handles dgvVoucherList.Scroll, Splitter1.SplitterMoved, dgvVoucherContent.Scroll
+        Me.Refresh()
+    End Sub
+
+    ' Builds the column menu of one grid from the grid-settings rows of this form.
+    Private Sub BuildContextMenu(ByVal sForm As String, ByVal sDataGridView As String)
+        Try
+            ContextMenuDGV.Items.Clear()
+            Dim dtTmp() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName='" & sForm & "' And DataGridView='" & sDataGridView & "'")
+            Dim oToolStripMenuItem As ToolStripMenuItem
+            For nCountColumn As Integer = 0 To dtTmp.Length - 1
+                oToolStripMenuItem = New ToolStripMenuItem
+                oToolStripMenuItem.Name = dtTmp(nCountColumn).Item("Column")
+                oToolStripMenuItem.CheckOnClick = True
+                oToolStripMenuItem.Checked = dtTmp(nCountColumn).Item("Display")
+                oToolStripMenuItem.Text = dtTmp(nCountColumn).Item("Caption")
+                oToolStripMenuItem.Tag = dtTmp(nCountColumn).Item("ID")
+                AddHandler oToolStripMenuItem.CheckedChanged, AddressOf OnColumnToggled
+                Me.ContextMenuDGV.Items.Add(oToolStripMenuItem)
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ' A toggled item hides or shows its column in the grid the menu was opened for, and saves it.
+    Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Dim iMe As ToolStripMenuItem = sender
+            Dim sSelect() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
+            sSelect(0).Item("Display") = iMe.Checked
+            AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
+            sSelect(0).AcceptChanges()
+            _gridView.Columns.Item(iMe.Name).Visible = iMe.Checked
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub OnGridHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherList.ColumnHeaderMouseClick, dgvVoucherContent.ColumnHeaderMouseClick
+        If e.Button = Windows.Forms.MouseButtons.Right Then
+            _gridView = sender
+            ' Header click coordinates are relative to the clicked header cell.
+            Dim xPos As Integer = _gridView.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            BuildContextMenu(Me.Name, _gridView.Name)
+            ContextMenuDGV.Show(_gridView, xPos + e.Location.X + 2, e.Location.Y + 2)
+        End If
+    End Sub
+
+    ' "Hiển thị tất cả": every column of both grids is shown.
+    Private Sub ShowAllColumns(ByVal sender As Object, ByVal e As EventArgs) Handles btnSC1.Click
+        For Each grid As DataGridView In New DataGridView() {dgvVoucherList, dgvVoucherContent}
+            For Each column As DataGridViewColumn In grid.Columns
+                column.Visible = True
+            Next
+        Next
+    End Sub
+
+    ' "Thu gọn các cột phụ": both grids go back to their stored layout, which hides the columns
+    ' the column menu has switched off.
+    Private Sub CollapseSecondaryColumns(ByVal sender As Object, ByVal e As EventArgs) Handles btnSC2.Click
+        AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvVoucherList)
+        AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvVoucherContent)
+    End Sub
+
+End Class
+End Namespace

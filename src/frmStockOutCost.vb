@@ -1,0 +1,55 @@
+Imports AppUtilities
+Imports Diagnostics
+Imports WarehouseData
+
+Namespace EasyWareHouseManagement
+''' <summary>
+''' The cost of the goods issued in a period (every out-stock line but transfers between warehouses): the quantity times the material's average in-price, from the voucher lines (the StockMovement view).
+''' </summary>
+Partial Class frmStockOutCost
+    ' The last conditions, handed back to the filter when it is reopened.
+    Private mStartDate As String = ""
+    Private mEndDate As String = ""
+    Private mOutTarget As String = ""
+    Private mRelateEmployee As String = ""
+    Private mStockName As String = ""
+    Private mMaterialID As String = ""
+
+    ''' <summary>
+    ''' A date text bounds the period, any other text leaves it open; an empty or "all" filter
+    ''' (All, 全部, :: Lấy tất cả ::) takes every value.
+    ''' </summary>
+    Public Sub CalcShowResult(ByVal strStartDate As String, ByVal strEndDate As String, ByVal strOutTarget As String, ByVal strRelateEmployee As String, ByVal strStockName As String, ByVal strMaterialID As String)
+        Try
+            mStartDate = strStartDate
+            mEndDate = strEndDate
+            mOutTarget = strOutTarget
+            mRelateEmployee = strRelateEmployee
+            mStockName = strStockName
+            mMaterialID = strMaterialID
+            dgvDataList.DataSource = StockMovements.OutCost(strStartDate, strEndDate, strOutTarget, strRelateEmployee, strStockName, strMaterialID, "", False)
+            labelCondition.Text = strStartDate & " ~ " & strEndDate & "  " & strOutTarget & "  " & strRelateEmployee & "  " & strStockName & "  " & strMaterialID
+        Catch
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".CalcShowResult", MessageBoxIcon.Exclamation, False)
+        End Try
+    End Sub
+
+    Private Sub frmStockOutCost_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        WarehouseHelpers.RestoreFormLocation(Me)
+        WarehouseHelpers.ApplyReadOnlyGridStyle(dgvDataList)
+    End Sub
+
+    Private Sub frmStockOutCost_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        WarehouseHelpers.SaveFormLocation(Me)
+    End Sub
+
+    Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
+        Dim frm As New frmStockOutCost_filter(mStartDate, mEndDate, mOutTarget, mRelateEmployee, mStockName, mMaterialID)
+        frm.ShowDialog(Me)
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,67 @@
+Imports AppUtilities
+Imports Diagnostics
+Imports Logging
+
+Namespace EasyWareHouseManagement
+''' <summary>
+''' Maintains the units that materials are counted in (UnitCatalog.UnitTable, table MaterialUnit):
+''' units are added, renamed and deleted in the grid and written to the data file by Save.
+''' </summary>
+Partial Public Class frmUnit
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub frmUnit_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        WarehouseHelpers.RestoreFormLocation(Me)
+        Application.DoEvents()
+        Try
+            UnitCatalog.LoadUnitTable()
+            dgvUnitList.DataSource = UnitCatalog.UnitTable
+            WarehouseHelpers.FormatGridColumns(Me, dgvUnitList)
+        Catch ex As Exception
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".Load", MessageBoxIcon.Exclamation, False)
+        End Try
+    End Sub
+
+    ''' <summary>Edits that were not saved are dropped, so the material form offers only saved units.</summary>
+    Private Sub frmUnit_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        WarehouseHelpers.SaveGridChanges(Me, dgvUnitList)
+        If Me.WindowState = FormWindowState.Normal Then
+            WarehouseHelpers.SaveFormLocation(Me)
+        End If
+        Try
+            UnitCatalog.UnitTable.RejectChanges()
+        Catch
+        End Try
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
+        Try
+            dgvUnitList.EndEdit()
+            Me.Validate()
+            UnitCatalog.SaveUnitTable()
+            DatabaseHelper.InsertRecord("Đơn vị tính: đã lưu.")
+        Catch ex As Exception
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".Save", MessageBoxIcon.Exclamation, False)
+        End Try
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
+        If dgvUnitList.CurrentRow Is Nothing OrElse dgvUnitList.CurrentRow.IsNewRow Then Exit Sub
+        dgvUnitList.Rows.Remove(dgvUnitList.CurrentRow)
+    End Sub
+
+    Private Sub dgvUnitList_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles dgvUnitList.DataError
+        ' A unit that is empty or already listed is refused on the row.
+        dgvUnitList.Rows(e.RowIndex).ErrorText = e.Exception.Message
+        e.Cancel = True
+    End Sub
+
+    Private Sub dgvUnitList_RowLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvUnitList.RowLeave
+        dgvUnitList.Rows(e.RowIndex).ErrorText = ""
+    End Sub
+
+End Class
+End Namespace
