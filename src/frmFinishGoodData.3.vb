@@ -67,8 +67,8 @@ Partial Public Class frmFinishGoodData
             Exit Sub
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        ' GetRecordStatus answers SUCCESS for a posted voucher.
-        If Global.Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)) = "SUCCESS" Then
+        ' GetRecordStatus answers "True" for a posted voucher.
+        If Global.Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)) = "True" Then
             MessageBox.Show("Voucher [" & Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value & "] has already been posted, prohibit to edit!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -91,7 +91,7 @@ Partial Public Class frmFinishGoodData
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)
-        If Global.Common.VoucherService.GetRecordStatus(strVoucherID) = "SUCCESS" Then
+        If Global.Common.VoucherService.GetRecordStatus(strVoucherID) = "True" Then
             MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted, prohibit to delete!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -125,10 +125,10 @@ Partial Public Class frmFinishGoodData
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)
         Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
-            Case "SUCCESS"
+            Case "True"
                 MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            Case "NAMEISINVALID"
+            Case ""
                 MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 Exit Sub
         End Select
@@ -151,10 +151,10 @@ Partial Public Class frmFinishGoodData
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)
         Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
-            Case "PASSWORDISNULL"
+            Case "False"
                 MessageBox.Show("Voucher [" & strVoucherID & "] has not been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            Case "NAMEISINVALID"
+            Case ""
                 MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 Exit Sub
         End Select

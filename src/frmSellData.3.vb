@@ -63,8 +63,8 @@ Partial Public Class frmSellData
             Exit Sub
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        ' GetRecordStatus answers SUCCESS for a posted voucher.
-        If Global.Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)) = "SUCCESS" Then
+        ' GetRecordStatus answers "True" for a posted voucher.
+        If Global.Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)) = "True" Then
             MessageBox.Show("Voucher [" & Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value & "] has already been posted, prohibit to edit!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -87,7 +87,7 @@ Partial Public Class frmSellData
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)
-        If Global.Common.VoucherService.GetRecordStatus(strVoucherID) = "SUCCESS" Then
+        If Global.Common.VoucherService.GetRecordStatus(strVoucherID) = "True" Then
             MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted, prohibit to delete!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -121,10 +121,10 @@ Partial Public Class frmSellData
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)
         Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
-            Case "SUCCESS"
+            Case "True"
                 MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            Case "NAMEISINVALID"
+            Case ""
                 MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 Exit Sub
         End Select
@@ -147,10 +147,10 @@ Partial Public Class frmSellData
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("Voucher_ID").Value)
         Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
-            Case "PASSWORDISNULL"
+            Case "False"
                 MessageBox.Show("Voucher [" & strVoucherID & "] has not been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            Case "NAMEISINVALID"
+            Case ""
                 MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 Exit Sub
         End Select

@@ -50,4 +50,9 @@ Public Class ModuleTests
             Assert.True(Licensing.LicenseValidator.IsLicenseValid())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub VerifyDevice_AnswersNoDongleOnThisMachine()
+        Assert.False(HidSecureChannel.HidDeviceHelper.VerifyDevice())
+    End Sub
 End Class

@@ -1,9 +1,10 @@
 Namespace My.Resources
 
-    ' The strings that frmContact_edit reads: the icon paths (below the program folder), the mode names
-    ' that frmContact sets in mOperation, the Contact columns that AppServices.ContactRefresher loads,
-    ' and the dialog's texts and messages.
-    Partial Module Resources
+    ' The project's resources: what the code reads from My.Resources, with the values the code around each use implies.
+    Friend Module Resources
+        ' The strings that frmContact_edit reads: the icon paths (below the program folder), the mode names
+        ' that frmContact sets in mOperation, the Contact columns that AppServices.ContactRefresher loads,
+        ' and the dialog's texts and messages.
         Friend ReadOnly Property contact_edit_loadbinary1_0() As String
             Get
                 Return "\Resources\Images\saveX.gif"
@@ -294,6 +295,155 @@ Namespace My.Resources
                 Return "The contact's name may not contain ' or ""."
             End Get
         End Property
+
+        ' The resources that frmFinishGoodData and frmFinishGoodData_edit read: the paths (below the
+        ' program folder) of the list's toolbar and month icons, and the edit form's help text.
+        Friend ReadOnly Property resImageToolbar_FileNew() As String
+            Get
+                Return "\Images\Toolbar\FileNew.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_FileCopy() As String
+            Get
+                Return "\Images\Toolbar\FileCopy.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_FileEdit() As String
+            Get
+                Return "\Images\Toolbar\FileEdit.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_FileDelete() As String
+            Get
+                Return "\Images\Toolbar\FileDelete.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_Filter() As String
+            Get
+                Return "\Images\Toolbar\Filter.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_Check() As String
+            Get
+                Return "\Images\Toolbar\Check.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_NotCheck() As String
+            Get
+                Return "\Images\Toolbar\NotCheck.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_Print_1_() As String
+            Get
+                Return "\Images\Toolbar\Print(1).png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToobar_Print() As String
+            Get
+                Return "\Images\Toolbar\Print.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageToolbar_Excel() As String
+            Get
+                Return "\Images\Toolbar\Excel.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resHelpToLoad() As String
+            Get
+                Return "\Images\Toolbar\HelpToLoad.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resTableAdd() As String
+            Get
+                Return "\Images\Toolbar\TableAdd.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_01() As String
+            Get
+                Return "\Images\Month\01.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_02() As String
+            Get
+                Return "\Images\Month\02.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_03() As String
+            Get
+                Return "\Images\Month\03.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_04() As String
+            Get
+                Return "\Images\Month\04.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_05() As String
+            Get
+                Return "\Images\Month\05.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_06() As String
+            Get
+                Return "\Images\Month\06.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_07() As String
+            Get
+                Return "\Images\Month\07.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_08() As String
+            Get
+                Return "\Images\Month\08.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_09() As String
+            Get
+                Return "\Images\Month\09.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_10() As String
+            Get
+                Return "\Images\Month\10.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_11() As String
+            Get
+                Return "\Images\Month\11.png"
+            End Get
+        End Property
+        Friend ReadOnly Property resImageMonth_12() As String
+            Get
+                Return "\Images\Month\12.png"
+            End Get
+        End Property
+        ''' <summary>The save keys of frmFinishGoodData_edit (OnSaveShortcut).</summary>
+        Friend ReadOnly Property strHelpTips() As String
+            Get
+                Return "F7 : Save" & vbCrLf & "Ctrl + S : Save"
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The font of frmInventoryProfitData's labels and boxes (its sibling lists,
+        ''' frmInventoryLossData and frmGoodTransferData, set Tahoma in the same places).
+        ''' </summary>
+        Friend ReadOnly Property FONT_NAME() As String
+            Get
+                Return "Tahoma"
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The font of frmOtherOutStockData's labels and boxes (its sibling list, frmOtherInStockData,
+        ''' sets Tahoma in the same places).
+        ''' </summary>
+        Friend ReadOnly Property FontName() As String
+            Get
+                Return "Tahoma"
+            End Get
+        End Property
     End Module
 
     ''' <summary>frmContact_edit's control names, texts and font (the labels' texts follow the box beside each).</summary>
@@ -564,6 +714,42 @@ Namespace My.Resources
         Friend Shared ReadOnly Property BasedColumn() As String
             Get
                 Return "Column_Name = '"
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The font that frmPurchaseData_filter's designer sets on its controls.</summary>
+    Friend NotInheritable Class Resource
+        Friend Shared ReadOnly Property strSysF() As String
+            Get
+                Return "Tahoma"
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' The font and the button image paths (under the program folder) of frmStockInOutDetail_filter:
+    ''' save, leave, and the buttons that open a picker window.
+    ''' </summary>
+    Friend NotInheritable Class StringResource
+        Friend Shared ReadOnly Property 字型_Font() As String
+            Get
+                Return "Tahoma"
+            End Get
+        End Property
+        Friend Shared ReadOnly Property 檔名_保存件() As String
+            Get
+                Return "\Images\save.png"
+            End Get
+        End Property
+        Friend Shared ReadOnly Property 檔名_離開件() As String
+            Get
+                Return "\Images\cancel.png"
+            End Get
+        End Property
+        Friend Shared ReadOnly Property 檔名_開窗件() As String
+            Get
+                Return "\Images\search.png"
             End Get
         End Property
     End Class
