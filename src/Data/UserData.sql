@@ -1534,8 +1534,8 @@ WHERE d.strStockVoucherID IS NOT NULL
 UNION ALL
 -- material requisition (frmMaterialRequisitionData_edit)
 SELECT 'MATERIALREQ', v.strStockVoucherID, v.dtmVoucherDate, v.strOutStockName, v.strProductID, v.strProductName, v.strProductUnit,
-    v.intIn_Count, v.intOut_Count, v.curOutPrice, v.curOutTotalPrice, '', m.strOutTarget, m.strRelateEmployee, m.strVoucherPoster
-FROM voucher v LEFT JOIN voucherMain m ON m.strStockVoucherID = v.strStockVoucherID
+    v.intIn_Count, v.intOut_Count, v.curOutPrice, v.curOutTotalPrice, '', m.strOutTarget, m.strRelateEmployee, m.VoucherPoster
+FROM StockVoucher_14_VAT_OutStock_Sub v LEFT JOIN StockVoucher_13_VAT_OutStock_Main m ON m.strStockVoucherID = v.strStockVoucherID
 UNION ALL
 -- goods transfer (frmGoodTransferData_edit.4): each line is written as 支出 from the out-stock and 收入 into the in-stock
 SELECT 'TRANSFER', b.voucherID, b.voucherDate, CASE WHEN b.transType = '收入' THEN b.inStockName ELSE b.outStockName END,
