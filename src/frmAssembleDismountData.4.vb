@@ -13,7 +13,7 @@ Partial Public Class frmAssembleDismountData
         Dim dg As DataGridViewRow
         ' Permission is checked before the grid is read, so a user without the flag only sees the
         ' warning.
-        If Global.Security.FlagTable.ReadFlag(1180) = False Then
+        If Global.Security.FlagTable.ReadFlag("fAssembleDismountData_print") = False Then
             MessageBox.Show(gvls(1178), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

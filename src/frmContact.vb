@@ -75,7 +75,7 @@ Public Class frmContact
     End Sub
 
     Private Sub btnNew_Click(sender As System.Object, e As System.EventArgs) Handles btnNew.Click
-        If Not FlagTable.ReadFlag("E") Then
+        If Not FlagTable.ReadFlag("fContact_edit") Then
             Call MessageBox.Show("You do not have permission for this operation.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
         End If
@@ -87,7 +87,7 @@ Public Class frmContact
     End Sub
 
     Private Sub btnEdit_Click(sender As System.Object, e As System.EventArgs) Handles btnEdit.Click
-        If Not FlagTable.ReadFlag("V") Then
+        If Not FlagTable.ReadFlag("fContact_edit") Then
             Call MessageBox.Show("You do not have permission for this operation.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
         End If
@@ -103,7 +103,7 @@ Public Class frmContact
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As System.EventArgs) Handles btnDelete.Click
-        If Not FlagTable.ReadFlag("V") Then
+        If Not FlagTable.ReadFlag("fContact_edit") Then
             Call MessageBox.Show("You do not have permission for this operation.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
         End If

@@ -63,9 +63,8 @@ Public Class frmDepartment
 
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        ' Add, edit and delete permissions share the form's name, with "EDIT" or "DELETE" appended
-        ' for the latter two.
-        If Not FlagTable.ReadFlag(Me.Name) Then
+        ' Add, edit and delete all take the department edit permission.
+        If Not FlagTable.ReadFlag("fDepartment_edit") Then
             MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_add, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -77,7 +76,7 @@ Public Class frmDepartment
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        If Not FlagTable.ReadFlag(Me.Name & "EDIT") Then
+        If Not FlagTable.ReadFlag("fDepartment_edit") Then
             MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_edit, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -92,7 +91,7 @@ Public Class frmDepartment
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If Not FlagTable.ReadFlag(Me.Name & "DELETE") Then
+        If Not FlagTable.ReadFlag("fDepartment_edit") Then
             MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_delete, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

@@ -4,8 +4,8 @@ Partial Public Class frmFinishGoodData
     Inherits System.Windows.Forms.Form
 
     Private Sub btnPrint_format2_Click(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnPrint_format2.Click
-        ' Users without PrintVoucher permission get a warning and nothing is printed.
-        If Not Global.Security.FlagTable.ReadFlag("PrintVoucher") Then
+        ' Users without the print permission get a warning and nothing is printed.
+        If Not Global.Security.FlagTable.ReadFlag("fFinishGoodData_print") Then
             Windows.Forms.MessageBox.Show(StringResources.StringTable.GetString(430088), AppInfo.AppConfig.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning)
             Return
         End If

@@ -4,7 +4,7 @@ Partial Public Class frmGoodTransferData
     Inherits System.Windows.Forms.Form
 
     Private Sub EditVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnEditVoucher.Click
-        If Security.FlagTable.ReadFlag("Do_GoodTransferData") = False Then
+        If Security.FlagTable.ReadFlag("fGoodTransferData_edit") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -27,7 +27,7 @@ Partial Public Class frmGoodTransferData
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Exit Sub
         End If
-        If Security.FlagTable.ReadFlag("Do_GoodTransferData") = False Then
+        If Security.FlagTable.ReadFlag("fGoodTransferData_edit") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -38,7 +38,7 @@ Partial Public Class frmGoodTransferData
     End Sub
 
     Private Sub DeleteVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnDeleteVoucher.Click
-        If Security.FlagTable.ReadFlag("Do_GoodTransferData") = False Then
+        If Security.FlagTable.ReadFlag("fGoodTransferData_edit") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -89,7 +89,7 @@ Partial Public Class frmGoodTransferData
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Exit Sub
         End If
-        If Security.FlagTable.ReadFlag("Do_GoodTransferData") = False Then
+        If Security.FlagTable.ReadFlag("fGoodTransferData_post") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -123,7 +123,7 @@ Partial Public Class frmGoodTransferData
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Exit Sub
         End If
-        If Security.FlagTable.ReadFlag("Do_GoodTransferData") = False Then
+        If Security.FlagTable.ReadFlag("fGoodTransferData_post") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -151,7 +151,7 @@ Partial Public Class frmGoodTransferData
 
     Private Sub PreviewVouchers(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnPrint.Click
         ' Printing uses its own right, separate from the one that allows changing vouchers.
-        If Security.FlagTable.ReadFlag("Do_GoodTransferPrint") = False Then
+        If Security.FlagTable.ReadFlag("fGoodTransferData_print") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

@@ -314,7 +314,7 @@ Partial Public Class frmInventoryLossData
 
     Private Sub HandleEditVoucherClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditVoucher.Click
 
-        If Security.FlagTable.ReadFlag("btnEditVoucher") = False Then
+        If Security.FlagTable.ReadFlag("fInventoryLossData_edit") = False Then
 
             MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -337,7 +337,7 @@ Partial Public Class frmInventoryLossData
 
         If Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
 
-        If Security.FlagTable.ReadFlag("btnNewVoucher") = False Then
+        If Security.FlagTable.ReadFlag("fInventoryLossData_edit") = False Then
 
             MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub

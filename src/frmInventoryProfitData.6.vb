@@ -30,7 +30,7 @@ Partial Public Class frmInventoryProfitData
     ' The list's child-form id (written to the operation log as it opens) and the permission
     ' that editing a voucher asks for.
     Private Const cnChildForm_Voucher_List As String = "INVENTORYPROFIT.F05"
-    Private Const cnChildForm_Voucher_List_Edit As String = "INVENTORYPROFIT.F10"
+    Private Const cnChildForm_Voucher_List_Edit As String = "fInventoryProfitData_edit"
 
     Private Const mAllowMsg As String = "Bạn không có quyền thực hiện hành động này"
     Private Const mActionMessage_noAccessPermission As String = "No permission to this action, please consult head of accounting department."

@@ -50,7 +50,7 @@ Public Class frmMaterial
         Catch
         End Try
         ' 判断用户权限，只读用户的按钮功能被锁定
-        If Security.FlagTable.ReadFlag("Material_Management") = False Then
+        If Security.FlagTable.ReadFlag("fMaterialType_edit") = False Then
             ' Read-only users can neither drop nodes or rows onto the tree nor rename nodes.
             Me.treeMaterialType.AllowDrop = False
             '移除拖放调节
@@ -403,7 +403,7 @@ Public Class frmMaterial
     End Sub
     Private Sub btnAddNextLevelTreeNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNextLevelTreeNode.Click
         Try
-            If Not Security.FlagTable.ReadFlag("Material_Management") Then
+            If Not Security.FlagTable.ReadFlag("fMaterialType_edit") Then
                 MessageBox.Show("您的用户权限被设置为只读，无法新增數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
@@ -442,7 +442,7 @@ Public Class frmMaterial
         End Try
     End Sub
     Private Sub btnDeleteCurrentTreeNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteCurrentTreeNode.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fMaterialType_edit") Then
             MessageBox.Show("您的用户权限被设置为只读，无法删除數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -473,7 +473,7 @@ Public Class frmMaterial
         End Try
     End Sub
     Private Sub btnMoveup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveup.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fMaterialType_edit") Then
             MessageBox.Show("您的用户权限被设置为只读，无法移动數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -518,7 +518,7 @@ Public Class frmMaterial
 
     End Sub
     Private Sub btnMoveDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveDown.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fMaterialType_edit") Then
             MessageBox.Show("您的用户权限被设置为只读，无法移动數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -618,7 +618,7 @@ Public Class frmMaterial
         AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvDBList)
     End Function
     Private Sub btnNewMaterialItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewMaterialItem.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fMaterial_edit") Then
             MessageBox.Show("您的用户权限被设置为只读，无法新增數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -629,7 +629,7 @@ Public Class frmMaterial
         Me.mOperation = ""
     End Sub
     Private Sub btnEditMaterialItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditMaterialItem.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fMaterial_edit") Then
             MessageBox.Show("您的用户权限被设置为只读，无法编辑數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -677,7 +677,7 @@ Public Class frmMaterial
         AppUtilities.WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
     Private Sub btnDeleteMaterialItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteMaterialItem.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fMaterial_edit") Then
             MessageBox.Show("您的用户权限被设置为只读，无法删除數据项目！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -883,7 +883,7 @@ Public Class frmMaterial
         AppUtilities.WarehouseHelpers.ExportGridToExcel(Me.dgvDBList, "NOR", 1)
     End Sub
     Private Sub btnOpenSubsidiaryLedger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenSubsidiaryLedger.Click
-        If Not Security.FlagTable.ReadFlag("Material_Management") Then
+        If Not Security.FlagTable.ReadFlag("fStockSubsidiaryLedger") Then
             MessageBox.Show("您的用户权限被设置为只读，无法进行信息查看！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

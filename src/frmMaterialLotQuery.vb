@@ -370,7 +370,7 @@ Public Class frmMaterialLotQuery
 
     Private Sub btnStockSubsidiaryLedger_Click(sender As System.Object, e As System.EventArgs) Handles btnStockSubsidiaryLedger.Click
         '進入庫存流水帳
-        If Not FlagTable.ReadFlag("庫存流水帳查詢") Then
+        If Not FlagTable.ReadFlag("fStockSubsidiaryLedger") Then
             MessageBox.Show("您無權執行庫存流水帳查詢!", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

@@ -57,8 +57,8 @@ Public Class frmMoneyInOutList
     End Sub
 
     Private Sub btnMoneyReceive_new_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoneyReceive_new.Click
-        ' The permission key is the button's name.
-        If (Global.Security.FlagTable.ReadFlag("btnMoneyReceive_new")) = False Then
+        ' New, pay and delete all take the money edit permission.
+        If (Global.Security.FlagTable.ReadFlag("fMoneyInOut_edit")) = False Then
             MessageBox.Show(str_NoRight, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -71,7 +71,7 @@ Public Class frmMoneyInOutList
     End Sub
 
     Private Sub btnMoneyPay_new_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoneyPay_new.Click
-        If (Global.Security.FlagTable.ReadFlag("btnMoneyPay_new")) = False Then
+        If (Global.Security.FlagTable.ReadFlag("fMoneyInOut_edit")) = False Then
             MessageBox.Show(str_NoRight, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -79,7 +79,7 @@ Public Class frmMoneyInOutList
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        If (Global.Security.FlagTable.ReadFlag("btnDelete")) = False Then
+        If (Global.Security.FlagTable.ReadFlag("fMoneyInOut_edit")) = False Then
             MessageBox.Show(str_NoRight, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

@@ -60,7 +60,7 @@ Public Class frmPeriodList
     Private Sub btnOpenStockGL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenStockGL.Click
         ' The admin check runs before the empty-grid check, so non-admins see the message even
         ' when there are no rows.
-        If Global.Security.FlagTable.ReadFlag("IsAdmin") = False Then
+        If Global.Security.FlagTable.ReadFlag("fSMSecurityUser") = False Then
             MessageBox.Show("Tính năng này dành cho Quản trị Hệ thống! Bạn không có quyền sử dụng tính năng này!" & ControlChars.CrLf & "Không thực hiện được! Liên hệ Quản trị Hệ thống nếu bạn muốn sử dụng tính năng này!", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -87,7 +87,7 @@ Public Class frmPeriodList
     End Sub
 
     Private Sub dgvPeriodList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPeriodList.CellDoubleClick
-        If Global.Security.FlagTable.ReadFlag("IsAdmin") = False Then
+        If Global.Security.FlagTable.ReadFlag("fSMSecurityUser") = False Then
             MessageBox.Show("Tính năng này dành cho Quản trị Hệ thống! Bạn không có quyền sử dụng tính năng này!" & ControlChars.CrLf & "Không thực hiện được! Liên hệ Quản trị Hệ thống nếu bạn muốn sử dụng tính năng này!", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

@@ -6,13 +6,13 @@ Partial Public Class frmSMNavigation
 
     ''' <summary>
     ''' Each button handler follows the same pattern: check the permission flag, stop with a warning
-    ''' if it is not set, and then open the form. The flag strings are passed through unchanged, so
-    ''' each button must keep its own code.
+    ''' if it is not set, and then open the form. Each flag is the frmSMUserPermission column of the
+    ''' screen the button opens.
     ''' </summary>
     Private Sub OpenDepartment(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button43.Click
         ' The warning and Exit Sub come before any form is created, so a denied user never builds
         ' or shows anything.
-        If Security.FlagTable.ReadFlag("1110000000") = False Then
+        If Security.FlagTable.ReadFlag("fDepartment_view") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -33,7 +33,7 @@ Partial Public Class frmSMNavigation
         End If
     End Sub
     Private Sub OpenUnit(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button49.Click
-        If Security.FlagTable.ReadFlag("1410000000") = False Then
+        If Security.FlagTable.ReadFlag("fMeasureUnit") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -46,7 +46,7 @@ Partial Public Class frmSMNavigation
         End If
     End Sub
     Private Sub OpenContact(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button48.Click
-        If Security.FlagTable.ReadFlag("1120000000") = False Then
+        If Security.FlagTable.ReadFlag("fContact_view") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -60,7 +60,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenEmployee(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button47.Click
-        If Security.FlagTable.ReadFlag("1210000000") = False Then
+        If Security.FlagTable.ReadFlag("fEmployee") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -74,7 +74,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenOperationLog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button51.Click
-        If Security.FlagTable.ReadFlag("5120000000") = False Then
+        If Security.FlagTable.ReadFlag("fSMOperationLog_view") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -88,7 +88,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenSysError(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button52.Click
-        If Security.FlagTable.ReadFlag("5130000000") = False Then
+        If Security.FlagTable.ReadFlag("fSMSysError_view") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -102,7 +102,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button53.Click
-        If Security.FlagTable.ReadFlag("5121000000") = False Then
+        If Security.FlagTable.ReadFlag("fSMSetting") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -113,7 +113,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenResetPassword(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button56.Click
-        If Security.FlagTable.ReadFlag("5110000000") = False Then
+        If Security.FlagTable.ReadFlag("fSMChangePassword") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -122,7 +122,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenCurrentInventory(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button89.Click
-        If Security.FlagTable.ReadFlag("2110000000") = False Then
+        If Security.FlagTable.ReadFlag("fCurrentInventory") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -136,7 +136,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenGeneralLedgerFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button81.Click
-        If Security.FlagTable.ReadFlag("2400210000") = False Then
+        If Security.FlagTable.ReadFlag("fStockGeneralLedger") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -147,7 +147,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenSubsidiaryLedgerFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button82.Click
-        If Security.FlagTable.ReadFlag("2400201240") = False Then
+        If Security.FlagTable.ReadFlag("fStockSubsidiaryLedger") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -156,7 +156,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenInOutDetailFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button83.Click
-        If Security.FlagTable.ReadFlag("2400202120") = False Then
+        If Security.FlagTable.ReadFlag("fStockInOutDetail") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -165,7 +165,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenSellCostProfitFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button86.Click
-        If Security.FlagTable.ReadFlag("2400700000") = False Then
+        If Security.FlagTable.ReadFlag("fSellCostProfit") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -174,7 +174,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenMaterialRequisitionCostFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button87.Click
-        If Security.FlagTable.ReadFlag("2400600000") = False Then
+        If Security.FlagTable.ReadFlag("fMaterialRequisitionCost") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -183,7 +183,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenStockOutCostFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button88.Click
-        If Security.FlagTable.ReadFlag("2400500000") = False Then
+        If Security.FlagTable.ReadFlag("fStockOutCost") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -192,11 +192,10 @@ Partial Public Class frmSMNavigation
     End Sub
 
     ''' <summary>
-    ''' This handler uses a different flag string from OpenSettings even though the two codes share
-    ''' a prefix. Each one is checked independently.
+    ''' This handler uses a different flag from OpenSettings. Each one is checked independently.
     ''' </summary>
     Private Sub OpenRestoreImportData(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button00.Click
-        If Security.FlagTable.ReadFlag("5121100000") = False Then
+        If Security.FlagTable.ReadFlag("fSMSMRestoreImportData") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -209,7 +208,7 @@ Partial Public Class frmSMNavigation
     ''' reset dialog.
     ''' </summary>
     Private Sub OpenUserPermission(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button54.Click
-        If Security.FlagTable.ReadFlag("5110510000") = False Then
+        If Security.FlagTable.ReadFlag("fSMSecurityUser") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -228,7 +227,7 @@ Partial Public Class frmSMNavigation
 
 
     Private Sub OpenMaterialLotQueryFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button91.Click
-        If Security.FlagTable.ReadFlag("2400211120") = False Then
+        If Security.FlagTable.ReadFlag("fMaterialLotQuery") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -241,7 +240,7 @@ Partial Public Class frmSMNavigation
     ''' form, so every click opens another instance inside the main window.
     ''' </summary>
     Private Sub OpenPeriodList(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPeriodList.Click
-        If Security.FlagTable.ReadFlag("1150000000") = False Then
+        If Security.FlagTable.ReadFlag("fPeriodList") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -253,7 +252,7 @@ Partial Public Class frmSMNavigation
     End Sub
 
     Private Sub OpenIdleMaterialFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button93.Click
-        If Security.FlagTable.ReadFlag("2400213000") = False Then
+        If Security.FlagTable.ReadFlag("fStockIdleMaterial") = False Then
             MessageBox.Show("Bạn không có quyền truy cập vào chức năng này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

@@ -8,7 +8,7 @@ Partial Public Class frmSMNavigation
 #Region "tien trong - tien trong quy - gui ngan hang"
     Private Sub OpenMoneyInOutList(ByVal e As Object, ByVal m As EventArgs) Handles SecondPicture.Click
         ' On a false result the user only gets a warning and nothing is opened or activated.
-        If Security.FlagTable.ReadFlag("101,102,103,104,200,204,205,206,208,5000") = False Then
+        If Security.FlagTable.ReadFlag("fMoneyInOut_view") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
@@ -33,9 +33,9 @@ Partial Public Class frmSMNavigation
 
 #Region "Thu chi"
     Private Sub OpenMoneyReceive(ByVal e As Object, ByVal m As EventArgs) Handles labelReceiveMoney.Click
-        ' This list adds 201 to the one used for the plain cash and deposit list, so receipts and
-        ' payments are checked against a different set.
-        If Security.FlagTable.ReadFlag("101,102,103,104,200,201,204,205,206,208,5000") = False Then
+        ' Receipts and payments take the money edit permission, not the view permission of the plain
+        ' cash and deposit list.
+        If Security.FlagTable.ReadFlag("fMoneyInOut_edit") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
@@ -53,7 +53,7 @@ Partial Public Class frmSMNavigation
         AppUtilities.WarehouseHelpers.MoneyInOutListForm.Money_Receive_new()
     End Sub
     Private Sub OpenMoneyPay(ByVal e As Object, ByVal m As EventArgs) Handles labelPayMoney.Click
-        If Security.FlagTable.ReadFlag("101,102,103,104,200,201,204,205,206,208,5000") = False Then
+        If Security.FlagTable.ReadFlag("fMoneyInOut_edit") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
@@ -74,7 +74,7 @@ Partial Public Class frmSMNavigation
 
 #Region "công nợ phải thu"
     Private Sub OpenPayableReceivable(ByVal e As Object, ByVal m As EventArgs) Handles btnMoney_payableReceivable.Click
-        If Security.FlagTable.ReadFlag("101,102,103,104,200,201,204,205,206,208,5000") = False Then
+        If Security.FlagTable.ReadFlag("fMoneyInOut_report") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
@@ -89,8 +89,8 @@ Partial Public Class frmSMNavigation
         End If
     End Sub
     Private Sub OpenPayableReceivableDetail(ByVal e As Object, ByVal m As EventArgs) Handles btnMoneyInOut_detail.Click
-        ' This list has no 5000, unlike the other money entries in this panel.
-        If Security.FlagTable.ReadFlag("101,102,103,104,200,201,204,205,206,208") = False Then
+        ' Like the payable and receivable list, the detail takes the money report permission.
+        If Security.FlagTable.ReadFlag("fMoneyInOut_report") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If

@@ -67,8 +67,8 @@ Public Class frmSMOperationLog
     Private Sub btnClearALL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         Dim row As DataRow
 
-        ' Only users with the Manager flag may clear entries.
-        If Not FlagTable.ReadFlag("Manager") Then
+        ' Only users with the clear permission of the operation log may clear entries.
+        If Not FlagTable.ReadFlag("fSMOperationLog_clear") Then
             MessageBox.Show("", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

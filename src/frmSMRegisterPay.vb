@@ -34,7 +34,7 @@ Public Class frmSMRegisterPay
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If Not Security.FlagTable.ReadFlag("设备管理后台系统") Then MessageBox.Show("程序设计未授权。", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
+        If Not Security.FlagTable.ReadFlag("fSMRegisterPay") Then MessageBox.Show("程序设计未授权。", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : Exit Sub
         ' When the device verifies, the typed values are not saved. Only the licence status is
         ' reloaded and the label refreshed.
         If HidSecureChannel.HidDeviceHelper.VerifyDevice() Then

@@ -239,7 +239,7 @@ Public Class frmStockIdleMaterial
 
     Private Sub btnStockSubsidiaryLedger_Click(ByVal sender As Object, ByVal e As EventArgs) Handles _
         btnStockSubsidiaryLedger.Click
-        If Not FlagTable.ReadFlag("btnStockSubsidiaryLedgerViewDetail") Then
+        If Not FlagTable.ReadFlag("fStockSubsidiaryLedger") Then
             MessageBox.Show("Bạn không có quyền xem thẻ kho chi tiết!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -349,7 +349,7 @@ Public Class frmStockIdleMaterial
     Private Sub dgvDataList_CellDoubleClick(ByVal sender As Object, _
             ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDataList.CellDoubleClick
 
-        If Not FlagTable.ReadFlag("btnStockSubsidiaryLedgerViewDetail") Then
+        If Not FlagTable.ReadFlag("fStockSubsidiaryLedger") Then
             MessageBox.Show("Bạn không có quyền xem thẻ kho chi tiết!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If

@@ -60,7 +60,7 @@ Public Class frmStockInfo
     End Sub
 
     Private Sub dgvDBList_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDBList.CellDoubleClick
-        If FlagTable.ReadFlag("u") = False Then
+        If FlagTable.ReadFlag("fStockInfo_edit") = False Then
             MessageBox.Show(_msgAccessDenial, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -76,7 +76,7 @@ Public Class frmStockInfo
     Private Sub btnNew_Click(ByVal sender As System.Object, _
                              ByVal e As System.EventArgs) _
                                 Handles btnNew.Click
-        If FlagTable.ReadFlag("c") = False Then
+        If FlagTable.ReadFlag("fStockInfo_edit") = False Then
             MessageBox.Show(_msgAccessDenial, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -88,7 +88,7 @@ Public Class frmStockInfo
     Private Sub btnEdit_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) _
                                 Handles btnEdit.Click
-        If FlagTable.ReadFlag("u") = False Then
+        If FlagTable.ReadFlag("fStockInfo_edit") = False Then
             MessageBox.Show(_msgAccessDenial, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -103,7 +103,7 @@ Public Class frmStockInfo
                                 ByVal e As System.EventArgs) _
                                 Handles btnDelete.Click
 
-        If FlagTable.ReadFlag("d") = False Then
+        If FlagTable.ReadFlag("fStockInfo_edit") = False Then
             MessageBox.Show(_msgAccessDenial, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

@@ -5,8 +5,10 @@
 Public Class FormDriver
     Implements IDisposable
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>The type names of all forms seen on screen.</summary>
+    Public ReadOnly Seen As New HashSet(Of String)
     Private ReadOnly actions As New Dictionary(Of String, Action(Of Form))
-    Private ReadOnly handled As New HashSet(Of Form)
+    Private ReadOnly handled As New Dictionary(Of Form, Date)
     Private WithEvents tickTimer As New Timer With {.Interval = 100}
 
     Public Sub New()
@@ -18,22 +20,32 @@ Public Class FormDriver
     End Function
     Private Sub tickTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tickTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Visible OrElse handled.Contains(f) Then Continue For
+            If f.Visible Then Seen.Add(f.GetType().Name)
+            If f.Visible AndAlso f.Modal AndAlso handled.ContainsKey(f) AndAlso Now > handled(f).AddSeconds(10) Then
+                ' A dialog that its action did not close: closed, so that the test fails rather than waits.
+                Messages.Add("left open: " & f.GetType().Name)
+                f.Close()
+            End If
+            If Not f.Visible OrElse handled.ContainsKey(f) Then Continue For
             If actions.ContainsKey(f.GetType().Name) Then
-                handled.Add(f)
+                handled(f) = Now
                 ' Run outside the tick, so that the timer goes on closing the message boxes the action opens.
                 Dim action As Action(Of Form) = actions(f.GetType().Name)
                 f.BeginInvoke(New MethodInvoker(Sub() action(f)))
             ElseIf f.Modal Then
-                handled.Add(f)
+                handled(f) = Now
                 Messages.Add(f.Text & ": " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
                 f.Close()
             End If
         Next
     End Sub
-    ''' <summary>Runs the message loop until the condition holds (or 20 s pass).</summary>
+    ''' <summary>Clicks a button, label or picture as the mouse does.</summary>
+    Public Shared Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})
+    End Sub
+    ''' <summary>Runs the message loop until the condition holds (or 5 s pass).</summary>
     Public Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
-        Dim limit As Date = Now.AddSeconds(20)
+        Dim limit As Date = Now.AddSeconds(5)
         While Not condition() AndAlso Now < limit
             Application.DoEvents()
             Threading.Thread.Sleep(10)

@@ -959,7 +959,7 @@ Module VoucherService
         Try
             Select Case GetRecordValue(voucherNo) '?????????????Ǽ??????
                 Case "ZCRK" '???¿?????
-                    If FlagTable.ReadFlag("PURCHASE.F00") = False Then
+                    If FlagTable.ReadFlag("fInitialData_view") = False Then
                         MessageBox.Show("?????????޹?????ʷ???ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return True
                     End If
@@ -971,7 +971,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.InitialDataForm.LoadSpecialVoucher(voucherNo)
                 Case "WCRK" '???¿?????
-                    If FlagTable.ReadFlag("PURCHASE.F10") = False Then
+                    If FlagTable.ReadFlag("fGoodTransferData_view") = False Then
                         MessageBox.Show("?????????޹??????֮??????????ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -983,7 +983,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.GoodTransferDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZCCK" '???ɳ?????
-                    If FlagTable.ReadFlag("PURCHASE.F15") = False Then
+                    If FlagTable.ReadFlag("fAssembleDismountData_view") = False Then
                         MessageBox.Show("?????????޸??????????ʷ???ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -995,7 +995,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.AssembleDismountDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZWC" '???ɳ?????
-                    If FlagTable.ReadFlag("SALE.F00") = False Then
+                    If FlagTable.ReadFlag("fPurchaseData_view") = False Then
                         MessageBox.Show("?????????гɱ???ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1007,7 +1007,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.PurchaseDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZW" '???ۼǷ?????
-                    If FlagTable.ReadFlag("SALE.F15") = False Then
+                    If FlagTable.ReadFlag("fSellData_view") = False Then
                         MessageBox.Show("?????????޸??????????ʷ???ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1019,7 +1019,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.SellDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZF" '??????????????ɳ?????
-                    If FlagTable.ReadFlag("SALE.F20") = False Then
+                    If FlagTable.ReadFlag("fFinishGoodData_view") = False Then
                         MessageBox.Show("?????????޸??????????ʷ???ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1031,7 +1031,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.FinishGoodDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZCLY" '????????
-                    If FlagTable.ReadFlag("MATERIALREQ.F05") = False Then
+                    If FlagTable.ReadFlag("fMaterialRequisitionData_view") = False Then
                         MessageBox.Show("?????????޸??????????ʷ??????ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1043,7 +1043,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.MaterialRequisitionDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZK" '??????????
-                    If FlagTable.ReadFlag("OTHERSTOCKIN.F05") = False Then
+                    If FlagTable.ReadFlag("fOtherInStockData_view") = False Then
                         MessageBox.Show("?????????޸??????????ʷ??????ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1055,7 +1055,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.OtherInStockDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZT" '??????????
-                    If FlagTable.ReadFlag("OTHERSTOCKOUT.F05") = False Then
+                    If FlagTable.ReadFlag("fOtherOutStockData_view") = False Then
                         MessageBox.Show("?????????޸??????????ʷ??????ȡ?????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1067,7 +1067,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.OtherOutStockDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZP" '?̵?????????
-                    If FlagTable.ReadFlag("INVENTORYPROFIT.F05") = False Then
+                    If FlagTable.ReadFlag("fInventoryProfitData_view") = False Then
                         MessageBox.Show("?????????޸??????̵???????????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
@@ -1079,7 +1079,7 @@ Module VoucherService
                     End If
                     WarehouseHelpers.InventoryProfitDataForm.LoadSpecialVoucher(voucherNo)
                 Case "ZL" '?̵???????
-                    If FlagTable.ReadFlag("INVENTORYLOSS.F05") = False Then
+                    If FlagTable.ReadFlag("fInventoryLossData_view") = False Then
                         MessageBox.Show("?????????޸??????̵??????????", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If
