@@ -83,14 +83,14 @@ Partial Public Class frmSMNavigation
             End If
 
 
-            pb1.Image = Image.FromFile(Application.StartupPath & "\Resources\icons\logoSLE.JPG")
-            SecondPicture.Image = Image.FromFile(Application.StartupPath & "\resources\icons\left_nav_logo.png")
+            pb1.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/logoSLE.JPG")
+            SecondPicture.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/left_nav_logo.png")
 
-            labelNewUserGuide.Image = Image.FromFile(Application.StartupPath & "\resources\icons\newsbutton01.gif")
-            labelFAQ.Image = Image.FromFile(Application.StartupPath & "\resources\icons\newsbutton02.gif")
-            labelContactUs.Image = Image.FromFile(Application.StartupPath & "\resources\icons\newsbutton03.gif")
+            labelNewUserGuide.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/newsbutton01.gif")
+            labelFAQ.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/newsbutton02.gif")
+            labelContactUs.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/newsbutton03.gif")
             ' Arrows 01 to 10 share one image path. Each one loads its own Image from that file.
-            Dim nPath As String = Application.StartupPath & "\Resources\icons\arrow01.gif"
+            Dim nPath As String = Application.StartupPath & "/Resources/icons/arrow01.gif"
             Arrow01.Image = Image.FromFile(nPath)
             Arrow02.Image = Image.FromFile(nPath)
             Arrow03.Image = Image.FromFile(nPath)
@@ -101,9 +101,9 @@ Partial Public Class frmSMNavigation
             Arrow08.Image = Image.FromFile(nPath)
             Arrow09.Image = Image.FromFile(nPath)
             Arrow10.Image = Image.FromFile(nPath)
-            Arrow11.Image = Image.FromFile(Application.StartupPath & "\Resources\icons\arrow03.gif")
-            Arrow12.Image = Image.FromFile(Application.StartupPath & "\Resources\icons\arrow04.gif")
-            Arrow13.Image = Image.FromFile(Application.StartupPath & "\Resources\icons\arrow05.gif")
+            Arrow11.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/arrow03.gif")
+            Arrow12.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/arrow04.gif")
+            Arrow13.Image = Image.FromFile(Application.StartupPath & "/Resources/icons/arrow05.gif")
 
 
             'Cac files ve Recent
