@@ -43,6 +43,19 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub RequisitionList_ShowsAVoucherSavedUnderTheEditFormsNames()
+        UseFreshDataFile()
+        Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (strStockVoucherID, dtmVoucherDate, strOutStockName, strOutTarget) VALUES ('R1', '2026-03-01 00:00:00', 'Main', 'Workshop')")
+        AppUtilities.WarehouseHelpers.LoadThemeColors() ' as the login does
+        Using list As New frmMaterialRequisitionData
+            list.Show()
+            list.LoadParameterVoucher("")
+            Assert.Equal(1, list.dgvVoucherList.RowCount)
+            Assert.Equal("Workshop", list.strOutTarget.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnitScreen_SavesANewUnitToTheDataFile()
         UseFreshDataFile()
         Using screen As New frmUnit
