@@ -16,7 +16,7 @@ Module AppConfig
     Public Const FILE_NAME_ICON_L As String = "\Images\login.ico"
     Public Const FILE_NAME_ICON_EXIT As String = "\Images\Exit.ico"
     Public Const FILE_NAME_ICON_GUIDE As String = "\Images\hand-arrow-icon.png"
-    Public Const FOLDER_GUIDE As String = "http://www.vendor.example/RedirectPage/PC/EasyWarehouse/Redirect2NewUserGuide.asp"
+    Public Const FOLDER_GUIDE As String = AppUtilities.WarehouseHelpers.NewUserGuidePageUrl
     ''' <summary>The command line that opens a data file in the spreadsheet program; the file's path follows it.</summary>
     Public Const SHELL_OpenFileByEXCEL As String = "excel.exe "
     ''' <summary>The Name of the navigation form, the MDI child that the login opens.</summary>
