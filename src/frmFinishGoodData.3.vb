@@ -85,87 +85,15 @@ Partial Public Class frmFinishGoodData
     End Sub
 
     Private Sub DeleteVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteVoucher.Click
-        If Global.Security.FlagTable.ReadFlag("fFinishGoodData_edit") = False Then
-            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)
-        If Global.Common.VoucherService.GetRecordStatus(strVoucherID) = "True" Then
-            MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted, prohibit to delete!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-        If MessageBox.Show("Delete voucher [" & strVoucherID & "]?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
-            Exit Sub
-        End If
-        Me.Cursor = Cursors.WaitCursor
-        Try
-            ' The voucher's lines go with the header (the schema's delete trigger).
-            Dim tmpCmd As New OleDb.OleDbCommand("DELETE FROM tblStockVoucherMain WHERE StockVoucherID = ?", AppInfo.AppConfig.GetConnection())
-            tmpCmd.Parameters.AddWithValue("?", strVoucherID)
-            tmpCmd.ExecuteNonQuery()
-        Catch ex As Exception
-            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnDeleteVoucher_Click", MessageBoxIcon.Exclamation, False)
-            Me.Cursor = Cursors.Arrow
-            Exit Sub
-        End Try
-        Global.Logging.DatabaseHelper.InsertRecord("Delete voucher: " & strVoucherID)
-        Me.mDT_voucherSub.Rows.Clear()
-        Me.dgvVoucherList.Rows.Remove(Me.dgvVoucherList.CurrentRow)
-        Me.mDT_voucherMain.AcceptChanges()
-        Me.Cursor = Cursors.Arrow
+        Global.Common.VoucherService.DeleteFromList(Me, Me.dgvVoucherList, Me.mDT_voucherMain, Me.mDT_voucherSub, "tblStockVoucherMain", "StockVoucherID", "fFinishGoodData_edit")
     End Sub
 
     Private Sub PostVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPost.Click
-        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
-        If Global.Security.FlagTable.ReadFlag("fFinishGoodData_post") = False Then
-            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)
-        Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
-            Case "True"
-                MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            Case ""
-                MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
-                Exit Sub
-        End Select
-        Global.AppUtilities.WarehouseHelpers.ShowWaitingForm("Posting " & strVoucherID)
-        If Global.Common.VoucherService.PostVoucher(strVoucherID) Then
-            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select("StockVoucherID = '" & Replace(strVoucherID, "'", "''") & "'")
-            tmpDataRow(0)("VoucherPoster") = Global.Security.FlagTable.Status
-            Me.mDT_voucherMain.AcceptChanges()
-            Global.Logging.DatabaseHelper.InsertRecord("Post voucher: " & strVoucherID)
-        End If
-        Global.AppUtilities.WarehouseHelpers.HideWaitingForm()
+        Global.Common.VoucherService.PostFromList(Me.dgvVoucherList, Me.mDT_voucherMain, "StockVoucherID", "VoucherPoster", "fFinishGoodData_post", True)
     End Sub
 
     Private Sub UnPostVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnPost.Click
-        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
-        If Global.Security.FlagTable.ReadFlag("fFinishGoodData_post") = False Then
-            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-        If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-        Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentRow.Cells("StockVoucherID").Value)
-        Select Case Global.Common.VoucherService.GetRecordStatus(strVoucherID)
-            Case "False"
-                MessageBox.Show("Voucher [" & strVoucherID & "] has not been posted.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            Case ""
-                MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
-                Exit Sub
-        End Select
-        Global.AppUtilities.WarehouseHelpers.ShowWaitingForm("Unposting " & strVoucherID)
-        If Global.Common.VoucherService.UnpostVoucher(strVoucherID) Then
-            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select("StockVoucherID = '" & Replace(strVoucherID, "'", "''") & "'")
-            tmpDataRow(0)("VoucherPoster") = ""
-            Me.mDT_voucherMain.AcceptChanges()
-            Global.Logging.DatabaseHelper.InsertRecord("Unpost voucher: " & strVoucherID)
-        End If
-        Global.AppUtilities.WarehouseHelpers.HideWaitingForm()
+        Global.Common.VoucherService.PostFromList(Me.dgvVoucherList, Me.mDT_voucherMain, "StockVoucherID", "VoucherPoster", "fFinishGoodData_post", False)
     End Sub
 
     ' The print button and its first format preview the selected vouchers in format 1, as

@@ -689,6 +689,73 @@ Module VoucherService
         End Try
         Return False
     End Function
+
+    ''' <summary>
+    ''' The Post and UnPost buttons of the purchase, sell, finished-goods and requisition lists: the
+    ''' right (postFlag), then the voucher's state, then PostVoucher or UnpostVoucher; the list row's
+    ''' poster column is set to the user, or cleared.
+    ''' </summary>
+    Public Sub PostFromList(ByVal list As DataGridView, ByVal voucherMain As DataTable, ByVal idColumn As String, ByVal posterColumn As String, ByVal postFlag As String, ByVal post As Boolean)
+        If Global.Licensing.LicenseValidator.IsLicenseValid() = False Then Exit Sub
+        If FlagTable.ReadFlag(postFlag) = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If list.RowCount = 0 Then Exit Sub
+        Dim strVoucherID As String = CStr(list.CurrentRow.Cells(idColumn).Value)
+        Select Case GetRecordStatus(strVoucherID)
+            Case If(post, "True", "False")
+                MessageBox.Show("Voucher [" & strVoucherID & If(post, "] has already been posted.", "] has not been posted."), AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            Case ""
+                MessageBox.Show("Voucher [" & strVoucherID & "] cannot be found.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                Exit Sub
+        End Select
+        WarehouseHelpers.ShowWaitingForm(If(post, "Posting ", "Unposting ") & strVoucherID)
+        If If(post, PostVoucher(strVoucherID), UnpostVoucher(strVoucherID)) Then
+            Dim tmpDataRow() As DataRow = voucherMain.Select(idColumn & " = '" & Replace(strVoucherID, "'", "''") & "'")
+            tmpDataRow(0)(posterColumn) = If(post, FlagTable.Status, "")
+            voucherMain.AcceptChanges()
+            Global.Logging.DatabaseHelper.InsertRecord(If(post, "Post voucher: ", "Unpost voucher: ") & strVoucherID)
+        End If
+        WarehouseHelpers.HideWaitingForm()
+    End Sub
+
+    ''' <summary>
+    ''' The Delete button of the purchase, sell, finished-goods and requisition lists: the right
+    ''' (editFlag), an unposted voucher, the user's yes; the header row goes from mainTable (its lines
+    ''' with it, through the schema's delete trigger) and from the list.
+    ''' </summary>
+    Public Sub DeleteFromList(ByVal owner As Form, ByVal list As DataGridView, ByVal voucherMain As DataTable, ByVal voucherSub As DataTable, ByVal mainTable As String, ByVal idColumn As String, ByVal editFlag As String)
+        If FlagTable.ReadFlag(editFlag) = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If list.RowCount = 0 Then Exit Sub
+        Dim strVoucherID As String = CStr(list.CurrentRow.Cells(idColumn).Value)
+        If GetRecordStatus(strVoucherID) = "True" Then
+            MessageBox.Show("Voucher [" & strVoucherID & "] has already been posted, prohibit to delete!", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If MessageBox.Show("Delete voucher [" & strVoucherID & "]?", AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+            Exit Sub
+        End If
+        owner.Cursor = Cursors.WaitCursor
+        Try
+            Dim tmpCmd As New OleDb.OleDbCommand("DELETE FROM " & mainTable & " WHERE " & idColumn & " = ?", AppConfig.GetConnection())
+            tmpCmd.Parameters.AddWithValue("?", strVoucherID)
+            tmpCmd.ExecuteNonQuery()
+        Catch ex As Exception
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, owner.Name & ".btnDeleteVoucher_Click", MessageBoxIcon.Exclamation, False)
+            owner.Cursor = Cursors.Arrow
+            Exit Sub
+        End Try
+        Global.Logging.DatabaseHelper.InsertRecord("Delete voucher: " & strVoucherID)
+        voucherSub.Rows.Clear()
+        list.Rows.Remove(list.CurrentRow)
+        voucherMain.AcceptChanges()
+        owner.Cursor = Cursors.Arrow
+    End Sub
     ' ???µ?????????????ݿ?
     Public Function AllocateCost(ByVal voucherRow As DataRow, ByVal dr As DataRow, ByVal conn As OleDb.OleDbConnection, ByVal tran As OleDb.OleDbTransaction) As Boolean
         Try
