@@ -1,32 +1,16 @@
-Imports System.Data.OleDb
-
 Namespace EasyWareHouseManagement
 ''' <summary>
-''' Enters one payment into tblMoneyInOut: its date (DocDate) and InvoiceType "1", which
-''' frmMoneyInOutList shows as "Chi tiền". Opened as a dialog by frmMoneyInOutList.Money_Pay_new, which
-''' reloads its list when the dialog closes.
+''' Enters one payment into tblMoneyInOut: frmMoney_Receive's dialog with InvoiceType "1", which
+''' frmMoneyInOutList shows as "Chi tiền". Opened as a dialog by frmMoneyInOutList.Money_Pay_new.
 ''' </summary>
-Partial Public Class frmMoney_Pay
+Public Class frmMoney_Pay
+    Inherits frmMoney_Receive
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Try
-            Using connection As OleDbConnection = AppInfo.AppConfig.GetConnection()
-                Dim command As New OleDbCommand("INSERT INTO tblMoneyInOut (DocDate, InvoiceType) VALUES (?, ?)", connection)
-                command.Parameters.AddWithValue("@DocDate", dtmDocDate.Value.Date)
-                command.Parameters.AddWithValue("@InvoiceType", "1")
-                command.ExecuteNonQuery()
-            End Using
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
-            Me.Close()
-        Catch ex As Exception
-            ' The dialog stays open with the date as entered.
-            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnSave_Click", MessageBoxIcon.Error, False)
-        End Try
+    Public Sub New()
+        MyBase.New()
+        invoiceType = "1"
+        Me.Name = "frmMoney_Pay"
+        Me.Text = "Chi tiền"
     End Sub
-
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.Close()
-    End Sub
-
 End Class
 End Namespace

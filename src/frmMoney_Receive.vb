@@ -7,13 +7,15 @@ Namespace EasyWareHouseManagement
 ''' reloads its list when the dialog closes.
 ''' </summary>
 Partial Public Class frmMoney_Receive
+    ''' <summary>The kind of entry: "0" a receipt, "1" a payment (frmMoney_Pay).</summary>
+    Protected invoiceType As String = "0"
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Using connection As OleDbConnection = AppInfo.AppConfig.GetConnection()
                 Dim command As New OleDbCommand("INSERT INTO tblMoneyInOut (DocDate, InvoiceType) VALUES (?, ?)", connection)
                 command.Parameters.AddWithValue("@DocDate", dtmDocDate.Value.Date)
-                command.Parameters.AddWithValue("@InvoiceType", "0")
+                command.Parameters.AddWithValue("@InvoiceType", invoiceType)
                 command.ExecuteNonQuery()
             End Using
             Me.DialogResult = System.Windows.Forms.DialogResult.OK

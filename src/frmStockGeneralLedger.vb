@@ -8,6 +8,14 @@ Namespace EasyWareHouseManagement
 ''' computed from the voucher lines (the StockMovement view).
 ''' </summary>
 Partial Class frmStockGeneralLedger
+    Inherits frmStockReport
+
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmStockGeneralLedger"
+        Me.Text = "Stock general ledger"
+    End Sub
+
     ' The last conditions, handed back to the filter when it is reopened.
     Private mStartDate As String = ""
     Private mEndDate As String = ""
@@ -81,22 +89,9 @@ Partial Class frmStockGeneralLedger
         End Try
     End Sub
 
-    Private Sub frmStockGeneralLedger_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        WarehouseHelpers.RestoreFormLocation(Me)
-        WarehouseHelpers.ApplyReadOnlyGridStyle(dgvDataList)
-    End Sub
-
-    Private Sub frmStockGeneralLedger_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        WarehouseHelpers.SaveFormLocation(Me)
-    End Sub
-
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockGeneralLedger_filter(mStartDate, mEndDate, mStockName, mMaterialID)
         frm.ShowDialog(Me)
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
     End Sub
 End Class
 End Namespace

@@ -8,6 +8,14 @@ Namespace EasyWareHouseManagement
 ''' StockMovement view).
 ''' </summary>
 Partial Class frmStockInOutDetail
+    Inherits frmStockReport
+
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmStockInOutDetail"
+        Me.Text = "Stock in/out detail"
+    End Sub
+
     ' The last conditions, handed back to the filter when it is reopened.
     Private mIncludeUnpostVoucher As Boolean = False
     Private mStartDate As String = ""
@@ -52,22 +60,9 @@ Partial Class frmStockInOutDetail
         End Try
     End Sub
 
-    Private Sub frmStockInOutDetail_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        WarehouseHelpers.RestoreFormLocation(Me)
-        WarehouseHelpers.ApplyReadOnlyGridStyle(dgvDataList)
-    End Sub
-
-    Private Sub frmStockInOutDetail_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        WarehouseHelpers.SaveFormLocation(Me)
-    End Sub
-
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockInOutDetail_filter(mIncludeUnpostVoucher, mStartDate, mEndDate, mStockName, mDirection, mMaterialID, mInSource, mOutTarget)
         frm.ShowDialog(Me)
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
     End Sub
 End Class
 End Namespace

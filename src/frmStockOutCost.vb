@@ -7,6 +7,14 @@ Namespace EasyWareHouseManagement
 ''' The cost of the goods issued in a period (every out-stock line but transfers between warehouses): the quantity times the material's average in-price, from the voucher lines (the StockMovement view).
 ''' </summary>
 Partial Class frmStockOutCost
+    Inherits frmStockReport
+
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmStockOutCost"
+        Me.Text = "Out-stock cost"
+    End Sub
+
     ' The last conditions, handed back to the filter when it is reopened.
     Private mStartDate As String = ""
     Private mEndDate As String = ""
@@ -34,22 +42,9 @@ Partial Class frmStockOutCost
         End Try
     End Sub
 
-    Private Sub frmStockOutCost_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        WarehouseHelpers.RestoreFormLocation(Me)
-        WarehouseHelpers.ApplyReadOnlyGridStyle(dgvDataList)
-    End Sub
-
-    Private Sub frmStockOutCost_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        WarehouseHelpers.SaveFormLocation(Me)
-    End Sub
-
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockOutCost_filter(mStartDate, mEndDate, mOutTarget, mRelateEmployee, mStockName, mMaterialID)
         frm.ShowDialog(Me)
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
     End Sub
 End Class
 End Namespace

@@ -9,6 +9,14 @@ Namespace EasyWareHouseManagement
 ''' view). A double-click opens the voucher.
 ''' </summary>
 Partial Class frmStockSubsidiaryLedger
+    Inherits frmStockReport
+
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmStockSubsidiaryLedger"
+        Me.Text = "Stock subsidiary ledger"
+    End Sub
+
     ' The last conditions, handed back to the filter when it is reopened.
     Private mStartDate As String = ""
     Private mEndDate As String = ""
@@ -87,22 +95,9 @@ Partial Class frmStockSubsidiaryLedger
         Global.Common.VoucherService.OpenVoucherForm(voucherID)
     End Sub
 
-    Private Sub frmStockSubsidiaryLedger_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        WarehouseHelpers.RestoreFormLocation(Me)
-        WarehouseHelpers.ApplyReadOnlyGridStyle(dgvDataList)
-    End Sub
-
-    Private Sub frmStockSubsidiaryLedger_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        WarehouseHelpers.SaveFormLocation(Me)
-    End Sub
-
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockSubsidiaryLedger_filter(mStartDate, mEndDate, mStockName, mMaterialID)
         frm.ShowDialog(Me)
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
     End Sub
 End Class
 End Namespace
