@@ -45,20 +45,6 @@ Module PathHelper
         If createIfMissing AndAlso Not IO.Directory.Exists(folder) Then IO.Directory.CreateDirectory(folder)
         Return folder
     End Function
-    ''' <summary>
-    ''' The folder that the report forms' export and import dialogs open in (frmFRReport_preview):
-    ''' the same Data folder, made first when createIfMissing is True.
-    ''' </summary>
-    Public Function GetLastFolderLocation(ByVal createIfMissing As Boolean) As String
-        Return GetDirectory(createIfMissing)
-    End Function
-    ''' <summary>
-    ''' The folder that the voucher layout export and import dialogs open in (frmFRVoucher_preview):
-    ''' the same Data folder, made first when createIfMissing is True.
-    ''' </summary>
-    Public Function GetUserPath(ByVal createIfMissing As Boolean) As String
-        Return GetDirectory(createIfMissing)
-    End Function
     ''' <summary>The type of the drive that a path ("E:") lies on: 2 removable, 3 fixed, 4 network, 5 CD (IO.DriveType).</summary>
     Public Function GetDriveType(ByVal path As String) As Integer
         Return CInt(New IO.DriveInfo(path).DriveType)
