@@ -153,14 +153,14 @@ Partial Public Class frmAssembleDismountData_edit
             ' icons below.
             Me.btnFindMaterialID_before.Height = Me.dgvVoucherContent_before.Rows(Me.dgvVoucherContent_before.NewRowIndex).Height
             Me.btnFindMaterialID_before.Width = 22
-            Me.btnFindMaterialID_before.Image = Image.FromFile(Application.StartupPath & "\image\btnFindMaterialID.bmp")
+            Me.btnFindMaterialID_before.Image = Image.FromFile(Application.StartupPath & "/Image/btnFindMaterialID.bmp")
             Me.btnFindMaterialID_before.BringToFront()
 
             Me.btnFindMaterialID_after.Height = Me.dgvVoucherContent_after.Rows(Me.dgvVoucherContent_after.NewRowIndex).Height
             Me.btnFindMaterialID_after.Width = 22
-            Me.btnFindMaterialID_after.Image = Image.FromFile(Application.StartupPath & "\image\btnFindMaterialID.bmp")
+            Me.btnFindMaterialID_after.Image = Image.FromFile(Application.StartupPath & "/Image/btnFindMaterialID.bmp")
             Me.btnFindMaterialID_after.BringToFront()
-            Me.btnInputDate.Image = Image.FromFile(Application.StartupPath & "\image\btnInputDate.png")
+            Me.btnInputDate.Image = Image.FromFile(Application.StartupPath & "/Image/btnInputDate.png")
         Catch ex As Exception
 
         End Try

@@ -10,10 +10,8 @@ Public Class frmFENRAVIAWebPage
     Private Sub frmFENRAVIAWebPage_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
-            ' If either image file is missing, the exception skips the sizing and navigation
-            ' below.
-            btnNewWindow.Image = Image.FromFile(Application.StartupPath & "\Img\NewFSMAD.gif")
-            btnExit.Image = Image.FromFile(Application.StartupPath & "\Img\Exit.gif")
+            btnNewWindow.Image = Image.FromFile(Application.StartupPath & "/Img/NewFSMAD.gif")
+            btnExit.Image = Image.FromFile(Application.StartupPath & "/Img/Exit.gif")
             Me.Left = 2 : Me.Top = 30
             ' For example, a 1000-pixel MDI client gives a width of 970.
             Me.Width = WarehouseHelpers.GetMdiClientWidth() - 30

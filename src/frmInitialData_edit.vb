@@ -105,7 +105,7 @@ Public Class frmInitialData_edit
         '-// MaterialID Button
         btnFindMaterialID.Height = dgvVoucherContent.Rows(dgvVoucherContent.NewRowIndex).Height - 1
         btnFindMaterialID.Width = 22
-        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "\Images\ArrowDown_Red_16.png")
+        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "/Images/ArrowDown_Red_16.png")
         ' Needed because the button was added to the form after the grid and would otherwise be
         ' drawn behind it.
         btnFindMaterialID.BringToFront()

@@ -97,8 +97,8 @@ Public Class frmInventoryLossData_edit
         Me.btnFindMaterialID.Height = Me.dgvVoucherContent.Rows(Me.dgvVoucherContent.NewRowIndex).Height - 1
         Me.btnFindMaterialID.Width = 22
         '-----------------------------------------------------------------------------------------
-        Me.btnFindMaterialID.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\bmp\btnArrowDown.bmp")
-        Me.btnInputDate.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\bmp\btnInputDate.bmp")
+        Me.btnFindMaterialID.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/bmp/btnArrowDown.bmp")
+        Me.btnInputDate.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/bmp/btnInputDate.bmp")
         Me.btnFindMaterialID.BringToFront()
         ' The button stays hidden until CellEnter places it on a MaterialsID cell.
         Me.btnFindMaterialID.Visible = False

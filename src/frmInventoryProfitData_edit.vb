@@ -132,9 +132,9 @@ Public Class frmInventoryProfitData_edit
         ' high.
         btnFindMaterialID.Height = dgvVoucherContent.Rows(dgvVoucherContent.NewRowIndex).Height - 1
         btnFindMaterialID.Width = 22
-        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "\bmp\18.ico")
+        btnFindMaterialID.Image = Image.FromFile(Application.StartupPath & "/bmp/18.ico")
 
-        btnInputDate.Image = Image.FromFile(Application.StartupPath & "\bmp\17.ico")
+        btnInputDate.Image = Image.FromFile(Application.StartupPath & "/bmp/17.ico")
 
         btnFindMaterialID.BringToFront()
         ' The button stays hidden until a cell in the addStockCard column is entered.

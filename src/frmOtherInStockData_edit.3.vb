@@ -104,8 +104,8 @@ Partial Public Class frmOtherInStockData_edit
         ' The lookup button is one pixel shorter than a grid row so it fits inside a cell.
         Me.btnFindMaterialID.Height = dgvVoucherContent.Rows(dgvVoucherContent.NewRowIndex).Height - 1
         Me.btnFindMaterialID.Width = 22
-        btnFindMaterialID.Image = Drawing.Image.FromFile(Application.StartupPath & "\pic\zoomselect.ico")
-        btnInputDate.Image = Drawing.Image.FromFile(Application.StartupPath & "\pic\inputdate.ico")
+        btnFindMaterialID.Image = Drawing.Image.FromFile(Application.StartupPath & "/pic/zoomselect.ico")
+        btnInputDate.Image = Drawing.Image.FromFile(Application.StartupPath & "/pic/inputdate.ico")
         btnFindMaterialID.BringToFront()
         btnFindMaterialID.Visible = False
     End Sub

@@ -29,14 +29,12 @@ Public Class frmSMNote
         ' load.
         Application.DoEvents()
         Try
-            ' If any image fails to load, the rest of this block is skipped, including the clear
-            ' of txtFileName below.
-            btnNew.Image = Image.FromFile(Application.StartupPath + "\Img\New.png")
-            btnEdit.Image = Image.FromFile(Application.StartupPath + "\Img\Edit.png")
-            btnDelete.Image = Image.FromFile(Application.StartupPath + "\Img\Delete.png")
-            btnSave.Image = Image.FromFile(Application.StartupPath + "\Img\Save.png")
-            btnCancel.Image = Image.FromFile(Application.StartupPath + "\Img\Cancel.png")
-            labelBoxIcon.Image = Image.FromFile(Application.StartupPath + "\Img\CloseFolder_Off.png")
+            btnNew.Image = Image.FromFile(Application.StartupPath + "/Img/New.png")
+            btnEdit.Image = Image.FromFile(Application.StartupPath + "/Img/Edit.png")
+            btnDelete.Image = Image.FromFile(Application.StartupPath + "/Img/Delete.png")
+            btnSave.Image = Image.FromFile(Application.StartupPath + "/Img/Save.png")
+            btnCancel.Image = Image.FromFile(Application.StartupPath + "/Img/Cancel.png")
+            labelBoxIcon.Image = Image.FromFile(Application.StartupPath + "/Img/CloseFolder_Off.png")
             ' The designer text is " ", so clearing it raises TextChanged, which disables Open and
             ' Save As. Because this runs before LoadDGV, the empty grid stops the edit handler
             ' from switching to Edit mode.

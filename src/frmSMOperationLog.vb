@@ -22,8 +22,8 @@ Public Class frmSMOperationLog
         WarehouseHelpers.RestoreFormLocation(Me)
         Application.DoEvents()
         Try
-            Me.btnExport.Image = Image.FromFile(Application.StartupPath & "\Image\Excel.png")
-            Me.btnClear.Image = Image.FromFile(Application.StartupPath & "\Image\Bin.ico")
+            Me.btnExport.Image = Image.FromFile(Application.StartupPath & "/Image/Excel.png")
+            Me.btnClear.Image = Image.FromFile(Application.StartupPath & "/Image/Bin.ico")
             txtRemark.Text = "點兩下表頭可設置該欄是否可見"
             txtRemark.BackColor = Me.BackColor
         Catch

@@ -33,15 +33,15 @@ Public Class frmSMSetting
     ''' </summary>
     Private Sub frmSMSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            btnFindBackGroundPicture.Image = Image.FromFile(Application.StartupPath & "\images\folder16.png")
-            btnClearPicture.Image = Image.FromFile(Application.StartupPath & "\images\delete16.png")
-            btnFindBorderColor.Image = Image.FromFile(Application.StartupPath & "\images\folder16.png")
-            btnFindGridLineColor.Image = Image.FromFile(Application.StartupPath & "\images\folder16.png")
-            btnFindGridSelectionBackColor.Image = Image.FromFile(Application.StartupPath & "\images\folder16.png")
-            btnFindGridHeaderBackColor.Image = Image.FromFile(Application.StartupPath & "\images\folder16.png")
-            btnFindTotalRowBackColor.Image = Image.FromFile(Application.StartupPath & "\images\folder16.png")
-            btnSave.Image = Image.FromFile(Application.StartupPath & "\images\SaveDb16.png")
-            btnCancel.Image = Image.FromFile(Application.StartupPath & "\images\undo16.png")
+            btnFindBackGroundPicture.Image = Image.FromFile(Application.StartupPath & "/Images/folder16.png")
+            btnClearPicture.Image = Image.FromFile(Application.StartupPath & "/Images/delete16.png")
+            btnFindBorderColor.Image = Image.FromFile(Application.StartupPath & "/Images/folder16.png")
+            btnFindGridLineColor.Image = Image.FromFile(Application.StartupPath & "/Images/folder16.png")
+            btnFindGridSelectionBackColor.Image = Image.FromFile(Application.StartupPath & "/Images/folder16.png")
+            btnFindGridHeaderBackColor.Image = Image.FromFile(Application.StartupPath & "/Images/folder16.png")
+            btnFindTotalRowBackColor.Image = Image.FromFile(Application.StartupPath & "/Images/folder16.png")
+            btnSave.Image = Image.FromFile(Application.StartupPath & "/Images/SaveDb16.png")
+            btnCancel.Image = Image.FromFile(Application.StartupPath & "/Images/undo16.png")
             txtDataFilePath.Text = AppConfig.DataFilePath
             txtTaxRate.Text = VoucherService.DefaultRate
             txtCompanyName.Text = AppConfig.Company_Name

@@ -12,10 +12,10 @@ Module AppConfig
     ''' <summary>CheckFileMD5Hash of every user data file of this program (the template UserData.sql sets its application id).</summary>
     Public Const MD5_Password_Professional As String = "DFCCEAECFEB1C43F6E581657A46C6337"
     Public Const ProgramDescription As String = "Warehouse Management: stock vouchers, stock reports, receipts and payments."
-    Public Const FILE_NAME_PICTURE_LOGO As String = "\Images\login.jpg"
-    Public Const FILE_NAME_ICON_L As String = "\Images\login.ico"
-    Public Const FILE_NAME_ICON_EXIT As String = "\Images\Exit.ico"
-    Public Const FILE_NAME_ICON_GUIDE As String = "\Images\hand-arrow-icon.png"
+    Public Const FILE_NAME_PICTURE_LOGO As String = "/Images/login.jpg"
+    Public Const FILE_NAME_ICON_L As String = "/Images/login.ico"
+    Public Const FILE_NAME_ICON_EXIT As String = "/Images/Exit.ico"
+    Public Const FILE_NAME_ICON_GUIDE As String = "/Images/hand-arrow-icon.png"
     Public Const FOLDER_GUIDE As String = AppUtilities.WarehouseHelpers.NewUserGuidePageUrl
     ''' <summary>The command line that opens a data file in the spreadsheet program; the file's path follows it.</summary>
     Public Const SHELL_OpenFileByEXCEL As String = "excel.exe "

@@ -4,14 +4,14 @@ Namespace EasyWareHouseManagement
 ''' The image paths lie under the program folder.
 ''' </summary>
 Public NotInheritable Class strings
-    Public Const cls_Path_Image_Save As String = "\Images\save.png"
-    Public Const cls_Path_Image_Cancel As String = "\Images\cancel.png"
-    Public Const cls_Path_Image_Edit As String = "\Images\edit.png"
-    Public Const cls_Path_Image_materialType_find_closeTypeNode As String = "\Images\materialType_closeTypeNode.png"
-    Public Const cls_Path_Image_materialType_find_openTypeNode As String = "\Images\materialType_openTypeNode.png"
-    Public Const cls_Path_Image_materialType_find_selectedTypeNode As String = "\Images\materialType_selectedTypeNode.png"
-    Public Const cls_Path_Image_materialType_find_materialNode As String = "\Images\materialType_materialNode.png"
-    Public Const cls_Path_Image_materialType_find_materialNodeUnaccounted As String = "\Images\materialType_materialNodeUnaccounted.png"
+    Public Const cls_Path_Image_Save As String = "/Images/save.png"
+    Public Const cls_Path_Image_Cancel As String = "/Images/cancel.png"
+    Public Const cls_Path_Image_Edit As String = "/Images/edit.png"
+    Public Const cls_Path_Image_materialType_find_closeTypeNode As String = "/Images/materialType_closeTypeNode.png"
+    Public Const cls_Path_Image_materialType_find_openTypeNode As String = "/Images/materialType_openTypeNode.png"
+    Public Const cls_Path_Image_materialType_find_selectedTypeNode As String = "/Images/materialType_selectedTypeNode.png"
+    Public Const cls_Path_Image_materialType_find_materialNode As String = "/Images/materialType_materialNode.png"
+    Public Const cls_Path_Image_materialType_find_materialNodeUnaccounted As String = "/Images/materialType_materialNodeUnaccounted.png"
     ''' <summary>The gap between the name, ID and unit of a material node.</summary>
     Public Const String_Double_Space As String = "  "
     ''' <summary>The four-character Tag prefix that marks a material node (the rest is its ID).</summary>
