@@ -151,9 +151,9 @@ Public Class frmMaterialLotQuery
                     dt.Rows.Add(nr)
                 Else
                     If dr!流水帳類別 = "入庫" Then
-                        drSearchResult(0)!入庫 = IIf(IsDBNull(dr!異動量), 0, dr!異動量)
+                        drSearchResult(0)!入庫 = drSearchResult(0)!入庫 + IIf(IsDBNull(dr!異動量), 0, dr!異動量)
                     Else
-                        drSearchResult(0)!出庫 = IIf(IsDBNull(dr!異動量), 0, dr!異動量)
+                        drSearchResult(0)!出庫 = drSearchResult(0)!出庫 + IIf(IsDBNull(dr!異動量), 0, dr!異動量)
                     End If
                 End If
             Next

@@ -37,9 +37,6 @@ Public Class frmPeriodList
             Dim da As New System.Data.OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
             Dim dt As New DataTable
             da.Fill(dt)
-            For Each r As DataRow In dt.Rows
-                r("iEncodedDFrom") = DateHelper.GetEndOfMonth(CDate(r("dFrom")))
-            Next
             dgvPeriodList.DataSource = dt
             ' Column formatting runs after binding because the bound columns only exist once
             ' DataSource is set.
@@ -78,8 +75,8 @@ Public Class frmPeriodList
             End If
             ' This compares the displayed text, not the stored cell value; matching rows open the
             ' ledger with empty arguments.
-            If .Cells("colWarehouseGUID").FormattedValue <> "Bộ phận Quản lý" Then
-                WarehouseHelpers.StockGeneralLedgerForm.CalcShowResult(CStr(.Cells("colPeriodGUID").Value), CStr(.Cells("colPeriodName").Value), "", "")
+            If .Cells("iFiscalYear_GUID").FormattedValue <> "Bộ phận Quản lý" Then
+                WarehouseHelpers.StockGeneralLedgerForm.CalcShowResult(CStr(.Cells("iPeriod_GUID").Value), CStr(.Cells("sPeriodName").Value), "", "")
             Else
                 WarehouseHelpers.StockGeneralLedgerForm.CalcShowResult("", "", "", "")
             End If
@@ -102,8 +99,8 @@ Public Class frmPeriodList
                 WarehouseHelpers.StockGeneralLedgerForm.Show()
                 WarehouseHelpers.HideWaitingForm()
             End If
-            If .Cells("colWarehouseGUID").FormattedValue <> "Bộ phận Quản lý" Then
-                WarehouseHelpers.StockGeneralLedgerForm.CalcShowResult(CStr(.Cells("colPeriodGUID").Value), CStr(.Cells("colPeriodName").Value), "", "")
+            If .Cells("iFiscalYear_GUID").FormattedValue <> "Bộ phận Quản lý" Then
+                WarehouseHelpers.StockGeneralLedgerForm.CalcShowResult(CStr(.Cells("iPeriod_GUID").Value), CStr(.Cells("sPeriodName").Value), "", "")
             Else
                 WarehouseHelpers.StockGeneralLedgerForm.CalcShowResult("", "", "", "")
             End If
@@ -123,14 +120,13 @@ Public Class frmPeriodList
                 End If
                 e.Value = stempResult
             ElseIf Me.dgvPeriodList.Columns(e.ColumnIndex).Name = "dTo" Then
-                ' The dTo and dFrom cells read the iEncodedDFrom cell of the same row, so that
-                ' column must stay in the grid for these rules to apply.
-                If dgvPeriodList.Rows(e.RowIndex).Cells("iEncodedDFrom").Value = CDate("01/01/2000") Then
+                ' The dTo and dFrom cells read the dFrom cell of the same row.
+                If dgvPeriodList.Rows(e.RowIndex).Cells("dFrom").Value = CDate("01/01/2000") Then
                     e.Value = "Kỳ mặc định năm 2000"
                     Exit Sub
                 End If
             ElseIf Me.dgvPeriodList.Columns(e.ColumnIndex).Name = "dFrom" Then
-                If dgvPeriodList.Rows(e.RowIndex).Cells("iEncodedDFrom").Value = CDate("01/01/2000") Then
+                If dgvPeriodList.Rows(e.RowIndex).Cells("dFrom").Value = CDate("01/01/2000") Then
                     e.Value = ""
                     Exit Sub
                 End If

@@ -1451,7 +1451,7 @@ CREATE VIEW StockMovement AS
 SELECT 'PURCHASE' AS VoucherType, d.strStockVoucherID AS VoucherID, d.dtmQTDate AS VoucherDate,
     d.strInStockName AS StockName, d.QTNO AS MaterialID, d.ProductName AS MaterialName, d.Unit AS Unit,
     d.Quantity AS InQty, 0 AS OutQty, 0 AS Price, 0 AS Amount,
-    m.strInSource AS InSource, '' AS OutTarget, m.strRelateEmployee AS Employee, NULL AS Poster
+    m.strInSource AS InSource, '' AS OutTarget, m.strRelateEmployee AS Employee, m.VoucherPoster AS Poster
 FROM tb_StockVoucherDetail d LEFT JOIN tb_voucherMain m ON m.strStockVoucherID = d.strStockVoucherID
 UNION ALL
 -- finished-goods in-stock (frmFinishGoodData_edit.4): inOutQtyCode tells the side

@@ -1,0 +1,65 @@
+Imports EasyWareHouseManagement
+
+''' <summary>Report windows that read what the vouchers and periods hold, and the prints that reach the preview.</summary>
+Public Class PrintTests
+    Private Shared Sub Execute(ByVal sql As String)
+        Using connection = AppInfo.AppConfig.GetConnection()
+            Dim command = connection.CreateCommand()
+            command.CommandText = sql
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function PreviewRows(ByVal preview As Form) As Integer
+        Dim grid As DataGridView = FindGrid(preview)
+        Return If(grid Is Nothing, -1, grid.RowCount)
+    End Function
+
+    Private Shared Function FindGrid(ByVal parent As Control) As DataGridView
+        For Each child As Control In parent.Controls
+            If TypeOf child Is DataGridView AndAlso TypeOf child.Parent Is TabPage Then Return CType(child, DataGridView)
+            Dim found As DataGridView = FindGrid(child)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub InOutDetail_PostedOnly_ListsThePostedPurchase()
+        UseFreshDataFile()
+        Execute("INSERT INTO tb_voucherMain (strStockVoucherID, VoucherPoster) VALUES ('P1', 'admin')")
+        Execute("INSERT INTO tb_voucherMain (strStockVoucherID) VALUES ('P2')")
+        Execute("INSERT INTO tb_StockVoucherDetail (strStockVoucherID, dtmQTDate, strInStockName, QTNO, ProductName, Quantity) VALUES ('P1', '2026-01-05 00:00:00', 'Main', 'M1', 'Bolt', 10)")
+        Execute("INSERT INTO tb_StockVoucherDetail (strStockVoucherID, dtmQTDate, strInStockName, QTNO, ProductName, Quantity) VALUES ('P2', '2026-01-06 00:00:00', 'Main', 'M1', 'Bolt', 3)")
+        Using report As New frmStockInOutDetail
+            report.CalcShowResult(False, "", "", "", "", "", "", "")
+            Dim ids = CType(report.dgvDataList.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("VoucherID"))).ToList()
+            Assert.Equal({"P1"}, ids)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LotQuery_SumsALotReceivedTwice()
+        UseFreshDataFile()
+        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'L1', '入庫', 10)")
+        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'L1', '入庫', 5)")
+        AppUtilities.WarehouseHelpers.LoadThemeColors() ' as the login does
+        Using driver As New FormDriver, query As New frmMaterialLotQuery
+            query.Show()
+            query.CalcShowResult("L1", "", "")
+            Assert.Equal(15.0, query.dgvDataList.Rows(0).Cells("入庫").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PeriodList_ShowsThePeriodsInTheDataFile()
+        UseFreshDataFile()
+        Execute("INSERT INTO Period (sPeriodName, dFrom, dTo) VALUES ('Jan', '2026-01-01 00:00:00', '2026-01-31 00:00:00')")
+        Execute("INSERT INTO Period (sPeriodName, dFrom, dTo) VALUES ('Feb', '2026-02-01 00:00:00', '2026-02-28 00:00:00')")
+        AppUtilities.WarehouseHelpers.LoadThemeColors()
+        Using list As New frmPeriodList
+            list.Show()
+            Assert.Equal(2, list.dgvPeriodList.RowCount)
+        End Using
+    End Sub
+End Class
