@@ -26,6 +26,7 @@ Public Class frmFRVoucher_design
         DesignReport()
     End Sub
     Sub DesignReport()
+        Try
         ' The report name is both the table queried and the template file name. Sorting by the
         ' first column descending makes row 0, whose Subject becomes the title, the row with the
         ' highest first-column value.
@@ -45,7 +46,6 @@ Public Class frmFRVoucher_design
         If Not FileAndText.FileHelper.FileExists(cFile) Then
             MessageBox.Show("Report Formate not exists.Plzz Reinstall Software.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
-        Try
             cmd = "Select * From Voucher_Miter_Trailer"
             Dim MdaRpt As New OleDb.OleDbDataAdapter(cmd, AppInfo.AppConfig.GetConnection())
             Dim mtblData As New DataTable

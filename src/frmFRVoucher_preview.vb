@@ -20,7 +20,7 @@ Public Class frmFRVoucher_preview
     ''' </summary>
     Dim strPrintFormat As String
     ''' <summary>
-    ''' Voucher IDs, each ending in "." (for example "A1.B2."). Text after the last "." is never
+    ''' Voucher IDs, each ending in "," (for example "A1,B2,"). Text after the last "," is never
     ''' read.
     ''' </summary>
     Dim strID As String
@@ -378,12 +378,12 @@ Public Class frmFRVoucher_preview
             Dim lngEndPosition As Long
             Dim strPK As String
             While strCurrentVoucherId.Length >= 1
-                ' InStr is 1-based. For "A1.B2." it returns 3, so the ID is the first 2
+                ' InStr is 1-based. For "A1,B2," it returns 3, so the ID is the first 2
                 ' characters, "A1".
-                lngEndPosition = InStr(strCurrentVoucherId, ".", CompareMethod.Binary)
+                lngEndPosition = InStr(strCurrentVoucherId, ",", CompareMethod.Binary)
                 If lngEndPosition <= 0 Then Exit While
                 strPK = StringHelper.TakeLeft(strCurrentVoucherId, CInt(lngEndPosition - 1))
-                ' An empty segment ("..") is skipped, but the loop still advances past it.
+                ' An empty segment (",,") is skipped, but the loop still advances past it.
                 If strPK.Length > 0 Then
 
                     Dim dt_DataConnection, dt_CheckAutoNumber As DataTable
@@ -451,9 +451,9 @@ Public Class frmFRVoucher_preview
                             dr("fld_ContactGender_Code") = dt_DataConnection.Rows(intRowCount - 1)("fld_ContactGender_Code")
                             dr("fld_Contact_Photo") = dt_DataConnection.Rows(intRowCount - 1)("fld_Contact_Photo")
                             dr("fld_Contact_Telephone") = dt_DataConnection.Rows(intRowCount - 1)("fld_Contact_Telephone")
-                            dr("fld_Date") = dr("fld_Date") & " " & InventoryData.GetDescription(CStr(dr("fld_InvoiceTime")))
+                            dr("fld_Date") = dr("fld_Date") & " " & InventoryData.GetDescription(ConversionUtilities.ToStringOrEmpty(dr("fld_InvoiceTime")))
                             dr("fld_Contact_Fax") = dt_DataConnection.Rows(intRowCount - 1)("fld_Contact_Fax")
-                            dr("fld_Price_IncludeVAT") = InventoryData.GetLabel(CStr(dr("fld_Price_IncludeVAT")))
+                            dr("fld_Price_IncludeVAT") = InventoryData.GetLabel(ConversionUtilities.ToStringOrEmpty(dr("fld_Price_IncludeVAT")))
                             dr("fld_Contact_Email") = dt_DataConnection.Rows(intRowCount - 1)("fld_Contact_Email")
                             dr("fld_Dispatched_To") = dt_DataConnection.Rows(intRowCount - 1)("fld_Dispatched_To")
                             dr("fld_Dispatched_By") = dt_DataConnection.Rows(intRowCount - 1)("fld_Dispatched_By")
@@ -520,7 +520,7 @@ Public Class frmFRVoucher_preview
                         dt.Merge(dt_CheckAutoNumber)
                     Next
                 End If
-                ' Drops the ID and its ".", so "A1.B2." becomes "B2.".
+                ' Drops the ID and its ",", so "A1,B2," becomes "B2,".
                 strCurrentVoucherId = StringHelper.TakeRight(strCurrentVoucherId, CInt(strCurrentVoucherId.Length - lngEndPosition))
             End While
 

@@ -178,9 +178,9 @@ Partial Public Class frmInventoryProfitData
 
             Dim mSelectedVoucherNumber As String = ""
             For Each mDGVR As DataGridViewRow In dgvVoucherList.SelectedRows
-                ' Only selected rows are collected, each followed by ";". For example, two rows
-                ' give "V001;V002;". With no selection the string stays empty.
-                mSelectedVoucherNumber = mSelectedVoucherNumber & mDGVR.Cells("ID").Value & ";"
+                ' Only selected rows are collected, each followed by ",". For example, two rows
+                ' give "V001,V002,". With no selection the string stays empty.
+                mSelectedVoucherNumber = mSelectedVoucherNumber & mDGVR.Cells("ID").Value & ","
             Next
             Dim mFrm As New frmFRVoucher_preview
             ' MdiParent must be set before Show for the preview to open inside the main window.

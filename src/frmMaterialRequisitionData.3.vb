@@ -19,7 +19,7 @@ Partial Public Class frmMaterialRequisitionData
                 ' Each selected voucher number is followed by a comma, so two rows give "A,B,"
                 ' with a trailing comma. With no rows selected the list stays empty and the
                 ' preview still opens.
-                VoucherNoList = VoucherNoList & dr.Cells("LaguTranNo").Value & ","
+                VoucherNoList = VoucherNoList & dr.Cells("VoucherID").Value & ","
             Next
 
             Dim fview As New frmFRVoucher_preview()
@@ -94,8 +94,8 @@ Partial Public Class frmMaterialRequisitionData
         Global.Common.VoucherService.PostFromList(Me.dgvVoucherList, Me.mDT_voucherMain, "VoucherID", "VoucherPoster", "fMaterialRequisitionData_post", False)
     End Sub
 
-    ' The print button and its first format preview the selected vouchers in format 1, as
-    ' format 2 does with its own report.
+    ' The print button and its first format preview the selected vouchers in the list's own
+    ' print format, the one format 2 uses and design opens.
     Private Sub PreviewVouchersFormat1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click, btnPrint_format1.Click
         If Global.Security.FlagTable.ReadFlag("fMaterialRequisitionData_print") = False Then
             MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -105,19 +105,19 @@ Partial Public Class frmMaterialRequisitionData
             If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
             Dim strVoucherList As String = ""
             For Each tmpRow As DataGridViewRow In Me.dgvVoucherList.SelectedRows
-                strVoucherList = strVoucherList & tmpRow.Cells("LaguTranNo").Value & ","
+                strVoucherList = strVoucherList & tmpRow.Cells("VoucherID").Value & ","
             Next
             Dim cFrm As New frmFRVoucher_preview
             cFrm.MdiParent = My.Forms.frmMain
             cFrm.Show()
-            cFrm.ShowVoucher("MaterialRequisitionData", strVoucherList)
+            cFrm.ShowVoucher("MaterialRequisitionList", strVoucherList)
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnPrint_format1_Click", MessageBoxIcon.Error, False)
         End Try
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        Dim cFrm As New frmFRVoucher_design("MaterialRequisitionData")
+        Dim cFrm As New frmFRVoucher_design("MaterialRequisitionList")
         cFrm.ShowDialog(Me)
     End Sub
 

@@ -92,8 +92,8 @@ Partial Public Class frmSellData
         Global.Common.VoucherService.PostFromList(Me.dgvVoucherList, Me.mDT_voucherMain, "Voucher_ID", "Voucher_Poster", "fSellData_post", False)
     End Sub
 
-    ' The print button and its first format preview the selected vouchers in format 1, as
-    ' format 2 does with its own report.
+    ' The print button and its first format preview the selected vouchers in the list's own
+    ' print format, the one format 2 uses and design opens.
     Private Sub PreviewVouchersFormat1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click, btnPrint_format1.Click
         If Global.Security.FlagTable.ReadFlag("fSellData_print") = False Then
             MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -108,14 +108,14 @@ Partial Public Class frmSellData
             Dim cFrm As New frmFRVoucher_preview
             cFrm.MdiParent = My.Forms.frmMain
             cFrm.Show()
-            cFrm.ShowVoucher("SellData", strVoucherList)
+            cFrm.ShowVoucher(StringResources.StringTable.GetString(687752), strVoucherList)
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnPrint_format1_Click", MessageBoxIcon.Error, False)
         End Try
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        Dim cFrm As New frmFRVoucher_design("SellData")
+        Dim cFrm As New frmFRVoucher_design(StringResources.StringTable.GetString(687752))
         cFrm.ShowDialog(Me)
     End Sub
 

@@ -2,6 +2,7 @@ Imports EasyWareHouseManagement
 
 ''' <summary>Report windows that read what the vouchers and periods hold, and the prints that reach the preview.</summary>
 Public Class PrintTests
+    Implements IDisposable
     Private Shared Sub Execute(ByVal sql As String)
         Using connection = AppInfo.AppConfig.GetConnection()
             Dim command = connection.CreateCommand()
@@ -10,9 +11,16 @@ Public Class PrintTests
         End Using
     End Sub
 
-    Private Shared Function PreviewRows(ByVal preview As Form) As Integer
-        Dim grid As DataGridView = FindGrid(preview)
-        Return If(grid Is Nothing, -1, grid.RowCount)
+    ''' <summary>The folders that the previews write their layouts into, beside the program (here the test runner).</summary>
+    Private Shared Sub MakeLayoutFolders()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Resource"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "English", "Report"))
+    End Sub
+
+    ''' <summary>The rows that a preview window of the main window shows (the stand-in's grid).</summary>
+    Private Shared Function PreviewRows(Of T As Form)() As DataTable
+        Dim preview As Form = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of T)().Single()
+        Return CType(FindGrid(preview).DataSource, DataTable)
     End Function
 
     Private Shared Function FindGrid(ByVal parent As Control) As DataGridView
@@ -61,5 +69,42 @@ Public Class PrintTests
             list.Show()
             Assert.Equal(2, list.dgvPeriodList.RowCount)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PayablesPrint_OpensThePreviewWithTheWindowsRows()
+        UseFreshDataFile()
+        Execute("INSERT INTO Object_money (OM_ID, OM_name) VALUES ('C1', 'Acme')")
+        MakeLayoutFolders()
+        AppUtilities.WarehouseHelpers.LoadThemeColors()
+        Using driver As New FormDriver, window As New frmMoney_payableReceivable
+            window.Show()
+            window.btnPrint.PerformClick()
+            Assert.Equal({"C1"}, PreviewRows(Of frmFRReport_preview)().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("OM_ID"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RequisitionPrint_OpensThePreviewOfTheTwoSelectedVouchers()
+        UseFreshDataFile()
+        For Each id As String In {"R1", "R2"}
+            Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (strStockVoucherID, dtmVoucherDate) VALUES ('" & id & "', '2026-03-01 00:00:00')")
+            Execute("INSERT INTO VoucherPrintView (fld_Voucher_ID, fld_Code, fld_Contact_Name) VALUES ('" & id & "', 'REQ', 'Workshop')")
+        Next
+        MakeLayoutFolders()
+        AppUtilities.WarehouseHelpers.LoadThemeColors() ' as the login does
+        Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST WHERE USER_NAME = 'admin'"))
+        Using driver As New FormDriver, list As New frmMaterialRequisitionData
+            list.Show()
+            list.LoadParameterVoucher("")
+            list.dgvVoucherList.SelectAll()
+            list.btnPrint.PerformClick()
+            Dim ids = PreviewRows(Of frmFRVoucher_preview)().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("fld_Voucher_ID"))).Distinct().OrderBy(Function(x) x)
+            Assert.Equal({"R1", "R2"}, ids)
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        My.MyProject.Forms.frmMain = Nothing
     End Sub
 End Class

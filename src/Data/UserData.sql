@@ -273,6 +273,29 @@ CREATE TABLE tblCRPFormatManagement (
 -- query tblCRPFormatManagement keeps (QueryMySQL).
 CREATE VIEW Report AS SELECT ReportName, QueryMySQL AS CommandText FROM tblCRPFormatManagement;
 
+-- The print formats whose names the code passes in plain text, in their plainest working form: a
+-- layout (L below) that holds only the data connection the previews repoint, which the FastReport
+-- stand-in loads and whose preview shows the registered rows.
+--   tblCRPFormatManagement (frmFRReport_preview): the report windows' prints, with the query of
+--   what the window shows. frmMoney_payableReceivable_detail's report name is hidden text.
+--   PrintFormat (frmFRVoucher_preview): the voucher lists' prints; their rows come from
+--   VoucherPrintView through ReportPrintView, 10 lines a page, one copy.
+--   The views named after a format are what frmFRVoucher_design reads ("select * from <format>",
+--   its Subject the title): the design of the purchase, finished-goods and requisition lists.
+INSERT INTO tblCRPFormatManagement (ReportName, [Description], QueryMySQL, MetaData, DefaultMetaData) VALUES
+    ('StockCurrentInventory', 'Current Inventory', 'SELECT * FROM DM_STOCK_HISTORY ORDER BY MaVat ASC', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>'),
+    ('rpt_moneyPayable.frx', 'Công nợ phải thu phải trả', 'SELECT * FROM Object_money', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>');
+INSERT INTO PrintFormat (PrintFormatName, PrintFormatCaption, PrintFormatFileString, PrintFormatFileDefault, RecordsInOnePage, Copies) VALUES
+    ('sp_sl_SimpleVoucher', 'Purchase in-stock', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', 10, 1),
+    ('VoucherID', 'Finished-goods in-stock', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', 10, 1),
+    ('MaterialRequisitionList', 'Material requisition', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', 10, 1),
+    ('GoodTransferData.frx', 'Goods transfer', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', 10, 1),
+    ('Осн. требование', 'Assemble / dismount', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', 10, 1),
+    ('TRN_InventoryProfitVoucherMain', 'Inventory profit', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', '<?xml version="1.0" encoding="utf-8"?><Report><Dictionary><OleDbDataConnection Name="Connection" ConnectionString=""/></Dictionary></Report>', 10, 1);
+CREATE VIEW sp_sl_SimpleVoucher AS SELECT 'Purchase in-stock' AS Subject, * FROM tb_voucherMain;
+CREATE VIEW VoucherID AS SELECT 'Finished-goods in-stock' AS Subject, * FROM tblStockVoucherMain;
+CREATE VIEW MaterialRequisitionList AS SELECT 'Material requisition' AS Subject, * FROM StockVoucher_13_VAT_OutStock_Main;
+
 -- Period: frmPeriodList.vb
 CREATE TABLE Period (
     iPeriod_GUID INTEGER PRIMARY KEY AUTOINCREMENT,
