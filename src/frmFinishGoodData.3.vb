@@ -119,8 +119,12 @@ Partial Public Class frmFinishGoodData
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        Dim cFrm As New frmFRVoucher_design("VoucherID")
-        cFrm.ShowDialog(Me)
+        ' Through the preview, whose Design stores the saved layout where Print reads it.
+        Dim cFrm As New frmFRVoucher_preview
+        cFrm.MdiParent = My.Forms.frmMain
+        cFrm.Show()
+        cFrm.ShowVoucher("VoucherID", "")
+        If Not cFrm.IsDisposed Then cFrm.btnDesignPrintFormat.PerformClick()
     End Sub
 
     Private Sub ShowHelpTip(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click

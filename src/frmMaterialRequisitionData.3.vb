@@ -117,8 +117,12 @@ Partial Public Class frmMaterialRequisitionData
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        Dim cFrm As New frmFRVoucher_design("MaterialRequisitionList")
-        cFrm.ShowDialog(Me)
+        ' Through the preview, whose Design stores the saved layout where Print reads it.
+        Dim cFrm As New frmFRVoucher_preview
+        cFrm.MdiParent = My.Forms.frmMain
+        cFrm.Show()
+        cFrm.ShowVoucher("MaterialRequisitionList", "")
+        If Not cFrm.IsDisposed Then cFrm.btnDesignPrintFormat.PerformClick()
     End Sub
 
     Private Sub ShowHelpTip(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click

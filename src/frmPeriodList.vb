@@ -37,6 +37,10 @@ Public Class frmPeriodList
             Dim da As New System.Data.OleDb.OleDbDataAdapter(strSQL, AppConfig.GetConnection())
             Dim dt As New DataTable
             da.Fill(dt)
+            dt.Columns.Add("iEncodedDFrom", GetType(Date))
+            For Each r As DataRow In dt.Rows
+                r("iEncodedDFrom") = DateHelper.GetEndOfMonth(CDate(r("dFrom")))
+            Next
             dgvPeriodList.DataSource = dt
             ' Column formatting runs after binding because the bound columns only exist once
             ' DataSource is set.
@@ -120,13 +124,14 @@ Public Class frmPeriodList
                 End If
                 e.Value = stempResult
             ElseIf Me.dgvPeriodList.Columns(e.ColumnIndex).Name = "dTo" Then
-                ' The dTo and dFrom cells read the dFrom cell of the same row.
-                If dgvPeriodList.Rows(e.RowIndex).Cells("dFrom").Value = CDate("01/01/2000") Then
+                ' The dTo and dFrom cells read the iEncodedDFrom cell of the same row, so that
+                ' column must stay in the grid for these rules to apply.
+                If dgvPeriodList.Rows(e.RowIndex).Cells("iEncodedDFrom").Value = CDate("01/01/2000") Then
                     e.Value = "Kỳ mặc định năm 2000"
                     Exit Sub
                 End If
             ElseIf Me.dgvPeriodList.Columns(e.ColumnIndex).Name = "dFrom" Then
-                If dgvPeriodList.Rows(e.RowIndex).Cells("dFrom").Value = CDate("01/01/2000") Then
+                If dgvPeriodList.Rows(e.RowIndex).Cells("iEncodedDFrom").Value = CDate("01/01/2000") Then
                     e.Value = ""
                     Exit Sub
                 End If

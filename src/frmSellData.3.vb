@@ -115,8 +115,12 @@ Partial Public Class frmSellData
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        Dim cFrm As New frmFRVoucher_design(StringResources.StringTable.GetString(687752))
-        cFrm.ShowDialog(Me)
+        ' Through the preview, whose Design stores the saved layout where Print reads it.
+        Dim cFrm As New frmFRVoucher_preview
+        cFrm.MdiParent = My.Forms.frmMain
+        cFrm.Show()
+        cFrm.ShowVoucher(StringResources.StringTable.GetString(687752), "")
+        If Not cFrm.IsDisposed Then cFrm.btnDesignPrintFormat.PerformClick()
     End Sub
 
     Private Sub ShowHelpTip(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click

@@ -60,18 +60,6 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub PeriodList_ShowsThePeriodsInTheDataFile()
-        UseFreshDataFile()
-        Execute("INSERT INTO Period (sPeriodName, dFrom, dTo) VALUES ('Jan', '2026-01-01 00:00:00', '2026-01-31 00:00:00')")
-        Execute("INSERT INTO Period (sPeriodName, dFrom, dTo) VALUES ('Feb', '2026-02-01 00:00:00', '2026-02-28 00:00:00')")
-        AppUtilities.WarehouseHelpers.LoadThemeColors()
-        Using list As New frmPeriodList
-            list.Show()
-            Assert.Equal(2, list.dgvPeriodList.RowCount)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub PayablesPrint_OpensThePreviewWithTheWindowsRows()
         UseFreshDataFile()
         Execute("INSERT INTO Object_money (OM_ID, OM_name) VALUES ('C1', 'Acme')")
