@@ -1,0 +1,353 @@
+Imports EasyWareHouseManagement
+Imports AppUtilities
+
+''' <summary>
+''' The jobs that run from the program's start: the data files at the login, the exit's backup and
+''' the restore, the users and passwords, contacts, employees, the operation log and the settings.
+''' </summary>
+Public Class JobTests
+    Implements IDisposable
+    Private ReadOnly dataFile As String
+
+    ''' <summary>A fresh data file, listed in a fresh system database, as Link leaves it.</summary>
+    Public Sub New()
+        dataFile = UseFreshDataFile()
+        AppInfo.AppConfig.SystemDatabasePath = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mdb")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "System.mdb"), AppInfo.AppConfig.SystemDatabasePath)
+        Execute("INSERT INTO USERDATAFILE (FILE_PATH) VALUES ('" & dataFile & "')", True)
+        WarehouseHelpers.SMNavigationForm = Nothing
+    End Sub
+
+    Private Shared Sub Execute(ByVal sql As String, Optional ByVal onSystemDatabase As Boolean = False)
+        Using connection = If(onSystemDatabase, AppInfo.AppConfig.GetConnectionSQL(), AppInfo.AppConfig.GetConnection())
+            Dim command = connection.CreateCommand()
+            command.CommandText = sql
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Function SystemQuery(ByVal sql As String) As DataTable
+        Dim table As New DataTable
+        Using connection = AppInfo.AppConfig.GetConnectionSQL()
+            Dim command = connection.CreateCommand()
+            command.CommandText = sql
+            table.Load(command.ExecuteReader())
+        End Using
+        Return table
+    End Function
+
+    Private Shared Function Column(ByVal table As DataTable) As Object()
+        Return table.Rows.Cast(Of DataRow)().Select(Function(r) r(0)).ToArray()
+    End Function
+
+    ''' <summary>Logs in; after a login the dialog is closed with its close box, as the README says (under Mono the loaders' message box keeps it on screen).</summary>
+    Private Shared Sub LogIn(ByVal dialog As Form, ByVal user As String, ByVal password As String)
+        Dim f As frmSMLogin = CType(dialog, frmSMLogin)
+        f.txtUserName.Text = user
+        f.txtPassword.Text = password
+        f.btnLogin.PerformClick()
+        If WarehouseHelpers.SMNavigationForm IsNot Nothing Then FormDriver.WaitFor(Function()
+                                                                                  f.Close()
+                                                                                  Return Not f.Visible
+                                                                              End Function)
+    End Sub
+
+    ''' <summary>Starts the main window as the program does; its login dialog gets the driver's action.</summary>
+    Private Shared Function StartProgram(ByVal driver As FormDriver, ByVal user As String, ByVal password As String) As frmSMNavigation
+        My.MyProject.Forms.frmMain = Nothing
+        WarehouseHelpers.SMNavigationForm = Nothing
+        If user IsNot Nothing Then driver.On("frmSMLogin", Sub(dialog) LogIn(dialog, user, password))
+        My.MyProject.Forms.frmMain.Show()
+        Assert.True(FormDriver.WaitFor(Function() WarehouseHelpers.SMNavigationForm IsNot Nothing AndAlso WarehouseHelpers.SMNavigationForm.Visible))
+        Return WarehouseHelpers.SMNavigationForm
+    End Function
+
+    ''' <summary>Answers a question box with its Yes button (Mono's message box is a form); other boxes are closed.</summary>
+    Private Shared Sub AnswerYes(ByVal box As Form)
+        Dim yes As Button = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Yes")
+        If yes Is Nothing Then box.Close() Else yes.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub DataFiles_LinkRefusesAnEmptyPath_AddsAnExistingFile_AndYesRemovesAnEntry()
+        Dim other As String = UseFreshDataFile()
+        Dim emptyRefused As Boolean = False
+        Dim listedAfterLink As Object() = Nothing
+        Dim done As Boolean = False
+        Using driver As New FormDriver()
+            driver.On("MessageBoxForm", AddressOf AnswerYes)
+            driver.On("frmSMUserDataFile_link", Sub(dialog)
+                                                    Dim link As frmSMUserDataFile_link = CType(dialog, frmSMUserDataFile_link)
+                                                    link.btnOK.PerformClick()
+                                                    emptyRefused = link.Visible
+                                                    link.txtDataFile.Text = other
+                                                    link.btnOK.PerformClick()
+                                                End Sub)
+            driver.On("frmSMLogin", Sub(dialog)
+                                        Dim login As frmSMLogin = CType(dialog, frmSMLogin)
+                                        login.btnLink.PerformClick()
+                                        listedAfterLink = Column(SystemQuery("SELECT FILE_PATH FROM USERDATAFILE"))
+                                        Dim row As DataGridViewRow = login.dgvDBList.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("FILE_PATH").Value) = other)
+                                        login.dgvDBList.CurrentCell = row.Cells("FILE_PATH")
+                                        login.btnDeleteFromList.PerformClick()
+                                        login.Close()
+                                        done = True
+                                    End Sub)
+            My.MyProject.Forms.frmMain.Show()
+            Assert.True(FormDriver.WaitFor(Function() done))
+        End Using
+        Assert.True(emptyRefused)
+        Assert.Equal(New Object() {dataFile, other}, listedAfterLink)
+        Assert.Equal(New Object() {dataFile}, Column(SystemQuery("SELECT FILE_PATH FROM USERDATAFILE")))
+    End Sub
+
+    <Fact>
+    Public Sub Exit_BackupWritesAFileHoldingTheDataFilesRows()
+        Execute("INSERT INTO Contact (Contact_ID, ContactName) VALUES (1, 'Acme')")
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Using driver As New FormDriver()
+            driver.On("frmSMExit", Sub(dialog)
+                                       Dim f As frmSMExit = CType(dialog, frmSMExit)
+                                       f.txtBackupPath.Text = folder
+                                       f.txtBackupFileName.Text = "stock"
+                                       f.btnBackup.PerformClick()
+                                       f.btnExit.PerformClick()
+                                   End Sub)
+            StartProgram(driver, "admin", "admin")
+            My.MyProject.Forms.frmMain.Close()
+        End Using
+        AppInfo.AppConfig.ConnectionString = IO.Path.Combine(folder, "stock.sdf")
+        Assert.Equal(New Object() {"Acme"}, Column(Query("SELECT ContactName FROM Contact")))
+        Assert.Equal(New Object() {"admin"}, Column(Query("SELECT USER_NAME FROM USER_LIST")))
+    End Sub
+
+    <Fact>
+    Public Sub Restore_BringsBackTheDataAsTheBackupHeldIt()
+        Execute("INSERT INTO Contact (Contact_ID, ContactName) VALUES (1, 'Acme')")
+        Dim backup As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".sdf")
+        IO.File.Copy(dataFile, backup)
+        Execute("DELETE FROM Contact")
+        Using driver As New FormDriver()
+            driver.On("MessageBoxForm", AddressOf AnswerYes)
+            driver.On("frmSMRestoreImportData", Sub(dialog)
+                                                    Dim f As frmSMRestoreImportData = CType(dialog, frmSMRestoreImportData)
+                                                    f.txtBackupFile.Text = backup
+                                                    f.btnRestore.PerformClick()
+                                                End Sub)
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button00)
+        End Using
+        Assert.Equal(New Object() {"Acme"}, Column(Query("SELECT ContactName FROM Contact")))
+    End Sub
+
+    <Fact>
+    Public Sub NewUser_RefusesAnEmptyName_AndTheNewUserLogsIn()
+        Dim emptyRefused As Boolean = False
+        Using driver As New FormDriver()
+            driver.On("frmSMUserPermission", Sub(dialog)
+                                                 CType(dialog, frmSMUserPermission).btnNewUser.PerformClick()
+                                                 dialog.Close()
+                                             End Sub)
+            driver.On("frmSMUserPermission_new", Sub(dialog)
+                                                     Dim f As frmSMUserPermission_new = CType(dialog, frmSMUserPermission_new)
+                                                     f.txtPassword.Text = "pw"
+                                                     f.txtConfirmPassword.Text = "pw"
+                                                     f.btnSave.PerformClick()
+                                                     emptyRefused = f.Visible
+                                                     f.txtUserName.Text = "clerk"
+                                                     f.btnSave.PerformClick()
+                                                 End Sub)
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button54)
+            Assert.True(emptyRefused)
+            StartProgram(driver, "clerk", "pw")
+        End Using
+        Assert.Equal("clerk", Security.FlagTable.Status)
+    End Sub
+
+    <Fact>
+    Public Sub ResetPassword_TheNewPasswordLogsIn_TheOldOneIsRefused()
+        Dim oldRefused As Boolean = False
+        Using driver As New FormDriver()
+            driver.On("frmSMUserPermission_resetPassword", Sub(dialog)
+                                                               Dim f As frmSMUserPermission_resetPassword = CType(dialog, frmSMUserPermission_resetPassword)
+                                                               f.txtPassword.Text = "new"
+                                                               f.txtConfirmPassword.Text = "new"
+                                                               f.btnSave.PerformClick()
+                                                           End Sub)
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button56)
+            driver.On("frmSMLogin", Sub(dialog)
+                                        LogIn(dialog, "admin", "admin")
+                                        oldRefused = dialog.Visible
+                                        LogIn(dialog, "admin", "new")
+                                    End Sub)
+            StartProgram(driver, Nothing, Nothing)
+        End Using
+        Assert.True(oldRefused)
+        Assert.Equal("admin", Security.FlagTable.Status)
+    End Sub
+
+    <Fact>
+    Public Sub Contacts_NewRefusesAnEmptyName_NewEditAndDeleteReachTheContactTable()
+        Dim emptyRefused As Boolean = False
+        Using driver As New FormDriver()
+            driver.On("MessageBoxForm", AddressOf AnswerYes)
+            driver.On("frmContact_edit", Sub(dialog)
+                                             Dim f As frmContact_edit = CType(dialog, frmContact_edit)
+                                             If f.strContactUnitName.ReadOnly Then
+                                                 f.strAddress.Text = "2 Quay Street"
+                                             Else
+                                                 f.btnSave.PerformClick()
+                                                 emptyRefused = f.Visible
+                                                 f.strContactUnitName.Text = "Acme"
+                                             End If
+                                             f.btnSave.PerformClick()
+                                         End Sub)
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button48)
+            Dim list As frmContact = WarehouseHelpers.ContactForm
+            list.btnNew.PerformClick()
+            Assert.True(emptyRefused)
+            Assert.Equal(New Object() {"Acme"}, Column(Query("SELECT ContactName FROM Contact")))
+            list.dgvDBList.CurrentCell = list.dgvDBList.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+            list.btnEdit.PerformClick()
+            Assert.Equal(New Object() {"2 Quay Street"}, Column(Query("SELECT Address FROM Contact")))
+            list.btnDelete.PerformClick()
+            Assert.Empty(Query("SELECT * FROM Contact").Rows)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Employees_ANewEmployeeIsSaved_ARenameToATakenNameIsRefused()
+        Execute("INSERT INTO Employee (EmployeeName) VALUES ('Ann')")
+        Execute("INSERT INTO Employee (EmployeeName) VALUES ('Bob')")
+        Using driver As New FormDriver()
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
+            Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
+            ' A row entered in the grid goes into the bound table (under Mono, the grid's new row does not take typed text).
+            EmployeeData.EmployeeNotifier.dt.Rows.Add("Cid")
+            screen.btnSave.PerformClick()
+            Assert.Equal(New Object() {"Ann", "Bob", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+            ' Bob's name typed over with Ann's, then Save.
+            Dim grid As DataGridView = screen.dgvDBList
+            grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value & "") = "Bob").Cells(0)
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = "Ann"
+            driver.Messages.Clear()
+            screen.btnSave.PerformClick()
+            Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0))
+            Assert.Equal(AppInfo.AppConfig.AppTitle & ": Phát hiện dữ liệu nhập sai", driver.Messages.Single().Trim())
+            Assert.Equal(New Object() {"Ann", "Bob", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OperationLog_ClearOnYesEmptiesIt_AndLogsTheClearing()
+        Using driver As New FormDriver()
+            driver.On("MessageBoxForm", AddressOf AnswerYes)
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button51)
+            Dim screen As frmSMOperationLog = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmSMOperationLog)().Single()
+            Assert.Equal(New Object() {"frmDBField"}, Column(Query("SELECT Operation FROM View_OperatorLog")))
+            screen.btnClear.PerformClick()
+            Assert.Equal(New Object() {"資料清除成功 !"}, Column(Query("SELECT Operation FROM View_OperatorLog")))
+            Assert.Equal(1, screen.dgvDBList.RowCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Settings_ACompanyNameAndVatRateAreStored_AndShownWhenTheScreenOpensAgain()
+        Dim shown As String() = Nothing
+        Using driver As New FormDriver()
+            driver.On("frmSMSetting", Sub(dialog)
+                                          Dim f As frmSMSetting = CType(dialog, frmSMSetting)
+                                          f.txtCompanyName.Text = "Acme Trading"
+                                          f.txtTaxRate.Text = "8"
+                                          f.btnSave.PerformClick()
+                                      End Sub)
+            Dim navigation As frmSMNavigation = StartProgram(driver, "admin", "admin")
+            FormDriver.Click(navigation.Button53)
+            driver.On("frmSMSetting", Sub(dialog)
+                                          Dim f As frmSMSetting = CType(dialog, frmSMSetting)
+                                          shown = {f.txtCompanyName.Text, f.txtTaxRate.Text}
+                                          f.Close()
+                                      End Sub)
+            FormDriver.Click(navigation.Button53)
+        End Using
+        Assert.Equal(New Object() {"Acme Trading", 8.0}, SystemQuery("SELECT Company_Name, Tax_Rate FROM SYSTEM_SETTING").Rows(0).ItemArray)
+        Assert.Equal({"Acme Trading", "8"}, shown)
+    End Sub
+
+    ''' <summary>Ten bolts bought in January (a purchase holds no price), four sold in February at 5, three issued to the workshop in March.</summary>
+    Private Shared Sub BuyTenSellFourIssueThree()
+        Execute("INSERT INTO tb_voucherMain (strStockVoucherID, dtmQTDate, strInStockName, strInSource) VALUES ('P1', '2026-01-05 00:00:00', 'Main', 'Supplier')")
+        Execute("INSERT INTO tb_StockVoucherDetail (strStockVoucherID, dtmQTDate, strInStockName, QTNO, ProductName, Quantity) VALUES ('P1', '2026-01-05 00:00:00', 'Main', 'M1', 'Bolt', 10)")
+        Execute("INSERT INTO Stock_Voucher (Voucher_ID, Voucher_Date, Voucher_Sell_Target) VALUES ('S1', '2026-02-01 00:00:00', 'Customer')")
+        Execute("INSERT INTO Stock_Voucher_Detail (Voucher_ID, Voucher_Date, Voucher_Based_On_Customer, Item_Code, Input_Item_Name, Quantity_Plan, UnitPrice, TotalAmount) VALUES ('S1', '2026-02-01 00:00:00', 'Main', 'M1', 'Bolt', 4, 5, 20)")
+        Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (VoucherID, strStockVoucherID, dtmVoucherDate, strOutStockName, strOutTarget) VALUES ('R1', 'R1', '2026-03-01 00:00:00', 'Main', 'Workshop')")
+        Execute("INSERT INTO StockVoucher_14_VAT_OutStock_Sub (strStockVoucherID, dtmVoucherDate, strOutStockName, strProductID, strProductName, intIn_Count, intOut_Count) VALUES ('R1', '2026-03-01 00:00:00', 'Main', 'M1', 'Bolt', 0, 3)")
+    End Sub
+
+    ''' <summary>Opens a stock report from the navigation; its filter dialog gets the action. Answers the grid's rows as "column=value ..." texts.</summary>
+    Private Shared Function Report(Of T As frmStockReport)(ByVal open As Func(Of frmSMNavigation, Control), ByVal filter As String, ByVal fill As Action(Of Form), ByVal columns As String()) As String()
+        BuyTenSellFourIssueThree()
+        Using driver As New FormDriver()
+            driver.On(filter, fill)
+            FormDriver.Click(open(StartProgram(driver, "admin", "admin")))
+            Dim table As DataTable = CType(My.MyProject.Forms.frmMain.MdiChildren.OfType(Of T)().Single().dgvDataList.DataSource, DataTable)
+            Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", columns.Select(Function(c) c & "=" & CStr(r(c))))).ToArray()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub InOutDetail_TheOutDirectionShowsTheSaleAndTheRequisition()
+        Dim rows As String() = Report(Of frmStockInOutDetail)(Function(n) n.Button83, "frmStockInOutDetail_filter",
+            Sub(dialog)
+                Dim f As frmStockInOutDetail_filter = CType(dialog, frmStockInOutDetail_filter)
+                f.comboStartDate.Text = "2026/01/01"
+                f.comboEndDate.Text = "2026/12/31"
+                f.cbIncludeUnpostVoucher.Checked = True
+                f.comboDirection.Text = "出庫方向"
+                f.btnFilter.PerformClick()
+            End Sub, {"VoucherID", "InQty", "OutQty"})
+        Assert.Equal({"VoucherID=S1 InQty=0 OutQty=4", "VoucherID=R1 InQty=0 OutQty=3"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub OutStockCost_CostsTheSaleAndTheRequisitionAtTheAverageInPrice()
+        Dim rows As String() = Report(Of frmStockOutCost)(Function(n) n.Button88, "frmStockOutCost_filter",
+            Sub(dialog)
+                Dim f As frmStockOutCost_filter = CType(dialog, frmStockOutCost_filter)
+                f.comboStartDate.Text = "2026/01/01"
+                f.comboEndDate.Text = "2026/12/31"
+                f.btnFilter.PerformClick()
+            End Sub, {"VoucherID", "OutTarget", "OutQty", "UnitCost", "Cost"})
+        Assert.Equal({"VoucherID=S1 OutTarget=Customer OutQty=4 UnitCost=0 Cost=0", "VoucherID=R1 OutTarget=Workshop OutQty=3 UnitCost=0 Cost=0"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub SellCostProfit_TheSaleLessItsCost()
+        Dim rows As String() = Report(Of frmSellCostProfit)(Function(n) n.Button86, "frmSellCostProfit_filter",
+            Sub(dialog)
+                Dim f As frmSellCostProfit_filter = CType(dialog, frmSellCostProfit_filter)
+                f.comboStartDate.Text = "2026/01/01"
+                f.comboEndDate.Text = "2026/12/31"
+                f.btnFilter.PerformClick()
+            End Sub, {"VoucherID", "OutQty", "Cost", "Amount", "Profit"})
+        Assert.Equal({"VoucherID=S1 OutQty=4 Cost=0 Amount=20 Profit=20"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub RequisitionCost_CostsTheRequisitionOnly()
+        Dim rows As String() = Report(Of frmMaterialRequisitionCost)(Function(n) n.Button87, "frmMaterialRequisitionCost_filter",
+            Sub(dialog)
+                Dim f As frmMaterialRequisitionCost_filter = CType(dialog, frmMaterialRequisitionCost_filter)
+                f.comboStartDate.Text = "2026/01/01"
+                f.comboEndDate.Text = "2026/12/31"
+                f.btnFilter.PerformClick()
+            End Sub, {"VoucherID", "OutTarget", "OutQty", "Cost"})
+        Assert.Equal({"VoucherID=R1 OutTarget=Workshop OutQty=3 Cost=0"}, rows)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        My.MyProject.Forms.frmMain = Nothing
+        AppInfo.AppConfig.FlagCloseSqlCe = False
+    End Sub
+End Class
