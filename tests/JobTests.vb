@@ -58,7 +58,7 @@ Public Class JobTests
         WarehouseHelpers.SMNavigationForm = Nothing
         If user IsNot Nothing Then driver.On("frmSMLogin", Sub(dialog) LogIn(dialog, user, password))
         My.MyProject.Forms.frmMain.Show()
-        Assert.True(FormDriver.WaitFor(Function() WarehouseHelpers.SMNavigationForm IsNot Nothing AndAlso WarehouseHelpers.SMNavigationForm.Visible))
+        Assert.True(FormDriver.WaitFor(Function() WarehouseHelpers.SMNavigationForm IsNot Nothing AndAlso WarehouseHelpers.SMNavigationForm.Visible), "no login reached the navigation")
         Return WarehouseHelpers.SMNavigationForm
     End Function
 
@@ -87,16 +87,18 @@ Public Class JobTests
                                         Dim login As frmSMLogin = CType(dialog, frmSMLogin)
                                         login.btnLink.PerformClick()
                                         listedAfterLink = Column(SystemQuery("SELECT FILE_PATH FROM USERDATAFILE"))
-                                        Dim row As DataGridViewRow = login.dgvDBList.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("FILE_PATH").Value) = other)
-                                        login.dgvDBList.CurrentCell = row.Cells("FILE_PATH")
-                                        login.btnDeleteFromList.PerformClick()
+                                        Dim row As DataGridViewRow = login.dgvDBList.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) Equals(r.Cells("FILE_PATH").Value, other))
+                                        If row IsNot Nothing Then
+                                            login.dgvDBList.CurrentCell = row.Cells("FILE_PATH")
+                                            login.btnDeleteFromList.PerformClick()
+                                        End If
                                         login.Close()
                                         done = True
                                     End Sub)
             My.MyProject.Forms.frmMain.Show()
-            Assert.True(FormDriver.WaitFor(Function() done))
+            Assert.True(FormDriver.WaitFor(Function() done), "the login dialog's steps did not finish")
         End Using
-        Assert.True(emptyRefused)
+        Assert.True(emptyRefused, "Link took an empty path")
         Assert.Equal(New Object() {dataFile, other}, listedAfterLink)
         Assert.Equal(New Object() {dataFile}, Column(SystemQuery("SELECT FILE_PATH FROM USERDATAFILE")))
     End Sub
@@ -158,7 +160,7 @@ Public Class JobTests
                                                      f.btnSave.PerformClick()
                                                  End Sub)
             FormDriver.Click(StartProgram(driver, "admin", "admin").Button54)
-            Assert.True(emptyRefused)
+            Assert.True(emptyRefused, "a user without a name was taken")
             StartProgram(driver, "clerk", "pw")
         End Using
         Assert.Equal("clerk", Security.FlagTable.Status)
@@ -182,7 +184,7 @@ Public Class JobTests
                                     End Sub)
             StartProgram(driver, Nothing, Nothing)
         End Using
-        Assert.True(oldRefused)
+        Assert.True(oldRefused, "the old password logged in")
         Assert.Equal("admin", Security.FlagTable.Status)
     End Sub
 
@@ -205,7 +207,7 @@ Public Class JobTests
             FormDriver.Click(StartProgram(driver, "admin", "admin").Button48)
             Dim list As frmContact = WarehouseHelpers.ContactForm
             list.btnNew.PerformClick()
-            Assert.True(emptyRefused)
+            Assert.True(emptyRefused, "a contact without a name was taken")
             Assert.Equal(New Object() {"Acme"}, Column(Query("SELECT ContactName FROM Contact")))
             list.dgvDBList.CurrentCell = list.dgvDBList.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
             list.btnEdit.PerformClick()
@@ -233,7 +235,7 @@ Public Class JobTests
             grid.EditingControl.Text = "Ann"
             driver.Messages.Clear()
             screen.btnSave.PerformClick()
-            Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0))
+            Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0), "no message")
             Assert.Equal(AppInfo.AppConfig.AppTitle & ": Phát hiện dữ liệu nhập sai", driver.Messages.Single().Trim())
             Assert.Equal(New Object() {"Ann", "Bob", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
         End Using
