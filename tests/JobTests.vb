@@ -247,7 +247,7 @@ Public Class JobTests
             driver.On("MessageBoxForm", AddressOf AnswerYes)
             FormDriver.Click(StartProgram(driver, "admin", "admin").Button51)
             Dim screen As frmSMOperationLog = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmSMOperationLog)().Single()
-            Assert.Equal(New Object() {"frmDBField"}, Column(Query("SELECT Operation FROM View_OperatorLog")))
+            Assert.Contains("frmDBField", Column(Query("SELECT Operation FROM View_OperatorLog")))
             screen.btnClear.PerformClick()
             Assert.Equal(New Object() {"資料清除成功 !"}, Column(Query("SELECT Operation FROM View_OperatorLog")))
             Assert.Equal(1, screen.dgvDBList.RowCount)

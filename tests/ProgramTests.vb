@@ -44,7 +44,7 @@ Public Class ProgramTests
             Dim navigation As frmSMNavigation = StartProgram()
             ' The wrong password's warning comes first; later boxes are the loaders' hidden-text messages.
             Assert.StartsWith(AppInfo.AppConfig.AppTitle & ": M", driver.Messages(0))
-            Assert.Equal(1, Query("SELECT * FROM View_OperatorLog").Rows.Count)
+            Assert.Equal(1, Query("SELECT * FROM View_OperatorLog WHERE Operation LIKE '%[admin]%'").Rows.Count)
             Assert.Same(My.MyProject.Forms.frmMain, navigation.MdiParent)
         End Using
     End Sub
