@@ -27,9 +27,9 @@ Partial Public Class frmFinishGoodData_edit
             ' 3, rows 3 and 2 trade values. A column missing from this list stays with its old
             ' row, and strStockVoucherID and boolIsLocked are never swapped.
             Dim StoreValue As Object
-            StoreValue = dgvVoucherContent.Rows(crIndex).Cells("strMaterialID").Value
-            dgvVoucherContent.Rows(crIndex).Cells("strMaterialID").Value = dgvVoucherContent.Rows(pI).Cells("strMaterialID").Value
-            dgvVoucherContent.Rows(pI).Cells("strMaterialID").Value = StoreValue
+            StoreValue = dgvVoucherContent.Rows(crIndex).Cells("sparePartID").Value
+            dgvVoucherContent.Rows(crIndex).Cells("sparePartID").Value = dgvVoucherContent.Rows(pI).Cells("sparePartID").Value
+            dgvVoucherContent.Rows(pI).Cells("sparePartID").Value = StoreValue
 
 
             StoreValue = dgvVoucherContent.Rows(crIndex).Cells("strMaterialName").Value
@@ -76,9 +76,9 @@ Partial Public Class frmFinishGoodData_edit
             dgvVoucherContent.Rows(pI).Cells("strWareHouseName").Value = StoreValue
 
 
-            StoreValue = dgvVoucherContent.Rows(crIndex).Cells("dbMaterialQuantity").Value
-            dgvVoucherContent.Rows(crIndex).Cells("dbMaterialQuantity").Value = dgvVoucherContent.Rows(pI).Cells("dbMaterialQuantity").Value
-            dgvVoucherContent.Rows(pI).Cells("dbMaterialQuantity").Value = StoreValue
+            StoreValue = dgvVoucherContent.Rows(crIndex).Cells("qty").Value
+            dgvVoucherContent.Rows(crIndex).Cells("qty").Value = dgvVoucherContent.Rows(pI).Cells("qty").Value
+            dgvVoucherContent.Rows(pI).Cells("qty").Value = StoreValue
 
 
             StoreValue = dgvVoucherContent.Rows(crIndex).Cells("dbConvertedQuantity").Value
@@ -93,7 +93,7 @@ Partial Public Class frmFinishGoodData_edit
             ' The current cell moves to the upper row so the moved line stays selected. A failure
             ' here is ignored, because the swap has already happened.
             Try
-                dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(pI).Cells("strMaterialID")
+                dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(pI).Cells("sparePartID")
             Catch
 
             End Try
@@ -109,7 +109,7 @@ Partial Public Class frmFinishGoodData_edit
             If dgvVoucherContent.CurrentRow.Index = dgvVoucherContent.NewRowIndex Then GoTo Skip
             ' A line with no material code and a zero quantity is removed without asking. Any
             ' other line needs a Yes.
-            If DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.CurrentRow.Cells("strMaterialID").Value) = "" And DataHelpers.ConversionUtilities.ToDoubleOrZero(dgvVoucherContent.CurrentRow.Cells("dbMaterialQuantity").Value) = 0 Then GoTo RemoveRow
+            If DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.CurrentRow.Cells("sparePartID").Value) = "" And DataHelpers.ConversionUtilities.ToDoubleOrZero(dgvVoucherContent.CurrentRow.Cells("qty").Value) = 0 Then GoTo RemoveRow
 
             If MessageBox.Show("Can you identify that you would like to remove this material from the voucher?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                 Exit Sub
@@ -126,8 +126,8 @@ Skip:
         Try
             ' Only the shown value changes. The cell keeps the material code, and the lookup runs
             ' on every repaint of the cell.
-            If dgvVoucherContent.Columns(m.ColumnIndex).Name = "strMaterialID" And m.RowIndex <> dgvVoucherContent.NewRowIndex Then
-                Dim strMaterialID As String = DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.Rows(m.RowIndex).Cells("strMaterialID").Value)
+            If dgvVoucherContent.Columns(m.ColumnIndex).Name = "sparePartID" And m.RowIndex <> dgvVoucherContent.NewRowIndex Then
+                Dim strMaterialID As String = DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.Rows(m.RowIndex).Cells("sparePartID").Value)
                 If strMaterialID = "" Then
                     Exit Sub
                 Else
@@ -178,10 +178,10 @@ Skip:
                 CellEditor = CType(m.Control, DataGridViewTextBoxEditingControl)
                 ' The grid reuses one editing control for many cells, so both handlers are removed
                 ' first; otherwise each edit would attach them again and every keystroke would
-                ' fire them once per earlier edit. Only the strMaterialID column gets them back.
+                ' fire them once per earlier edit. Only the sparePartID column gets them back.
                 RemoveHandler CellEditor.TextChanged, AddressOf FilterMaterials
                 RemoveHandler CellEditor.KeyDown, AddressOf HandleEditorKeyDown
-                If dgv.CurrentCell.OwningColumn.Name = "strMaterialID" Then
+                If dgv.CurrentCell.OwningColumn.Name = "sparePartID" Then
                     AddHandler CellEditor.TextChanged, AddressOf FilterMaterials
                     AddHandler CellEditor.KeyDown, AddressOf HandleEditorKeyDown
                     ' The popup works on a copy, so the scores written into UnsignedSearchString
@@ -211,7 +211,7 @@ Skip:
                     AppUtilities.WarehouseHelpers.ApplyCompactGridStyle(dgvMaterialList)
                     AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvMaterialList)
                 Else
-                    ' The lookup list belongs only to the strMaterialID column, so it is hidden
+                    ' The lookup list belongs only to the sparePartID column, so it is hidden
                     ' for any other column.
                     dgvMaterialList.Visible = False
                 End If

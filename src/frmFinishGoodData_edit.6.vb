@@ -11,7 +11,7 @@ Partial Public Class frmFinishGoodData_edit
 
     ' The line columns this part names, joined to the columns of the lines the grid is bound to
     ' (tblStockVoucherSub) and of the material list (InventoryData.StockTable).
-    Private colItemCode As New DataGridViewTextBoxColumn With {.Name = "strMaterialID"}
+    Private colItemCode As New DataGridViewTextBoxColumn With {.Name = "sparePartID"}
     Private colItemCode_Ref As New DataGridViewTextBoxColumn With {.Name = "strMaterialID"}
     Private colItemNameVi As New DataGridViewTextBoxColumn With {.Name = "strMaterialName"}
     Private colItemNameVi_Ref As New DataGridViewTextBoxColumn With {.Name = "strMaterialName"}

@@ -164,7 +164,7 @@ Partial Public Class frmInventoryLossData
 
         Try
 
-            Dim strQuery As String = "SELECT * FROM " & VoucherTable & " WHERE StockVoucherID = '" & strVoucherID.Replace("'", "''") & "' ORDER BY StockVoucherID,DetailID ASC"
+            Dim strQuery As String = "SELECT * FROM view_inventoryLossData WHERE StockVoucherID = '" & strVoucherID.Replace("'", "''") & "' ORDER BY StockVoucherID,DetailID ASC"
 
             mDA_voucherSub = New OleDbDataAdapter(strQuery, AppInfo.AppConfig.GetConnection())
 
@@ -222,7 +222,7 @@ Partial Public Class frmInventoryLossData
             strVoucherMaker.Text = ""
             strVoucherPoster.Text = ""
 
-            Dim strQuery As String = "SELECT * FROM " & VoucherTable & " WHERE True=False"
+            Dim strQuery As String = "SELECT * FROM view_inventoryLossData WHERE True=False"
 
             mDA_voucherSub = New OleDbDataAdapter(strQuery, AppInfo.AppConfig.GetConnection())
 

@@ -2,8 +2,9 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmInventoryLossData
     Inherits System.Windows.Forms.Form
 
-    ' The list reads the view that joins the loss voucher's header and lines (src/Data/UserData.sql).
-    Private Const VoucherTable As String = "view_inventoryLossData"
+    ' The list reads the loss vouchers' headers, one row per voucher (src/Data/UserData.sql); its
+    ' lines grid reads view_inventoryLossData, as the export does.
+    Private Const VoucherTable As String = "view_inventoryLossList"
 
     Private Const sHelpTipContent As String = "Nhấp chuột phải vào tiêu đề cột để ẩn hoặc hiện cột đó."
 

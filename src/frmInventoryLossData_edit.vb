@@ -321,13 +321,13 @@ Public Class frmInventoryLossData_edit
             Dim newRowMain = AppUtilities.WarehouseHelpers.VoucherProperty.mDT_voucherMain.NewRow
             '=========================voucher property
             newRowMain("StockVoucherID") = Me.strStockVoucherID.Text
-            newRowMain("ShippingDate") = CDate(Me.dtmVoucherDate.Text)
-            newRowMain("OutStockName") = Me.strOutStockName.Text
+            newRowMain("StockVoucherDate") = CDate(Me.dtmVoucherDate.Text)
+            newRowMain("LossWarehouse") = Me.strOutStockName.Text
             newRowMain("RelateStockName") = gstrLossStockName
             newRowMain("VoucherType") = gstrLossVoucherName
-            newRowMain("RelateEmployeeName") = Me.strRelateEmployee.Text
+            newRowMain("RelateEmployee") = Me.strRelateEmployee.Text
             newRowMain("Remark") = Me.strRemark.Text
-            newRowMain("VoucherMakerName") = Security.FlagTable.Status
+            newRowMain("VoucherMaker") = Security.FlagTable.Status
             newRowMain("insert_time") = Now
 
             '==========================================================
@@ -440,13 +440,13 @@ Public Class frmInventoryLossData_edit
             For Each mRow As DataRow In AppUtilities.WarehouseHelpers.VoucherProperty.mDT_voucherMain.Rows
                 If mRow("StockVoucherID") = AppUtilities.WarehouseHelpers.VoucherProperty.strStockVoucherID.Text Then
                     mRow("StockVoucherID") = Me.strStockVoucherID.Text
-                    mRow("ShippingDate") = CDate(Me.dtmVoucherDate.Text)
-                    mRow("OutStockName") = Me.strOutStockName.Text
+                    mRow("StockVoucherDate") = CDate(Me.dtmVoucherDate.Text)
+                    mRow("LossWarehouse") = Me.strOutStockName.Text
                     mRow("RelateStockName") = gstrLossStockName
                     mRow("VoucherType") = gstrLossVoucherName
-                    mRow("RelateEmployeeName") = Me.strRelateEmployee.Text
+                    mRow("RelateEmployee") = Me.strRelateEmployee.Text
                     mRow("Remark") = Me.strRemark.Text
-                    mRow("VoucherMakerName") = Security.FlagTable.Status
+                    mRow("VoucherMaker") = Security.FlagTable.Status
                     AppUtilities.WarehouseHelpers.VoucherProperty.mDT_voucherMain.AcceptChanges()
                 End If
             Next

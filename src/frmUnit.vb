@@ -53,8 +53,14 @@ Partial Public Class frmUnit
         dgvUnitList.Rows.Remove(dgvUnitList.CurrentRow)
     End Sub
 
+    Private Sub dgvUnitList_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles dgvUnitList.CellValidating
+        If dgvUnitList.Rows(e.RowIndex).IsNewRow OrElse Trim(CStr(e.FormattedValue)).Length > 0 Then Exit Sub
+        dgvUnitList.Rows(e.RowIndex).ErrorText = "Đơn vị tính không được để trống."
+        e.Cancel = True
+    End Sub
+
     Private Sub dgvUnitList_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles dgvUnitList.DataError
-        ' A unit that is empty or already listed is refused on the row.
+        ' A unit already listed is refused on the row (an emptied one in CellValidating above).
         dgvUnitList.Rows(e.RowIndex).ErrorText = e.Exception.Message
         e.Cancel = True
     End Sub

@@ -409,7 +409,18 @@ CREATE TABLE tb_StockVoucherDetail (
     Unit TEXT,
     arrivaldate DATETIME,
     remark TEXT,
-    enterdate DATETIME
+    enterdate DATETIME,
+    -- The edit form's grid cells (frmPurchaseData_edit.vb, .5.vb; cls.clsCONST's names).
+    UnitID_Tiny TEXT,
+    Dis DOUBLE,
+    Rate CURRENCY,
+    MoneyAmount CURRENCY,
+    UnitCap DOUBLE,
+    VAT DOUBLE,
+    VAT_InList CURRENCY,
+    VATMoney_InList CURRENCY,
+    sn TEXT,
+    rkp_remarks TEXT
 );
 
 CREATE TRIGGER tb_voucherMain_delete_lines AFTER DELETE ON tb_voucherMain
@@ -786,7 +797,6 @@ BEGIN
     DELETE FROM voucherDetail WHERE stockVoucherID = OLD.stockVoucherID;
     DELETE FROM voucherDetail WHERE strStockVoucherID = OLD.strStockVoucherID;
     DELETE FROM voucherSub WHERE strStockVoucherID = OLD.strStockVoucherID;
-    DELETE FROM voucher WHERE strStockVoucherID = OLD.strStockVoucherID;
     DELETE FROM dataStockCardInfoSub WHERE stockVoucherID = OLD.stockVoucherID;
 END;
 
@@ -1390,7 +1400,7 @@ BEGIN
     DELETE FROM InventoryLossVoucherSub WHERE StockVoucherID = OLD.StockVoucherID;
 END;
 
--- view_inventoryLossData: the list (frmInventoryLossData.3.vb, VoucherTable) and its export
+-- view_inventoryLossData: the list's lines grid (frmInventoryLossData.3.vb) and its export
 -- (frmInventoryLossData.5.vb) read the vouchers the edit form writes, one row per line, under
 -- the list's column names; its lines feed the edit form's grid under the names it saves (the
 -- material picked into MaterialsID is stored as IndexID).
@@ -1402,6 +1412,14 @@ SELECT s.DetailID, m.StockVoucherID, m.StockVoucherID AS VoucherId,
        s.UnitName AS ProductUOM, s.InventoryNum, s.UnitPriceBasic, s.CostPriceSell, s.Remark,
        s.MaterialsSpecGridID, s.VarietyType, s.Postion, s.ShippedNum, s.SupplyPriceRate, s.CurrencyRate
 FROM InventoryLossVoucherMain m LEFT JOIN InventoryLossVoucherSub s ON s.StockVoucherID = m.StockVoucherID;
+
+-- view_inventoryLossList: the list itself (frmInventoryLossData.3.vb, VoucherTable), one row per
+-- voucher with the header's remark, and the columns the edit form's save adds to the list's rows.
+CREATE VIEW view_inventoryLossList AS
+SELECT 0 AS DetailID, StockVoucherID, StockVoucherID AS VoucherId, ShippingDate AS StockVoucherDate,
+       OutStockName AS LossWarehouse, RelateEmployeeName AS RelateEmployee, VoucherMakerName AS VoucherMaker,
+       VoucherPoster, Remark, RelateStockName, VoucherType, insert_time
+FROM InventoryLossVoucherMain;
 
 -- tblOutTarget: frmMaterialRequisitionCost_filter.vb
 CREATE TABLE tblOutTarget (

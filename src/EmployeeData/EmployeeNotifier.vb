@@ -37,9 +37,10 @@ Module EmployeeNotifier
         Dim builder As New OleDbCommandBuilder(da)
         da.Fill(dt)
         dt.Columns("UsedCount").DefaultValue = 0
-        ' The list names each employee under both names the voucher forms read (EmployeeName, _NAME_).
+        ' The list names each employee under every name the voucher forms read (EmployeeName, _NAME_,
+        ' ENa, personB, strEmployeeName; strEmployeeID as the value).
         EmployeeTable = New DataTable
-        EmployeeListAdapter = New OleDbDataAdapter("SELECT EmployeeName, EmployeeName AS [_NAME_] FROM Employee ORDER BY UsedCount DESC, EmployeeName", AppInfo.AppConfig.GetConnection())
+        EmployeeListAdapter = New OleDbDataAdapter("SELECT EmployeeName, EmployeeName AS [_NAME_], EmployeeName AS ENa, EmployeeName AS personB, EmployeeName AS strEmployeeName, EmployeeName AS strEmployeeID FROM Employee ORDER BY UsedCount DESC, EmployeeName", AppInfo.AppConfig.GetConnection())
         EmployeeListAdapter.Fill(EmployeeTable)
     End Sub
 
