@@ -10,6 +10,111 @@ Public Class VoucherTests
         End Using
     End Sub
 
+    ''' <summary>What the login and the navigation set up: the first user's rights, colours and look-up lists.</summary>
+    Private Shared Sub AfterLogin()
+        Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST"))
+        AppUtilities.WarehouseHelpers.LoadThemeColors()
+        EmployeeData.EmployeeNotifier.ReConnect()
+        DataAccess.OleDbLoader.LoadDataAsync()
+        DataAccess2.AccessTableLoader.StartLoad()
+        Assert.True(FormDriver.WaitFor(Function() DataAccess.OleDbLoader.Table IsNot Nothing AndAlso DataAccess2.AccessTableLoader.LoadedTable IsNot Nothing))
+    End Sub
+
+    ''' <summary>Shows a form; an error that stops its Load is handed back (the program leaves it to Windows Forms' thread-exception dialog), and the form stays open.</summary>
+    Private Shared Function ShowForm(ByVal form As Form) As Exception
+        Dim loadError As Exception = Nothing
+        Dim handler As New Threading.ThreadExceptionEventHandler(Sub(sender, e) loadError = e.Exception)
+        AddHandler Application.ThreadException, handler
+        form.Show()
+        RemoveHandler Application.ThreadException, handler
+        Return loadError
+    End Function
+
+    Private Shared Sub Invoke(ByVal target As Object, ByVal method As String)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing).Invoke(target, Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub OtherOutStockEdit_DeletesTheOldVoucherWithItsLines()
+        UseFreshDataFile()
+        Execute("INSERT INTO voucherMain (strStockVoucherID, strRemark) VALUES ('X1', 'old')")
+        Execute("INSERT INTO voucherDetail (strStockVoucherID, strStockCode) VALUES ('X1', 'M1'), ('X1', 'M2')")
+        AfterLogin()
+        Using list As New frmOtherOutStockData, edit As New frmOtherOutStockData_edit
+            AppUtilities.WarehouseHelpers.OtherOutStockDataForm = list
+            list.strStockVoucherID.Text = "X1" ' the voucher chosen in the list
+            ShowForm(edit) ' its Load stops at a grid row that the hidden operation name leaves out
+            edit.strStockVoucherID.Text = "X1"
+            edit.dtmVoucherDate.Text = "2026-03-01"
+            edit.strRemark.Text = "new"
+            Invoke(edit, "UpdateOutStockVoucher") ' the edit's save; the save button first stops at the posting-date check (README)
+        End Using
+        Assert.Equal("new", Query("SELECT strRemark FROM voucherMain WHERE strStockVoucherID = 'X1'").Rows.Cast(Of DataRow)().Single()(0))
+        Assert.Equal(0, Query("SELECT * FROM voucherDetail").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FinishedGoods_KeepsEveryLinePickedInTheGrid()
+        UseFreshDataFile()
+        AfterLogin()
+        Dim codes As New Queue(Of String)({"M1", "M2"})
+        Using driver As New FormDriver(), list As New frmFinishGoodData, edit As New frmFinishGoodData_edit
+            driver.On("frmMaterial_find", Sub(find)
+                                              CType(find, frmMaterial_find).txtCurrentMaterialID.Text = codes.Dequeue()
+                                              CType(find, frmMaterial_find).btnSave.PerformClick()
+                                          End Sub)
+            AppUtilities.WarehouseHelpers.FinishGoodDataForm = list
+            list.Show()
+            list.LoadParameterVoucher("")
+            list.mOperation = "Add_Voucher" ' as its New button sets before it opens the edit form
+            ' Under the test runner the program's folder is the runner's: Load stops at its last
+            ' pictures, after the grid is set up.
+            Assert.IsType(Of IO.FileNotFoundException)(ShowForm(edit))
+            edit.strStockVoucherID.Text = "FG1"
+            Dim grid As DataGridView = edit.dgvVoucherContent
+            For Each quantity As Double In {5.0, 7.0}
+                If quantity > 5 Then grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("sparePartID")
+                FormDriver.Click(edit.btnFindMaterialID)
+                grid.CurrentRow.Cells("qty").Value = quantity
+            Next
+            Invoke(edit, "SaveVoucher")
+        End Using
+        Assert.Equal({"M1 5", "M2 7"}, Query("SELECT sparePartID || ' ' || CAST(qty AS INTEGER) FROM tblStockVoucherSub ORDER BY sparePartID").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+        Assert.Equal(12.0, CDbl(Query("SELECT SUM(InQty) FROM StockMovement WHERE VoucherType = 'FINISHGOOD' AND VoucherID = 'FG1'").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub InventoryLossList_ShowsASavedVoucherWithBothLinesAndItsRemark()
+        UseFreshDataFile()
+        AfterLogin()
+        Dim codes As New Queue(Of String)({"M1", "M2"})
+        Using driver As New FormDriver(), list As New frmInventoryLossData, edit As New frmInventoryLossData_edit
+            driver.On("frmMaterial_find", Sub(find)
+                                              CType(find, frmMaterial_find).txtCurrentMaterialID.Text = codes.Dequeue()
+                                              CType(find, frmMaterial_find).btnSave.PerformClick()
+                                          End Sub)
+            AppUtilities.WarehouseHelpers.InventoryLossDataForm = list
+            list.Show()
+            list.LoadSpecialVoucher("") ' as a ledger opens it on a voucher; none yet
+            list.mOperation = "新增" ' as its New button sets before it opens the edit form
+            ShowForm(edit) ' Load stops at its last picture, after the grid is set up
+            edit.strStockVoucherID.Text = "L1"
+            edit.dtmVoucherDate.Text = "2026-03-01"
+            edit.strRemark.Text = "count of March"
+            Dim grid As DataGridView = edit.dgvVoucherContent
+            For Each quantity As Double In {2.0, 3.0}
+                If quantity > 2 Then grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("MaterialsID")
+                FormDriver.Click(edit.btnFindMaterialID)
+                grid.CurrentRow.Cells("InventoryNum").Value = quantity
+                grid.CurrentRow.Cells("Remark").Value = "line " & quantity
+            Next
+            Invoke(edit, "Saving_DataBaseForAdd")
+            Assert.Equal(1, list.dgvVoucherList.RowCount)
+            Assert.Equal("count of March", list.strRemark.Text)
+            Assert.Equal(2, list.mDT_voucherSub.Rows.Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UnitScreen_RefusesAnEmptiedName()
         UseFreshDataFile()
