@@ -110,6 +110,10 @@ Partial Public Class frmSellData_edit
                     ' An edit keeps the voucher's original maker instead of the current user.
                     strVoucherMaker.Text = WarehouseHelpers.SellDataForm.strVoucherMaker.Text
             End Select
+            ' The list's lines leave out columns that the lines saved here carry (ExpandSaveAsNew).
+            For Each column As String In {col_Specification, col_UnitPrice, col_TotalAmount, col_SimpleBarCode, col_BarCode}
+                If Not _voucherTable.Columns.Contains(column) Then _voucherTable.Columns.Add(column)
+            Next
 
         Catch
             ' A failure in this block is logged and loading continues with the grid binding below.
