@@ -125,7 +125,7 @@ Partial Public Class frmAssembleDismountData
         Logging.DatabaseHelper.InsertRecord(CStr(ResourceStrings.StringTable.GetString(398164) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(398178)).Value & ResourceStrings.StringTable.GetString(398216)))
         mDT_voucherSub_after.Rows.Clear()
         mDT_voucherSub_before.Rows.Clear()
-        dgvVoucherList.Rows.Remove(dgvVoucherList.CurrentRow)
+        CType(dgvVoucherList.CurrentRow.DataBoundItem, DataRowView).Delete()
         mDT_voucherMain.AcceptChanges()
         Me.Cursor = Cursors.Arrow
     End Sub

@@ -246,7 +246,7 @@ Partial Public Class frmAssembleDismountData_edit
                         End If
                     End If
 
-                    dgvVoucherContent_before.Rows.Remove(dgvVoucherContent_before.CurrentRow)
+                    CType(dgvVoucherContent_before.CurrentRow.DataBoundItem, DataRowView).Delete()
 
                 Case "dgvVoucherContent_after"
 
@@ -260,7 +260,7 @@ Partial Public Class frmAssembleDismountData_edit
                             Exit Sub
                         End If
                     End If
-                    dgvVoucherContent_after.Rows.Remove(dgvVoucherContent_after.CurrentRow)
+                    CType(dgvVoucherContent_after.CurrentRow.DataBoundItem, DataRowView).Delete()
 
             End Select
         Catch : End Try

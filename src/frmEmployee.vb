@@ -92,7 +92,7 @@ Public Class frmEmployee
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
             If dgvDBList.CurrentRow.Index <> dgvDBList.NewRowIndex Then
-                dgvDBList.Rows.Remove(dgvDBList.CurrentRow)
+                CType(dgvDBList.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
         Catch
         End Try

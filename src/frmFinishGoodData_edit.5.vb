@@ -115,7 +115,7 @@ Partial Public Class frmFinishGoodData_edit
                 Exit Sub
             End If
 RemoveRow:
-            dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+            CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
 Skip:
         Catch
         End Try

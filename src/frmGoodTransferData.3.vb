@@ -77,7 +77,7 @@ Partial Public Class frmGoodTransferData
         ' failed delete.
         Logging.DatabaseHelper.InsertRecord("Xóa phiếu sổ [" & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & "]")
         Me.mDT_voucherSub.Rows.Clear()
-        Me.dgvVoucherList.Rows.Remove(Me.dgvVoucherList.CurrentRow)
+        CType(Me.dgvVoucherList.CurrentRow.DataBoundItem, DataRowView).Delete()
         ' Accepting here leaves no pending deleted row in the table to be sent to the database
         ' later.
         Me.mDT_voucherMain.AcceptChanges()

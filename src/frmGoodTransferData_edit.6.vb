@@ -117,7 +117,7 @@ Partial Public Class frmGoodTransferData_edit
                         Exit Sub
                     End If
                 End If
-                Me.dgvVoucherContent.Rows.Remove(Me.dgvVoucherContent.CurrentRow)
+                CType(Me.dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
 
         Catch

@@ -557,7 +557,7 @@ Public Class frmInitialData_edit
                     If MessageBox.Show("Delete the current row. OK?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, _
                                        MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
                 End If
-                dgvVoucherContent.Rows.Remove(Me.dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
         Catch
         End Try

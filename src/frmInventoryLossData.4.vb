@@ -60,7 +60,7 @@ Partial Public Class frmInventoryLossData
                 Logging.DatabaseHelper.InsertRecord(ResourceStrings.StringTable.GetString(512600) & Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(512614)).Value & ResourceStrings.StringTable.GetString(512652))
                 '1.2.3 remove in datagridview and datatable
                 Me.mDT_voucherSub.Rows.Clear()
-                Me.dgvVoucherList.Rows.Remove(Me.dgvVoucherList.CurrentRow)
+                CType(Me.dgvVoucherList.CurrentRow.DataBoundItem, DataRowView).Delete()
                 ' Commits the in-memory change so the main table holds no pending edits for this
                 ' row.
                 Me.mDT_voucherMain.AcceptChanges()

@@ -556,7 +556,7 @@ Public Class frmInventoryLossData_edit
                         Exit Sub
                     End If
                 End If
-                Me.dgvVoucherContent.Rows.Remove(Me.dgvVoucherContent.CurrentRow)
+                CType(Me.dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
         Catch
         End Try

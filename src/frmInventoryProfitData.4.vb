@@ -73,7 +73,7 @@ Partial Public Class frmInventoryProfitData
         Logging.DatabaseHelper.InsertRecord("Delete voucher '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
 
         mDT_voucherSub.Rows.Clear()
-        dgvVoucherList.Rows.Remove(dgvVoucherList.CurrentRow)
+        CType(dgvVoucherList.CurrentRow.DataBoundItem, DataRowView).Delete()
         ' The database was already changed at Update, so the cached rows are marked unchanged
         ' rather than left pending.
         mDT_voucherMain.AcceptChanges()

@@ -653,7 +653,7 @@ Public Class frmInventoryProfitData_edit
                     End If
                 End If
 
-                dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
 
         Catch

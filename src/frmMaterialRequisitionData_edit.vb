@@ -600,7 +600,7 @@ Public Class frmMaterialRequisitionData_edit
                 ElseIf MessageBox.Show("確定刪除本行嗎？", AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
-                dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
         Catch
 

@@ -84,7 +84,7 @@ Partial Public Class frmOtherInStockData
         End Try
         DatabaseHelper.InsertRecord(StringTable.GetString(597094) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597108)).Value & StringTable.GetString(597146))
         Me.mDT_voucherSub.Rows.Clear()
-        Me.dgvVoucherList.Rows.Remove(Me.dgvVoucherList.CurrentRow)
+        CType(Me.dgvVoucherList.CurrentRow.DataBoundItem, DataRowView).Delete()
         Me.mDT_voucherMain.AcceptChanges()
         Me.Cursor = Cursors.Arrow
 

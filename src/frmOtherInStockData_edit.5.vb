@@ -89,7 +89,7 @@ Partial Public Class frmOtherInStockData_edit
                 If (DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.CurrentRow.Cells(StringResources.StringTable.GetString(614564)).Value) <> "" Or DataHelpers.ConversionUtilities.ToDoubleOrZero(dgvVoucherContent.CurrentRow.Cells(StringResources.StringTable.GetString(614594)).Value) <> 0) AndAlso MessageBox.Show(StringResources.StringTable.GetString(614620), AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     Exit Sub
                 End If
-                dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
         Catch ex As Exception
         End Try

@@ -92,7 +92,7 @@ Partial Public Class frmOtherOutStockData
         ' voucher code.
         Logging.DatabaseHelper.InsertRecord(ResourceStrings.StringTable.GetString(625520) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(625534)).Value & ResourceStrings.StringTable.GetString(625572))
         mDT_voucherSub.Rows.Clear()
-        dgvVoucherList.Rows.Remove(dgvVoucherList.CurrentRow)
+        CType(dgvVoucherList.CurrentRow.DataBoundItem, DataRowView).Delete()
         ' This commits the pending row changes in mDT_voucherMain, so they are not treated as
         ' unsaved edits later.
         mDT_voucherMain.AcceptChanges()

@@ -115,7 +115,7 @@ Partial Public Class frmOtherOutStockData_edit
                         Exit Sub
                     End If
                 End If
-                dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
 
         Catch

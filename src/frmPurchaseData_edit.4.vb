@@ -19,7 +19,7 @@ Partial Public Class frmPurchaseData_edit
                     If MessageBox.Show("Bạn thật sự muốn xóa?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
                 End If
 
-                dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
 
         Catch

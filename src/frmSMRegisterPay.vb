@@ -213,9 +213,10 @@ Public Class frmSMRegisterPay
     End Sub
 
     Private Sub txtBoxSafeString(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPayStartDate.TextChanged, txtPayEndDate.TextChanged, txtPayCode.TextChanged, txtRegisterID.TextChanged
-        ' The cast requires every handled box to derive from TextBox.
+        ' The cast requires every handled box to derive from TextBox. RemoveTokens answers Nothing for
+        ' "", which Mono's TextBox takes as a new text (TextChanged again): & "" keeps it "".
         Dim uT As TextBox = sender
-        uT.Text = Global.Text.StringHelper.RemoveTokens(uT.Text)
+        uT.Text = Global.Text.StringHelper.RemoveTokens(uT.Text) & ""
     End Sub
 
     ''' <summary>

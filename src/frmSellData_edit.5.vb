@@ -18,7 +18,7 @@ Partial Public Class frmSellData_edit
                 If (DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.CurrentRow.Cells(ResourceStrings.StringTable.GetString(704220)).Value) <> "" Or DataHelpers.ConversionUtilities.ToDoubleOrZero(dgvVoucherContent.CurrentRow.Cells(ResourceStrings.StringTable.GetString(704250)).Value) <> 0) AndAlso MessageBox.Show(ResourceStrings.StringTable.GetString(704276), AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     Exit Sub
                 End If
-                dgvVoucherContent.Rows.Remove(dgvVoucherContent.CurrentRow)
+                CType(dgvVoucherContent.CurrentRow.DataBoundItem, DataRowView).Delete()
             End If
         Catch ex As Exception
 

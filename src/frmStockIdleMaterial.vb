@@ -75,7 +75,7 @@ Public Class frmStockIdleMaterial
             Next
 
             bsrcLst.DataSource = dtbLst
-            bsrcLst.Sort = "[VoucherDate] ASC"
+            bsrcLst.Sort = "VoucherDate ASC"
             dgvDataList.DataSource = bsrcLst
 
             Application.DoEvents()

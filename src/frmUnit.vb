@@ -50,7 +50,7 @@ Partial Public Class frmUnit
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
         If dgvUnitList.CurrentRow Is Nothing OrElse dgvUnitList.CurrentRow.IsNewRow Then Exit Sub
-        dgvUnitList.Rows.Remove(dgvUnitList.CurrentRow)
+        CType(dgvUnitList.CurrentRow.DataBoundItem, DataRowView).Delete()
     End Sub
 
     Private Sub dgvUnitList_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles dgvUnitList.DataError

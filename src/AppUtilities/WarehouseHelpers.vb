@@ -219,6 +219,8 @@ Module WarehouseHelpers
         dgv.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
 
         dgv.DefaultCellStyle.Font = New Font(GetString(25590), 10, FontStyle.Regular)
+        ' Mono draws no text in a cell lower than the font's height and 6 pixels.
+        dgv.RowTemplate.Height = Math.Max(dgv.RowTemplate.Height, dgv.DefaultCellStyle.Font.Height + 6)
 
         dgv.AllowUserToAddRows = False
         dgv.AllowUserToDeleteRows = False

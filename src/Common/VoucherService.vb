@@ -752,7 +752,7 @@ Module VoucherService
         End Try
         Global.Logging.DatabaseHelper.InsertRecord("Delete voucher: " & strVoucherID)
         voucherSub.Rows.Clear()
-        list.Rows.Remove(list.CurrentRow)
+        CType(list.CurrentRow.DataBoundItem, DataRowView).Delete()
         voucherMain.AcceptChanges()
         owner.Cursor = Cursors.Arrow
     End Sub

@@ -1,0 +1,90 @@
+Imports EasyWareHouseManagement
+
+''' <summary>Deletes on grids bound to a table, the registration dialog and the idle-material report.</summary>
+Public Class EditAndDeleteTests
+    Private Shared Sub Execute(ByVal sql As String)
+        Using connection = AppInfo.AppConfig.GetConnection()
+            Dim command = connection.CreateCommand()
+            command.CommandText = sql
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A fresh data file whose first user's rights, colours and employees are loaded, as after the login.</summary>
+    Private Shared Sub LogInToFreshDataFile()
+        UseFreshDataFile()
+        Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST"))
+        AppUtilities.WarehouseHelpers.LoadThemeColors()
+        EmployeeData.EmployeeNotifier.ReConnect()
+    End Sub
+
+    <Fact>
+    Public Sub Employee_DeletedAndSaved_IsGoneFromTheDataFile()
+        LogInToFreshDataFile()
+        Execute("INSERT INTO Employee (EmployeeName, UsedCount) VALUES ('An', 0), ('Binh', 0)")
+        EmployeeData.EmployeeNotifier.ReConnect()
+        Using screen As New frmEmployee
+            screen.Show()
+            screen.dgvDBList.CurrentCell = screen.dgvDBList.Rows(1).Cells(0)
+            screen.btnDelete.PerformClick()
+            screen.btnSave.PerformClick()
+        End Using
+        Assert.Equal("An", Query("SELECT EmployeeName FROM Employee").Rows.Cast(Of DataRow)().Single()(0))
+    End Sub
+
+    ''' <summary>
+    ''' The purchase edit form is the voucher form whose Load needs no picture from the program's folder (the
+    ''' test runner's folder holds none). Its list's query is hidden text, so the list gets the line table
+    ''' that query reads; the Save stops at the posting-date check, so the lines it would write are read.
+    ''' </summary>
+    <Fact>
+    Public Sub PurchaseLine_Deleted_IsNoLongerAmongTheLinesToSave()
+        LogInToFreshDataFile()
+        Using driver As New FormDriver(), list As New frmPurchaseData, edit As New frmPurchaseData_edit
+            AppUtilities.WarehouseHelpers.PurchaseDataForm = list ' as the navigation does
+            list.mDT_voucherSub = Query("SELECT * FROM tb_StockVoucherDetail")
+            list.mOperation = "New" ' as its New button does
+            driver.On("MessageBoxForm", Sub(box) box.DialogResult = DialogResult.Yes) ' the delete asks first
+            edit.Show()
+            Dim lines = CType(edit.dgvVoucherContent.DataSource, DataTable)
+            lines.Rows.Add().Item("QTNO") = "M1"
+            lines.Rows.Add().Item("QTNO") = "M2"
+            edit.dgvVoucherContent.CurrentCell = edit.dgvVoucherContent.Rows(0).Cells("QTNO")
+            edit.btnDeleteCurrentRow.PerformClick()
+            edit.btnSave.PerformClick()
+            Assert.Equal("M2", lines.Select("QTNO <> ''").Single()("QTNO")) ' the Save skips lines without a material
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Registration_AMadeUpOneIsRefused_AndTheLicenceCheckStays()
+        LogInToFreshDataFile()
+        Using driver As New FormDriver(), dialog As New frmSMRegisterPay
+            dialog.Show()
+            dialog.txtRegisterID.Text = "12345"
+            dialog.txtPayStartDate.Text = "2026-01-01"
+            dialog.txtPayEndDate.Text = "2027-01-01"
+            dialog.txtPayCode.Text = "987654"
+            dialog.btnOK.PerformClick()
+            Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0))
+            Assert.Contains("请填写计算机的编号", driver.Messages(0)) ' the registration number, its digits kept by hidden text, is empty
+        End Using
+        Assert.Empty(Query("SELECT * FROM ClientSoftUseLd").Rows)
+        Licensing.LicenseValidator.CheckLicense()
+        Assert.Equal(Constants.PasswordHasher.Encode("无授权信息，请联系开发商。"), Licensing.LicenseValidator.GetStatusMessage())
+    End Sub
+
+    <Fact>
+    Public Sub IdleMaterialReport_ListsAMaterialThatHasNotMoved_WithItsIdleDays()
+        LogInToFreshDataFile()
+        Execute("INSERT INTO Stock (VoucherDate, Type, Material) VALUES ('2026-01-01', 1, 'Bolt'), ('2026-01-10', 1, 'Nut')")
+        Execute("INSERT INTO vReportStockIdleMaterial (Material, VoucherDate, MaterialTypeID) VALUES ('Bolt', '2026-01-01', '00001'), ('Nut', '2026-01-10', '00001')")
+        Using driver As New FormDriver(), report As New frmStockIdleMaterial ' the material tree's loader stops at hidden text
+            report.Show()
+            report.CalcShowResult(90)
+            Dim row As DataGridViewRow = report.dgvDataList.Rows.Cast(Of DataGridViewRow)().Single()
+            ' Idle days count to the last movement of all (Nut, which moved last, is not idle).
+            Assert.Equal({"Bolt", "9"}, {row.Cells("Material").Value.ToString(), row.Cells("IdleDay").Value.ToString()})
+        End Using
+    End Sub
+End Class
