@@ -9,9 +9,16 @@ Public Module DataFiles
         AppInfo.AppConfig.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path
         Return path
     End Function
-    Public Function Query(ByVal sql As String) As DataTable
+    Public Sub Execute(ByVal sql As String, Optional ByVal onSystemDatabase As Boolean = False)
+        Using connection = If(onSystemDatabase, AppInfo.AppConfig.GetConnectionSQL(), AppInfo.AppConfig.GetConnection())
+            Dim command = connection.CreateCommand()
+            command.CommandText = sql
+            command.ExecuteNonQuery()
+        End Using
+    End Sub
+    Public Function Query(ByVal sql As String, Optional ByVal onSystemDatabase As Boolean = False) As DataTable
         Dim table As New DataTable
-        Using connection = AppInfo.AppConfig.GetConnection()
+        Using connection = If(onSystemDatabase, AppInfo.AppConfig.GetConnectionSQL(), AppInfo.AppConfig.GetConnection())
             Dim command = connection.CreateCommand()
             command.CommandText = sql
             table.Load(command.ExecuteReader())

@@ -2,14 +2,6 @@ Imports EasyWareHouseManagement
 
 ''' <summary>Deletes on grids bound to a table, the registration dialog and the idle-material report.</summary>
 Public Class EditAndDeleteTests
-    Private Shared Sub Execute(ByVal sql As String)
-        Using connection = AppInfo.AppConfig.GetConnection()
-            Dim command = connection.CreateCommand()
-            command.CommandText = sql
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>A fresh data file whose first user's rights, colours and employees are loaded, as after the login.</summary>
     Private Shared Sub LogInToFreshDataFile()
         UseFreshDataFile()

@@ -18,24 +18,6 @@ Public Class JobTests
         WarehouseHelpers.SMNavigationForm = Nothing
     End Sub
 
-    Private Shared Sub Execute(ByVal sql As String, Optional ByVal onSystemDatabase As Boolean = False)
-        Using connection = If(onSystemDatabase, AppInfo.AppConfig.GetConnectionSQL(), AppInfo.AppConfig.GetConnection())
-            Dim command = connection.CreateCommand()
-            command.CommandText = sql
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function SystemQuery(ByVal sql As String) As DataTable
-        Dim table As New DataTable
-        Using connection = AppInfo.AppConfig.GetConnectionSQL()
-            Dim command = connection.CreateCommand()
-            command.CommandText = sql
-            table.Load(command.ExecuteReader())
-        End Using
-        Return table
-    End Function
-
     Private Shared Function Column(ByVal table As DataTable) As Object()
         Return table.Rows.Cast(Of DataRow)().Select(Function(r) r(0)).ToArray()
     End Function
@@ -86,7 +68,7 @@ Public Class JobTests
             driver.On("frmSMLogin", Sub(dialog)
                                         Dim login As frmSMLogin = CType(dialog, frmSMLogin)
                                         login.btnLink.PerformClick()
-                                        listedAfterLink = Column(SystemQuery("SELECT FILE_PATH FROM USERDATAFILE"))
+                                        listedAfterLink = Column(Query("SELECT FILE_PATH FROM USERDATAFILE", True))
                                         Dim row As DataGridViewRow = login.dgvDBList.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) Equals(r.Cells("FILE_PATH").Value, other))
                                         If row IsNot Nothing Then
                                             login.dgvDBList.CurrentCell = row.Cells("FILE_PATH")
@@ -100,7 +82,7 @@ Public Class JobTests
         End Using
         Assert.True(emptyRefused, "Link took an empty path")
         Assert.Equal(New Object() {dataFile, other}, listedAfterLink)
-        Assert.Equal(New Object() {dataFile}, Column(SystemQuery("SELECT FILE_PATH FROM USERDATAFILE")))
+        Assert.Equal(New Object() {dataFile}, Column(Query("SELECT FILE_PATH FROM USERDATAFILE", True)))
     End Sub
 
     <Fact>
@@ -273,7 +255,7 @@ Public Class JobTests
                                       End Sub)
             FormDriver.Click(navigation.Button53)
         End Using
-        Assert.Equal(New Object() {"Acme Trading", 8.0}, SystemQuery("SELECT Company_Name, Tax_Rate FROM SYSTEM_SETTING").Rows(0).ItemArray)
+        Assert.Equal(New Object() {"Acme Trading", 8.0}, Query("SELECT Company_Name, Tax_Rate FROM SYSTEM_SETTING", True).Rows(0).ItemArray)
         Assert.Equal({"Acme Trading", "8"}, shown)
     End Sub
 

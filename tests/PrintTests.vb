@@ -3,14 +3,6 @@ Imports EasyWareHouseManagement
 ''' <summary>Report windows that read what the vouchers and periods hold, and the prints that reach the preview.</summary>
 Public Class PrintTests
     Implements IDisposable
-    Private Shared Sub Execute(ByVal sql As String)
-        Using connection = AppInfo.AppConfig.GetConnection()
-            Dim command = connection.CreateCommand()
-            command.CommandText = sql
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>The folders that the previews write their layouts into, beside the program (here the test runner).</summary>
     Private Shared Sub MakeLayoutFolders()
         IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Resource"))

@@ -2,14 +2,6 @@ Imports EasyWareHouseManagement
 
 ''' <summary>The stock reports, computed from the voucher lines that the voucher forms write, and the unit and money screens.</summary>
 Public Class ReportTests
-    Private Shared Sub Execute(ByVal sql As String)
-        Using connection = AppInfo.AppConfig.GetConnection()
-            Dim command = connection.CreateCommand()
-            command.CommandText = sql
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>Ten bolts bought in January, four sold in February.</summary>
     Private Shared Sub BuyTenSellFour()
         UseFreshDataFile()

@@ -2,14 +2,6 @@ Imports EasyWareHouseManagement
 
 ''' <summary>The voucher and master-data screens: deletes, lines saved under the grid's names, the loss list, the unit screen.</summary>
 Public Class VoucherTests
-    Private Shared Sub Execute(ByVal sql As String)
-        Using connection = AppInfo.AppConfig.GetConnection()
-            Dim command = connection.CreateCommand()
-            command.CommandText = sql
-            command.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>What the login and the navigation set up: the first user's rights, colours and look-up lists.</summary>
     Private Shared Sub AfterLogin()
         Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST"))
