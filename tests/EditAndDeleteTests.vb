@@ -25,9 +25,8 @@ Public Class EditAndDeleteTests
     End Sub
 
     ''' <summary>
-    ''' The purchase edit form is the voucher form whose Load needs no picture from the program's folder (the
-    ''' test runner's folder holds none). Its list's query is hidden text, so the list gets the line table
-    ''' that query reads; the Save stops at the posting-date check, so the lines it would write are read.
+    ''' The purchase list's query is hidden text, so the list gets the line table that query reads; the
+    ''' Save stops at the posting-date check, so the lines it would write are read.
     ''' </summary>
     <Fact>
     Public Sub PurchaseLine_Deleted_IsNoLongerAmongTheLinesToSave()

@@ -3,7 +3,7 @@ Imports EasyWareHouseManagement
 ''' <summary>Report windows that read what the vouchers and periods hold, and the prints that reach the preview.</summary>
 Public Class PrintTests
     Implements IDisposable
-    ''' <summary>The folders that the previews write their layouts into, beside the program (here the test runner).</summary>
+    ''' <summary>The folders that the previews write their layouts into, beside the program.</summary>
     Private Shared Sub MakeLayoutFolders()
         IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "Resource"))
         IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, "English", "Report"))

@@ -51,13 +51,13 @@ Public Class VoucherTests
         Using driver As New FormDriver(), list As New frmFinishGoodData, edit As New frmFinishGoodData_edit
             driver.On("frmMaterial_find", Sub(find)
                                               CType(find, frmMaterial_find).txtCurrentMaterialID.Text = codes.Dequeue()
-                                              CType(find, frmMaterial_find).btnSave.PerformClick()
+                                              FormDriver.Click(CType(find, frmMaterial_find).btnSave)
                                           End Sub)
             AppUtilities.WarehouseHelpers.FinishGoodDataForm = list
             list.Show()
             list.LoadParameterVoucher("")
             list.mOperation = "Add_Voucher" ' as its New button sets before it opens the edit form
-            ShowForm(edit) ' under the test runner the program's folder is the runner's: Load stops at its last pictures, after the grid is set up
+            edit.Show()
             edit.strStockVoucherID.Text = "FG1"
             Dim grid As DataGridView = edit.dgvVoucherContent
             For Each quantity As Double In {5.0, 7.0}
@@ -79,13 +79,13 @@ Public Class VoucherTests
         Using driver As New FormDriver(), list As New frmInventoryLossData, edit As New frmInventoryLossData_edit
             driver.On("frmMaterial_find", Sub(find)
                                               CType(find, frmMaterial_find).txtCurrentMaterialID.Text = codes.Dequeue()
-                                              CType(find, frmMaterial_find).btnSave.PerformClick()
+                                              FormDriver.Click(CType(find, frmMaterial_find).btnSave)
                                           End Sub)
             AppUtilities.WarehouseHelpers.InventoryLossDataForm = list
             list.Show()
             list.LoadSpecialVoucher("") ' as a ledger opens it on a voucher; none yet
             list.mOperation = "新增" ' as its New button sets before it opens the edit form
-            ShowForm(edit) ' Load stops at its last picture, after the grid is set up
+            edit.Show()
             edit.dtmVoucherDate.Text = "2026-03-01" ' first: a new date builds a new number
             edit.strStockVoucherID.Text = "L1"
             edit.strRemark.Text = "count of March"
