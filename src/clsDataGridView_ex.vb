@@ -23,6 +23,16 @@ Public Class clsDataGridView_ex
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono adds the bound row as soon as the new row is entered, and while the entered cell is
+    ''' current it cancels its own add and adds a second row (the first is kept blank); leaving the
+    ''' cell first keeps one row. .NET adds the row while its cell is edited, so nothing changes there.
+    ''' </summary>
+    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+        If Not IsCurrentCellInEditMode Then CurrentCell = Nothing
+        MyBase.OnUserAddedRow(e)
+    End Sub
+
     Public Event EnterKeyDown()
 
     Public Event EscKeyDown()
