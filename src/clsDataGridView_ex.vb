@@ -23,25 +23,6 @@ Public Class clsDataGridView_ex
         End If
     End Sub
 
-    ''' <summary>
-    ''' Mono adds the bound row as soon as the new row is entered, cancels that add while the entered
-    ''' cell is current and adds a second row (so the first is kept blank); leaving the cell first keeps
-    ''' one row. Mono's end of an edit on that row enters the next new row: the typed row is then
-    ''' committed, as .NET commits it when the grid is validated. .NET adds the row while its cell is
-    ''' being edited, so nothing changes there.
-    ''' </summary>
-    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
-        If DataSource IsNot Nothing AndAlso Not IsCurrentCellInEditMode Then
-            CurrentCell = Nothing
-            Dim typedRow As DataRowView = If(NewRowIndex > 0, TryCast(Rows(NewRowIndex - 1).DataBoundItem, DataRowView), Nothing)
-            If typedRow IsNot Nothing AndAlso typedRow.IsNew Then
-                BindingContext(DataSource, DataMember).EndCurrentEdit()
-                Exit Sub
-            End If
-        End If
-        MyBase.OnUserAddedRow(e)
-    End Sub
-
     Public Event EnterKeyDown()
 
     Public Event EscKeyDown()

@@ -206,6 +206,7 @@ Public Class JobTests
         Using driver As New FormDriver()
             FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
             Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
+            ' Under Mono, text typed into the grid's new row does not reach the bound table (an open fault), so the new employee is added to the table the grid shows.
             EmployeeData.EmployeeNotifier.dt.Rows.Add("Cid")
             screen.btnSave.PerformClick()
             Assert.Equal(New Object() {"Ann", "Bob", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
