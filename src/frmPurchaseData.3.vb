@@ -92,32 +92,11 @@ Partial Public Class frmPurchaseData
     ' The print button and its first format preview the selected vouchers in the list's own
     ' print format, the one format 2 uses and design opens.
     Private Sub PreviewVouchersFormat1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click, btnPrint_format1.Click
-        If Global.Security.FlagTable.ReadFlag("fPurchaseData_print") = False Then
-            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
-        End If
-        Try
-            If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-            Dim strVoucherList As String = ""
-            For Each tmpRow As DataGridViewRow In Me.dgvVoucherList.SelectedRows
-                strVoucherList = strVoucherList & tmpRow.Cells("RowID").Value & ","
-            Next
-            Dim cFrm As New frmFRVoucher_preview
-            cFrm.MdiParent = My.Forms.frmMain
-            cFrm.Show()
-            cFrm.ShowVoucher("sp_sl_SimpleVoucher", strVoucherList)
-        Catch ex As Exception
-            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnPrint_format1_Click", MessageBoxIcon.Error, False)
-        End Try
+        Global.Common.VoucherService.PrintFromList(Me, Me.dgvVoucherList, "RowID", "fPurchaseData_print", "sp_sl_SimpleVoucher")
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        ' Through the preview, whose Design stores the saved layout where Print reads it.
-        Dim cFrm As New frmFRVoucher_preview
-        cFrm.MdiParent = My.Forms.frmMain
-        cFrm.Show()
-        cFrm.ShowVoucher("sp_sl_SimpleVoucher", "")
-        If Not cFrm.IsDisposed Then cFrm.btnDesignPrintFormat.PerformClick()
+        Global.Common.VoucherService.DesignFromList("sp_sl_SimpleVoucher")
     End Sub
 
     Private Sub ShowHelpTip(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click

@@ -95,32 +95,11 @@ Partial Public Class frmSellData
     ' The print button and its first format preview the selected vouchers in the list's own
     ' print format, the one format 2 uses and design opens.
     Private Sub PreviewVouchersFormat1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click, btnPrint_format1.Click
-        If Global.Security.FlagTable.ReadFlag("fSellData_print") = False Then
-            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
-        End If
-        Try
-            If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
-            Dim strVoucherList As String = ""
-            For Each tmpRow As DataGridViewRow In Me.dgvVoucherList.SelectedRows
-                strVoucherList = strVoucherList & tmpRow.Cells("Voucher_ID").Value & ","
-            Next
-            Dim cFrm As New frmFRVoucher_preview
-            cFrm.MdiParent = My.Forms.frmMain
-            cFrm.Show()
-            cFrm.ShowVoucher(StringResources.StringTable.GetString(687752), strVoucherList)
-        Catch ex As Exception
-            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnPrint_format1_Click", MessageBoxIcon.Error, False)
-        End Try
+        Global.Common.VoucherService.PrintFromList(Me, Me.dgvVoucherList, "Voucher_ID", "fSellData_print", StringResources.StringTable.GetString(687752))
     End Sub
 
     Private Sub DesignVoucherFormat(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesignMethod.Click
-        ' Through the preview, whose Design stores the saved layout where Print reads it.
-        Dim cFrm As New frmFRVoucher_preview
-        cFrm.MdiParent = My.Forms.frmMain
-        cFrm.Show()
-        cFrm.ShowVoucher(StringResources.StringTable.GetString(687752), "")
-        If Not cFrm.IsDisposed Then cFrm.btnDesignPrintFormat.PerformClick()
+        Global.Common.VoucherService.DesignFromList(StringResources.StringTable.GetString(687752))
     End Sub
 
     Private Sub ShowHelpTip(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelpTip.Click

@@ -756,6 +756,42 @@ Module VoucherService
         voucherMain.AcceptChanges()
         owner.Cursor = Cursors.Arrow
     End Sub
+
+    ''' <summary>
+    ''' The Print button of the purchase, sell, finished-goods and requisition lists: the right
+    ''' (printFlag), then the print preview of printFormat for the selected vouchers ("A,B,").
+    ''' </summary>
+    Public Sub PrintFromList(ByVal owner As Form, ByVal list As DataGridView, ByVal idColumn As String, ByVal printFlag As String, ByVal printFormat As String)
+        If FlagTable.ReadFlag(printFlag) = False Then
+            MessageBox.Show("No permission to this action, please consult head of accounting department.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        Try
+            If list.RowCount = 0 Then Exit Sub
+            Dim strVoucherList As String = ""
+            For Each tmpRow As DataGridViewRow In list.SelectedRows
+                strVoucherList = strVoucherList & tmpRow.Cells(idColumn).Value & ","
+            Next
+            Dim cFrm As New frmFRVoucher_preview
+            cFrm.MdiParent = My.Forms.frmMain
+            cFrm.Show()
+            cFrm.ShowVoucher(printFormat, strVoucherList)
+        Catch ex As Exception
+            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, owner.Name & ".btnPrint_format1_Click", MessageBoxIcon.Error, False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The Design button of those lists: through the print preview of printFormat, whose Design
+    ''' stores the saved layout where Print reads it.
+    ''' </summary>
+    Public Sub DesignFromList(ByVal printFormat As String)
+        Dim cFrm As New frmFRVoucher_preview
+        cFrm.MdiParent = My.Forms.frmMain
+        cFrm.Show()
+        cFrm.ShowVoucher(printFormat, "")
+        If Not cFrm.IsDisposed Then cFrm.btnDesignPrintFormat.PerformClick()
+    End Sub
     ' ???µ?????????????ݿ?
     Public Function AllocateCost(ByVal voucherRow As DataRow, ByVal dr As DataRow, ByVal conn As OleDb.OleDbConnection, ByVal tran As OleDb.OleDbTransaction) As Boolean
         Try
