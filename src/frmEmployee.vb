@@ -92,7 +92,10 @@ Public Class frmEmployee
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Try
             If dgvDBList.CurrentRow.Index <> dgvDBList.NewRowIndex Then
-                CType(dgvDBList.CurrentRow.DataBoundItem, DataRowView).Delete()
+                ' The cell is left first, so no edit of it goes on in the next row and no current cell stays on the deleted row.
+                Dim deletedRow As DataRowView = CType(dgvDBList.CurrentRow.DataBoundItem, DataRowView)
+                dgvDBList.CurrentCell = Nothing
+                deletedRow.Delete()
             End If
         Catch
         End Try

@@ -260,6 +260,7 @@ Public Class frmStockCurrentInventory
             dtbDanhMuc = New DataTable
             dapDanhMuc.Fill(dtbDanhMuc)
             If dtbDanhMuc.Rows.Count = 0 Then
+                WarehouseHelpers.HideWaitingForm()
                 Exit Sub                       'Nếu không có dữ liệu -> Thoát
             Else
                 For Each dr In dtbDanhMuc.Rows

@@ -20,7 +20,7 @@ Partial Class frmUnit
         Me.MainToolStrip = New System.Windows.Forms.ToolStrip()
         Me.btnSave = New System.Windows.Forms.ToolStripButton()
         Me.btnDelete = New System.Windows.Forms.ToolStripButton()
-        Me.dgvUnitList = New System.Windows.Forms.DataGridView()
+        Me.dgvUnitList = New clsDataGridView_ex()
         Me.MainToolStrip.SuspendLayout()
         CType(Me.dgvUnitList, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()

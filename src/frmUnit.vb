@@ -39,7 +39,8 @@ Partial Public Class frmUnit
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Try
-            dgvUnitList.EndEdit()
+            ' A refused name keeps its cell open, and nothing is saved.
+            If Not dgvUnitList.EndEdit() Then Exit Sub
             Me.Validate()
             UnitCatalog.SaveUnitTable()
             DatabaseHelper.InsertRecord("Đơn vị tính: đã lưu.")
@@ -50,7 +51,10 @@ Partial Public Class frmUnit
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
         If dgvUnitList.CurrentRow Is Nothing OrElse dgvUnitList.CurrentRow.IsNewRow Then Exit Sub
-        CType(dgvUnitList.CurrentRow.DataBoundItem, DataRowView).Delete()
+        ' The cell is left first, so no current cell stays on the deleted row.
+        Dim deletedRow As DataRowView = CType(dgvUnitList.CurrentRow.DataBoundItem, DataRowView)
+        dgvUnitList.CurrentCell = Nothing
+        deletedRow.Delete()
     End Sub
 
     Private Sub dgvUnitList_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles dgvUnitList.CellValidating

@@ -43,6 +43,12 @@ Public Class FormDriver
     Public Shared Sub Click(ByVal target As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})
     End Sub
+    ''' <summary>Types a text into a grid's new row as a user does: the row is entered, its first cell edited.</summary>
+    Public Shared Sub TypeIntoNewRow(ByVal grid As DataGridView, ByVal text As String)
+        grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells(0)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+    End Sub
     ''' <summary>Runs the message loop until the condition holds (or 5 s pass).</summary>
     Public Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
         Dim limit As Date = Now.AddSeconds(5)

@@ -200,18 +200,19 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Employees_ANewEmployeeIsSaved_ARenameToATakenNameIsRefused()
+    Public Sub Employees_TwoTypedIntoTheNewRowAreSaved_ARenameToATakenNameIsRefused()
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Ann')")
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Bob')")
         Using driver As New FormDriver()
             FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
             Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
-            ' Under Mono, text typed into the grid's new row does not reach the bound table (an open fault), so the new employee is added to the table the grid shows.
-            EmployeeData.EmployeeNotifier.dt.Rows.Add("Cid")
-            screen.btnSave.PerformClick()
-            Assert.Equal(New Object() {"Ann", "Bob", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
-            ' Bob's name typed over with Ann's, then Save.
             Dim grid As DataGridView = screen.dgvDBList
+            For Each name As String In {"Cid", "Dan"}
+                FormDriver.TypeIntoNewRow(grid, name)
+                screen.btnSave.PerformClick()
+            Next
+            Assert.Equal(New Object() {"Ann", "Bob", "Cid", "Dan"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+            ' Bob's name typed over with Ann's, then Save.
             grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value & "") = "Bob").Cells(0)
             grid.BeginEdit(True)
             grid.EditingControl.Text = "Ann"
@@ -219,7 +220,28 @@ Public Class JobTests
             screen.btnSave.PerformClick()
             Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0), "no message")
             Assert.Equal(AppInfo.AppConfig.AppTitle & ": Phát hiện dữ liệu nhập sai", driver.Messages.Single().Trim())
-            Assert.Equal(New Object() {"Ann", "Bob", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+            Assert.Equal(New Object() {"Ann", "Bob", "Cid", "Dan"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Employees_ARowDeletedInEditGoesAlone_AndTheGridMovesAfterTheLastIsDeleted()
+        Execute("INSERT INTO Employee (EmployeeName) VALUES ('Ann'), ('Bob'), ('Cid')")
+        Using driver As New FormDriver()
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
+            Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
+            Dim grid As DataGridView = screen.dgvDBList
+            grid.CurrentCell = grid.Rows(1).Cells(0) ' Bob, clicked again: its cell is in edit
+            grid.BeginEdit(True)
+            screen.btnDelete.PerformClick()
+            screen.btnSave.PerformClick()
+            Assert.Equal(New Object() {"Ann", "Cid"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+            grid.CurrentCell = grid.Rows(1).Cells(0) ' Cid, the last
+            screen.btnDelete.PerformClick()
+            screen.btnSave.PerformClick()
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            Assert.Equal("Ann", grid.CurrentCell.Value)
+            Assert.Equal(New Object() {"Ann"}, Column(Query("SELECT EmployeeName FROM Employee")))
         End Using
     End Sub
 

@@ -117,7 +117,24 @@ Public Class VoucherTests
             Assert.NotEqual("", grid.Rows(0).ErrorText)
             grid.CurrentCell = grid.Rows(1).Cells(0)
             screen.btnSave.PerformClick()
+            Assert.Equal(3, grid.Rows.Count) ' the two units, and the new row
         End Using
         Assert.Equal({"Box", "Kg"}, Query("SELECT UnitName FROM MaterialUnit ORDER BY UnitName").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub UnitScreen_TwoUnitsTypedIntoTheNewRowAfterADeleteAreSaved()
+        UseFreshDataFile()
+        Execute("INSERT INTO MaterialUnit (UnitName) VALUES ('Box')")
+        Using screen As New frmUnit
+            screen.Show()
+            screen.dgvUnitList.CurrentCell = screen.dgvUnitList.Rows(0).Cells(0)
+            screen.btnDelete.PerformClick()
+            For Each unit As String In {"Bao", "Cuon"}
+                FormDriver.TypeIntoNewRow(screen.dgvUnitList, unit)
+                screen.btnSave.PerformClick()
+            Next
+        End Using
+        Assert.Equal({"Bao", "Cuon"}, Query("SELECT UnitName FROM MaterialUnit ORDER BY UnitName").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
     End Sub
 End Class
