@@ -72,7 +72,7 @@ namespace EasyWareHouseManagement
 				if (saveFileDialog.ShowDialog(this) == DialogResult.OK)
 				{
 					string fileName = saveFileDialog.FileName;
-					if ((StringHelper.Right(fileName, 4) == ".ESTDF"))
+					if ((StringHelper.Right(fileName, 6) == ".ESTDF"))
 					{
 						txtNewDataFile.Text = fileName;
 					}
