@@ -122,7 +122,7 @@ Public Class frmSMExit
         BackupToFileName = txtBackupPath.Text & "\" & txtBackupFileName.Text
         ' The extension check works on the joined path. Example: folder "C:\B" and name "kho" give
         ' "C:\B\kho.sdf".
-        If StringHelper.TakeRight(BackupToFileName, 4) <> "pmb." Then  'bắt đầu tính từ phải qua trái(theo ngược)!
+        If StringHelper.TakeRight(BackupToFileName, 4) <> ".sdf" Then
             BackupToFileName = BackupToFileName & ".sdf"
         End If
         If FileHelper.FileExists(BackupToFileName) Then

@@ -85,8 +85,10 @@ Public Class JobTests
         Assert.Equal(New Object() {dataFile}, Column(Query("SELECT FILE_PATH FROM USERDATAFILE", True)))
     End Sub
 
-    <Fact>
-    Public Sub Exit_BackupWritesAFileHoldingTheDataFilesRows()
+    <Theory>
+    <InlineData("stock")>
+    <InlineData("stock.sdf")>
+    Public Sub Exit_BackupWritesAFileHoldingTheDataFilesRows(ByVal fileName As String)
         Execute("INSERT INTO Contact (Contact_ID, ContactName) VALUES (1, 'Acme')")
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
@@ -94,7 +96,7 @@ Public Class JobTests
             driver.On("frmSMExit", Sub(dialog)
                                        Dim f As frmSMExit = CType(dialog, frmSMExit)
                                        f.txtBackupPath.Text = folder
-                                       f.txtBackupFileName.Text = "stock"
+                                       f.txtBackupFileName.Text = fileName
                                        f.btnBackup.PerformClick()
                                        f.btnExit.PerformClick()
                                    End Sub)
