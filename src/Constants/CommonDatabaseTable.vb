@@ -1,6 +1,6 @@
 Namespace EasyWareHouseManagement
 ''' <summary>
-''' Table names the voucher lists read and delete from (frmInventoryProfitData.4.vb). The
+''' Table names the voucher lists read and delete from (frmInventoryProfitData.Commands.vb). The
 ''' inventory profit head table also names the print format of its vouchers.
 ''' </summary>
 Module CommonDatabaseTable

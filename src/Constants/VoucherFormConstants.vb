@@ -1,7 +1,7 @@
 Namespace EasyWareHouseManagement
 ''' <summary>
 ''' The words the purchase edit form builds its messages and its voucher status from
-''' (frmPurchaseData_edit.2.vb); each word is the text it names.
+''' (frmPurchaseData_edit.Save.vb); each word is the text it names.
 ''' </summary>
 Module w
     Public Const 寄件人名稱 As String = "寄件人名稱"
@@ -30,7 +30,7 @@ End Module
 
 ''' <summary>
 ''' The line columns of the purchase edit grid, which is bound to the lines the list loads and
-''' saves into tb_StockVoucherDetail (frmPurchaseData_edit.2.vb).
+''' saves into tb_StockVoucherDetail (frmPurchaseData_edit.Save.vb).
 ''' </summary>
 Module my_dgvPurchaseData_Edit_ColumnIndex
     Public Const strStockVoucherID As String = "strStockVoucherID"
@@ -76,7 +76,7 @@ Module SellEditConstants
     Public Const gsColAliace_FormalName As String = "contactName"
     Public Const gsCol_Initial As String = "ReMark"
 
-    ' Columns of the voucher lines the list loads (frmSellData.2.vb).
+    ' Columns of the voucher lines the list loads (frmSellData.VoucherList.vb).
     Public Const gscDgvProdName As String = "Input_Item_Name"
     Public Const gscDgvQty As String = "Quantity_Plan"
 
@@ -161,7 +161,7 @@ Module MaterialRequisitionConstants
     Public Const _VisibleOption As String = "VisibleOption"
     Public Const _PK As String = "ID"
 
-    ' Export to Excel (frmMaterialRequisitionData.4.vb).
+    ' Export to Excel (frmMaterialRequisitionData.ExcelExport.vb).
     Public Const lstrCfrmPurchaseBillList_msg5 As String = "Please select the vouchers to export."
     Public Const lstrCfrmItemCodeList_msg8 As String = "The selected vouchers have no lines to export."
     Public Const lstrCfrmItemCodeList_msg9 As String = "Microsoft Excel could not be started. Please check that it is installed."
@@ -172,7 +172,7 @@ Module MaterialRequisitionConstants
 End Module
 End Namespace
 
-' The column names of the purchase edit grid that frmPurchaseData_edit.5.vb reads.
+' The column names of the purchase edit grid that frmPurchaseData_edit.MaterialList.vb reads.
 Namespace cls
 Module clsCONST
     Public Const TableCol_Name_MaterialID As String = "QTNO"

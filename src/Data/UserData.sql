@@ -99,7 +99,7 @@ CREATE TABLE USER_LIST (
     User_Remark TEXT
 );
 
--- Users (frmSMUserPermission.3.vb; "users" in Common/VoucherService.vb), t_sm_user
+-- Users (frmSMUserPermission.Permissions.vb; "users" in Common/VoucherService.vb), t_sm_user
 -- (frmSMUserPermission_new.vb) and table_user_account (frmSMUserPermission_resetPassword.vb) are
 -- USER_LIST under other names: the two that write name USER_LIST in their SQL; Users reads it here.
 CREATE VIEW Users AS SELECT USER_NAME AS UserName, * FROM USER_LIST;
@@ -400,7 +400,7 @@ CREATE TABLE ms_MR (
 -- Purchase
 ------------------------------------------------------------------------------------------------
 
--- tb_voucherMain: frmPurchaseData_edit.2.vb
+-- tb_voucherMain: frmPurchaseData_edit.Save.vb
 CREATE TABLE tb_voucherMain (
     strStockVoucherID TEXT PRIMARY KEY,
     dtmQTDate DATETIME,
@@ -416,7 +416,7 @@ CREATE TABLE tb_voucherMain (
     VoucherPoster TEXT
 );
 
--- tb_StockVoucherDetail: frmPurchaseData_edit.2.vb
+-- tb_StockVoucherDetail: frmPurchaseData_edit.Save.vb
 CREATE TABLE tb_StockVoucherDetail (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     strStockVoucherID TEXT,
@@ -433,7 +433,7 @@ CREATE TABLE tb_StockVoucherDetail (
     arrivaldate DATETIME,
     remark TEXT,
     enterdate DATETIME,
-    -- The edit form's grid cells (frmPurchaseData_edit.vb, .5.vb; cls.clsCONST's names).
+    -- The edit form's grid cells (frmPurchaseData_edit.vb, .MaterialList.vb; cls.clsCONST's names).
     UnitID_Tiny TEXT,
     Dis DOUBLE,
     Rate CURRENCY,
@@ -479,7 +479,7 @@ CREATE TABLE tbStock (
 -- Sell
 ------------------------------------------------------------------------------------------------
 
--- Stock_Voucher: frmSellData.2.vb
+-- Stock_Voucher: frmSellData.VoucherList.vb
 CREATE TABLE Stock_Voucher (
     -- dataGridViewTextBoxColumn2 is read (through CDate) from the list grid bound to the join.
     Voucher_ID TEXT PRIMARY KEY,
@@ -496,7 +496,7 @@ CREATE TABLE Stock_Voucher (
     CreateDateTime DATETIME
 );
 
--- Stock_Voucher_Detail: frmSellData.2.vb
+-- Stock_Voucher_Detail: frmSellData.VoucherList.vb
 CREATE TABLE Stock_Voucher_Detail (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     Voucher_ID TEXT,
@@ -533,7 +533,7 @@ BEGIN
     DELETE FROM Stock_Voucher_Detail WHERE Voucher_ID = OLD.Voucher_ID;
 END;
 
--- Stock_Data_Import_Export: frmSellData.2.vb
+-- Stock_Data_Import_Export: frmSellData.VoucherList.vb
 CREATE TABLE Stock_Data_Import_Export (
     Input_Item_Code TEXT PRIMARY KEY,
     Input_Item_Name TEXT,
@@ -541,13 +541,13 @@ CREATE TABLE Stock_Data_Import_Export (
     Input_Item_Unit TEXT
 );
 
--- Stock_Fix: frmSellData.2.vb
+-- Stock_Fix: frmSellData.VoucherList.vb
 CREATE TABLE Stock_Fix (
     Stock_ID TEXT PRIMARY KEY,
     Stock_Name TEXT
 );
 
--- Customer_Data: frmSellData.2.vb
+-- Customer_Data: frmSellData.VoucherList.vb
 CREATE TABLE Customer_Data (
     Customer_ID TEXT PRIMARY KEY
 );
@@ -556,7 +556,7 @@ CREATE TABLE Customer_Data (
 -- Finished goods in
 ------------------------------------------------------------------------------------------------
 
--- tblStockVoucherMain: frmFinishGoodData.2.vb, frmFinishGoodData.3.vb, frmFinishGoodData_filter.vb, frmFinishGoodData_edit.4.vb
+-- tblStockVoucherMain: frmFinishGoodData.VoucherList.vb, frmFinishGoodData.Commands.vb, frmFinishGoodData_filter.vb, frmFinishGoodData_edit.Save.vb
 CREATE TABLE tblStockVoucherMain (
     -- colSerial: list grid (frmFinishGoodData.3); STATUS ... RELATE: the filter's WHERE text;
     -- voucherDate ... strOperateDate: written into the list rows by frmFinishGoodData_edit.4.
@@ -599,7 +599,7 @@ BEGIN
     WHERE StockVoucherID = NEW.StockVoucherID;
 END;
 
--- tblStockVoucherSub: frmFinishGoodData.2.vb, frmFinishGoodData_edit.3/.4/.5/.6.vb
+-- tblStockVoucherSub: frmFinishGoodData.VoucherList.vb, frmFinishGoodData_edit.Load/.Save/.GridEditing/.MaterialList.vb
 CREATE TABLE tblStockVoucherSub (
     -- The edit form's grid is bound to a copy of these rows, so its cells are columns here.
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -678,7 +678,7 @@ CREATE TABLE ESYS_ENTERPRISE (
 -- Shared voucher tables: voucherMain with its line tables
 ------------------------------------------------------------------------------------------------
 
--- voucherMain: frmGoodTransferData.2/.3.vb, frmGoodTransferData_edit.4.vb, frmInventoryProfitData_edit.vb, frmOtherOutStockData_edit.4.vb
+-- voucherMain: frmGoodTransferData.VoucherList/.Commands.vb, frmGoodTransferData_edit.Save.vb, frmInventoryProfitData_edit.vb, frmOtherOutStockData_edit.Save.vb
 CREATE TABLE voucherMain (
     -- Shared by several forms, each with its own columns and its own id column
     -- (strStockVoucherID, strVoucherID, stockVoucherID, voucherID), so the key is an AutoNumber.
@@ -725,13 +725,13 @@ CREATE TABLE voucherMain (
     strOperateDate DATETIME,
     creationTime DATETIME,
     lastOperateDateTime DATETIME,
-    -- frmOtherOutStockData_edit.4.vb (clsVoucherData names)
+    -- frmOtherOutStockData_edit.Save.vb (clsVoucherData names)
     strVoucherClass TEXT,
     strInputEmployee TEXT,
     dtmKeyInTime DATETIME
 );
 
--- voucherDetail: frmOtherOutStockData_edit.4.vb (strStockVoucherID)
+-- voucherDetail: frmOtherOutStockData_edit.Save.vb (strStockVoucherID)
 CREATE TABLE voucherDetail (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     stockVoucherID TEXT,
@@ -749,7 +749,7 @@ CREATE TABLE voucherDetail (
     qty DOUBLE,
     strEmployee TEXT,
     strOperateDate DATETIME,
-    -- frmOtherOutStockData_edit.4.vb (clsVoucherData / clsStrStock names)
+    -- frmOtherOutStockData_edit.Save.vb (clsVoucherData / clsStrStock names)
     dtmVoucherDate DATETIME,
     strOutStockName TEXT,
     strStockCode TEXT,
@@ -765,7 +765,7 @@ CREATE TABLE voucherDetail (
     dtmKeyInTime DATETIME
 );
 
--- voucherSub: frmGoodTransferData.2.vb, frmGoodTransferData_edit.4/.6.vb
+-- voucherSub: frmGoodTransferData.VoucherList.vb, frmGoodTransferData_edit.Save/.GridEditing.vb
 CREATE TABLE voucherSub (
     -- The edit form's grid is bound to a copy of these rows, so its cells are columns here.
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -827,7 +827,7 @@ END;
 -- Material requisition
 ------------------------------------------------------------------------------------------------
 
--- StockVoucher_13_VAT_OutStock_Main: frmMaterialRequisitionData.2/.3.vb, frmMaterialRequisitionData_edit.vb
+-- StockVoucher_13_VAT_OutStock_Main: frmMaterialRequisitionData.VoucherList/.Commands.vb, frmMaterialRequisitionData_edit.vb
 CREATE TABLE StockVoucher_13_VAT_OutStock_Main (
     -- LaguTranNo: list grid (frmMaterialRequisitionData.3); strStockVoucherID ... dtmDateTime:
     -- written into the list rows by frmMaterialRequisitionData_edit.
@@ -853,7 +853,7 @@ CREATE TABLE StockVoucher_13_VAT_OutStock_Main (
     dtmDateTime DATETIME
 );
 
--- StockVoucher_14_VAT_OutStock_Sub: frmMaterialRequisitionData.2.vb, frmMaterialRequisitionData_edit.vb
+-- StockVoucher_14_VAT_OutStock_Sub: frmMaterialRequisitionData.VoucherList.vb, frmMaterialRequisitionData_edit.vb
 CREATE TABLE StockVoucher_14_VAT_OutStock_Sub (
     -- The edit form reads its lines from a copy of these rows (strProductID ... strRemark).
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -906,7 +906,7 @@ BEGIN
     DELETE FROM StockVoucher_14_VAT_OutStock_Sub WHERE VoucherID = OLD.VoucherID;
 END;
 
--- material_requisition: frmMaterialRequisitionData.4.vb
+-- material_requisition: frmMaterialRequisitionData.ExcelExport.vb
 CREATE TABLE material_requisition (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     voucher_no TEXT,
@@ -925,7 +925,7 @@ CREATE TABLE material_requisition (
     request_by TEXT
 );
 
--- HazmatCodeInfo: frmMaterialRequisitionData.4.vb
+-- HazmatCodeInfo: frmMaterialRequisitionData.ExcelExport.vb
 CREATE TABLE HazmatCodeInfo (
     stock_no TEXT PRIMARY KEY,
     hs_name TEXT
@@ -935,13 +935,13 @@ CREATE TABLE HazmatCodeInfo (
 -- Goods transfer
 ------------------------------------------------------------------------------------------------
 
--- sys_Voucher_GoodTransferDataSub: frmGoodTransferData.3.vb
+-- sys_Voucher_GoodTransferDataSub: frmGoodTransferData.Commands.vb
 CREATE TABLE sys_Voucher_GoodTransferDataSub (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     voucher_code TEXT
 );
 
--- BUS_stockVoucher_head_Transfer: frmGoodTransferData_edit.4.vb
+-- BUS_stockVoucher_head_Transfer: frmGoodTransferData_edit.Save.vb
 CREATE TABLE BUS_stockVoucher_head_Transfer (
     voucherID TEXT PRIMARY KEY,
     voucherDate DATETIME,
@@ -957,7 +957,7 @@ CREATE TABLE BUS_stockVoucher_head_Transfer (
     lastOperateDateTime DATETIME
 );
 
--- BUS_stockVoucher_body_Transfer: frmGoodTransferData_edit.4.vb
+-- BUS_stockVoucher_body_Transfer: frmGoodTransferData_edit.Save.vb
 CREATE TABLE BUS_stockVoucher_body_Transfer (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     voucherID TEXT,
@@ -986,7 +986,7 @@ END;
 -- Inventory profit
 ------------------------------------------------------------------------------------------------
 
--- TRN_InventoryProfitVoucherMain: frmInventoryProfitData.3.vb
+-- TRN_InventoryProfitVoucherMain: frmInventoryProfitData.VoucherList.vb
 CREATE TABLE TRN_InventoryProfitVoucherMain (
     ID TEXT PRIMARY KEY,
     ValuedDate DATETIME,
@@ -997,7 +997,7 @@ CREATE TABLE TRN_InventoryProfitVoucherMain (
     VoucherPoster TEXT
 );
 
--- TRN_InventoryProfitVoucherSub: frmInventoryProfitData.3.vb, frmInventoryProfitData_edit.vb
+-- TRN_InventoryProfitVoucherSub: frmInventoryProfitData.VoucherList.vb, frmInventoryProfitData_edit.vb
 CREATE TABLE TRN_InventoryProfitVoucherSub (
     -- The edit form's grid is bound to a copy of these rows, so its cells are columns here.
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -1028,7 +1028,7 @@ BEGIN
     DELETE FROM TRN_InventoryProfitVoucherSub WHERE InventoryProfitVoucherID = OLD.ID;
 END;
 
--- HRM_Employee: frmInventoryProfitData.3.vb
+-- HRM_Employee: frmInventoryProfitData.VoucherList.vb
 CREATE TABLE HRM_Employee (
     EmployeeID TEXT PRIMARY KEY,
     FullName TEXT
@@ -1038,7 +1038,7 @@ CREATE TABLE HRM_Employee (
 -- Other stock in
 ------------------------------------------------------------------------------------------------
 
--- BH21_OS_Main: frmOtherInStockData.2.vb
+-- BH21_OS_Main: frmOtherInStockData.VoucherList.vb
 CREATE TABLE BH21_OS_Main (
     VoucherID TEXT PRIMARY KEY,
     [Format] DATETIME,
@@ -1051,7 +1051,7 @@ CREATE TABLE BH21_OS_Main (
     EnterDate DATETIME
 );
 
--- BH21_OS_Sub: frmOtherInStockData.2.vb, frmOtherInStockData_edit.3/.7.vb
+-- BH21_OS_Sub: frmOtherInStockData.VoucherList.vb, frmOtherInStockData_edit.Load/.ColumnMenu.vb
 CREATE TABLE BH21_OS_Sub (
     -- The edit form's grid is bound to a copy of these rows, so its cells are columns here.
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
@@ -1062,7 +1062,7 @@ CREATE TABLE BH21_OS_Sub (
     [序号] INT,
     [代码] TEXT,
     [数量] DOUBLE,
-    -- the other line columns frmOtherInStockData_edit.6.vb reads and computes (cstr* names)
+    -- the other line columns frmOtherInStockData_edit.MaterialList.vb reads and computes (cstr* names)
     MaterialClass TEXT,
     MaterialUnit TEXT,
     MaterialType TEXT,
@@ -1086,7 +1086,7 @@ END;
 -- Assemble / dismount
 ------------------------------------------------------------------------------------------------
 
--- tb_AssembleAndDismount_voucher: frmAssembleDismountData_edit.4.vb
+-- tb_AssembleAndDismount_voucher: frmAssembleDismountData_edit.VoucherGrids.vb
 CREATE TABLE tb_AssembleAndDismount_voucher (
     strStockVoucherID TEXT PRIMARY KEY,
     dtmVoucherDate DATETIME,
@@ -1102,7 +1102,7 @@ CREATE TABLE tb_AssembleAndDismount_voucher (
     tmCreated DATETIME
 );
 
--- tb_AssembleAndDismount_voucher_Content: frmAssembleDismountData_edit.4.vb
+-- tb_AssembleAndDismount_voucher_Content: frmAssembleDismountData_edit.VoucherGrids.vb
 CREATE TABLE tb_AssembleAndDismount_voucher_Content (
     AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
     strStockVoucherID TEXT,
@@ -1119,7 +1119,7 @@ CREATE TABLE tb_AssembleAndDismount_voucher_Content (
     strShelfName TEXT,
     strlayerName TEXT,
     tmCreated DATETIME,
-    -- also written by frmAssembleDismountData_edit.3.vb (SaveVoucherToDatabase)
+    -- also written by frmAssembleDismountData_edit.Save.vb (SaveVoucherToDatabase)
     strNoUM TEXT,
     strYear TEXT,
     monAmount CURRENCY,
@@ -1180,7 +1180,7 @@ END;
 -- Materials
 ------------------------------------------------------------------------------------------------
 
--- tbl_Material_BasicInfo: frmMaterial_edit.5.vb
+-- tbl_Material_BasicInfo: frmMaterial_edit.Save.vb
 CREATE TABLE tbl_Material_BasicInfo (
     MaterialID TEXT PRIMARY KEY,
     MaterialName TEXT,
@@ -1378,7 +1378,7 @@ CREATE TABLE vReportStockIdleMaterial (
 );
 
 -- InventoryLossVoucherMain / InventoryLossVoucherSub: frmInventoryLossData_edit.vb
--- (gSQLString_VoucherMain / gSQLString_VoucherSUB, declared in frmInventoryLossData_edit.2.vb)
+-- (gSQLString_VoucherMain / gSQLString_VoucherSUB, declared in frmInventoryLossData_edit.Constants.vb)
 CREATE TABLE InventoryLossVoucherMain (
     StockVoucherID TEXT PRIMARY KEY,
     ShippingDate DATETIME,
@@ -1423,8 +1423,8 @@ BEGIN
     DELETE FROM InventoryLossVoucherSub WHERE StockVoucherID = OLD.StockVoucherID;
 END;
 
--- view_inventoryLossData: the list's lines grid (frmInventoryLossData.3.vb) and its export
--- (frmInventoryLossData.5.vb) read the vouchers the edit form writes, one row per line, under
+-- view_inventoryLossData: the list's lines grid (frmInventoryLossData.VoucherList.vb) and its export
+-- (frmInventoryLossData.ExcelExport.vb) read the vouchers the edit form writes, one row per line, under
 -- the list's column names; its lines feed the edit form's grid under the names it saves (the
 -- material picked into MaterialsID is stored as IndexID).
 CREATE VIEW view_inventoryLossData AS
@@ -1436,7 +1436,7 @@ SELECT s.DetailID, m.StockVoucherID, m.StockVoucherID AS VoucherId,
        s.MaterialsSpecGridID, s.VarietyType, s.Postion, s.ShippedNum, s.SupplyPriceRate, s.CurrencyRate
 FROM InventoryLossVoucherMain m LEFT JOIN InventoryLossVoucherSub s ON s.StockVoucherID = m.StockVoucherID;
 
--- view_inventoryLossList: the list itself (frmInventoryLossData.3.vb, VoucherTable), one row per
+-- view_inventoryLossList: the list itself (frmInventoryLossData.VoucherList.vb, VoucherTable), one row per
 -- voucher with the header's remark, and the columns the edit form's save adds to the list's rows.
 CREATE VIEW view_inventoryLossList AS
 SELECT 0 AS DetailID, StockVoucherID, StockVoucherID AS VoucherId, ShippingDate AS StockVoucherDate,
