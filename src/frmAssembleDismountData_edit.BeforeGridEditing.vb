@@ -2,7 +2,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmAssembleDismountData_edit
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnVoucherContentScroll(ByVal sender As Object, ByVal m As System.Windows.Forms.ScrollEventArgs) Handles dgvVoucherContent_after.Scroll
+    Private Sub OnVoucherContentScroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles dgvVoucherContent_after.Scroll
         Try
             ' With no current row this throws and the handler moves nothing.
             btnFindMaterialID_after.Top = dgvVoucherContent_after.GetCellDisplayRectangle(dgvVoucherContent_after.Columns("MaterialID").Index, dgvVoucherContent_after.CurrentRow.Index, True).Top + dgvVoucherContent_after.Top
@@ -20,7 +20,7 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnVoucherColumnResized(ByVal sender As Object, ByVal m As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvVoucherContent_after.ColumnWidthChanged
+    Private Sub OnVoucherColumnResized(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvVoucherContent_after.ColumnWidthChanged
         Try
             btnFindMaterialID_after.Top = dgvVoucherContent_after.GetCellDisplayRectangle(dgvVoucherContent_after.Columns("MaterialID").Index, dgvVoucherContent_after.CurrentRow.Index, True).Top + dgvVoucherContent_after.Top
             btnFindMaterialID_after.Left = dgvVoucherContent_after.GetCellDisplayRectangle(dgvVoucherContent_after.Columns("MaterialID").Index, dgvVoucherContent_after.CurrentRow.Index, True).Left + dgvVoucherContent_after.Left + dgvVoucherContent_after.Columns("MaterialID").Width - btnFindMaterialID_after.Width
@@ -31,7 +31,7 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnVoucherColumnDisplayChanged(ByVal sender As Object, ByVal m As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvVoucherContent_after.ColumnDisplayIndexChanged
+    Private Sub OnVoucherColumnDisplayChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvVoucherContent_after.ColumnDisplayIndexChanged
         Try
             btnFindMaterialID_after.Top = dgvVoucherContent_after.GetCellDisplayRectangle(dgvVoucherContent_after.Columns("MaterialID").Index, dgvVoucherContent_after.CurrentRow.Index, True).Top + dgvVoucherContent_after.Top
             btnFindMaterialID_after.Left = dgvVoucherContent_after.GetCellDisplayRectangle(dgvVoucherContent_after.Columns("MaterialID").Index, dgvVoucherContent_after.CurrentRow.Index, True).Left + dgvVoucherContent_after.Left + dgvVoucherContent_after.Columns("MaterialID").Width - btnFindMaterialID_after.Width
@@ -43,12 +43,12 @@ Partial Public Class frmAssembleDismountData_edit
 
 #Region "Code -- dgvVoucherContent"
     'อีเวนท์จะทำงานเมื่อมีการคลิกเลือกเซลแต่ละเซลภายในตาราง datagridview
-    Private Sub OnVoucherEditingControlShowing(ByVal sender As Object, ByVal m As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvVoucherContent_before.EditingControlShowing
+    Private Sub OnVoucherEditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvVoucherContent_before.EditingControlShowing
         Try
-            If TypeOf (m.Control) Is DataGridViewTextBoxEditingControl Then
+            If TypeOf (e.Control) Is DataGridViewTextBoxEditingControl Then
                 Dim dgv As DataGridView = sender
                 mdgvTextBox_before = New System.Windows.Forms.DataGridViewTextBoxEditingControl
-                mdgvTextBox_before = CType(m.Control, DataGridViewTextBoxEditingControl)
+                mdgvTextBox_before = CType(e.Control, DataGridViewTextBoxEditingControl)
                 ' The grid reuses one editing control for every text cell, so handlers are removed
                 ' first. Otherwise they would stack up on each edit, and cells other than
                 ' MaterialID would keep driving the lookup.
@@ -82,7 +82,7 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnEditingTextChanged(ByVal sender As Object, ByVal m As System.EventArgs)
+    Private Sub OnEditingTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim sSearchString As String
         Dim dr As DataRow
         sSearchString = mdgvTextBox_before.Text
@@ -105,50 +105,50 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnVoucherCellEnter(ByVal sender As Object, ByVal m As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent_before.CellEnter
+    Private Sub OnVoucherCellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent_before.CellEnter
         Try
             ' Entering a column other than MaterialID, or an empty cell, closes the lookup list.
-            If m.ColumnIndex <> dgvVoucherContent_before.Columns("MaterialID").Index Then
+            If e.ColumnIndex <> dgvVoucherContent_before.Columns("MaterialID").Index Then
                 dgvMaterialList_before.Visible = False
             End If
             If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(dgvVoucherContent_before.CurrentCell.Value) Then
                 dgvMaterialList_before.Visible = False
             End If
             Try
-                If m.ColumnIndex = dgvVoucherContent_before.Columns("MaterialID").Index Then
+                If e.ColumnIndex = dgvVoucherContent_before.Columns("MaterialID").Index Then
                     ' MaterialID, Note and VoucherNo leave the input method free. The numeric and
                     ' serial columns disable it so typing goes in directly.
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.NoControl
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("MaterialName").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("MaterialName").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.Disable
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("MaterialPrice").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("MaterialPrice").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.Disable
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("Amount").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("Amount").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.Disable
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("MaterialTotal").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("MaterialTotal").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.Disable
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("WarrantyMonths").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("WarrantyMonths").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.Disable
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("SerialNumber").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("SerialNumber").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.Disable
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("Note").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("Note").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.NoControl
-                ElseIf m.ColumnIndex = dgvVoucherContent_before.Columns("VoucherNo").Index Then
+                ElseIf e.ColumnIndex = dgvVoucherContent_before.Columns("VoucherNo").Index Then
                     dgvVoucherContent_before.ImeMode = Windows.Forms.ImeMode.NoControl
                 End If
 
                 ' The find button appears only on entering PictureMaterialID, yet it is drawn over
                 ' the MaterialID cell of that row.
-                If m.ColumnIndex <> dgvVoucherContent_before.Columns("PictureMaterialID").Index Then
+                If e.ColumnIndex <> dgvVoucherContent_before.Columns("PictureMaterialID").Index Then
                     btnFindMaterialID_before.Visible = False
                     Exit Sub
                 End If
 
-                btnFindMaterialID_before.Top = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns("MaterialID").Index, m.RowIndex, True).Top + dgvVoucherContent_before.Top
+                btnFindMaterialID_before.Top = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns("MaterialID").Index, e.RowIndex, True).Top + dgvVoucherContent_before.Top
                 ' Right-aligns the button inside the MaterialID cell: a cell left of 120, plus a
                 ' grid left of 10, plus a column width of 100, minus a button width of 24 gives
                 ' 206.
-                btnFindMaterialID_before.Left = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns("MaterialID").Index, m.RowIndex, True).Left + dgvVoucherContent_before.Left + dgvVoucherContent_before.Columns("MaterialID").Width - btnFindMaterialID_before.Width
+                btnFindMaterialID_before.Left = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns("MaterialID").Index, e.RowIndex, True).Left + dgvVoucherContent_before.Left + dgvVoucherContent_before.Columns("MaterialID").Width - btnFindMaterialID_before.Width
                 btnFindMaterialID_before.Visible = True
 
             Catch
@@ -163,7 +163,7 @@ Partial Public Class frmAssembleDismountData_edit
     ''' The edit is committed only when focus leaves while the current cell is Amount on the new
     ''' row.
     ''' </summary>
-    Private Sub CommitNewRowEdit(ByVal sender As Object, ByVal m As System.EventArgs) Handles dgvVoucherContent_before.Leave
+    Private Sub CommitNewRowEdit(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent_before.Leave
         Try
             If dgvVoucherContent_before.CurrentRow.Index = dgvVoucherContent_before.NewRowIndex AndAlso dgvVoucherContent_before.Columns("Amount").Index = dgvVoucherContent_before.CurrentCell.ColumnIndex Then
                 dgvVoucherContent_before.EndEdit()
@@ -175,10 +175,10 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnVoucherCellValueChanged(ByVal sender As Object, ByVal m As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent_before.CellEndEdit
+    Private Sub OnVoucherCellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent_before.CellEndEdit
         ' The new-row placeholder has no bound data row, so nothing is done for it.
-        If m.RowIndex = dgvVoucherContent_before.NewRowIndex Then Exit Sub
-        Dim row As DataGridViewRow = dgvVoucherContent_before.Rows(m.RowIndex)
+        If e.RowIndex = dgvVoucherContent_before.NewRowIndex Then Exit Sub
+        Dim row As DataGridViewRow = dgvVoucherContent_before.Rows(e.RowIndex)
         Try
             ' On leaving MaterialID with the list open, the typed text is replaced by the list's
             ' selected id. With no selected row this throws and is logged.
@@ -230,13 +230,13 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnEditingKeyDown(ByVal sender As Object, ByVal m As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnEditingKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
             ' Right and Escape close the list and skip the show logic below.
-            If (m.KeyCode = Keys.Right) Then
+            If (e.KeyCode = Keys.Right) Then
                 dgvMaterialList_before.Visible = False
                 Exit Sub
-            ElseIf m.KeyCode = Keys.Escape Then
+            ElseIf e.KeyCode = Keys.Escape Then
                 dgvMaterialList_before.Visible = False
                 Exit Sub
             End If
@@ -297,12 +297,12 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub HideMaterialList2() Handles dgvVoucherContent_before.EscKeyDown
+    Private Sub HideBeforeMaterialList() Handles dgvVoucherContent_before.EscKeyDown
         dgvMaterialList_before.Visible = False
     End Sub
 
-    Private Sub OnMaterialListKeyUp(ByVal sender As Object, ByVal m As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent_before.KeyDown
-        If m.KeyCode = Keys.Escape Then
+    Private Sub OnMaterialListKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent_before.KeyDown
+        If e.KeyCode = Keys.Escape Then
             dgvMaterialList_before.Visible = False
         End If
     End Sub
@@ -314,17 +314,17 @@ Partial Public Class frmAssembleDismountData_edit
         End If
     End Sub
 
-    Private Sub OnMaterialListCellClick(ByVal sender As Object, ByVal m As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvMaterialList_before.CellClick
+    Private Sub OnMaterialListCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvMaterialList_before.CellClick
         Try
             ' With no data rows the current cell sits on the new-row placeholder, so a blank row
             ' is first inserted at the top of _voucherTable to write into.
             If dgvVoucherContent_before.NewRowIndex = 0 Then
                 _voucherTable.Rows.InsertAt(_voucherTable.NewRow, 0)
             End If
-            dgvVoucherContent_before.CurrentCell.Value = dgvMaterialList_before.Rows(m.RowIndex).Cells("MaterialID").Value
-            dgvVoucherContent_before.CurrentRow.Cells("MaterialName").Value = WarehouseData.InventoryData.GetFullDescription(CStr(dgvMaterialList_before.Rows(m.RowIndex).Cells("MaterialName").Value))
+            dgvVoucherContent_before.CurrentCell.Value = dgvMaterialList_before.Rows(e.RowIndex).Cells("MaterialID").Value
+            dgvVoucherContent_before.CurrentRow.Cells("MaterialName").Value = WarehouseData.InventoryData.GetFullDescription(CStr(dgvMaterialList_before.Rows(e.RowIndex).Cells("MaterialName").Value))
 
-            dgvMaterialList_before.Rows(m.RowIndex).Selected = True
+            dgvMaterialList_before.Rows(e.RowIndex).Selected = True
             dgvMaterialList_before.Visible = False
             ' Focus jumps to Amount so the quantity can be typed next.
             dgvVoucherContent_before.CurrentCell = dgvVoucherContent_before.CurrentRow.Cells("Amount")

@@ -3,7 +3,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmFinishGoodData
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnPrint_format2_Click(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnPrint_format2.Click
+    Private Sub btnPrint_format2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint_format2.Click
         ' Users without the print permission get a warning and nothing is printed.
         If Not Global.Security.FlagTable.ReadFlag("fFinishGoodData_print") Then
             Windows.Forms.MessageBox.Show(StringResources.StringTable.GetString(430088), AppInfo.AppConfig.AppTitle, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Warning)

@@ -4,7 +4,7 @@ Partial Public Class frmFinishGoodData_edit
 
     Private WithEvents CellEditor As DataGridViewTextBoxEditingControl
 
-    Private Sub MoveRowUp(ByVal e As Object, ByVal m As System.EventArgs) Handles btnMoveUp.Click
+    Private Sub MoveRowUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveUp.Click
         Try
             If dgvVoucherContent.CurrentRow.Index = 0 Then
                 Beep()
@@ -103,7 +103,7 @@ Partial Public Class frmFinishGoodData_edit
         End Try
     End Sub
 
-    Private Sub DeleteCurrentRow(ByVal e As Object, ByVal m As System.EventArgs) Handles btnDeleteCurrentRow.Click
+    Private Sub DeleteCurrentRow(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteCurrentRow.Click
         Try
             ' The placeholder new row cannot be removed, so it is left alone.
             If dgvVoucherContent.CurrentRow.Index = dgvVoucherContent.NewRowIndex Then GoTo Skip
@@ -122,12 +122,12 @@ Skip:
     End Sub
 
 
-    Private Sub FormatCellValue(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvVoucherContent.CellFormatting
+    Private Sub FormatCellValue(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvVoucherContent.CellFormatting
         Try
             ' Only the shown value changes. The cell keeps the material code, and the lookup runs
             ' on every repaint of the cell.
-            If dgvVoucherContent.Columns(m.ColumnIndex).Name = "sparePartID" And m.RowIndex <> dgvVoucherContent.NewRowIndex Then
-                Dim strMaterialID As String = DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.Rows(m.RowIndex).Cells("sparePartID").Value)
+            If dgvVoucherContent.Columns(e.ColumnIndex).Name = "sparePartID" And e.RowIndex <> dgvVoucherContent.NewRowIndex Then
+                Dim strMaterialID As String = DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.Rows(e.RowIndex).Cells("sparePartID").Value)
                 If strMaterialID = "" Then
                     Exit Sub
                 Else
@@ -136,46 +136,46 @@ Skip:
                     If strMaterialName.Length = 0 Then
                         strMaterialName = "???"
                     End If
-                    m.Value = strMaterialName
+                    e.Value = strMaterialName
                 End If
             End If
         Catch
         End Try
     End Sub
-    Private Sub PaintCell(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
-        AppUtilities.WarehouseHelpers.PaintGroupedHeader(e, m)
+    Private Sub PaintCell(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
+        AppUtilities.WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
-    Private Sub HandleDataError(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherContent.DataError
+    Private Sub HandleDataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherContent.DataError
         Try
             ' The message is shown on the row, and Cancel stops the grid's default error dialog.
-            dgvVoucherContent.Rows(m.RowIndex).ErrorText = m.Exception.Message
-            m.Cancel = True
+            dgvVoucherContent.Rows(e.RowIndex).ErrorText = e.Exception.Message
+            e.Cancel = True
         Catch
         End Try
     End Sub
 
-    Private Sub ClearRowError(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.RowLeave
+    Private Sub ClearRowError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.RowLeave
         ' Leaving the row clears its error text, so the marker lasts only while the row is
         ' current.
-        Me.dgvVoucherContent.Rows(m.RowIndex).ErrorText = ""
+        Me.dgvVoucherContent.Rows(e.RowIndex).ErrorText = ""
     End Sub
-    Private Sub SetDefaultRowValues(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewRowEventArgs) Handles dgvVoucherContent.DefaultValuesNeeded
+    Private Sub SetDefaultRowValues(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles dgvVoucherContent.DefaultValuesNeeded
         Try
             ' New lines take the voucher ID from the header text box and start unlocked. The lock
             ' flag is written as the string "False".
-            m.Row.Cells("strStockVoucherID").Value = strStockVoucherID.Text
-            m.Row.Cells("boolIsLocked").Value = "False"
+            e.Row.Cells("strStockVoucherID").Value = strStockVoucherID.Text
+            e.Row.Cells("boolIsLocked").Value = "False"
         Catch
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".Error at 'dgvVoucherContent_DefaultValueNeeded'", MessageBoxIcon.Exclamation, True)
         End Try
     End Sub
     'Đoạn mã này dùng để bắt sự kiện khi thay đổi văn bản trong data griview view. Tìm kiếm mã hàng hóa
-    Private Sub OnEditingControlShowing(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvVoucherContent.EditingControlShowing
+    Private Sub OnEditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvVoucherContent.EditingControlShowing
         Try
-            If TypeOf m.Control Is DataGridViewTextBoxEditingControl Then
-                Dim dgv As DataGridView = CType(e, DataGridView)
+            If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
+                Dim dgv As DataGridView = CType(sender, DataGridView)
                 CellEditor = New DataGridViewTextBoxEditingControl()
-                CellEditor = CType(m.Control, DataGridViewTextBoxEditingControl)
+                CellEditor = CType(e.Control, DataGridViewTextBoxEditingControl)
                 ' The grid reuses one editing control for many cells, so both handlers are removed
                 ' first; otherwise each edit would attach them again and every keystroke would
                 ' fire them once per earlier edit. Only the sparePartID column gets them back.
@@ -222,7 +222,7 @@ Skip:
     End Sub
 
     ' Bắt sự kiện khi văn bản trong TextBox của DataGridView thay đổi
-    Private Sub FilterMaterials(ByVal e As Object, ByVal m As System.EventArgs)
+    Private Sub FilterMaterials(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim NewString As String = CellEditor.Text
         Dim row As DataRow
         Try

@@ -3,7 +3,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmGoodTransferData
     Inherits System.Windows.Forms.Form
 
-    Private Sub EditVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnEditVoucher.Click
+    Private Sub EditVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditVoucher.Click
         If Security.FlagTable.ReadFlag("fGoodTransferData_edit") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -21,7 +21,7 @@ Partial Public Class frmGoodTransferData
         v_form.ShowDialog(Me)
     End Sub
 
-    Private Sub AddVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnNewVoucher.Click
+    Private Sub AddVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewVoucher.Click
         ' An invalid licence exits silently, and the check runs before the rights check. Edit,
         ' delete and print do not check the licence.
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
@@ -37,7 +37,7 @@ Partial Public Class frmGoodTransferData
         v_form.ShowDialog(Me)
     End Sub
 
-    Private Sub DeleteVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnDeleteVoucher.Click
+    Private Sub DeleteVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteVoucher.Click
         If Security.FlagTable.ReadFlag("fGoodTransferData_edit") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -85,7 +85,7 @@ Partial Public Class frmGoodTransferData
     End Sub
 
 
-    Private Sub ConfirmVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnPost.Click
+    Private Sub ConfirmVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPost.Click
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Exit Sub
         End If
@@ -119,7 +119,7 @@ Partial Public Class frmGoodTransferData
         AppUtilities.WarehouseHelpers.HideWaitingForm()
     End Sub
 
-    Private Sub CancelVoucher(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnUnPost.Click
+    Private Sub CancelVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnPost.Click
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Exit Sub
         End If
@@ -149,7 +149,7 @@ Partial Public Class frmGoodTransferData
         AppUtilities.WarehouseHelpers.HideWaitingForm()
     End Sub
 
-    Private Sub PreviewVouchers(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnPrint.Click
+    Private Sub PreviewVouchers(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         ' Printing uses its own right, separate from the one that allows changing vouchers.
         If Security.FlagTable.ReadFlag("fGoodTransferData_print") = False Then
             MessageBox.Show("Bạn không có quyền thực hiện hành động này", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -11,7 +11,7 @@ Partial Public Class frmOtherInStockData
    ''' no message. An empty selection or empty result warns the user. Closing this form during the
    ''' export cancels it.
    ''' </summary>
-   Private Sub ExportVoucherListToExcel(ByVal e As Object, ByVal m As System.EventArgs) Handles btnExportToExcel.Click
+   Private Sub ExportVoucherListToExcel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExportToExcel.Click
       Dim strSql As String
       Dim rowNumber As Long
       Dim oleDA As OleDbDataAdapter

@@ -12,7 +12,7 @@ Partial Public Class frmPurchaseData
     ''' Exports the vouchers selected in dgvVoucherList to a new Excel workbook. An empty grid exits
     ''' silently, and a grid with rows but no selection shows a warning.
     ''' </summary>
-    Private Sub ExportSelectedVouchersToExcel(ByVal e As Object, ByVal m As System.EventArgs) Handles btnExportToExcel.Click
+    Private Sub ExportSelectedVouchersToExcel(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExportToExcel.Click
         If dgvVoucherList.RowCount = 0 Then Exit Sub
         Dim i As Long
         Dim tb As New DataTable()

@@ -6,9 +6,9 @@ Partial Public Class frmSMInputDate
     ''' Down triangle, 10 px wide and 5 px tall, with its tip 4 px above the bottom edge. It takes
     ''' its colour from ArrowColorLabel, not from this label.
     ''' </summary>
-    Private Sub PaintBottomArrow(ByVal e As System.Object, ByVal m As System.Windows.Forms.PaintEventArgs) Handles BottomArrowLabel.Paint
+    Private Sub PaintBottomArrow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles BottomArrowLabel.Paint
         Try
-            Dim D As Drawing.Graphics = m.Graphics
+            Dim D As Drawing.Graphics = e.Graphics
             Dim Arr() As Point
             ' Width / 2 is a Double rounded half-to-even into the Integer, so a width of 15 gives
             ' x = 8 and 13 gives 6.
@@ -22,9 +22,9 @@ Partial Public Class frmSMInputDate
 
     End Sub
 
-    Private Sub PaintUpArrow(ByVal e As System.Object, ByVal m As System.Windows.Forms.PaintEventArgs) Handles FirstMonthBar.Paint
+    Private Sub PaintUpArrow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles FirstMonthBar.Paint
         Try
-            Dim D As Drawing.Graphics = m.Graphics
+            Dim D As Drawing.Graphics = e.Graphics
             Dim Arr() As Point
             ' The tip sits on the top edge at half-width minus 1, which is the midpoint of the 12
             ' px base at y = 6.
@@ -37,11 +37,11 @@ Partial Public Class frmSMInputDate
         End Try
     End Sub
 
-    Private Sub PaintDownArrow(ByVal e As System.Object, ByVal m As System.Windows.Forms.PaintEventArgs) Handles DownArrowLabel.Paint
+    Private Sub PaintDownArrow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DownArrowLabel.Paint
         Try
             ' Shorter labels get no arrow. At exactly 5 the base lands at y = -3 and is clipped.
             If DownArrowLabel.Height < 5 Then Exit Sub
-            Dim D As Drawing.Graphics = m.Graphics
+            Dim D As Drawing.Graphics = e.Graphics
             Dim Arr() As Point
             Dim P1 As Point = New Point(CInt(DownArrowLabel.Width / 2) - 2, DownArrowLabel.Height - 3)
             Dim P2 As Point = New Point(CInt(DownArrowLabel.Width / 2) - 7, DownArrowLabel.Height - 5 - 3)

@@ -39,18 +39,18 @@ Partial Public Class frmSMInputDate
     End Sub
 
 #Region "Link ToolStript To Form Event"
-    Private Sub OnCancelClick(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnCancel.Click
+    Private Sub OnCancelClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
 
-    Private Sub OnFormClosing(ByVal e As System.Object, ByVal m As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Save, Cancel and a double-click all call Close, so the position is saved on every exit.
         AppUtilities.WarehouseHelpers.SaveFormLocation(Me)
     End Sub
 
 
-    Private Sub OnFormLoad(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Me.Load
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The position is restored before the Try, so a failure while loading images or painting
         ' cells does not skip it.
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
@@ -81,7 +81,7 @@ Partial Public Class frmSMInputDate
     End Sub
 
 
-    Private Sub OnSaveClick(ByVal e As System.Object, ByVal m As System.EventArgs) Handles btnSave.Click
+    Private Sub OnSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             ' The values are not zero-padded, so month 3 and day 7 end the text with "/3/7".
             _activeControl.Text = nudYear.Value & "/" & nudMonth.Value & "/" & nudDay.Value
@@ -91,7 +91,7 @@ Partial Public Class frmSMInputDate
     End Sub
 
 
-    Private Sub OnDayLabelClick(ByVal e As System.Object, ByVal m As System.EventArgs) Handles DateLabel01.DoubleClick, DateLabel02.DoubleClick, DateLabel03.DoubleClick, DateLabel04.DoubleClick, DateLabel05.DoubleClick, DateLabel06.DoubleClick, DateLabel07.DoubleClick,
+    Private Sub OnDayLabelDoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateLabel01.DoubleClick, DateLabel02.DoubleClick, DateLabel03.DoubleClick, DateLabel04.DoubleClick, DateLabel05.DoubleClick, DateLabel06.DoubleClick, DateLabel07.DoubleClick,
             DateLabel14.DoubleClick, DateLabel13.DoubleClick, DateLabel12.DoubleClick, DateLabel11.DoubleClick, DateLabel10.DoubleClick, DateLabel09.DoubleClick, DateLabel08.DoubleClick,
             DateLabel21.DoubleClick, DateLabel20.DoubleClick, DateLabel19.DoubleClick, DateLabel18.DoubleClick, DateLabel17.DoubleClick, DateLabel16.DoubleClick, DateLabel15.DoubleClick,
             DateLabel42.DoubleClick, DateLabel41.DoubleClick, DateLabel40.DoubleClick, DateLabel39.DoubleClick, DateLabel38.DoubleClick, DateLabel37.DoubleClick, DateLabel36.DoubleClick,
@@ -102,7 +102,7 @@ Partial Public Class frmSMInputDate
         Try
             ' The cell's Tag, not its visible text, is copied into the field. If that fails, the
             ' field keeps its old text and the dialog still closes.
-            _activeControl.Text = CStr(Me.Controls(CType(e, Label).Name).Tag)
+            _activeControl.Text = CStr(Me.Controls(CType(sender, Label).Name).Tag)
         Catch
         End Try
         Me.Close()

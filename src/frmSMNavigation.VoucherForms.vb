@@ -7,7 +7,7 @@ Partial Public Class frmSMNavigation
     ''' permission check, reuse of an open screen, or a new MDI child shown under the wait notice. A
     ''' change to one usually belongs in all twelve.
     ''' </summary>
-    Private Sub OpenInitialDataForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button01.Click
+    Private Sub OpenInitialDataForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button01.Click
         ' Only a False flag blocks the action. The warning and Exit Sub come before any window
         ' work, so a refused user never sees the wait notice or a new form. Keep this check ahead
         ' of everything else.
@@ -40,7 +40,7 @@ Partial Public Class frmSMNavigation
     ''' warning, window name, wait text and voucher parameter. The flag and warning IDs belong
     ''' together.
     ''' </summary>
-    Private Sub OpenGoodTransferForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button02.Click
+    Private Sub OpenGoodTransferForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button02.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(230966)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(231014), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -59,7 +59,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces AssembleDismountDataForm in the shared helper.
     ''' </summary>
-    Private Sub OpenAssembleDismountForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button03.Click
+    Private Sub OpenAssembleDismountForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button03.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(231182)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(231238), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -78,7 +78,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces PurchaseDataForm.
     ''' </summary>
-    Private Sub OpenPurchaseForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button11.Click
+    Private Sub OpenPurchaseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(231414)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(231454), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -97,7 +97,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces FinishGoodDataForm.
     ''' </summary>
-    Private Sub OpenFinishGoodForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button12.Click
+    Private Sub OpenFinishGoodForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(231610)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(231654), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -116,7 +116,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces OtherInStockDataForm.
     ''' </summary>
-    Private Sub OpenOtherInStockForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button13.Click
+    Private Sub OpenOtherInStockForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(231818)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(231866), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -135,7 +135,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces InventoryProfitDataForm.
     ''' </summary>
-    Private Sub OpenInventoryProfitForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button14.Click
+    Private Sub OpenInventoryProfitForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(232034)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(232088), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -154,7 +154,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces SellDataForm.
     ''' </summary>
-    Private Sub OpenSellForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button31.Click
+    Private Sub OpenSellForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button31.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(232262)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(232294), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -173,7 +173,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces MaterialRequisitionDataForm.
     ''' </summary>
-    Private Sub OpenMaterialRequisitionForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button32.Click
+    Private Sub OpenMaterialRequisitionForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button32.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(232442)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(232504), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -192,7 +192,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces OtherOutStockDataForm.
     ''' </summary>
-    Private Sub OpenOtherOutStockForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button33.Click
+    Private Sub OpenOtherOutStockForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button33.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(232686)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(232736), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -211,7 +211,7 @@ Partial Public Class frmSMNavigation
     ''' This follows the same sequence as OpenInitialDataForm, with its own string IDs. The new
     ''' instance replaces InventoryLossDataForm.
     ''' </summary>
-    Private Sub OpenInventoryLossForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button34.Click
+    Private Sub OpenInventoryLossForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button34.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(232906)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(232956), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -230,7 +230,7 @@ Partial Public Class frmSMNavigation
     ''' Unlike the voucher screens, this one calls no LoadParameterVoucher, so it uses four string
     ''' IDs instead of five. The wait notice is hidden right after Show.
     ''' </summary>
-    Private Sub OpenStockInfoForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button41.Click
+    Private Sub OpenStockInfoForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button41.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(233126)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(233160), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -249,7 +249,7 @@ Partial Public Class frmSMNavigation
     ''' Like OpenStockInfoForm, this calls no LoadParameterVoucher. The wait notice covers only
     ''' construction and Show.
     ''' </summary>
-    Private Sub OpenMaterialForm(ByVal e As System.Object, ByVal m As System.EventArgs) Handles Button42.Click
+    Private Sub OpenMaterialForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button42.Click
         If Security.FlagTable.ReadFlag(StringResources.StringTable.GetString(233256)) = False Then
             MessageBox.Show(StringResources.StringTable.GetString(233288), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub

@@ -17,7 +17,7 @@ Partial Public Class frmSellData_edit
 #End Region
 
     '//FORM LOADING---------------------------------------------------------------------------------------
-    Private Sub HandleFormLoad(ByVal e As Object, ByVal m As System.EventArgs) Handles Me.Load
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Try
             ' DoEvents lets the form repaint at its restored place before the binding below.
@@ -159,32 +159,32 @@ Partial Public Class frmSellData_edit
     ''' Opening the combo's own drop-down hides the custom list, so only one list is shown at a
     ''' time.
     ''' </summary>
-    Private Sub HideContactList(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub HideContactList(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles strOutTarget.DropDown
 
         dgvContactList.Visible = False
     End Sub
 
-    Private Sub strOutTarget_KeyDown(ByVal e As Object, ByVal m As System.Windows.Forms.KeyEventArgs) _
+    Private Sub strOutTarget_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
     Handles strOutTarget.KeyDown
-        If m.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter Then
             If dgvContactList.Visible Then
                 ' Enter takes the highlighted contact. Handled keeps the key from reaching the
                 ' combo.
                 strOutTarget.Text = dgvContactList.CurrentRow.Cells(gsColAliace_FormalName).Value
                 dgvContactList.Visible = False
-                m.Handled = True
+                e.Handled = True
                 Exit Sub
             End If
 
-        ElseIf m.KeyCode = Keys.Escape Then
+        ElseIf e.KeyCode = Keys.Escape Then
             If dgvContactList.Visible Then
                 dgvContactList.Visible = False
-                m.Handled = True
+                e.Handled = True
                 Exit Sub
             End If
 
-        ElseIf m.KeyCode = Keys.Up Then
+        ElseIf e.KeyCode = Keys.Up Then
             Try
                 ' At the first or last row, or with no row selected, the index is out of range.
                 ' The Catch then leaves the selection as it was.
@@ -192,18 +192,18 @@ Partial Public Class frmSellData_edit
                 rowIndex -= 1
                 dgvContactList.Rows(rowIndex).Selected = True
                 dgvContactList.CurrentCell = dgvContactList.Rows(rowIndex).Cells(gsColAliace_FormalName)
-                m.Handled = True
+                e.Handled = True
             Catch
             End Try
 
         Else
-            If m.KeyCode = Keys.Down Then
+            If e.KeyCode = Keys.Down Then
                 Try
                     Dim rowIndex As Long = dgvContactList.SelectedRows(0).Index
                     rowIndex += 1
                     dgvContactList.Rows(rowIndex).Selected = True
                     dgvContactList.CurrentCell = dgvContactList.Rows(rowIndex).Cells(gsColAliace_FormalName)
-                    m.Handled = True
+                    e.Handled = True
                 Catch
                 End Try
             Else
@@ -231,7 +231,7 @@ Partial Public Class frmSellData_edit
         End If
     End Sub
 
-    Private Sub FilterContactList(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub FilterContactList(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles strOutTarget.TextChanged
         Try
 
@@ -264,8 +264,8 @@ Partial Public Class frmSellData_edit
         End Try
 
     End Sub
-    Private Sub SelectContactOnClick(ByVal e As Object, ByVal m As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvContactList.CellMouseClick
-        strOutTarget.Text = dgvContactList.Rows(m.RowIndex).Cells(gsColAliace_FormalName).Value
+    Private Sub SelectContactOnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvContactList.CellMouseClick
+        strOutTarget.Text = dgvContactList.Rows(e.RowIndex).Cells(gsColAliace_FormalName).Value
         dgvContactList.Visible = False
         strRelateEmployee.Focus()
     End Sub
@@ -276,13 +276,13 @@ Partial Public Class frmSellData_edit
     ''' <summary>
     ''' Enter in these fields moves focus on like Tab.
     ''' </summary>
-    Private Sub HandleKeyPressToSend(ByVal e As Object, ByVal m As System.Windows.Forms.KeyPressEventArgs) _
+    Private Sub HandleKeyPressToSend(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
     Handles dtmVoucherDate.KeyPress, _
     strOutTarget.KeyPress, _
     strRelateEmployee.KeyPress
-        If m.KeyChar = vbCr Then
+        If e.KeyChar = vbCr Then
             SendKeys.Send("{TAB}")
-            m.Handled = True
+            e.Handled = True
             Exit Sub
         End If
     End Sub
@@ -290,7 +290,7 @@ Partial Public Class frmSellData_edit
 #End Region
 
 #Region "//TOP LEVEL CTRL GOTFOCUS"
-    Private Sub HideDropDownLists(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub HideDropDownLists(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles dtmVoucherDate.GotFocus, _
     strOutStockName.GotFocus, _
     strStockVoucherID.GotFocus, _
@@ -301,19 +301,19 @@ Partial Public Class frmSellData_edit
 
     End Sub
 
-    Private Sub HideMaterialList(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub HideMaterialList(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles strOutTarget.GotFocus
         dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub HideContactListOnLeave(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub HideContactListOnLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles dgvVoucherContent.GotFocus
         dgvContactList.Visible = False
     End Sub
 
-    Private Sub FocusVoucherContent(ByVal e As Object, ByVal m As System.Windows.Forms.KeyPressEventArgs) _
+    Private Sub FocusVoucherContent(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
     Handles strOutStockName.KeyPress
-        If m.KeyChar = vbCr Then
+        If e.KeyChar = vbCr Then
             Try
                 ' Enter in the warehouse combo jumps to the product name cell of the first line.
                 ' If there is no row 0, the jump is skipped.
@@ -321,14 +321,14 @@ Partial Public Class frmSellData_edit
                 dgvVoucherContent.Focus()
             Catch
             End Try
-            m.Handled = True
+            e.Handled = True
             Exit Sub
         End If
     End Sub
 
 #End Region
     '//INPUT DATE----------------------------------------------------------------------------------------
-    Private Sub btnInputDate_Click(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub btnInputDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles btnInputDate.Click
 
         Dim inputDateForm As New frmSMInputDate(dtmVoucherDate)
@@ -342,7 +342,7 @@ Partial Public Class frmSellData_edit
 
     '//SAVE------------------------------------------------------------------------------------------------
 #Region "Save"
-    Private Sub SaveVoucher(ByVal e As Object, ByVal m As System.EventArgs) _
+    Private Sub SaveVoucher(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles btnSave.Click
 
         Try
