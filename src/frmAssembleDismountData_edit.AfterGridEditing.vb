@@ -168,7 +168,7 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
 
     End Sub
-    Private Sub CommitNewRowEdit2(sender As Object, e As EventArgs) Handles dgvVoucherContent_after.Leave
+    Private Sub CommitAfterNewRowEdit(sender As Object, e As EventArgs) Handles dgvVoucherContent_after.Leave
         Try
             ' Leaving the grid from the material index column of the new row commits the edit and
             ' accepts the table changes.

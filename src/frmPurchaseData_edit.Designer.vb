@@ -9,15 +9,15 @@ Partial Public Class frmPurchaseData_edit
     '数据表
     Private _materialTable As DataTable
     '中间数据表
-    Private _materialTable2 As DataTable
+    Private _voucherLineTable As DataTable
     'Datagridview表的数据源
-    Private _contactBindingSource As New BindingSource
+    Private _materialBindingSource As New BindingSource
     'DataGridView控件
     Private _activeGrid As DataGridView
     '供货人员数据表
     Private _contactListTable As DataTable
     'dgvContactList的数据源
-    Private _contactBindingSource2 As New BindingSource
+    Private _contactListBindingSource As New BindingSource
 #End Region
 
     Sub New()

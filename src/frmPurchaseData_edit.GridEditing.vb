@@ -102,9 +102,9 @@ Partial Public Class frmPurchaseData_edit
                     ' shared StockTable is not changed.
                     _materialTable = WarehouseData.InventoryData.StockTable.Copy
 
-                    _contactBindingSource.DataSource = _materialTable
-                    dgvMaterialList.DataSource = _contactBindingSource
-                    _contactBindingSource.Sort = "strMaterialName"
+                    _materialBindingSource.DataSource = _materialTable
+                    dgvMaterialList.DataSource = _materialBindingSource
+                    _materialBindingSource.Sort = "strMaterialName"
 
                     dgvMaterialList.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
                     dgvMaterialList.Width = 600
@@ -254,7 +254,7 @@ Partial Public Class frmPurchaseData_edit
             ' first.
             If dgvVoucherContent.CurrentRow.Index = dgvVoucherContent.NewRowIndex AndAlso dgvVoucherContent.Columns(my_dgvPurchaseData_Edit_ColumnIndex.strMaterialID).Index = dgvVoucherContent.CurrentCell.ColumnIndex Then
                 dgvVoucherContent.EndEdit()
-                _materialTable2.AcceptChanges()
+                _voucherLineTable.AcceptChanges()
             End If
         Catch
         End Try

@@ -171,10 +171,10 @@ Partial Public Class frmPurchaseData_edit
     Private Sub MaterialListCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvMaterialList.CellClick
         Try
             ' NewRowIndex 0 means the only grid row is the new-row placeholder. A blank row is
-            ' inserted at the top of _materialTable2 before a code is written into the current
+            ' inserted at the top of _voucherLineTable before a code is written into the current
             ' cell.
             If dgvVoucherContent.NewRowIndex = 0 Then
-                _materialTable2.Rows.InsertAt(_materialTable2.NewRow, 0)
+                _voucherLineTable.Rows.InsertAt(_voucherLineTable.NewRow, 0)
             End If
             dgvVoucherContent.CurrentCell.Value = dgvMaterialList.Rows(e.RowIndex).Cells(0).Value
             Try
@@ -208,7 +208,7 @@ Partial Public Class frmPurchaseData_edit
             If aMaterialID.Length > 0 Then
                 ' With no data rows a blank row is inserted first, and the code goes into row 0.
                 If dgvVoucherContent.NewRowIndex = 0 Then
-                    _materialTable2.Rows.InsertAt(_materialTable2.NewRow, 0)
+                    _voucherLineTable.Rows.InsertAt(_voucherLineTable.NewRow, 0)
                     dgvVoucherContent.Rows(0).Cells(cls.clsCONST.TableCol_Name_MaterialID).Value = aMaterialID
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(0)
                 Else

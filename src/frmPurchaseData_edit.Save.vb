@@ -18,7 +18,7 @@ Partial Public Class frmPurchaseData_edit
             End If
 
             If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(strInStockName.Text) Then
-                MessageBox.Show(w.寄件人名稱 + w.不可為空值, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(PurchaseWords.寄件人名稱 + PurchaseWords.不可為空值, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 strInStockName.Focus()
                 strInStockName.DroppedDown = True
                 Return False
@@ -26,14 +26,14 @@ Partial Public Class frmPurchaseData_edit
 
             '檢查輸入進貨單號不可為空值
             If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(strStockVoucherID.Text) Then
-                MessageBox.Show(w.請在 + w.進貨單號 + w.欄位輸入值 + w.不可為空值, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(PurchaseWords.請在 + PurchaseWords.進貨單號 + PurchaseWords.欄位輸入值 + PurchaseWords.不可為空值, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 strStockVoucherID.Focus()
                 Return False
             End If
 
             '檢查'進貨單號'欄位值是否有引號
             If Global.Text.StringHelper.ContainsAnyChar(strStockVoucherID.Text, _quoteChars) Then
-                MessageBox.Show(w.進貨單號 + w.欄位值 + w.不可 + w.包含單引號 + "(')", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show(PurchaseWords.進貨單號 + PurchaseWords.欄位值 + PurchaseWords.不可 + PurchaseWords.包含單引號 + "(')", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 strStockVoucherID.Focus()
                 Return False
             End If
@@ -43,13 +43,13 @@ Partial Public Class frmPurchaseData_edit
                 Case wMode.btnType_Edit_Add_StockVoucherData, wMode.btnType_Edit_Copy_StockVoucherData
                     ' In add and copy mode, any existing voucher with this number blocks the save.
                     If Common.VoucherService.RecordExists(strStockVoucherID.Text) Then
-                        MessageBox.Show(w.進貨單號 + strStockVoucherID.Text + w.已被使用, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show(PurchaseWords.進貨單號 + strStockVoucherID.Text + PurchaseWords.已被使用, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         strStockVoucherID.Focus()
                         Return False
                     End If
                 Case wMode.btnType_Edit_Edit_StockVoucherData
                     If Common.VoucherService.RecordExists(strStockVoucherID.Text) And Not strStockVoucherID.Text = AppUtilities.WarehouseHelpers.PurchaseDataForm.strStockVoucherID.Text Then
-                        MessageBox.Show(w.進貨單號 + strStockVoucherID.Text + w.已被使用, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        MessageBox.Show(PurchaseWords.進貨單號 + strStockVoucherID.Text + PurchaseWords.已被使用, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         strStockVoucherID.Focus()
                         Return False
                     End If
@@ -93,7 +93,7 @@ Partial Public Class frmPurchaseData_edit
             mdaRow("strStockVoucherID") = strStockVoucherID.Text  '傳票編號
             mdaRow("dtmQTDate") = CDate(dtmVoucherDate.Text)
             mdaRow("strInStockName") = strInStockName.Text
-            mdaRow("strStatus") = w.進貨料件   '狀態(借入/借出，進貨/退貨)
+            mdaRow("strStatus") = PurchaseWords.進貨料件   '狀態(借入/借出，進貨/退貨)
             mdaRow("strInSource") = strInSource.Text
             mdaRow("strRelateEmployee") = strRelateEmployee.Text
             mdaRow("strCheckPerson") = strCheckPerson.Text
@@ -110,24 +110,24 @@ Partial Public Class frmPurchaseData_edit
             tableB = New DataTable
             mdb.Fill(tableB)
 
-            For i = 0 To _materialTable2.Rows.Count - 1
+            For i = 0 To _voucherLineTable.Rows.Count - 1
                 ' Lines with an empty QTNO are skipped, so blank item rows are never saved.
-                If Not DataHelpers.ConversionUtilities.IsNullOrEmptyValue(_materialTable2.Rows(i).Item("QTNO")) Then
+                If Not DataHelpers.ConversionUtilities.IsNullOrEmptyValue(_voucherLineTable.Rows(i).Item("QTNO")) Then
                     mdaRow = tableB.NewRow
                     mdaRow("strStockVoucherID") = strStockVoucherID.Text  '傳票編號
                     mdaRow("dtmQTDate") = CDate(dtmVoucherDate.Text)
                     mdaRow("strInStockName") = strInStockName.Text
-                    mdaRow("QTNO") = _materialTable2.Rows(i).Item("QTNO")
+                    mdaRow("QTNO") = _voucherLineTable.Rows(i).Item("QTNO")
                     ' PO is always saved as an empty string; PONO comes from the item row.
                     mdaRow("PO") = ""
-                    mdaRow("PONO") = _materialTable2.Rows(i).Item("PONO")
-                    mdaRow("LotNumber") = _materialTable2.Rows(i).Item("LotNumber")
-                    mdaRow("ProductName") = _materialTable2.Rows(i).Item("ProductName")
-                    mdaRow("Spec") = _materialTable2.Rows(i).Item("Spec")
-                    mdaRow("Quantity") = _materialTable2.Rows(i).Item("Quantity")
-                    mdaRow("Unit") = _materialTable2.Rows(i).Item("Unit")
-                    mdaRow("arrivaldate") = _materialTable2.Rows(i).Item("arrivaldate")
-                    mdaRow("remark") = _materialTable2.Rows(i).Item("remark")
+                    mdaRow("PONO") = _voucherLineTable.Rows(i).Item("PONO")
+                    mdaRow("LotNumber") = _voucherLineTable.Rows(i).Item("LotNumber")
+                    mdaRow("ProductName") = _voucherLineTable.Rows(i).Item("ProductName")
+                    mdaRow("Spec") = _voucherLineTable.Rows(i).Item("Spec")
+                    mdaRow("Quantity") = _voucherLineTable.Rows(i).Item("Quantity")
+                    mdaRow("Unit") = _voucherLineTable.Rows(i).Item("Unit")
+                    mdaRow("arrivaldate") = _voucherLineTable.Rows(i).Item("arrivaldate")
+                    mdaRow("remark") = _voucherLineTable.Rows(i).Item("remark")
                     mdaRow("enterdate") = Now
                     tableB.Rows.Add(mdaRow)
                 End If
@@ -148,7 +148,7 @@ Partial Public Class frmPurchaseData_edit
             Exit Sub
         End Try
         ' This point is reached only after a commit, because every failure above exits the method.
-        Logging.DatabaseHelper.InsertRecord(w.進貨單 & ":" & strStockVoucherID.Text & w.已加入到資料庫)
+        Logging.DatabaseHelper.InsertRecord(PurchaseWords.進貨單 & ":" & strStockVoucherID.Text & PurchaseWords.已加入到資料庫)
         AppUtilities.WarehouseHelpers.PlaySoundIfExists(Application.StartupPath & gl_FILE_MDB)
         '同時也載入'傳票主檔'內.
         Try
@@ -158,7 +158,7 @@ Partial Public Class frmPurchaseData_edit
             mdaRow("strStockVoucherID") = strStockVoucherID.Text  '傳票編號
             mdaRow("dtmQTDate") = CDate(dtmVoucherDate.Text)
             mdaRow("strInStockName") = strInStockName.Text
-            mdaRow("strStatus") = w.進貨料件
+            mdaRow("strStatus") = PurchaseWords.進貨料件
             mdaRow("strInSource") = strInSource.Text
             mdaRow("strRelateEmployee") = strRelateEmployee.Text
             mdaRow("strCheckPerson") = strCheckPerson.Text

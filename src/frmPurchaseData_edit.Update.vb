@@ -13,7 +13,7 @@ Partial Public Class frmPurchaseData_edit
     ''' again with the edited values, and the detail lines are appended, all in one transaction. The
     ''' window closes only when every step succeeds.
     ''' </summary>
-    Private Sub SaveVoucher2()
+    Private Sub UpdateVoucher()
         Dim conn As OleDbConnection, k As Integer
         Dim adp, adp1 As OleDbDataAdapter, Sqlstr As String, dtb, dtb1 As DataTable
         Dim dtr As DataRow
@@ -70,23 +70,23 @@ Partial Public Class frmPurchaseData_edit
             DataHelpers.ConversionUtilities.ConfigureAdapterCommands(adp1, Sqlstr, conn, trans)
             dtb1 = New DataTable()
             adp1.Fill(dtb1)
-            For k = 0 To _materialTable2.Rows.Count - 1
+            For k = 0 To _voucherLineTable.Rows.Count - 1
                 'Blank records are not appended into database
-                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(_materialTable2.Rows(k).Item(GetString(669408))) Then Continue For
+                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(_voucherLineTable.Rows(k).Item(GetString(669408))) Then Continue For
                 dtr = dtb1.NewRow
                 dtr(GetString(669438)) = strStockVoucherID.Text
                 dtr(GetString(669476)) = CDate(dtmVoucherDate.Text)
                 dtr(GetString(669508)) = strInStockName.Text
-                dtr(GetString(669536)) = _materialTable2.Rows(k).Item(GetString(669566))
+                dtr(GetString(669536)) = _voucherLineTable.Rows(k).Item(GetString(669566))
                 dtr(GetString(669596)) = GetString(669624)
-                dtr(GetString(669642)) = _materialTable2.Rows(k).Item(GetString(669668))
-                dtr(GetString(669694)) = _materialTable2.Rows(k).Item(GetString(669734))
-                dtr(GetString(669774)) = _materialTable2.Rows(k).Item(GetString(669810))
-                dtr(GetString(669846)) = _materialTable2.Rows(k).Item(GetString(669870))
-                dtr(GetString(669894)) = _materialTable2.Rows(k).Item(GetString(669928))
-                dtr(GetString(669962)) = _materialTable2.Rows(k).Item(GetString(669992))
-                dtr(GetString(670022)) = _materialTable2.Rows(k).Item(GetString(670042))
-                dtr(GetString(670062)) = _materialTable2.Rows(k).Item(GetString(670084))
+                dtr(GetString(669642)) = _voucherLineTable.Rows(k).Item(GetString(669668))
+                dtr(GetString(669694)) = _voucherLineTable.Rows(k).Item(GetString(669734))
+                dtr(GetString(669774)) = _voucherLineTable.Rows(k).Item(GetString(669810))
+                dtr(GetString(669846)) = _voucherLineTable.Rows(k).Item(GetString(669870))
+                dtr(GetString(669894)) = _voucherLineTable.Rows(k).Item(GetString(669928))
+                dtr(GetString(669962)) = _voucherLineTable.Rows(k).Item(GetString(669992))
+                dtr(GetString(670022)) = _voucherLineTable.Rows(k).Item(GetString(670042))
+                dtr(GetString(670062)) = _voucherLineTable.Rows(k).Item(GetString(670084))
                 dtr(GetString(670106)) = Now
                 dtb1.Rows.Add(dtr)
             Next
@@ -156,7 +156,7 @@ Partial Public Class frmPurchaseData_edit
             ' swapped too and not lost.
             dgvVoucherContent.EndEdit()
             Me.Validate()
-            _materialTable2.AcceptChanges()
+            _voucherLineTable.AcceptChanges()
             btnFindMaterialID.Visible = False
             dgvMaterialList.Visible = False
             Dim row As Integer = dgvVoucherContent.CurrentRow.Index

@@ -60,21 +60,21 @@ Partial Public Class frmPurchaseData_edit
             strInSource.DisplayMember = "contactName"
             strInSource.ValueMember = "contactName"
             strInSource.Text = ""
-            _materialTable2 = New DataTable
+            _voucherLineTable = New DataTable
             Select Case WarehouseHelpers.PurchaseDataForm.mOperation
                 Case "New"
                     Me.Text = "采购单（new）"
                     ' Clone copies only the columns, so a new voucher starts with no lines. Copy
                     ' and Edit take the rows too, and work on a copy so the parent's table is
                     ' unchanged.
-                    _materialTable2 = WarehouseHelpers.PurchaseDataForm.mDT_voucherSub.Clone
+                    _voucherLineTable = WarehouseHelpers.PurchaseDataForm.mDT_voucherSub.Clone
                     dtmVoucherDate.Text = Date.Today.ToString("yyyy/MM/dd")
                     ' The number is built from the date just written, parsed back with CDate.
                     strStockVoucherID.Text = VoucherService.BuildDocumentNumber("HI", CDate(dtmVoucherDate.Text))
                     strVoucherMaker.Text = FlagTable.Status
                 Case "Copy"
                     Me.Text = "采购单（Copy）"
-                    _materialTable2 = WarehouseHelpers.PurchaseDataForm.mDT_voucherSub.Copy
+                    _voucherLineTable = WarehouseHelpers.PurchaseDataForm.mDT_voucherSub.Copy
                     dtmVoucherDate.Text = Date.Today.ToString("yyyy/MM/dd")
                     strStockVoucherID.Text = VoucherService.BuildDocumentNumber("HI", CDate(dtmVoucherDate.Text))
                     strInStockName.Text = WarehouseHelpers.PurchaseDataForm.strInStockName.Text
@@ -85,7 +85,7 @@ Partial Public Class frmPurchaseData_edit
                     strVoucherMaker.Text = FlagTable.Status
                 Case "Edit"
                     Me.Text = "采购单（Edit）"
-                    _materialTable2 = WarehouseHelpers.PurchaseDataForm.mDT_voucherSub.Copy
+                    _voucherLineTable = WarehouseHelpers.PurchaseDataForm.mDT_voucherSub.Copy
                     strStockVoucherID.Text = WarehouseHelpers.PurchaseDataForm.strStockVoucherID.Text
                     dtmVoucherDate.Text = WarehouseHelpers.PurchaseDataForm.dtmVoucherDate.Text
                     strInStockName.Text = WarehouseHelpers.PurchaseDataForm.strInStockName.Text
@@ -100,7 +100,7 @@ Partial Public Class frmPurchaseData_edit
         End Try
         ' Kept apart from the first Try so the grid is still set up if binding the combos fails.
         Try
-            Me.dgvVoucherContent.DataSource = Me._materialTable2
+            Me.dgvVoucherContent.DataSource = Me._voucherLineTable
             WarehouseHelpers.FormatGridColumns(Me, dgvVoucherContent)
             Call WarehouseHelpers.ApplyEditableGridStyle(dgvVoucherContent)
             Me.dgvVoucherContent.Columns("sn").ReadOnly = True
@@ -175,10 +175,10 @@ Partial Public Class frmPurchaseData_edit
                 ' shared ContactTable bound to strInSource is never altered. The copy is rebuilt
                 ' only when the list opens, not on every keystroke.
                 _contactListTable = ContactRefresher.ContactTable.Copy
-                _contactBindingSource2.DataSource = _contactListTable
+                _contactListBindingSource.DataSource = _contactListTable
                 ' Most-used suppliers come first; equal counts fall back to alphabetical order.
-                _contactBindingSource2.Sort = "PastUsedCount DESC,ContactName ASC"
-                dgvContactList.DataSource = _contactBindingSource2
+                _contactListBindingSource.Sort = "PastUsedCount DESC,ContactName ASC"
+                dgvContactList.DataSource = _contactListBindingSource
                 WarehouseHelpers.ApplyCompactGridStyle(dgvContactList)
                 Call WarehouseHelpers.FormatGridColumns(Me, dgvContactList)
             End If
@@ -263,7 +263,7 @@ Partial Public Class frmPurchaseData_edit
             ' and checked.
             dgvVoucherContent.EndEdit()
             Me.Validate()
-            _materialTable2.AcceptChanges()
+            _voucherLineTable.AcceptChanges()
             btnFindMaterialID.Visible = False
             dgvMaterialList.Visible = False
         Catch ex As Exception
@@ -276,7 +276,7 @@ Partial Public Class frmPurchaseData_edit
                     Me.SaveVoucher()
                     ' New mode stays open for the next voucher. Lines and remark are cleared,
                     ' while date, warehouse, supplier and employees are kept.
-                    _materialTable2.Clear()
+                    _voucherLineTable.Clear()
                     txtTotalRow.Text = VoucherService.BuildGridSummary(dgvVoucherContent)
                     strRemark.Text = ""
                     strInSource.SelectionStart = strInSource.Text.Length
@@ -297,9 +297,9 @@ Partial Public Class frmPurchaseData_edit
                 End If
             Case "Edit"
                 If Me.ValidateInput() Then
-                    ' Edit saves through SaveVoucher2 without the waiting form and leaves the form
+                    ' Edit saves through UpdateVoucher without the waiting form and leaves the form
                     ' open.
-                    Me.SaveVoucher2()
+                    Me.UpdateVoucher()
                 End If
         End Select
     End Sub
