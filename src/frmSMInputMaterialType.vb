@@ -21,11 +21,11 @@ Public Class frmSMInputMaterialType
         Call System.Windows.Forms.Application.DoEvents()
         ' A missing image file skips the remaining images but does not stop the form from loading.
         Try
-            Me.btnOK.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & NotInheritedClass.ButtonBitmapsPath & "\btncapnhat.gif")
-            Me.btnCancel.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & NotInheritedClass.ButtonBitmapsPath & "\BTNThoat.gif")
-            Me.ImageList1.Images.Add(CStr(0), System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & NotInheritedClass.ButtonBitmapsPath & "\diagram-db_icon.png"))
-            Me.ImageList1.Images.Add(CStr(1), System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & NotInheritedClass.ButtonBitmapsPath & "\Folder_closed_icon.png"))
-            Me.ImageList1.Images.Add(CStr(2), System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & NotInheritedClass.ButtonBitmapsPath & "\Folder-open_icon.png"))
+            Me.btnOK.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & PictureFolders.ButtonBitmapsPath & "\btncapnhat.gif")
+            Me.btnCancel.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & PictureFolders.ButtonBitmapsPath & "\BTNThoat.gif")
+            Me.ImageList1.Images.Add(CStr(0), System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & PictureFolders.ButtonBitmapsPath & "\diagram-db_icon.png"))
+            Me.ImageList1.Images.Add(CStr(1), System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & PictureFolders.ButtonBitmapsPath & "\Folder_closed_icon.png"))
+            Me.ImageList1.Images.Add(CStr(2), System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\" & PictureFolders.ButtonBitmapsPath & "\Folder-open_icon.png"))
         Catch
         End Try
         treeMaterialType.AllowDrop = True

@@ -2,6 +2,6 @@
 ''' The folder, under the program's folder, of the button and tree pictures that
 ''' frmSMInputMaterialType loads.
 ''' </summary>
-Module NotInheritedClass
+Module PictureFolders
     Public Const ButtonBitmapsPath As String = "images"
 End Module

@@ -3,7 +3,7 @@ Namespace EasyWareHouseManagement
 ''' The words the purchase edit form builds its messages and its voucher status from
 ''' (frmPurchaseData_edit.Save.vb); each word is the text it names.
 ''' </summary>
-Module w
+Module PurchaseWords
     Public Const 寄件人名稱 As String = "寄件人名稱"
     Public Const 不可為空值 As String = "不可為空值"
     Public Const 請在 As String = "請在"
