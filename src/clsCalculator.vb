@@ -441,11 +441,11 @@ Public Class clsCalculator
         Return New Decimal(0) {outParam}
     End Function
     ' Kiểm tra xem biểu thức có đúng hay không ....
-    Private Function CheckIf(ByVal point As Decimal) As Boolean
+    Private Function CheckIf(ByVal value As Decimal) As Boolean
         ' True only when the value converts to exactly 1. Convert.ToInt32 rounds half to even, so
         ' 0.6 and 1.4 count as true while 2, 1.5 and -1 count as false. Values outside the Int32
         ' range throw OverflowException.
-        Return (Convert.ToInt32(point) = 1)
+        Return (Convert.ToInt32(value) = 1)
     End Function
     ' Xư lý tính toán cho các phép toán tử 2 biến 
     Private Function CalculateImplement(ByVal paramOp As String, ByVal strFunc As String, ByVal strExp As String) As Decimal()

@@ -43,13 +43,13 @@ Partial Public Class frmAssembleDismountData
 
     Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim iMe As ToolStripMenuItem = sender
-            Dim sSelect() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
-            sSelect(0).Item("Display") = iMe.Checked
+            Dim toggledItem As ToolStripMenuItem = sender
+            Dim settingRows() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & toggledItem.Tag)
+            settingRows(0).Item("Display") = toggledItem.Checked
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
-            sSelect(0).AcceptChanges()
+            settingRows(0).AcceptChanges()
             ' _activeGrid was set by the header right-click handler that opened this menu.
-            _activeGrid.Columns.Item(iMe.Name).Visible = iMe.Checked
+            _activeGrid.Columns.Item(toggledItem.Name).Visible = toggledItem.Checked
         Catch ex As Exception
         End Try
     End Sub

@@ -62,7 +62,7 @@ Partial Public Class frmAssembleDismountData
         editForm.ShowDialog(Me)
     End Sub
 
-    Private Sub AddVoucher(sender As Object, e As EventArgs) Handles btnCopyVoucher.Click
+    Private Sub CopyVoucher(sender As Object, e As EventArgs) Handles btnCopyVoucher.Click
         If dgvVoucherList.RowCount = 0 Then
             Return
         End If
@@ -78,7 +78,7 @@ Partial Public Class frmAssembleDismountData
         editForm.ShowDialog(Me)
     End Sub
 
-    Private Sub EditVoucher(sender As Object, e As EventArgs) Handles btnNewVoucher.Click
+    Private Sub NewVoucher(sender As Object, e As EventArgs) Handles btnNewVoucher.Click
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Return
         End If

@@ -155,7 +155,7 @@ Partial Public Class frmAssembleDismountData
 
     End Sub
 
-    Private Sub HandleVoucherListCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
+    Private Sub HandleVoucherListRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If _isLoading Then Exit Sub
         'Show detail of current row
         ShowVoucher(CStr(dgvVoucherList.Rows(e.RowIndex).Cells(StringResources.StringTable.GetString(394684)).Value))

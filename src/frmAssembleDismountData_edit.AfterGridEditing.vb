@@ -63,10 +63,10 @@ Partial Public Class frmAssembleDismountData_edit
                     AddHandler mdgvTextBox_after.KeyDown, AddressOf OnTextBoxKeyDown
                     ' Works on a copy of the stock table, so writing search scores and accepting
                     ' changes never touches the shared stock table.
-                    _checkTable = InventoryData.StockTable.Copy
-                    _beforeBindingSource.DataSource = _checkTable
-                    Me.dgvMaterialList_after.DataSource = _beforeBindingSource
-                    _beforeBindingSource.Sort = "MaterialID ASC"
+                    _materialListAfterTable = InventoryData.StockTable.Copy
+                    _materialListAfterSource.DataSource = _materialListAfterTable
+                    Me.dgvMaterialList_after.DataSource = _materialListAfterSource
+                    _materialListAfterSource.Sort = "MaterialID ASC"
 
                     dgvMaterialList_after.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
 
@@ -94,7 +94,7 @@ Partial Public Class frmAssembleDismountData_edit
             Dim lRow As DataRow
             ' Scores are only recomputed while the list is shown.
             If dgvMaterialList_after.Visible = False Then Exit Try
-            For Each lRow In _checkTable.Rows
+            For Each lRow In _materialListAfterTable.Rows
                 ' Writes a similarity score for the typed text into every row of the copy.
                 lRow.Item("MaterialIDSearch") = Global.Text.StringHelper.ComputeSimilarity(CStr(lRow.Item("MaterialID")), text)
                 ' Accepting each row keeps the copy free of pending edits after every keystroke.
@@ -272,11 +272,11 @@ Partial Public Class frmAssembleDismountData_edit
     End Sub
 
     ''' <summary>
-    ''' e is set only when the outer Try does not fail: True while the list is shown, False
+    ''' handled is set only when the outer Try does not fail: True while the list is shown, False
     ''' otherwise. Moving above the first row throws inside the inner Try, which is swallowed, so
     ''' the selection stays where it was.
     ''' </summary>
-    Private Sub SelectPreviousMaterial(ByRef e As Boolean) Handles dgvVoucherContent_after.ArrowUpKeyDown
+    Private Sub SelectPreviousMaterial(ByRef handled As Boolean) Handles dgvVoucherContent_after.ArrowUpKeyDown
         Try
             If dgvMaterialList_after.Visible = True Then
                 Try
@@ -288,9 +288,9 @@ Partial Public Class frmAssembleDismountData_edit
                 Catch
                 End Try
 
-                e = 1
+                handled = 1
             Else
-                e = 0
+                handled = 0
             End If
         Catch
         End Try
@@ -300,7 +300,7 @@ Partial Public Class frmAssembleDismountData_edit
     ''' Same as the up handler. Moving past the last row is swallowed and leaves the selection
     ''' unchanged.
     ''' </summary>
-    Private Sub SelectNextMaterial(ByRef e As Boolean) Handles dgvVoucherContent_after.ArrowDownKeyDown
+    Private Sub SelectNextMaterial(ByRef handled As Boolean) Handles dgvVoucherContent_after.ArrowDownKeyDown
         Try
             If dgvMaterialList_after.Visible = True Then
                 Try
@@ -311,9 +311,9 @@ Partial Public Class frmAssembleDismountData_edit
 
                 Catch
                 End Try
-                e = 1
+                handled = 1
             Else
-                e = 0
+                handled = 0
             End If
         Catch
         End Try
@@ -324,10 +324,10 @@ Partial Public Class frmAssembleDismountData_edit
 
     End Sub
 
-    Private Sub OnMaterialListKeyDown(sender As Object, e As KeyEventArgs) Handles dgvVoucherContent_after.KeyDown
+    Private Sub OnVoucherContentAfterKeyDown(sender As Object, e As KeyEventArgs) Handles dgvVoucherContent_after.KeyDown
         If e.KeyCode = Keys.Escape Then dgvMaterialList_after.Visible = False
     End Sub
-    Private Sub OpenCellDropdown() Handles dgvVoucherContent_after.EnterKeyDown
+    Private Sub TabFromDescriptionOnEnter() Handles dgvVoucherContent_after.EnterKeyDown
         If dgvVoucherContent_after.CurrentCell.ColumnIndex = dgvVoucherContent_after.Columns("VouCherContentDescription").Index Then
 
             ' Enter in the description column is turned into Tab, moving to the next cell.

@@ -60,10 +60,10 @@ Partial Public Class frmAssembleDismountData_edit
 
                     ' Ranking scores are written into this copy, never into the shared stock
                     ' table.
-                    _detailTable = WarehouseData.InventoryData.StockTable.Copy
-                    _afterBindingSource.DataSource = _detailTable
-                    dgvMaterialList_before.DataSource = _afterBindingSource
-                    _afterBindingSource.Sort = "MaterialID ASC"
+                    _materialListBeforeTable = WarehouseData.InventoryData.StockTable.Copy
+                    _materialListBeforeSource.DataSource = _materialListBeforeTable
+                    dgvMaterialList_before.DataSource = _materialListBeforeSource
+                    _materialListBeforeSource.Sort = "MaterialID ASC"
                     dgvMaterialList_before.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
                     dgvMaterialList_before.Width = 600
                     ' Places the list just under the cell: a cell top of 40, plus a grid top of
@@ -90,7 +90,7 @@ Partial Public Class frmAssembleDismountData_edit
             ' The list is shown from the KeyDown handler, which fires before TextChanged, so the
             ' first keystroke is already ranked.
             If Not dgvMaterialList_before.Visible Then Exit Sub
-            For Each dr In _detailTable.Rows
+            For Each dr In _materialListBeforeTable.Rows
                 dr("nPriorityNumber") = Global.Text.StringHelper.ComputeSimilarity(CStr(dr("MaterialID")), sSearchString)
                 ' Keeps every row Unchanged, so rewriting scores on each keystroke leaves no
                 ' pending edits in the copy.
@@ -175,7 +175,7 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
 
-    Private Sub OnVoucherCellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent_before.CellEndEdit
+    Private Sub OnVoucherCellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent_before.CellEndEdit
         ' The new-row placeholder has no bound data row, so nothing is done for it.
         If e.RowIndex = dgvVoucherContent_before.NewRowIndex Then Exit Sub
         Dim row As DataGridViewRow = dgvVoucherContent_before.Rows(e.RowIndex)
@@ -255,10 +255,10 @@ Partial Public Class frmAssembleDismountData_edit
     End Sub
 
     ''' <summary>
-    ''' m reports whether the list took the key: True while the list is visible, False otherwise.
+    ''' handled reports whether the list took the key: True while the list is visible, False otherwise.
     ''' Moving above the first row throws and is swallowed, so the selection stays put.
     ''' </summary>
-    Private Sub MoveMaterialSelectionUp(ByRef m As Boolean) Handles dgvVoucherContent_before.ArrowUpKeyDown
+    Private Sub MoveMaterialSelectionUp(ByRef handled As Boolean) Handles dgvVoucherContent_before.ArrowUpKeyDown
         Try
             If dgvMaterialList_before.Visible Then
                 Try
@@ -268,9 +268,9 @@ Partial Public Class frmAssembleDismountData_edit
                     dgvMaterialList_before.CurrentCell = dgvMaterialList_before.Rows(selectedRow).Cells("MaterialID")
                 Catch
                 End Try
-                m = True
+                handled = True
             Else
-                m = False
+                handled = False
             End If
         Catch
         End Try
@@ -279,7 +279,7 @@ Partial Public Class frmAssembleDismountData_edit
     ''' <summary>
     ''' This works the same as moving up. Past the last row the selection stays put.
     ''' </summary>
-    Private Sub MoveMaterialSelectionDown(ByRef m As Boolean) Handles dgvVoucherContent_before.ArrowDownKeyDown
+    Private Sub MoveMaterialSelectionDown(ByRef handled As Boolean) Handles dgvVoucherContent_before.ArrowDownKeyDown
         Try
             If dgvMaterialList_before.Visible Then
                 Try
@@ -289,9 +289,9 @@ Partial Public Class frmAssembleDismountData_edit
                     dgvMaterialList_before.CurrentCell = dgvMaterialList_before.Rows(selectedRow).Cells("MaterialID")
                 Catch
                 End Try
-                m = True
+                handled = True
             Else
-                m = False
+                handled = False
             End If
         Catch
         End Try
@@ -301,13 +301,13 @@ Partial Public Class frmAssembleDismountData_edit
         dgvMaterialList_before.Visible = False
     End Sub
 
-    Private Sub OnMaterialListKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent_before.KeyDown
+    Private Sub OnVoucherContentBeforeKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent_before.KeyDown
         If e.KeyCode = Keys.Escape Then
             dgvMaterialList_before.Visible = False
         End If
     End Sub
 
-    Private Sub TriggerMaterialLookup() Handles dgvVoucherContent_before.EnterKeyDown
+    Private Sub TabFromAmountOnEnter() Handles dgvVoucherContent_before.EnterKeyDown
         If (dgvVoucherContent_before.CurrentCell.ColumnIndex = dgvVoucherContent_before.Columns("Amount").Index) Then
             ' Enter on Amount moves to the next cell as Tab would.
             SendKeys.Send("{Tab}")

@@ -75,25 +75,25 @@ Partial Public Class frmAssembleDismountData_edit
 
 
     Private Sub RecalculateTotals()
-        Dim Total_before As Double
-        Dim Total_After As Double
-        Total_before = 0 : Total_After = 0
+        Dim quantitySum As Double
+        Dim moneySum As Double
+        quantitySum = 0 : moneySum = 0
         ' Cleared first so that if summing fails, the catch leaves only the label.
         txtTotalRow_before.Text = "" : txtTotalRow_after.Text = ""
         'tinh tong tien trong dgv tmpStockVoucherData_before
         Try
             For Each item As DataGridViewRow In dgvVoucherContent_before.Rows
-                Total_before += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(colMetTotal_before).Value)
-                Total_After += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(colBankTotal_before).Value)
+                quantitySum += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(colMetTotal_before).Value)
+                moneySum += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(colBankTotal_before).Value)
 
 
             Next
             ' Kept in a field so the total outlives this method.
-            _totalAfter2 = Total_After
+            _totalBefore = moneySum
             txtTotalRow_before.Text = "Tồng cộng"
             ' The "###,###.###" format shows an amount of 1234567.5 as "1,234,567.5" and a zero
             ' amount as an empty string.
-            txtTotalRow_before.Text = txtTotalRow_before.Text & "(" & Total_before & "), " & Total_After.ToString("###,###.###")
+            txtTotalRow_before.Text = txtTotalRow_before.Text & "(" & quantitySum & "), " & moneySum.ToString("###,###.###")
 
         Catch ex As Exception
             txtTotalRow_before.Text = "Tồng cộng"
@@ -101,17 +101,17 @@ Partial Public Class frmAssembleDismountData_edit
 
 
         'tinh tong tien trong dgv tmpStockVoucherData_after
-        Total_before = 0 : Total_After = 0
+        quantitySum = 0 : moneySum = 0
 
         Try
             For Each item As DataGridViewRow In dgvVoucherContent_after.Rows
-                Total_before += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(ColMetTotal_before).Value)
-                Total_After += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(colBankTotal_before).Value)
+                quantitySum += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(ColMetTotal_before).Value)
+                moneySum += DataHelpers.ConversionUtilities.ToDoubleOrZero(item.Cells(colBankTotal_before).Value)
 
             Next
-            _totalAfter = Total_After
+            _totalAfter = moneySum
             txtTotalRow_after.Text = "Tồng cộng"
-            txtTotalRow_after.Text = txtTotalRow_after.Text & "(" & Total_before & "), " & Total_After.ToString("###,###.###")
+            txtTotalRow_after.Text = txtTotalRow_after.Text & "(" & quantitySum & "), " & moneySum.ToString("###,###.###")
 
         Catch ex As Exception
             txtTotalRow_after.Text = "Tồng cộng"
@@ -172,18 +172,18 @@ Partial Public Class frmAssembleDismountData_edit
             _activeGrid = dgvVoucherContent_after
             ' e.Location is relative to the clicked cell, so the column's left edge is added. For
             ' example, a column at 120 clicked at 15 opens the menu at 137.
-            Dim MouseLocationX As Long = _activeGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = _activeGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             BuildColumnMenu(Me.Name, _activeGrid.Name)
-            ContextMenuDGV.Show(_activeGrid, MouseLocationX + e.Location.X + 2, e.Location.Y + 2)
+            ContextMenuDGV.Show(_activeGrid, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
     Private Sub OnBeforeGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent_before.ColumnHeaderMouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
 
             _activeGrid = dgvVoucherContent_before
-            Dim MouseLocationX As Long = _activeGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = _activeGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             BuildColumnMenu(Me.Name, _activeGrid.Name)
-            ContextMenuDGV.Show(_activeGrid, MouseLocationX + e.Location.X + 2, e.Location.Y + 2)
+            ContextMenuDGV.Show(_activeGrid, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
 

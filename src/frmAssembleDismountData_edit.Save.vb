@@ -136,22 +136,22 @@ Partial Public Class frmAssembleDismountData_edit
 	Private Sub SaveVoucherToDatabase()
 		Dim mySTOCK_CARD As DataRow
 		Dim myConnect As OleDbConnection
-		Dim mySTOCK_CARD_ID As String
-		Dim mDT_transaction As OleDbTransaction
+		Dim headerQuery As String
+		Dim transaction As OleDbTransaction
 		Try
 			myConnect = AppInfo.AppConfig.GetConnection()
-			mDT_transaction = myConnect.BeginTransaction()
+			transaction = myConnect.BeginTransaction()
 		Catch ex As Exception
 			ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->update_data", MessageBoxIcon.Exclamation, False)
 			Exit Sub
 		End Try
 		Try
 
-			mySTOCK_CARD_ID = constSTOCK_CARD
-			Dim myDA_STOCK_VOUCHER As New OleDbDataAdapter(mySTOCK_CARD_ID, myConnect)
-			' The adapter commands must be attached to mDT_transaction. OleDb refuses to run a
+			headerQuery = constSTOCK_CARD
+			Dim myDA_STOCK_VOUCHER As New OleDbDataAdapter(headerQuery, myConnect)
+			' The adapter commands must be attached to transaction. OleDb refuses to run a
 			' command without it while the connection has a pending transaction.
-			ConversionUtilities.ConfigureAdapterCommands(myDA_STOCK_VOUCHER, mySTOCK_CARD_ID, myConnect, mDT_transaction)
+			ConversionUtilities.ConfigureAdapterCommands(myDA_STOCK_VOUCHER, headerQuery, myConnect, transaction)
 
 			Dim myDT_STOCK_VOUCHER As New DataTable
 			' Fill gives the table its columns, so NewRow has the schema that Update inserts into.
@@ -176,7 +176,7 @@ Partial Public Class frmAssembleDismountData_edit
 
 			Dim myDT_CTV_AFTER As New DataTable
 			Dim myDA_CTV_AFTER As New OleDbDataAdapter(constSTOCK_VOUCHER_CONTENT_AFTER, myConnect)
-			ConversionUtilities.ConfigureAdapterCommands(myDA_CTV_AFTER, constSTOCK_VOUCHER_CONTENT_AFTER, myConnect, mDT_transaction)
+			ConversionUtilities.ConfigureAdapterCommands(myDA_CTV_AFTER, constSTOCK_VOUCHER_CONTENT_AFTER, myConnect, transaction)
 			myDA_CTV_AFTER.Fill(myDT_CTV_AFTER)
 
 			' Both grids' rows go into the same content table under one voucher number. Rows with
@@ -234,12 +234,12 @@ Partial Public Class frmAssembleDismountData_edit
 
 
 			' Commit only after the header and every line have been inserted.
-			mDT_transaction.Commit()
+			transaction.Commit()
 
 		Catch ex As Exception
 			Try
 				' A failed rollback is ignored so that the save error still gets logged.
-				mDT_transaction.Rollback()
+				transaction.Rollback()
 			Catch
 			End Try
 			ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->update_data", MessageBoxIcon.Exclamation, False)

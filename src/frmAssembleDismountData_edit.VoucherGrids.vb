@@ -275,23 +275,23 @@ Partial Public Class frmAssembleDismountData_edit
             ' Only the displayed value changes. The cell keeps the raw material code for saving,
             ' and the new-row placeholder is left as is.
             If dgvVoucherContent_before.Columns(e.ColumnIndex).Name = "strChildMaterialID" And e.RowIndex <> dgvVoucherContent_before.NewRowIndex Then
-                Dim mStrFormat As String
+                Dim materialCode As String
 
-                mStrFormat = ConversionUtilities.ToStringOrEmpty(dgvVoucherContent_before.Rows(e.RowIndex).Cells("strChildMaterialID").Value)
+                materialCode = ConversionUtilities.ToStringOrEmpty(dgvVoucherContent_before.Rows(e.RowIndex).Cells("strChildMaterialID").Value)
 
-                If (mStrFormat = "") Then Exit Try
+                If (materialCode = "") Then Exit Try
 
-                Dim mStrNumNew As String
+                Dim description As String
 
-                mStrNumNew = InventoryData.GetFullDescription(mStrFormat)
+                description = InventoryData.GetFullDescription(materialCode)
 
                 ' An empty lookup result shows the "未确定" text instead of a blank cell, so an
                 ' unresolved code is visible.
-                If mStrNumNew.Length = 0 Then
-                    mStrNumNew = "未确定"
+                If description.Length = 0 Then
+                    description = "未确定"
                 End If
 
-                e.Value = mStrNumNew
+                e.Value = description
 
             End If
         Catch : End Try
@@ -300,21 +300,21 @@ Partial Public Class frmAssembleDismountData_edit
     Private Sub FormatAfterCell(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvVoucherContent_after.CellFormatting
         Try
             If dgvVoucherContent_after.Columns(e.ColumnIndex).Name = "strMaterialID" And e.RowIndex <> dgvVoucherContent_after.NewRowIndex Then
-                Dim mStrFormat As String
+                Dim materialCode As String
 
-                mStrFormat = ConversionUtilities.ToStringOrEmpty(dgvVoucherContent_after.Rows(e.RowIndex).Cells("strMaterialID").Value)
+                materialCode = ConversionUtilities.ToStringOrEmpty(dgvVoucherContent_after.Rows(e.RowIndex).Cells("strMaterialID").Value)
 
-                If (mStrFormat = "") Then Exit Try
+                If (materialCode = "") Then Exit Try
 
-                Dim mStrNumNew As String
+                Dim description As String
 
-                mStrNumNew = InventoryData.GetFullDescription(mStrFormat)
+                description = InventoryData.GetFullDescription(materialCode)
 
-                If mStrNumNew.Length = 0 Then
-                    mStrNumNew = "未确定"
+                If description.Length = 0 Then
+                    description = "未确定"
                 End If
 
-                e.Value = mStrNumNew
+                e.Value = description
 
             End If
         Catch : End Try

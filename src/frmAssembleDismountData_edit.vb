@@ -78,15 +78,15 @@ Partial Public Class frmAssembleDismountData_edit
     Dim _activeGridName As String = "MATERIAL_ID,MATERIAL_NUMBER,MATERIAL_NAME," & _
             "AMOUNT, UNIT,CURRENT_PRICE,CREATE_TIME, NOTE"
 
-    Dim _checkTable As System.Data.DataTable
-    Dim _beforeBindingSource As BindingSource = New BindingSource
-    Dim _detailTable As System.Data.DataTable
-    Dim _afterBindingSource As BindingSource = New BindingSource
+    Dim _materialListAfterTable As System.Data.DataTable
+    Dim _materialListAfterSource As BindingSource = New BindingSource
+    Dim _materialListBeforeTable As System.Data.DataTable
+    Dim _materialListBeforeSource As BindingSource = New BindingSource
 
     ''' <summary>
     ''' Both totals start at zero for each new form instance.
     ''' </summary>
-    Private _totalAfter2 As Double = 0D
+    Private _totalBefore As Double = 0D
     Private _totalAfter As Double = 0D
     Private _activeGrid As DataGridView
 

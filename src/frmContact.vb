@@ -154,7 +154,7 @@ Public Class frmContact
     '----------------------------------
 
     ' Populate right click menu with header column name
-    Private Sub PopulateRightClickMenu(PKey As String, PValue As String)
+    Private Sub PopulateRightClickMenu(formName As String, gridName As String)
         Try
             ' Clear all menus
             For i As Short = 0 To ContextMenuDGV.Items.Count - 1
@@ -163,7 +163,7 @@ Public Class frmContact
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
 
-            Dim dr() As DataRow = WarehouseHelpers.MainDataTable.Select("TableName='" + PKey + "' and ColumnName='" + PValue + "'")
+            Dim dr() As DataRow = WarehouseHelpers.MainDataTable.Select("TableName='" + formName + "' and ColumnName='" + gridName + "'")
 
             For i As Short = 0 To dr.Length - 1
                 Dim tooll As New ToolStripMenuItem

@@ -173,14 +173,14 @@ Public Class frmDepartment
 
     Private Sub dgvDBList_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvDBList.ColumnHeaderMouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim ColumnRectTangle As Long
-            ColumnRectTangle = dgvDBList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long
+            columnLeft = dgvDBList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
 
             Call CreateColumnShowHideContextMenu(Me.Name, dgvDBList.Name)
             ' The click position is relative to the header cell, so the column's displayed left
             ' edge is added to place the menu in grid coordinates; the extra 2 pixels keep it just
             ' off the cursor.
-            ContextMenuDGV.Show(dgvDBList, ColumnRectTangle + e.Location.X + 2, e.Location.Y + 2)
+            ContextMenuDGV.Show(dgvDBList, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
 

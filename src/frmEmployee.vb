@@ -48,29 +48,29 @@ Public Class frmEmployee
 
             ' Trimmed first, so a name of only spaces counts as empty and the 30-character limit
             ' applies after trimming.
-            Dim strOldValue As String = Trim(CStr(e.FormattedValue))
+            Dim strNewValue As String = Trim(CStr(e.FormattedValue))
 
             ' Only ErrorText is set and the edit is never cancelled, so the user can leave the
             ' cell. The save scan checks ErrorText instead.
-            If strOldValue.Length = 0 Then
+            If strNewValue.Length = 0 Then
                 dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = "Thông tin bắt buộc nhập"
                 Exit Sub
             Else : dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = ""
             End If
 
-            If strOldValue.Length > 30 Then
+            If strNewValue.Length > 30 Then
                 dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = "Phải nhỏ hơn hoặc bằng 30"
                 Exit Sub
             Else : dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = ""
             End If
 
-            For Each dgv As DataGridViewRow In dgvDBList.Rows
-                If Not dgv.IsNewRow Then
+            For Each row As DataGridViewRow In dgvDBList.Rows
+                If Not row.IsNewRow Then
                     ' Compares against every other saved row, skipping the edited row so it never
                     ' matches itself. The first match stops the scan and reports a 1-based row
                     ' number, so a clash with index 2 reads "dòng thứ 3".
-                    If ConversionUtilities.ToDecimalOrDefault(dgv.Cells(0).Value, "") = CObj(strOldValue) And Not (dgv.Index = e.RowIndex) Then
-                        dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = "Đã tồn tại giá trị ở dòng thứ " & CStr(dgv.Index + 1) & "."
+                    If ConversionUtilities.ToDecimalOrDefault(row.Cells(0).Value, "") = CObj(strNewValue) And Not (row.Index = e.RowIndex) Then
+                        dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = "Đã tồn tại giá trị ở dòng thứ " & CStr(row.Index + 1) & "."
                         Exit Sub
                     Else
                         dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = ""
@@ -136,7 +136,7 @@ Public Class frmEmployee
     End Sub
 #End Region
 
-    Private Sub SetHFormSize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd, dgvDBList.Scroll
+    Private Sub frmEmployee_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd, dgvDBList.Scroll
         Refresh()
     End Sub
 

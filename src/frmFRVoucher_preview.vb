@@ -124,7 +124,7 @@ Public Class frmFRVoucher_preview
         If blnCanRun = False Then Exit Sub
         ' The staging rows must be rebuilt with the new value before previewing, because the page
         ' split is baked into those rows.
-        If CheckDataConnection() = False Then Exit Sub
+        If BuildPrintRows() = False Then Exit Sub
         Call PreviewPrintFormat()
         Try
             Dim strSQL As String
@@ -146,7 +146,7 @@ Public Class frmFRVoucher_preview
 
     Private Sub cbCopies_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbCopies.SelectedIndexChanged
         If blnCanRun = False Then Exit Sub
-        If CheckDataConnection() = False Then Exit Sub
+        If BuildPrintRows() = False Then Exit Sub
         Call PreviewPrintFormat()
         Try
             Dim strSQL As String
@@ -267,10 +267,10 @@ Public Class frmFRVoucher_preview
         End If
 
         '----obtain id to preview
-        If CheckDataConnection() = False Then Exit Sub
+        If BuildPrintRows() = False Then Exit Sub
         '----show print format
         Call PreviewPrintFormat()
-        ' Left False when CheckDataConnection fails, so the toolbar combos stay inert.
+        ' Left False when BuildPrintRows fails, so the toolbar combos stay inert.
         blnCanRun = True
     End Sub
 
@@ -319,7 +319,7 @@ Public Class frmFRVoucher_preview
             '------setup datasource
             Dim strSelectCommand As String
             ' The whole staging table is read, with no filter; it must contain only the rows
-            ' CheckDataConnection just built.
+            ' BuildPrintRows just built.
             strSelectCommand = "SELECT * FROM ReportPrintView"
             Dim adoComm As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strSelectCommand, AppConfig.GetConnection())
             Dim dt As DataTable = New DataTable
@@ -346,7 +346,7 @@ Public Class frmFRVoucher_preview
     ''' numbers rows and pages, writes totals on the last page and repeats everything per copy.
     ''' Returns False after logging on any error.
     ''' </summary>
-    Private Function CheckDataConnection() As Boolean
+    Private Function BuildPrintRows() As Boolean
         ' Working copy, because the loop below consumes it.
         Dim strCurrentVoucherId As String = strID
         Dim gc_adoConnectionCheck As OleDb.OleDbConnection

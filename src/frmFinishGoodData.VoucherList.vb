@@ -123,7 +123,7 @@ Partial Public Class frmFinishGoodData
         e.Cancel = True
     End Sub
 
-    Private Sub OnVoucherListCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
+    Private Sub OnVoucherListRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If _isInitialized = True Then Exit Sub
         LoadVoucherDetail(dgvVoucherList.Rows(e.RowIndex).Cells("StockVoucherID").Value)
     End Sub

@@ -23,7 +23,7 @@ Partial Public Class frmFinishGoodData_edit
     End Sub
 
 
-    Private Sub OnGridCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
+    Private Sub OnGridColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
         If e.Button = MouseButtons.Right Then
             _activeGrid = dgvVoucherContent
             ' The click location is relative to the header cell, so the column's left edge is

@@ -130,7 +130,7 @@ Partial Public Class frmFinishGoodData_edit
         dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub HideMaterialListOnLeave(sender As Object, e As EventArgs) Handles strInSource.GotFocus
+    Private Sub HideMaterialListOnSourceFocus(sender As Object, e As EventArgs) Handles strInSource.GotFocus
         dgvMaterialList.Visible = False
     End Sub
 

@@ -110,7 +110,7 @@ Partial Public Class frmFinishGoodData_edit
         End Try
     End Sub
 
-    Private Sub HandleCellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.CellEndEdit
+    Private Sub HandleCellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.CellEndEdit
         ' The placeholder new row is skipped; no description or quantity logic runs for it.
         If e.RowIndex = Me.dgvVoucherContent.NewRowIndex Then
             Return
@@ -192,7 +192,7 @@ Partial Public Class frmFinishGoodData_edit
     End Sub
 
 
-    Private Sub SelectPreviousMaterial(ByRef e As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
+    Private Sub SelectPreviousMaterial(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
         Try
             If Me.dgvMaterialList.Visible Then
                 Try
@@ -204,16 +204,16 @@ Partial Public Class frmFinishGoodData_edit
                     Me.dgvMaterialList.CurrentCell = Me.dgvMaterialList.Rows.Item(mintIndex).Cells.Item(Me.colItemCode_Ref.Name)
                 Catch
                 End Try
-                ' e is True whenever the list is visible, even if the move failed at either end.
-                e = True
+                ' handled is True whenever the list is visible, even if the move failed at either end.
+                handled = True
             Else
-                e = False
+                handled = False
             End If
         Catch
         End Try
     End Sub
 
-    Private Sub SelectNextMaterial(ByRef e As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
+    Private Sub SelectNextMaterial(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
         Try
             If Me.dgvMaterialList.Visible Then
                 Try
@@ -223,9 +223,9 @@ Partial Public Class frmFinishGoodData_edit
                     Me.dgvMaterialList.CurrentCell = Me.dgvMaterialList.Rows.Item(mintIndex).Cells.Item(Me.colItemCode_Ref.Name)
                 Catch
                 End Try
-                e = True
+                handled = True
             Else
-                e = False
+                handled = False
             End If
         Catch
         End Try
@@ -235,7 +235,7 @@ Partial Public Class frmFinishGoodData_edit
         Me.dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub OnMaterialListKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent.KeyDown
+    Private Sub OnVoucherContentKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.dgvMaterialList.Visible = False
         End If

@@ -9,7 +9,7 @@ Public Class frmFinishGoodData_filter
         Me.Close()
     End Sub
 
-    Private Sub frmImportedGoodData_filter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFinishGoodData_filter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' A missing image file only leaves the buttons without pictures; the form still loads.
             Me.btnFilter.Image = Image.FromFile(Application.StartupPath & "\resources\filter.jpg")

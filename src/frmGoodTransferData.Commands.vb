@@ -119,7 +119,7 @@ Partial Public Class frmGoodTransferData
         AppUtilities.WarehouseHelpers.HideWaitingForm()
     End Sub
 
-    Private Sub CancelVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnPost.Click
+    Private Sub UnconfirmVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnPost.Click
         If Not Licensing.LicenseValidator.IsLicenseValid() Then
             Exit Sub
         End If

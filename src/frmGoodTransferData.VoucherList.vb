@@ -152,7 +152,7 @@ Partial Public Class frmGoodTransferData
         Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->DataGridView_Initialize()", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
-    Private Sub HandleCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
+    Private Sub HandleRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If _isEditing Then Exit Sub
 
         ShowVoucherDetail(dgvVoucherList.Rows(e.RowIndex).Cells("strStockVoucherID").Value)

@@ -27,7 +27,7 @@ Partial Public Class frmGoodTransferData_edit
         End Try
     End Sub
 
-    Private Sub OnVoucherGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
+    Private Sub OnVoucherGridHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
         If e.Button = MouseButtons.Right Then
             _contentGrid = dgvVoucherContent
             Dim colX As Long

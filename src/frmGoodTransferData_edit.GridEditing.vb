@@ -186,10 +186,10 @@ Partial Public Class frmGoodTransferData_edit
                 ' being added so they never stack up, and they stay detached for every column
                 ' except the material column.
                 RemoveHandler editingTextBox.TextChanged, AddressOf FilterMaterialList
-                RemoveHandler editingTextBox.KeyDown, AddressOf mdgvTextBox_KeyDown
+                RemoveHandler editingTextBox.KeyDown, AddressOf editingTextBox_KeyDown
                 If grid.CurrentCell.OwningColumn.Name = StringResources.StringTable.GetString(478290) Then
                     AddHandler editingTextBox.TextChanged, AddressOf FilterMaterialList
-                    AddHandler editingTextBox.KeyDown, AddressOf mdgvTextBox_KeyDown
+                    AddHandler editingTextBox.KeyDown, AddressOf editingTextBox_KeyDown
                     ' The table is copied so that writing the Match column never touches the
                     ' shared InventoryData.StockTable.
                     _materialTable = InventoryData.StockTable.Copy()

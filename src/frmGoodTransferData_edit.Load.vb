@@ -128,7 +128,7 @@ Partial Public Class frmGoodTransferData_edit
         End If
     End Sub
 
-    Private Sub HideMaterialListOnClick(sender As Object, e As System.EventArgs) Handles dtmVoucherDate.GotFocus, strInStockName.GotFocus, _
+    Private Sub HideMaterialListOnFocus(sender As Object, e As System.EventArgs) Handles dtmVoucherDate.GotFocus, strInStockName.GotFocus, _
                                                             strStockVoucherID.GotFocus, strRemark.GotFocus, strRelateEmployee.GotFocus, strOutStockName.GotFocus
         dgvMaterialList.Visible = False
     End Sub
@@ -196,7 +196,7 @@ Partial Public Class frmGoodTransferData_edit
 
             Case ResourceStrings.StringTable.GetString(468932)
                 If ValidateVoucherInput() = True Then
-                    Call SaveGoodTransfer()
+                    Call UpdateGoodTransfer()
                 End If
         End Select
     End Sub

@@ -4,7 +4,7 @@ Partial Public Class frmGoodTransferData_edit
 
 
 #Region "Display Material stock when Edit voucher"
-    ' The grid's editing text box is .6's editingTextBox.
+    ' The grid's editing text box is editingTextBox, declared in the GridEditing part.
 #End Region
 
 
@@ -73,7 +73,7 @@ Partial Public Class frmGoodTransferData_edit
             ' Detaching a handler that was not attached does nothing. The Try also covers
             ' editingTextBox being Nothing, where RemoveHandler throws.
             RemoveHandler editingTextBox.TextChanged, AddressOf FilterMaterialList
-            RemoveHandler editingTextBox.KeyDown, AddressOf mdgvTextBox_KeyDown
+            RemoveHandler editingTextBox.KeyDown, AddressOf editingTextBox_KeyDown
         Catch
         End Try
     End Sub
@@ -156,7 +156,7 @@ Partial Public Class frmGoodTransferData_edit
         End Try
     End Sub
 
-    Private Sub mdgvTextBox_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub editingTextBox_KeyDown(sender As Object, e As KeyEventArgs)
         Try
             ' Right and Escape close the list without choosing, so the typed text stays as
             ' entered.
@@ -177,7 +177,7 @@ Partial Public Class frmGoodTransferData_edit
         End Try
     End Sub
 
-    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef e As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
+    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
         '---
         Try
             If dgvMaterialList.Visible = True Then
@@ -190,17 +190,17 @@ Partial Public Class frmGoodTransferData_edit
                 End Try
                 ' True tells the grid the key was used to move through the material list, so the
                 ' grid's own row does not move. At the first or last list row, Rows(-1) or
-                ' Rows(Count) throws and is swallowed, but e still stays True.
-                e = True
+                ' Rows(Count) throws and is swallowed, but handled still stays True.
+                handled = True
             Else
                 ' False lets the grid handle the arrow key normally.
-                e = False
+                handled = False
             End If
         Catch
         End Try
     End Sub
 
-    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef e As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
+    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
         '---
         Try
             If dgvMaterialList.Visible = True Then
@@ -211,9 +211,9 @@ Partial Public Class frmGoodTransferData_edit
                     dgvMaterialList.CurrentCell = dgvMaterialList.Rows(i1).Cells(StringResources.StringTable.GetString(479888))
                 Catch
                 End Try
-                e = True
+                handled = True
             Else
-                e = False
+                handled = False
             End If
         Catch
         End Try
@@ -335,7 +335,7 @@ Partial Public Class frmGoodTransferData_edit
             SaveVoucher(New System.Object, New System.EventArgs)
         End If
     End Sub
-    Private Sub RefreshColumnMenu(FromStr As String, ToStr As String)
+    Private Sub RefreshColumnMenu(formName As String, gridName As String)
         Try
             Dim i As Int16
             ' The loop bound is evaluated once. Removing index 0 Count times therefore empties the
@@ -343,9 +343,9 @@ Partial Public Class frmGoodTransferData_edit
             For i = 0 To ContextMenuDGV.Items.Count - 1
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
-            ' The filter expression is built from string-table fragments around FromStr and ToStr,
+            ' The filter expression is built from string-table fragments around formName and gridName,
             ' and each matching row becomes one menu item.
-            Dim dRows As DataRow() = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(480736) & FromStr & StringResources.StringTable.GetString(480766) & ToStr & StringResources.StringTable.GetString(480814))
+            Dim dRows As DataRow() = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(480736) & formName & StringResources.StringTable.GetString(480766) & gridName & StringResources.StringTable.GetString(480814))
             For i = 0 To dRows.Length - 1
                 Dim mTool As New ToolStripMenuItem
                 mTool.Name = dRows(i).Item(StringResources.StringTable.GetString(480872))

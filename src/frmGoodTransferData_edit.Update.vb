@@ -5,7 +5,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmGoodTransferData_edit
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveGoodTransfer()
+    Private Sub UpdateGoodTransfer()
         Dim mConnection As OleDbConnection
         Dim mAdapter2_Main As OleDbDataAdapter
         Dim mAdapter2_Dtl As OleDbDataAdapter

@@ -24,13 +24,13 @@ Public Class frmInitialData_edit
     ''' <summary>
     ''' Both grids' settings and the window position are saved here; Load restores the position.
     ''' </summary>
-    Private Sub frmInitialData_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmInitialData_edit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherContent) '一覧の情報を保存
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvMaterialList) '一覧の情報を保存
         Call WarehouseHelpers.SaveFormLocation(Me) '終了時のWindow状態を保存
     End Sub
 
-    Private Sub frmVoucherMain_edit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmInitialData_edit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Call WarehouseHelpers.RestoreFormLocation(Me)
             Call Application.DoEvents()
@@ -113,14 +113,14 @@ Public Class frmInitialData_edit
 
     End Sub
 
-    Private Sub frmVoucherMain_edit_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub frmInitialData_edit_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         dgvVoucherContent.Refresh()
     End Sub
 
 #End Region
 
 #Region "METHOD"
-    Private Sub tsbtSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Me.dgvVoucherContent.EndEdit()
             Me.Validate()
@@ -450,7 +450,7 @@ Public Class frmInitialData_edit
 
     End Sub
 
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles btnMoveUp.Click
+    Private Sub btnMoveUp_Click(sender As Object, e As EventArgs) Handles btnMoveUp.Click
         Try
 
             ' The first row has nothing above it, and the beep signals that nothing moved. With no
@@ -885,12 +885,12 @@ Public Class frmInitialData_edit
         End Try
     End Sub
 
-    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef success As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
+    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
         Try
             If dgvMaterialList.Visible = True Then
                 Try
                     ' Moves the list selection up one row. Stepping past the first row throws and
-                    ' the selection stays put, yet success is still True whenever the list is
+                    ' the selection stays put, yet handled is still True whenever the list is
                     ' shown.
                     Dim lngCurrentRow As Long = dgvMaterialList.SelectedRows(0).Index
                     lngCurrentRow -= 1
@@ -898,15 +898,15 @@ Public Class frmInitialData_edit
                     dgvMaterialList.CurrentCell = dgvMaterialList.Rows(lngCurrentRow).Cells(strVoucherSub_7_DetailName)
                 Catch
                 End Try
-                success = True
+                handled = True
             Else
-                success = False
+                handled = False
             End If
         Catch
         End Try
     End Sub
 
-    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef success As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
+    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
         Try
             If dgvMaterialList.Visible = True Then
                 Try
@@ -918,9 +918,9 @@ Public Class frmInitialData_edit
                     dgvMaterialList.CurrentCell = dgvMaterialList.Rows(lngCurrentRow).Cells(strVoucherSub_7_DetailName)
                 Catch
                 End Try
-                success = True
+                handled = True
             Else
-                success = False
+                handled = False
             End If
         Catch
         End Try
@@ -1053,13 +1053,13 @@ Public Class frmInitialData_edit
         If e.KeyCode = Keys.F7 Then
             ' KeyPreview is on, so F7 and Ctrl+S reach the form before the focused control and
             ' save from any field.
-            tsbtSave_Click(New Object, New EventArgs)
+            btnSave_Click(New Object, New EventArgs)
         ElseIf e.Control And e.KeyCode = Keys.S Then
-            tsbtSave_Click(New Object, New EventArgs)
+            btnSave_Click(New Object, New EventArgs)
         End If
     End Sub
 
-    Private Sub dgvVoucherContent_ColumnMouse_LoadDgvContextMenu(ByVal strFormName As String, _
+    Private Sub LoadColumnContextMenu(ByVal strFormName As String, _
             ByVal strDGVName As String)
         Try
             Dim intI As Integer
@@ -1080,13 +1080,13 @@ Public Class frmInitialData_edit
                 obj.Name = drs(intJ).Item("C_name") : obj.CheckOnClick = True
                 obj.Checked = drs(intJ).Item("Checked") : obj.Text = drs(intJ).Item("Headertext")
                 obj.Tag = drs(intJ).Item("Tag")
-                AddHandler obj.CheckedChanged, AddressOf cmsGridList_ItemClicked
+                AddHandler obj.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 Me.ContextMenuDGV.Items.Add(obj)
             Next intJ
         Catch
         End Try
     End Sub
-    Private Sub cmsGridList_ItemClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim menu As System.Windows.Forms.ToolStripMenuItem = DirectCast(sender, System.Windows.Forms.ToolStripMenuItem)
 
@@ -1111,7 +1111,7 @@ Public Class frmInitialData_edit
             objDataGridView = dgvVoucherContent
             Dim intX As Long = objDataGridView.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
 
-            Call dgvVoucherContent_ColumnMouse_LoadDgvContextMenu(Me.Name, objDataGridView.Name)
+            Call LoadColumnContextMenu(Me.Name, objDataGridView.Name)
             ' Opens the menu at the header cell's left edge plus the click offset, 2 pixels in.
             ContextMenuDGV.Show(objDataGridView, CType(intX + e.Location.X + 2, Integer), e.Location.Y + 2)
         Else

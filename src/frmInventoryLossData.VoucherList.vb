@@ -134,7 +134,7 @@ Partial Public Class frmInventoryLossData
         eventArgs.Cancel = True
     End Sub
 
-    Private Sub HandleVoucherListCellClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
+    Private Sub HandleVoucherListRowEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If _isBusy Then Exit Sub
         ShowVoucherDetail(CStr(dgvVoucherList.Rows(eventArgs.RowIndex).Cells("StockVoucherID").Value))
     End Sub
@@ -251,7 +251,7 @@ Partial Public Class frmInventoryLossData
     Private Sub HandleNoOpEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
 
     End Sub
-    Private Sub HandleVoucherListCellPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
+    Private Sub HandleVoucherContentCellPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
         AppUtilities.WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
 

@@ -114,7 +114,7 @@ Public Class frmInventoryLossData_edit
         End If
     End Sub
 
-    Private Sub AllClearOn_BackFillDGV(ByVal sender As Object, ByVal e As System.EventArgs) Handles strOutStockName.GotFocus, strRemark.GotFocus, strStockVoucherID.GotFocus, strRelateEmployee.GotFocus, dtmVoucherDate.GotFocus
+    Private Sub HideMaterialListOnFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles strOutStockName.GotFocus, strRemark.GotFocus, strStockVoucherID.GotFocus, strRelateEmployee.GotFocus, dtmVoucherDate.GotFocus
         dgvMaterialList.Visible = False
     End Sub
 
@@ -842,7 +842,7 @@ Public Class frmInventoryLossData_edit
         End Try
     End Sub
 
-    Private Sub dgvCurrentlist_ArrowUpKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
+    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
         Try
             If Me.dgvMaterialList.Visible = True Then
                 Try
@@ -864,7 +864,7 @@ Public Class frmInventoryLossData_edit
         Catch
         End Try
     End Sub
-    Private Sub dgvCurrentlist_ArrowDownKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
+    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
         Try
             If Me.dgvMaterialList.Visible = True Then
                 Try
@@ -1050,9 +1050,9 @@ Public Class frmInventoryLossData_edit
             tmDGV = Me.dgvVoucherContent
             ' The click location is relative to the header cell, so the column's left edge is
             ' added. For example, a column at 100 clicked at x 30 shows the menu at 132.
-            Dim ColumnRight As Long = tmDGV.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = tmDGV.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             SheetConstructContextMenuStrip(Me.Name, tmDGV.Name)
-            Me.ContextMenuDGV.Show(tmDGV, ColumnRight + e.Location.X + 2, e.Location.Y + 2)
+            Me.ContextMenuDGV.Show(tmDGV, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
     '================================================================

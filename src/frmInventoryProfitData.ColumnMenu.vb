@@ -35,7 +35,7 @@ Partial Public Class frmInventoryProfitData
     Private Const mAllowMsg As String = "Bạn không có quyền thực hiện hành động này"
     Private Const mActionMessage_noAccessPermission As String = "No permission to this action, please consult head of accounting department."
     Private Const cnPosted As String = "vào sổ"
-    Private Const mXMLErrorID As String = ".LoadContentVoucher"
+    Private Const mLoadContentErrorLocation As String = ".LoadContentVoucher"
 
     ' The modes the edit form compares mOperation with.
     Private Const MODE_ADD_VOUCHER As String = "add"

@@ -46,7 +46,7 @@ Partial Public Class frmInventoryProfitData
 
         Dim mDT As New DataTable
         Dim mDA As OleDbDataAdapter
-        Dim mDAreader As OleDbCommandBuilder
+        Dim mCommandBuilder As OleDbCommandBuilder
         Try
             ' OLE DB binds "?" placeholders by position. The "@vouchernumber" name below is not
             ' used to match them.
@@ -55,7 +55,7 @@ Partial Public Class frmInventoryProfitData
             mDA.SelectCommand.Parameters.AddWithValue("@vouchernumber", dgvVoucherList.CurrentRow.Cells("ID").Value)
             ' The command builder generates the DELETE used by Update from this single-table
             ' select. The select must return a key column for that to work.
-            mDAreader = New OleDbCommandBuilder(mDA)
+            mCommandBuilder = New OleDbCommandBuilder(mDA)
 
             mDA.Fill(mDT)
             ' Rows(0) throws when no head row matches. The Catch below then logs and exits, so the

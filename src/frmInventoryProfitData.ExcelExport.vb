@@ -10,7 +10,7 @@ Partial Public Class frmInventoryProfitData
     ''' </summary>
     Private Sub ExportSelectedVouchersToExcel(sender As System.Object, e As System.EventArgs) Handles btnExportToExcel.Click
         Dim dtMaster As New DataTable
-        Dim strProductCode As String
+        Dim strPlaceholders As String
         Dim adapter1 As OleDbDataAdapter
         Dim voucherIds As New List(Of Object)
 
@@ -19,26 +19,26 @@ Partial Public Class frmInventoryProfitData
             If dgvVoucherList.RowCount = 0 Then
                 Exit Sub
             End If
-            strProductCode = ""
+            strPlaceholders = ""
             ' Builds one "?," placeholder per selected row and collects the ids in the same order.
             ' OLE DB placeholders are positional, so the two lists must stay in step.
             For Each drv As DataGridViewRow In dgvVoucherList.SelectedRows
-                strProductCode = strProductCode & "?,"
+                strPlaceholders = strPlaceholders & "?,"
                 voucherIds.Add(drv.Cells(ResourceStrings.StringTable.GetString(540662)).Value)
             Next
             ' No placeholder means no row was selected. The user is told and nothing is queried.
-            If strProductCode.Length = 0 Then
+            If strPlaceholders.Length = 0 Then
                 MessageBox.Show(ResourceStrings.StringTable.GetString(540708), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
             ' Drops the trailing comma. For example, three selected rows give "?,?,?," and then
             ' "?,?,?".
-            strProductCode = Global.Text.StringHelper.TakeLeft(strProductCode, strProductCode.Length - 1)
+            strPlaceholders = Global.Text.StringHelper.TakeLeft(strPlaceholders, strPlaceholders.Length - 1)
             Dim strSQL As String = ""
 
             ' Only placeholders go into the SQL text; the ids themselves are passed as parameters
             ' below.
-            strSQL = ResourceStrings.StringTable.GetString(540744) & strProductCode & ResourceStrings.StringTable.GetString(542066)
+            strSQL = ResourceStrings.StringTable.GetString(540744) & strPlaceholders & ResourceStrings.StringTable.GetString(542066)
 
             adapter1 = New OleDbDataAdapter(strSQL, AppInfo.AppConfig.GetConnection())
             For Each voucherId As Object In voucherIds

@@ -148,7 +148,7 @@ Partial Public Class frmInventoryProfitData
                 dgvVoucherList.Rows(0).Cells("ID")
             Call LoadContentVoucher(dgvVoucherList.CurrentCell.Value)
         Else
-            Call AddNewVoucherSubRecord()
+            Call ClearVoucherDetail()
         End If
     End Sub
 
@@ -224,11 +224,11 @@ Partial Public Class frmInventoryProfitData
                 btnDeleteVoucher.Enabled = False
             End If
         Catch ex As Exception
-            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & mXMLErrorID, MessageBoxIcon.Exclamation, False)
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & mLoadContentErrorLocation, MessageBoxIcon.Exclamation, False)
         End Try
     End Sub
 
-    Private Function AddNewVoucherSubRecord() As Boolean
+    Private Function ClearVoucherDetail() As Boolean
         Dim olecbd As OleDb.OleDbCommandBuilder
         Try
             strStockVoucherID.Text = ""

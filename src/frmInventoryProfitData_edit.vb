@@ -805,18 +805,18 @@ Public Class frmInventoryProfitData_edit
             If StringHelper.HasMultiByteChars(rowFilter) Then
                 Dim strMaterialInfo As String = ""
 
-                For Each rows As DataRow In mDT_stockCardInfo.Rows
-                    strMaterialInfo = ConversionUtilities.ToStringOrEmpty(rows.Item("stockCardName")) & ConversionUtilities.ToStringOrEmpty(rows.Item("stockCardPrice")) & ConversionUtilities.ToStringOrEmpty(rows.Item("stockCardMemo"))
+                For Each row As DataRow In mDT_stockCardInfo.Rows
+                    strMaterialInfo = ConversionUtilities.ToStringOrEmpty(row.Item("stockCardName")) & ConversionUtilities.ToStringOrEmpty(row.Item("stockCardPrice")) & ConversionUtilities.ToStringOrEmpty(row.Item("stockCardMemo"))
 
                     ' This overwrites the name column of the copy only. AcceptChanges keeps each
                     ' row Unchanged, so the copy never holds pending edits.
-                    rows.Item("stockCardName") = StringHelper.ComputeSimilarity(strMaterialInfo, rowFilter)
-                    rows.AcceptChanges()
+                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(strMaterialInfo, rowFilter)
+                    row.AcceptChanges()
                 Next
             Else
-                For Each rows As DataRow In mDT_stockCardInfo.Rows
-                    rows.Item("stockCardName") = StringHelper.ComputeSimilarity(CStr(rows.Item("stockCardName")), rowFilter)
-                    rows.AcceptChanges()
+                For Each row As DataRow In mDT_stockCardInfo.Rows
+                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(CStr(row.Item("stockCardName")), rowFilter)
+                    row.AcceptChanges()
                 Next
             End If
 
@@ -1018,7 +1018,7 @@ Public Class frmInventoryProfitData_edit
     End Sub
 
 
-    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef message As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
+    Private Sub dgvVoucherContent_ArrowUpKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowUpKeyDown
         Try
             If dgvMaterialList.Visible Then
                 Try
@@ -1035,10 +1035,10 @@ Public Class frmInventoryProfitData_edit
 
                 ' The ByRef flag is set True only while the list is showing, which reports the
                 ' arrow key as taken by the list instead of moving the grid row.
-                message = True
+                handled = True
 
             Else
-                message = False
+                handled = False
 
             End If
 
@@ -1046,7 +1046,7 @@ Public Class frmInventoryProfitData_edit
         End Try
     End Sub
 
-    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef message As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
+    Private Sub dgvVoucherContent_ArrowDownKeyDown(ByRef handled As Boolean) Handles dgvVoucherContent.ArrowDownKeyDown
         Try
             If dgvMaterialList.Visible Then
                 Try
@@ -1058,10 +1058,10 @@ Public Class frmInventoryProfitData_edit
                 Catch
                 End Try
 
-                message = True
+                handled = True
 
             Else
-                message = False
+                handled = False
             End If
 
         Catch

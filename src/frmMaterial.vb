@@ -20,7 +20,7 @@ Public Class frmMaterial
     ''' Runs on Load. It registers this form as AppUtilities.WarehouseHelpers.MaterialForm first,
     ''' and the delete handlers refresh the grid through that reference.
     ''' </summary>
-    Private Sub frmMaterial_Layout(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmMaterial_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' 窗体载入时，重新读取参数配置表的内容
         AppUtilities.WarehouseHelpers.MaterialForm = Me
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
@@ -291,15 +291,15 @@ Public Class frmMaterial
                 Exit Sub
             End If
             Logging.DatabaseHelper.InsertRecord("将节点（" & dragNode.Text & "）的上级修改为（" & target.Text & "）")
-            Dim SqlUpdateMainCode As String
+            Dim newMaterialCode As String
             '通过修改编号，来调整物料代码表的上下级关系
-            SqlUpdateMainCode = ""
+            newMaterialCode = ""
             For Each dRow As DataRow In WarehouseData.InventoryData.MaterialTable.Rows
                 If dRow("id") = dragNode.Name Then
                     ' The dragged row gets a new code generated under the target, and each
                     ' matching row is written to the database straight away.
-                    SqlUpdateMainCode = WarehouseData.InventoryData.GenerateNextCode(target.Name)
-                    dRow("物料代码") = SqlUpdateMainCode
+                    newMaterialCode = WarehouseData.InventoryData.GenerateNextCode(target.Name)
+                    dRow("物料代码") = newMaterialCode
                     WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
                     WarehouseData.InventoryData.MaterialTable.AcceptChanges()
                 End If
@@ -309,7 +309,7 @@ Public Class frmMaterial
             ' "34567".
             For Each drow As DataRow In WarehouseData.InventoryData.MaterialTable.Rows
                 If InStr(drow("上级id"), dragNode.Name, CompareMethod.Text) = 1 Then
-                    drow("上级id") = SqlUpdateMainCode & _
+                    drow("上级id") = newMaterialCode & _
                      Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").ToString.Length - dragNode.Name.ToString.Length))
                     WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
                     WarehouseData.InventoryData.MaterialTable.AcceptChanges()
@@ -336,7 +336,7 @@ Public Class frmMaterial
             If target.Name = "0" Then
                 Exit Sub '不得改变代码为0的目录的内容
             Else
-                Call T_update_materials_parentname_mateialsname(CType(dgRow.Cells("物料名称").Value, String), target.Name, target.Text) '修改物料名称
+                Call MoveMaterialToCategory(CType(dgRow.Cells("物料名称").Value, String), target.Name, target.Text) '修改物料名称
             End If
         End If
         ' Reached after either kind of drop, and also when the payload is neither type. The Exit
@@ -344,7 +344,7 @@ Public Class frmMaterial
         WarehouseData.InventoryData.HasPendingChanges = True
 
     End Sub
-    Private Sub T_update_materials_parentname_mateialsname(ByVal v_materialname As String, ByVal v_parentid As String, ByVal Parentname As String)
+    Private Sub MoveMaterialToCategory(ByVal v_materialname As String, ByVal v_parentid As String, ByVal Parentname As String)
         '将物料名称修改到指定目录下面(v_materialname物料名称 ,v_parentid 上级目录id)
         Dim drUpdate() As DataRow
         Try
@@ -408,7 +408,7 @@ Public Class frmMaterial
                 Exit Sub
             End If
             Dim dr As DataRow
-            Dim selectedNode As String
+            Dim newCode As String
             Dim addnode As New TreeNode
             If treeMaterialType.SelectedNode Is Nothing Then
                 MessageBox.Show("请选择一个父节点，以便添加子节点", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -418,9 +418,9 @@ Public Class frmMaterial
                 MessageBox.Show("不能再添加下级节点，物料代码总长不能超出45位", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            selectedNode = WarehouseData.InventoryData.GenerateNextCode(treeMaterialType.SelectedNode.Name)
+            newCode = WarehouseData.InventoryData.GenerateNextCode(treeMaterialType.SelectedNode.Name)
             dr = WarehouseData.InventoryData.MaterialTable.NewRow
-            dr("物料代码") = selectedNode
+            dr("物料代码") = newCode
             ' The placeholder begins with "ts--", the same prefix the move passes scan for as
             ' their temporary marker.
             dr("上级id") = "ts--new_node_title--"
@@ -428,7 +428,7 @@ Public Class frmMaterial
             WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
             WarehouseData.InventoryData.MaterialTable.AcceptChanges()
             addnode.Text = "ts--new_node_title--"
-            addnode.Name = selectedNode
+            addnode.Name = newCode
             addnode.ImageIndex = 1
             addnode.SelectedImageIndex = 2
             treeMaterialType.SelectedNode.Nodes.Add(addnode)

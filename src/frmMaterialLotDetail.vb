@@ -207,7 +207,7 @@ Public Class frmMaterialLotDetail
                 newItem.Checked = RowTemp(iIndex).Item("Visibility")
                 newItem.Text = RowTemp(iIndex).Item("HeaderName")
                 newItem.Tag = RowTemp(iIndex).Item("ID")
-                AddHandler newItem.CheckedChanged, AddressOf Me.ActionChecked_Click
+                AddHandler newItem.CheckedChanged, AddressOf Me.ColumnMenuItem_CheckedChanged
                 Me.ContextMenuDGV.Items.Add(newItem)
             Next
 
@@ -215,7 +215,7 @@ Public Class frmMaterialLotDetail
         End Try
     End Sub
 
-    Private Sub ActionChecked_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim Item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             Dim RowTemp() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("Id = " & Item.Tag)

@@ -457,7 +457,7 @@ Public Class frmMaterialLotQuery
         End If
     End Sub
 
-    Private Sub dgvQuery_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDataList.CellDoubleClick
+    Private Sub dgvDataList_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDataList.CellDoubleClick
         '進入批號明細
         If dgvDataList.RowCount = 0 Then
             Exit Sub
@@ -504,7 +504,7 @@ Public Class frmMaterialLotQuery
         End Try
     End Sub
 
-    Private Sub dgvThisYear_CellPainting(sender As System.Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvDataList.CellPainting
+    Private Sub dgvDataList_CellPainting(sender As System.Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvDataList.CellPainting
         ' Header cells are painted by the shared helper.
         Call WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
@@ -519,7 +519,7 @@ Public Class frmMaterialLotQuery
     ''' This one handler serves both the form's ResizeEnd and the grid's Scroll, and each forces a
     ''' full repaint.
     ''' </summary>
-    Private Sub frmMaterialLotMaintain_ResizeEnd(sender As Object, e As System.EventArgs) Handles Me.ResizeEnd, dgvDataList.Scroll
+    Private Sub frmMaterialLotQuery_ResizeEnd(sender As Object, e As System.EventArgs) Handles Me.ResizeEnd, dgvDataList.Scroll
         Me.Refresh()
     End Sub
 

@@ -267,7 +267,7 @@ Public Class frmMaterialRequisitionCost_filter
         frmSMInputDateObj.ShowDialog(Me)
     End Sub
 
-    Private Sub comboEmployeeID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles comboStockName.KeyPress, txtMaterialID.KeyPress
+    Private Sub comboStockName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles comboStockName.KeyPress, txtMaterialID.KeyPress
         ' Enter is turned into a PageDown keystroke. Marking it handled stops the multiline
         ' material box from taking a line break.
         If e.KeyChar = Chr(Keys.Enter) Then

@@ -26,18 +26,18 @@ Partial Public Class frmMaterialRequisitionData
     Public mDT_voucherSub As New DataTable
     Dim _voucherBindingSource As New BindingSource
     Public mOperation As String
-    Private _iconNew As Image
-    Private _iconEdit As Image
-    Private _iconDelete As Image
-    Private _iconPost As Image
-    Private _iconUnPost As Image
-    Private _iconExport As Image
-    Private _iconFilter As Image
-    Private _iconHelp As Image
-    Private _iconCopy As Image
-    Private _iconPrint As Image
-    Private _iconSelectColumn As Image
-    Private _iconDesign As Image
+    Private _monthIcon01 As Image
+    Private _monthIcon02 As Image
+    Private _monthIcon03 As Image
+    Private _monthIcon04 As Image
+    Private _monthIcon05 As Image
+    Private _monthIcon06 As Image
+    Private _monthIcon07 As Image
+    Private _monthIcon08 As Image
+    Private _monthIcon09 As Image
+    Private _monthIcon10 As Image
+    Private _monthIcon11 As Image
+    Private _monthIcon12 As Image
     Private _dgvVoucherDetail As DataGridView
 
     ''' <summary>

@@ -16,7 +16,7 @@ Partial Public Class frmMaterial_edit
 
 #End Region
 
-    Private Sub MaterialIdLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strMaterialID.TextChanged
+    Private Sub OnMaterialIdChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles strMaterialID.TextChanged
         Try
             ' Assigning Text from inside this TextChanged handler can raise TextChanged again, so
             ' the cleanup may run a second time on its own result.
@@ -39,35 +39,35 @@ Partial Public Class frmMaterial_edit
         End If
     End Sub
 
-    Private Sub ProductionPlaceLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strProductionPlace.TextChanged
+    Private Sub OnProductionPlaceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles strProductionPlace.TextChanged
         Try
             strProductionPlace.Text = StringHelper.RemoveTokens(strProductionPlace.Text)
         Catch
         End Try
     End Sub
 
-    Private Sub ColorLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strColor.TextChanged
+    Private Sub OnColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles strColor.TextChanged
         Try
             strColor.Text = StringHelper.RemoveTokens(strColor.Text)
         Catch
         End Try
     End Sub
 
-    Private Sub DimensionLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strDimension.TextChanged
+    Private Sub OnDimensionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles strDimension.TextChanged
         Try
             strDimension.Text = StringHelper.RemoveTokens(strDimension.Text)
         Catch
         End Try
     End Sub
 
-    Private Sub BrandLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strBrand.TextChanged
+    Private Sub OnBrandChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles strBrand.TextChanged
         Try
             strBrand.Text = StringHelper.RemoveTokens(strBrand.Text)
         Catch
         End Try
     End Sub
 
-    Private Sub BarCodeLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strBarCode.TextChanged
+    Private Sub OnBarCodeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles strBarCode.TextChanged
         Try
             strBarCode.Text = StringHelper.RemoveTokens(strBarCode.Text)
         Catch
@@ -92,7 +92,7 @@ Partial Public Class frmMaterial_edit
         End If
     End Sub
 
-    Private Sub LockButtons(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
+    Private Sub CenterButtons(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         ' An upper bound of 1 gives two slots, one for each button.
         Dim thisControl(1) As System.Windows.Forms.Control
         thisControl(0) = btnSave

@@ -7,7 +7,7 @@ Partial Public Class frmMaterial_edit
     ''' branches that show an existing record read the current grid row, so the list must have a
     ''' current row when they open.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal e As Object, ByVal m As EventArgs) Handles MyBase.Load
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' If a button image is missing or can't be loaded, the error is swallowed and the form
         ' still opens, just without those icons.
         Try
@@ -171,7 +171,7 @@ Partial Public Class frmMaterial_edit
     ''' This runs on every change to the code box, whether typed or set by code. It runs once in
     ''' each branch of Load as well.
     ''' </summary>
-    Private Sub RefreshMaterialTypeName(ByVal e As Object, ByVal m As EventArgs) Handles intMaterialTypeCode.TextChanged
+    Private Sub RefreshMaterialTypeName(ByVal sender As Object, ByVal e As EventArgs) Handles intMaterialTypeCode.TextChanged
         Try
             Me.strMaterialTypeName.Text = WarehouseData.InventoryData.ConvertToCodes(Me.intMaterialTypeCode.Text)
         Catch ex As Exception
@@ -179,7 +179,7 @@ Partial Public Class frmMaterial_edit
         End Try
     End Sub
 
-    Private Sub btnFindMaterialType_Click(ByVal e As Object, ByVal m As EventArgs) Handles btnFindMaterialType.Click
+    Private Sub btnFindMaterialType_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindMaterialType.Click
         ' The picker is handed the code text box itself. Any change it makes to that box raises
         ' TextChanged, which refreshes the type name.
         Dim Criteria As New frmSMInputMaterialType(Me.intMaterialTypeCode)

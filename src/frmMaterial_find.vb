@@ -86,15 +86,15 @@ Public Class frmMaterial_find
     End Function
 
     Private Sub add_materialcode_to_parent(ByVal parentMaterialNode As TreeNode, ByVal depth As Integer)
-        Dim newMaterialTypeNode() As DataRow
-        newMaterialTypeNode = InventoryData.MaterialTable.Select("parentCode='" & parentMaterialNode.Name & "'")
-        For idx As Integer = 0 To newMaterialTypeNode.Length - 1
+        Dim childTypeRows() As DataRow
+        childTypeRows = InventoryData.MaterialTable.Select("parentCode='" & parentMaterialNode.Name & "'")
+        For idx As Integer = 0 To childTypeRows.Length - 1
             ' A child type's ID is 5 characters longer than its parent's, e.g. a 10-character ID
             ' under a 5-character one.
-            If newMaterialTypeNode(idx)("parentCode") <> parentMaterialNode.Name And (newMaterialTypeNode(idx)("materialTypeID").ToString.Length - 5) = parentMaterialNode.Name.ToString.Length Then
+            If childTypeRows(idx)("parentCode") <> parentMaterialNode.Name And (childTypeRows(idx)("materialTypeID").ToString.Length - 5) = parentMaterialNode.Name.ToString.Length Then
                 Dim tNode As New TreeNode
-                tNode.Name = newMaterialTypeNode(idx)("materialTypeID")
-                tNode.Text = newMaterialTypeNode(idx)("materialTypeName")
+                tNode.Name = childTypeRows(idx)("materialTypeID")
+                tNode.Text = childTypeRows(idx)("materialTypeName")
                 tNode.ImageIndex = 1
                 tNode.SelectedImageIndex = 2
                 parentMaterialNode.Nodes.Add(tNode)

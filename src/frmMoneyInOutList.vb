@@ -165,15 +165,15 @@ Public Class frmMoneyInOutList
             ' The display rectangle gives the clicked column's left edge in grid coordinates, and
             ' e.Location is relative to the cell. For example, a left edge of 120 and a click at X
             ' 15 show the menu at X 137.
-            Dim Win As Long = Me.dgvDataList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = Me.dgvDataList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             ' The menu is rebuilt on every right-click, so its checks follow the stored Visible
             ' flags.
             Call ContextMenuDGVCreate(Me.Name, Me.dgvDataList.Name)
-            Me.ContextMenuDGV.Show(Me.dgvDataList, Win + e.Location.X + 2, e.Location.Y + 2)
+            Me.ContextMenuDGV.Show(Me.dgvDataList, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
 
-    Private Sub DataGridView1_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvDataList.CellPainting
+    Private Sub dgvDataList_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvDataList.CellPainting
         Call AppUtilities.WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
 
@@ -183,7 +183,7 @@ Public Class frmMoneyInOutList
         e.Cancel = True
     End Sub
 
-    Private Sub frmMoneyInOutList_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd, dgvDataList.Scroll
+    Private Sub RefreshForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd, dgvDataList.Scroll
         ' The whole form is repainted after resizing or scrolling so that headers drawn by
         ' PaintGroupedHeader are redrawn.
         Me.Refresh()

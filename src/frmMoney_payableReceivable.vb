@@ -244,9 +244,9 @@ Public Class frmMoney_payableReceivable
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' The left edge of the column is in grid coordinates, while e.Location is relative to
             ' the cell. Their sum places the menu under the cursor, offset by 2 pixels.
-            Dim h As Int64 = dgvDataList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Int64 = dgvDataList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             CreateContextMenu(Me.Name, dgvDataList.Name)
-            ContextMenuDGV.Show(dgvDataList, CInt(h + e.Location.X + 2), e.Location.Y + 2)
+            ContextMenuDGV.Show(dgvDataList, CInt(columnLeft + e.Location.X + 2), e.Location.Y + 2)
         End If
     End Sub
 

@@ -308,7 +308,7 @@ Public Class frmMoney_payableReceivable_detail
         Call DesignGridView()
     End Sub
 
-    Private Sub Context_Menu_ClickMenuItem(ByVal strFormName As String, ByVal strGridName As String)
+    Private Sub BuildContextMenu(ByVal strFormName As String, ByVal strGridName As String)
         Dim rudMenuItem As System.Windows.Forms.ToolStripMenuItem
         Dim MyRow() As DataRow
         Dim intCtr As Short
@@ -323,7 +323,7 @@ Public Class frmMoney_payableReceivable_detail
             MyRow = WarehouseHelpers.MainDataTable.Select(StringTable.GetString(113488) & strFormName & StringTable.GetString(113518) & strGridName & StringTable.GetString(113566))
             For intCtr = 0 To MyRow.Length - 1
                 rudMenuItem = New System.Windows.Forms.ToolStripMenuItem
-                ' The item Name must equal the grid column name, because ContextMenu_ckclick looks
+                ' The item Name must equal the grid column name, because ContextMenu_CheckedChanged looks
                 ' up the column by it.
                 rudMenuItem.Name = MyRow(intCtr).Item(StringTable.GetString(113624))
                 rudMenuItem.CheckOnClick = True
@@ -331,7 +331,7 @@ Public Class frmMoney_payableReceivable_detail
                 rudMenuItem.Text = MyRow(intCtr).Item(StringTable.GetString(113674))
                 rudMenuItem.Tag = MyRow(intCtr).Item(StringTable.GetString(113706))
                 ' New items get a new handler each time; the old items were removed above.
-                AddHandler rudMenuItem.CheckedChanged, AddressOf ContextMenu_ckclick
+                AddHandler rudMenuItem.CheckedChanged, AddressOf ContextMenu_CheckedChanged
 
                 ContextMenuDGV.Items.Add(rudMenuItem)
             Next
@@ -339,7 +339,7 @@ Public Class frmMoney_payableReceivable_detail
         End Try
     End Sub
 
-    Private Sub ContextMenu_ckclick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ContextMenu_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         Try
             Dim rudMenuItem As ToolStripMenuItem
             rudMenuItem = CType(sender, System.Windows.Forms.ToolStripMenuItem)
@@ -364,7 +364,7 @@ Public Class frmMoney_payableReceivable_detail
             ' header cell, so a column whose left edge is 120 clicked at x 30 opens the menu at
             ' 152.
             RightClickedColumnLeft = dgvDataList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
-            Call Context_Menu_ClickMenuItem(Me.Name, dgvDataList.Name)
+            Call BuildContextMenu(Me.Name, dgvDataList.Name)
             ContextMenuDGV.Show(dgvDataList, CInt(RightClickedColumnLeft + e.Location.X + 2), e.Location.Y + 2)
         End If
 

@@ -40,7 +40,7 @@ Partial Public Class frmOtherInStockData
         cFrm.ShowDialog(Me)
     End Sub
 
-    Private Sub EditVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopyVoucher.Click
+    Private Sub CopyVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopyVoucher.Click
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         If LicenseValidator.IsLicenseValid() = False Then Exit Sub
 

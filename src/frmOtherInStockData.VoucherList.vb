@@ -65,51 +65,51 @@ Partial Public Class frmOtherInStockData
             Dim fs As New FileStream(
             Application.StartupPath & g_Invoice_MonthIcon1, FileMode.Open
             )
-            NewIcon = Image.FromStream(fs)
+            _monthIcon01 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon2, FileMode.Open)
-            EditIcon = Image.FromStream(fs)
+            _monthIcon02 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon3, FileMode.Open)
-            DeleteIcon = Image.FromStream(fs)
+            _monthIcon03 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon4, FileMode.Open)
-            PostIcon = Image.FromStream(fs)
+            _monthIcon04 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon5, FileMode.Open)
-            UnPostIcon = Image.FromStream(fs)
+            _monthIcon05 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon6, FileMode.Open)
-            PrintIcon = Image.FromStream(fs)
+            _monthIcon06 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon7, FileMode.Open)
-            ExportIcon = Image.FromStream(fs)
+            _monthIcon07 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon8, FileMode.Open)
-            FilterIcon = Image.FromStream(fs)
+            _monthIcon08 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon9, FileMode.Open)
-            HelpTipIcon = Image.FromStream(fs)
+            _monthIcon09 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon10, FileMode.Open)
-            CopyIcon = Image.FromStream(fs)
+            _monthIcon10 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon11, FileMode.Open)
-            SelectColumnIcon = Image.FromStream(fs)
+            _monthIcon11 = Image.FromStream(fs)
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon12, FileMode.Open)
-            RefreshIcon = Image.FromStream(fs)
+            _monthIcon12 = Image.FromStream(fs)
             fs.Close()
         Catch
         End Try
@@ -177,7 +177,7 @@ Partial Public Class frmOtherInStockData
             Err.Number, Err.Description, Me.Name & "->dgvVouchers_DataError", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
-    Private Sub HandleVoucherListCellClick(
+    Private Sub HandleVoucherListRowEnter(
         sender As Object,
         e As DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If IsInitialized Then
@@ -297,29 +297,29 @@ Partial Public Class frmOtherInStockData
 
                 Select Case Month(CDate(dgvVoucherList.Rows(e.RowIndex).Cells("NVID").Value))
                     Case 1
-                        e.Graphics.DrawImage(NewIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon01, New Point(3, e.CellBounds.Top + 6))
                     Case 2
-                        e.Graphics.DrawImage(EditIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon02, New Point(3, e.CellBounds.Top + 6))
                     Case 3
-                        e.Graphics.DrawImage(DeleteIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon03, New Point(3, e.CellBounds.Top + 6))
                     Case 4
-                        e.Graphics.DrawImage(PostIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon04, New Point(3, e.CellBounds.Top + 6))
                     Case 5
-                        e.Graphics.DrawImage(UnPostIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon05, New Point(3, e.CellBounds.Top + 6))
                     Case 6
-                        e.Graphics.DrawImage(PrintIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon06, New Point(3, e.CellBounds.Top + 6))
                     Case 7
-                        e.Graphics.DrawImage(ExportIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon07, New Point(3, e.CellBounds.Top + 6))
                     Case 8
-                        e.Graphics.DrawImage(FilterIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon08, New Point(3, e.CellBounds.Top + 6))
                     Case 9
-                        e.Graphics.DrawImage(HelpTipIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon09, New Point(3, e.CellBounds.Top + 6))
                     Case 10
-                        e.Graphics.DrawImage(CopyIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon10, New Point(3, e.CellBounds.Top + 6))
                     Case 11
-                        e.Graphics.DrawImage(SelectColumnIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon11, New Point(3, e.CellBounds.Top + 6))
                     Case 12
-                        e.Graphics.DrawImage(RefreshIcon, New Point(3, e.CellBounds.Top + 6))
+                        e.Graphics.DrawImage(_monthIcon12, New Point(3, e.CellBounds.Top + 6))
                 End Select
             End If
         Catch

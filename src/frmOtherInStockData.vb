@@ -26,18 +26,18 @@ Partial Public Class frmOtherInStockData
     ''' </summary>
     Public mOperation As String
 
-    Dim NewIcon As Image
-    Dim EditIcon As Image
-    Dim DeleteIcon As Image
-    Dim PostIcon As Image
-    Dim UnPostIcon As Image
-    Dim PrintIcon As Image
-    Dim ExportIcon As Image
-    Dim FilterIcon As Image
-    Dim HelpTipIcon As Image
-    Dim CopyIcon As Image
-    Dim SelectColumnIcon As Image
-    Dim RefreshIcon As Image
+    Dim _monthIcon01 As Image
+    Dim _monthIcon02 As Image
+    Dim _monthIcon03 As Image
+    Dim _monthIcon04 As Image
+    Dim _monthIcon05 As Image
+    Dim _monthIcon06 As Image
+    Dim _monthIcon07 As Image
+    Dim _monthIcon08 As Image
+    Dim _monthIcon09 As Image
+    Dim _monthIcon10 As Image
+    Dim _monthIcon11 As Image
+    Dim _monthIcon12 As Image
 
     ' Tool strip and month icons under the program folder, where the sibling lists load them.
     Private Const g_Invoice_Normal As String = "\resources\images\new60.png"

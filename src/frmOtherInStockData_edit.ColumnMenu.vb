@@ -55,13 +55,13 @@ Partial Public Class frmOtherInStockData_edit
     Private Sub OnColumnMenuItemChecked(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim mContextMenu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            Dim strWhereClause As DataRow() = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(618046) & mContextMenu.Tag)
-            strWhereClause(0)("Display") = mContextMenu.Checked
+            Dim drSettings As DataRow() = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(618046) & mContextMenu.Tag)
+            drSettings(0)("Display") = mContextMenu.Checked
 
             ' Update must run before AcceptChanges. Accepting first would mark the row unchanged,
             ' and Update would then write nothing.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
-            strWhereClause(0).AcceptChanges()
+            drSettings(0).AcceptChanges()
             ' The menu item's Name came from Column, so it must match a column name in this grid.
             dgvVoucherContent.Columns(mContextMenu.Name).Visible = mContextMenu.Checked
         Catch
@@ -104,10 +104,10 @@ Partial Public Class frmOtherInStockData_edit
             _activeGrid = dgvVoucherContent
             ' e.Location is relative to the header cell, so the column's left edge is added to
             ' place the menu in grid coordinates.
-            Dim lo As Long = _activeGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = _activeGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             ' The menu is rebuilt on every right-click so it shows the stored visibility.
             RebuildColumnMenu(Me.Name, _activeGrid.Name)
-            ContextMenuDGV.Show(_activeGrid, lo + e.Location.X + 2, e.Location.Y + 2)
+            ContextMenuDGV.Show(_activeGrid, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
 
@@ -119,7 +119,7 @@ Partial Public Class frmOtherInStockData_edit
         Dim frm_Info As frmContact
         frm_Info = New frmContact
         frm_Info.ShowDialog(Me)
-        AppServices.ContactRefresher.bu()
+        AppServices.ContactRefresher.ReloadTables()
 
     End Sub
 

@@ -118,11 +118,11 @@ Partial Public Class frmOtherInStockData_edit
             Exit Sub
         End If
     End Sub
-    Private Sub HideMaterialListOnFocusLost(sender As Object, e As System.EventArgs) Handles dtmVoucherDate.GotFocus, strRemark.GotFocus, strStockVoucherID.GotFocus, strInStockName.GotFocus, strRelateEmployee.GotFocus
+    Private Sub HideMaterialListOnFocus(sender As Object, e As System.EventArgs) Handles dtmVoucherDate.GotFocus, strRemark.GotFocus, strStockVoucherID.GotFocus, strInStockName.GotFocus, strRelateEmployee.GotFocus
         Me.dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub HideMaterialListOnDismiss(sender As Object, e As System.EventArgs) Handles strInSource.GotFocus
+    Private Sub HideMaterialListOnInSourceFocus(sender As Object, e As System.EventArgs) Handles strInSource.GotFocus
         Me.dgvMaterialList.Visible = False
     End Sub
 

@@ -2,7 +2,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmOtherOutStockData
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnAddClick(sender As Object, e As System.EventArgs) Handles btnCopyVoucher.Click
+    Private Sub OnCopyClick(sender As Object, e As System.EventArgs) Handles btnCopyVoucher.Click
         ' Copying needs a current row, so an empty grid exits before the licence and permission
         ' checks. A new voucher does not.
         If dgvVoucherList.RowCount = 0 Then Return
@@ -21,7 +21,7 @@ Partial Public Class frmOtherOutStockData
         frm.ShowDialog(Me)
     End Sub
 
-    Private Sub OnEditClick(sender As Object, e As System.EventArgs) Handles btnNewVoucher.Click
+    Private Sub OnNewClick(sender As Object, e As System.EventArgs) Handles btnNewVoucher.Click
         If Licensing.LicenseValidator.IsLicenseValid() = False Then Return
 
         If Security.FlagTable.ReadFlag(ResourceStrings.StringTable.GetString(624870)) = False Then

@@ -113,21 +113,21 @@ Partial Public Class frmOtherOutStockData
         e.Cancel = True
     End Sub
 
-    Private Sub OnVoucherListCellClick(ByVal sender As Object, _
+    Private Sub OnVoucherListRowEnter(ByVal sender As Object, _
     ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If blnBindByCode = True Then Exit Sub
         Call ShowVoucherDetails( _
         dgvVoucherList.Rows(e.RowIndex).Cells(ResourceStrings.StringTable.GetString(622852)).Value)
     End Sub
 
-    Private Sub ShowVoucherDetails(ByVal strVoucherIndex As String)
+    Private Sub ShowVoucherDetails(ByVal strVoucherID As String)
         Call AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         Try
 
             Dim reVoucherMain() As DataRow
             reVoucherMain = mDT_voucherMain.Select( _
             ResourceStrings.StringTable.GetString(622890) + _
-            strVoucherIndex + ResourceStrings.StringTable.GetString(622932))
+            strVoucherID + ResourceStrings.StringTable.GetString(622932))
             If reVoucherMain.Length <> 1 Then Exit Sub
             strStockVoucherID.Text = reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622938))
             dtmVoucherDate.Text = reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622976))
@@ -147,7 +147,7 @@ Partial Public Class frmOtherOutStockData
         End Try
         Try
 
-            Dim mSelect As String = ResourceStrings.StringTable.GetString(623200) + Replace(strVoucherIndex, "'", "''") + _
+            Dim mSelect As String = ResourceStrings.StringTable.GetString(623200) + Replace(strVoucherID, "'", "''") + _
             ResourceStrings.StringTable.GetString(623748)
             mDA_voucherSub = New OleDbDataAdapter(mSelect, AppInfo.AppConfig.GetConnection())
             mDT_voucherSub.Clear()
@@ -262,12 +262,12 @@ Partial Public Class frmOtherOutStockData
                 dgvVoucherContent.Rows(e.RowIndex). _
                 Cells(ResourceStrings.StringTable.GetString(624426)).Value)
                 If strTemp = ResourceStrings.StringTable.GetString(1102) Then Exit Sub
-                Dim strFormatNumber As String = WarehouseData.InventoryData.GetFullDescription( _
+                Dim strDescription As String = WarehouseData.InventoryData.GetFullDescription( _
                 strTemp)
-                If strFormatNumber.Length = 0 Then
-                    strFormatNumber = ResourceStrings.StringTable.GetString(624456)
+                If strDescription.Length = 0 Then
+                    strDescription = ResourceStrings.StringTable.GetString(624456)
                 End If
-                e.Value = strFormatNumber
+                e.Value = strDescription
             End If
         Catch
         End Try

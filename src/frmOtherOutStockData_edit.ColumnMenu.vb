@@ -105,7 +105,7 @@ Partial Public Class frmOtherOutStockData_edit
         Dim frm As New frmContact()
         frm.ShowDialog(Me)
         ' This runs after the dialog closes, so the out-stock list picks up any contact edits.
-        AppServices.ContactRefresher.Refresh_Out_Stock_Type_Description()
+        AppServices.ContactRefresher.ReloadOutTargetTable()
     End Sub
 
     Private Sub UpdateVoucherIdFromDate(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtmVoucherDate.TextChanged

@@ -130,11 +130,11 @@ Partial Public Class frmOtherOutStockData_edit
             If (dgvVoucherContent.Columns(e.ColumnIndex).Name = "NotesShow") And (e.RowIndex <> dgvVoucherContent.NewRowIndex) Then
                 Dim strNotes As String = DataHelpers.ConversionUtilities.ToStringOrEmpty(dgvVoucherContent.Rows(e.RowIndex).Cells("Notes").Value)
                 If strNotes = "" Then Exit Sub
-                Dim strTo200Chars As String = WarehouseData.InventoryData.GetFullDescription(strNotes)
+                Dim strDescription As String = WarehouseData.InventoryData.GetFullDescription(strNotes)
                 ' Non-empty notes that produce an empty result show "..." so the cell does not
                 ' look blank.
-                If strTo200Chars.Length = 0 Then strTo200Chars = "..."
-                e.Value = strTo200Chars
+                If strDescription.Length = 0 Then strDescription = "..."
+                e.Value = strDescription
             End If
         Catch
         End Try

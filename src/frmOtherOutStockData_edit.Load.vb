@@ -152,7 +152,7 @@ Partial Class frmOtherOutStockData_edit
         dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub HideMaterialListOnLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles strOutTarget.GotFocus
+    Private Sub HideMaterialListOnOutTargetFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles strOutTarget.GotFocus
         dgvMaterialList.Visible = False
     End Sub
 

@@ -110,7 +110,7 @@ Partial Public Class frmPurchaseData
         ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(651108), MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
-    Private Sub VoucherListCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
+    Private Sub VoucherListRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If _isLoading = True Then Exit Sub
         Dim strVoucherID As String = CStr(Me.dgvVoucherList.Rows(e.RowIndex).Cells(StringResources.StringTable.GetString(651162)).Value)
         Call ShowVoucherDetail(strVoucherID)
@@ -173,7 +173,7 @@ Partial Public Class frmPurchaseData
         Dim frmF As New frmPurchaseData_filter
         Call frmF.ShowDialog(Me)
     End Sub
-    Private Sub PaintVoucherListCell(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
+    Private Sub PaintVoucherContentCell(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
         Call WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
     Private Sub PaintMonthIcon(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherList.CellPainting

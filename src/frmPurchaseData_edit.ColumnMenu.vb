@@ -6,21 +6,21 @@ Partial Public Class frmPurchaseData_edit
         Try
             ' Count is read once before the loop, and removing index 0 each pass clears every
             ' item, since the remaining items shift down.
-            For icon As Short = 0 To ContextMenuDGV.Items.Count - 1
+            For i As Short = 0 To ContextMenuDGV.Items.Count - 1
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
             ' Each row selected for this form and grid becomes one checkable menu item.
             Dim drFilters() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(675716) + strFormName _
                                                            + StringResources.StringTable.GetString(675746) + strDgvName + StringResources.StringTable.GetString(675794))
-            For icon As Short = 0 To drFilters.Length - 1
+            For i As Short = 0 To drFilters.Length - 1
                 Dim cxms As New ToolStripMenuItem
                 ' The item name must match a grid column name, because the toggle handler finds
                 ' the column by it.
-                cxms.Name = drFilters(icon).Item(StringResources.StringTable.GetString(675852))
+                cxms.Name = drFilters(i).Item(StringResources.StringTable.GetString(675852))
                 cxms.CheckOnClick = True
-                cxms.Checked = drFilters(icon).Item(StringResources.StringTable.GetString(675882))
-                cxms.Text = drFilters(icon).Item(StringResources.StringTable.GetString(675902))
-                cxms.Tag = drFilters(icon).Item(StringResources.StringTable.GetString(675934))
+                cxms.Checked = drFilters(i).Item(StringResources.StringTable.GetString(675882))
+                cxms.Text = drFilters(i).Item(StringResources.StringTable.GetString(675902))
+                cxms.Tag = drFilters(i).Item(StringResources.StringTable.GetString(675934))
                 AddHandler cxms.CheckedChanged, AddressOf OnContextMenuItemChecked
                 ContextMenuDGV.Items.Add(cxms)
 
@@ -29,9 +29,9 @@ Partial Public Class frmPurchaseData_edit
 
         End Try
     End Sub
-    Private Sub OnContextMenuItemChecked(ByVal obj As Object, ByVal e As EventArgs)
+    Private Sub OnContextMenuItemChecked(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim cxms As ToolStripMenuItem = CType(obj, ToolStripMenuItem)
+            Dim cxms As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
             ' If no row matches the tag, drFilter(0) throws and the Catch ends the handler, so the
             ' column stays unchanged.
@@ -47,7 +47,7 @@ Partial Public Class frmPurchaseData_edit
         End Try
     End Sub
 
-    Private Sub OnGridCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
+    Private Sub OnColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
         If e.Button = MouseButtons.Right Then
             _activeGrid = CType(dgvVoucherContent, DataGridView)
             ' e.Location is relative to the clicked cell. Adding the column's left edge gives grid
@@ -65,7 +65,7 @@ Partial Public Class frmPurchaseData_edit
     Private Sub OnContactsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoreInsource.Click
         Dim frm As New frmContact
         frm.ShowDialog(Me)
-        AppServices.ContactRefresher.bu()
+        AppServices.ContactRefresher.ReloadTables()
     End Sub
 
     Private Sub OnColumnSelectClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click

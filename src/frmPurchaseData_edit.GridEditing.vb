@@ -93,11 +93,11 @@ Partial Public Class frmPurchaseData_edit
                 ' the handlers from stacking up and firing several times per keystroke after a few
                 ' edits.
                 RemoveHandler EditingTextBox.TextChanged, AddressOf FilterMaterials
-                RemoveHandler EditingTextBox.KeyDown, AddressOf VoucherContentKeyUp
+                RemoveHandler EditingTextBox.KeyDown, AddressOf VoucherContentKeyDown
 
                 If dgv.CurrentCell.OwningColumn.Name = my_dgvPurchaseData_Edit_ColumnIndex.strMaterialText Then
                     AddHandler EditingTextBox.TextChanged, AddressOf FilterMaterials
-                    AddHandler EditingTextBox.KeyDown, AddressOf VoucherContentKeyUp
+                    AddHandler EditingTextBox.KeyDown, AddressOf VoucherContentKeyDown
                     ' Scoring writes ResultIndex into every row, so it works on a copy and the
                     ' shared StockTable is not changed.
                     _materialTable = WarehouseData.InventoryData.StockTable.Copy
@@ -243,7 +243,7 @@ Partial Public Class frmPurchaseData_edit
             ' Typing in other columns must not refilter the list. The Catch also covers the case
             ' where no cell has been edited yet.
             RemoveHandler EditingTextBox.TextChanged, AddressOf FilterMaterials
-            RemoveHandler EditingTextBox.KeyDown, AddressOf VoucherContentKeyUp
+            RemoveHandler EditingTextBox.KeyDown, AddressOf VoucherContentKeyDown
         Catch
         End Try
     End Sub

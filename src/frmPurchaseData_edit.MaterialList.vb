@@ -89,7 +89,7 @@ Partial Public Class frmPurchaseData_edit
         End If
     End Sub
 
-    Private Sub VoucherContentKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub VoucherContentKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
             If e.KeyCode = Keys.Right Then
                 dgvMaterialList.Visible = False
@@ -163,7 +163,7 @@ Partial Public Class frmPurchaseData_edit
     Private Sub SendNavigationKeys() Handles dgvVoucherContent.EnterKeyDown
         If dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(cls.clsCONST.TableCol_Name_MaterialID).Index Then
             ' Enter in the material code column sends a Right arrow so focus moves on to the next
-            ' cell. VoucherContentKeyUp hides the material list on Right.
+            ' cell. VoucherContentKeyDown hides the material list on Right.
             SendKeys.Send("{right}")
         End If
     End Sub

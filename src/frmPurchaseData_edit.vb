@@ -123,7 +123,7 @@ Partial Public Class frmPurchaseData_edit
     ''' <summary>
     ''' Opening the native dropdown hides the ranked list so the two never overlap.
     ''' </summary>
-    Private Sub HideContactListOnClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles strInSource.DropDown
+    Private Sub HideContactListOnDropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles strInSource.DropDown
         dgvContactList.Visible = False
     End Sub
     Private Sub HandleContactListKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles strInSource.KeyDown
@@ -233,7 +233,7 @@ Partial Public Class frmPurchaseData_edit
         dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub HideContactListOnLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent.GotFocus
+    Private Sub HideContactListOnGridFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent.GotFocus
         dgvContactList.Visible = False
     End Sub
     Private Sub FocusVoucherGridOnKey(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles strInStockName.KeyPress

@@ -99,21 +99,21 @@ Partial Public Class frmSMInputDate
                 Me.Controls(strDateName).BackColor = _headerColor
             End If
 
-            Dim beginWord As Label
-            Dim endWork As Label
+            Dim weekStartLabel As Label
+            Dim weekEndLabel As Label
             Dim i1 As Byte
             For i1 = 1 To 7 Step 1
-                beginWord = Me.Controls("W" + Format(((i1 - 1) * 7) + 1, "0"))
-                endWork = Me.Controls("W" + Format(((i1 - 1) * 7) + 7, "0"))
-                Dim beginWordDate As Date = CDate(beginWord.Tag)
-                Dim endWorkDate As Date = CDate(endWork.Tag)
+                weekStartLabel = Me.Controls("W" + Format(((i1 - 1) * 7) + 1, "0"))
+                weekEndLabel = Me.Controls("W" + Format(((i1 - 1) * 7) + 7, "0"))
+                Dim weekStartDate As Date = CDate(weekStartLabel.Tag)
+                Dim weekEndDate As Date = CDate(weekEndLabel.Tag)
                 ' If a row crosses into a new year, the week number comes from the row's last day
                 ' and is shown in the disabled colour.
-                If beginWordDate.Year <> endWorkDate.Year Then
-                    Me.Controls("N" + CStr(i1)).Text = DateHelper.GetWeekOfYear(endWorkDate)
+                If weekStartDate.Year <> weekEndDate.Year Then
+                    Me.Controls("N" + CStr(i1)).Text = DateHelper.GetWeekOfYear(weekEndDate)
                     Me.Controls("N" + CStr(i1)).BackColor = _disabledColor
                 Else
-                    Me.Controls("N" + CStr(i1)).Text = DateHelper.GetWeekOfYear(CDate(beginWord.Tag))
+                    Me.Controls("N" + CStr(i1)).Text = DateHelper.GetWeekOfYear(CDate(weekStartLabel.Tag))
                     Me.Controls("N" + CStr(i1)).BackColor = _hoverColor
                 End If
             Next
@@ -157,20 +157,20 @@ Partial Public Class frmSMInputDate
     Private Sub OnNextWeekClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomArrowLabel.Click
         BuildCalendar(DateAdd("d", 7, CDate(DateLabel01.Tag)), True)
     End Sub
-    Private Sub OnPreviousTwoWeeksClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ArrowColorLabel.DoubleClick
+    Private Sub OnPreviousTwoWeeksDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ArrowColorLabel.DoubleClick
         BuildCalendar(DateAdd("d", -14, CDate(DateLabel01.Tag)), True)
     End Sub
-    Private Sub OnNextTwoWeeksClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomArrowLabel.DoubleClick
+    Private Sub OnNextTwoWeeksDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BottomArrowLabel.DoubleClick
         BuildCalendar(DateAdd("d", 14, CDate(DateLabel01.Tag)), True)
     End Sub
-    Private Sub OnResetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudDay.DoubleClick
+    Private Sub OnResetDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudDay.DoubleClick
         SetSelectedDate(_selectedDate, True)
     End Sub
     Private Sub OnDateInputChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudYear.ValueChanged, nudMonth.ValueChanged, nudDay.ValueChanged
         Try
             ' Changes are handled only while the flag is True. The click handler clears it while
             ' it writes all three spinners, so those writes do not trigger a rebuild.
-            If Not _isInitializing Then
+            If Not _spinnerEventsEnabled Then
                 Exit Sub
             End If
             Dim strDate As String = nudYear.Value & "/" & nudMonth.Value & "/" & nudDay.Value
@@ -207,12 +207,12 @@ Partial Public Class frmSMInputDate
     Private Sub OnDayLabelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateLabel01.Click, DateLabel02.Click, DateLabel03.Click, DateLabel04.Click, DateLabel05.Click, DateLabel06.Click, DateLabel07.Click, DateLabel14.Click, DateLabel13.Click, DateLabel12.Click, DateLabel11.Click, DateLabel10.Click, DateLabel09.Click, DateLabel08.Click, DateLabel21.Click, DateLabel20.Click, DateLabel19.Click, DateLabel18.Click, DateLabel17.Click, DateLabel16.Click, DateLabel15.Click, DateLabel42.Click, DateLabel41.Click, DateLabel40.Click, DateLabel39.Click, DateLabel38.Click, DateLabel37.Click, DateLabel36.Click, DateLabel35.Click, DateLabel34.Click, DateLabel33.Click, DateLabel32.Click, DateLabel31.Click, DateLabel30.Click, DateLabel29.Click, DateLabel28.Click, DateLabel27.Click, DateLabel26.Click, DateLabel25.Click, DateLabel24.Click, DateLabel23.Click, DateLabel22.Click, DayCellLabel49.Click, DayCellLabel48.Click, DayCellLabel47.Click, DayCellLabel46.Click, DayCellLabel45.Click, DayCellLabel44.Click, DayCellLabel43.Click
         Try
             Dim lbDate As Label = CType(sender, Label)
-            _isInitializing = False
+            _spinnerEventsEnabled = False
             _selectedDate = lbDate.Tag
             nudYear.Value = CDate(lbDate.Tag).Year
             nudMonth.Value = CDate(lbDate.Tag).Month
             nudDay.Value = CDate(lbDate.Tag).Day
-            _isInitializing = True
+            _spinnerEventsEnabled = True
             BuildCalendar(_selectedDate, False)
         Catch : End Try
         ' This sits outside the Try, so focus moves to Save even if reading the tag fails.
@@ -235,39 +235,39 @@ Partial Public Class frmSMInputDate
         Catch : End Try
     End Sub
 
-    Private Sub OnDayLabelMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DateLabel01.MouseMove, DateLabel02.MouseMove, DateLabel03.MouseMove, DateLabel04.MouseMove, DateLabel05.MouseMove, DateLabel06.MouseMove, DateLabel07.MouseMove, DateLabel14.MouseMove, DateLabel13.MouseMove, DateLabel12.MouseMove, DateLabel11.MouseMove, DateLabel10.MouseMove, DateLabel09.MouseMove, DateLabel08.MouseMove, DateLabel21.MouseMove, DateLabel20.MouseMove, DateLabel19.MouseMove, DateLabel18.MouseMove, DateLabel17.MouseMove, DateLabel16.MouseMove, DateLabel15.MouseMove, DateLabel42.MouseMove, DateLabel41.MouseMove, DateLabel40.MouseMove, DateLabel39.MouseMove, DateLabel38.MouseMove, DateLabel37.MouseMove, DateLabel36.MouseMove, DateLabel35.MouseMove, DateLabel34.MouseMove, DateLabel33.MouseMove, DateLabel32.MouseMove, DateLabel31.MouseMove, DateLabel30.MouseMove, DateLabel29.MouseMove, DateLabel28.MouseMove, DateLabel27.MouseMove, DateLabel26.MouseMove, DateLabel25.MouseMove, DateLabel24.MouseMove, DateLabel23.MouseMove, DateLabel22.MouseMove, DayCellLabel49.MouseMove, DayCellLabel48.MouseMove, DayCellLabel47.MouseMove, DayCellLabel46.MouseMove, DayCellLabel45.MouseMove, DayCellLabel44.MouseMove, DayCellLabel43.MouseMove
+    Private Sub OnDayLabelMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DateLabel01.MouseMove, DateLabel02.MouseMove, DateLabel03.MouseMove, DateLabel04.MouseMove, DateLabel05.MouseMove, DateLabel06.MouseMove, DateLabel07.MouseMove, DateLabel14.MouseMove, DateLabel13.MouseMove, DateLabel12.MouseMove, DateLabel11.MouseMove, DateLabel10.MouseMove, DateLabel09.MouseMove, DateLabel08.MouseMove, DateLabel21.MouseMove, DateLabel20.MouseMove, DateLabel19.MouseMove, DateLabel18.MouseMove, DateLabel17.MouseMove, DateLabel16.MouseMove, DateLabel15.MouseMove, DateLabel42.MouseMove, DateLabel41.MouseMove, DateLabel40.MouseMove, DateLabel39.MouseMove, DateLabel38.MouseMove, DateLabel37.MouseMove, DateLabel36.MouseMove, DateLabel35.MouseMove, DateLabel34.MouseMove, DateLabel33.MouseMove, DateLabel32.MouseMove, DateLabel31.MouseMove, DateLabel30.MouseMove, DateLabel29.MouseMove, DateLabel28.MouseMove, DateLabel27.MouseMove, DateLabel26.MouseMove, DateLabel25.MouseMove, DateLabel24.MouseMove, DateLabel23.MouseMove, DateLabel22.MouseMove, DayCellLabel49.MouseMove, DayCellLabel48.MouseMove, DayCellLabel47.MouseMove, DayCellLabel46.MouseMove, DayCellLabel45.MouseMove, DayCellLabel44.MouseMove, DayCellLabel43.MouseMove
         Try
             Dim lbHover As Label = CType(sender, Label)
             ' The loop below runs only when the pointer enters a different cell, not on every
             ' mouse move within the same cell.
-            If lbHover.Name = _selectedLabelName Then Exit Sub
+            If lbHover.Name = _hoveredLabelName Then Exit Sub
             Dim ld As Label
             Dim i As Byte
             For i = 1 To 49 Step 1
                 ld = CType(Me.Controls("D" + Format(i, "00")), Label)
                 ld.BorderStyle = BorderStyle.Fixed3D
             Next
-            _selectedLabelName = lbHover.Name
+            _hoveredLabelName = lbHover.Name
 
             lbHover.BorderStyle = BorderStyle.FixedSingle
         Catch : End Try
     End Sub
-    Private Sub OnDayLabelMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RowLabel6.MouseMove, RowLabel5.MouseMove, RowLabel4.MouseMove, RowLabel3.MouseMove, RowLabel2.MouseMove, ArrowColorLabel.MouseMove, WeekLabel0.MouseMove, WeekLabel6.MouseMove, WeekdayLabel5.MouseMove, WeekdayLabel4.MouseMove, WeekdayLabel3.MouseMove, WeekdayLabel2.MouseMove, WeekdayLabel1.MouseMove, DownArrowLabel.MouseMove, MonthLabel2.MouseMove, FirstMonthBar.MouseMove, BottomArrowLabel.MouseMove
+    Private Sub OnOtherLabelMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RowLabel6.MouseMove, RowLabel5.MouseMove, RowLabel4.MouseMove, RowLabel3.MouseMove, RowLabel2.MouseMove, ArrowColorLabel.MouseMove, WeekLabel0.MouseMove, WeekLabel6.MouseMove, WeekdayLabel5.MouseMove, WeekdayLabel4.MouseMove, WeekdayLabel3.MouseMove, WeekdayLabel2.MouseMove, WeekdayLabel1.MouseMove, DownArrowLabel.MouseMove, MonthLabel2.MouseMove, FirstMonthBar.MouseMove, BottomArrowLabel.MouseMove
         Try
             ' Moving onto a non-day label clears the hover border once, and later moves exit early
             ' until a day cell is entered again.
-            If _selectedLabelName = "" Then Exit Sub
+            If _hoveredLabelName = "" Then Exit Sub
             Dim ld As Label
             Dim i As Byte
             For i = 1 To 49 Step 1
                 ld = CType(Me.Controls("D" + Format(i, "00")), Label)
                 ld.BorderStyle = BorderStyle.Fixed3D
             Next
-            _selectedLabelName = ""
+            _hoveredLabelName = ""
         Catch : End Try
     End Sub
 
-    Private Sub OnWeekdayHeaderPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ArrowColorLabel.Paint
+    Private Sub PaintPreviousWeekArrow(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ArrowColorLabel.Paint
         Try
             Dim g As Graphics = e.Graphics
             Dim p() As Point

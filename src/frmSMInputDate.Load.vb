@@ -2,7 +2,7 @@ Namespace EasyWareHouseManagement
 Partial Public Class frmSMInputDate
     Inherits System.Windows.Forms.Form
 
-    Private _selectedLabelName As String = ""
+    Private _hoveredLabelName As String = ""
     Private _evenMonthColor As Color = Color.LightGray
     Private _oddMonthColor As Color = Color.White
     Private _currentMonthColor As Color = Color.LightYellow
@@ -12,7 +12,7 @@ Partial Public Class frmSMInputDate
     Private _disabledColor As Color = Color.DimGray
     Private _otherMonthColor As Color = Color.Green
     Private _outlineColor As Color = Color.Black
-    Private _isInitializing As Boolean = True
+    Private _spinnerEventsEnabled As Boolean = True
 
     Public Sub New(ByVal Ctl As Control)
         MyBase.New()

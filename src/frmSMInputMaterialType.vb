@@ -1,7 +1,7 @@
 Namespace EasyWareHouseManagement
 Public Class frmSMInputMaterialType
     Private mMainCtl As Control
-    Private mPositionLevel As Integer
+    Private mBuildCounter As Integer
     
     Public Sub New(ByVal Ctl As Control)
         InitializeComponent()
@@ -40,7 +40,7 @@ Public Class frmSMInputMaterialType
         Dim vData As DataRow
         
         Call WarehouseData.InventoryData.LoadTables()
-        mPositionLevel = 0
+        mBuildCounter = 0
         ' Keeps the chosen node highlighted while focus is on the OK button.
         treeMaterialType.HideSelection = False
         treeMaterialType.Nodes.Clear()
@@ -60,10 +60,10 @@ Public Class frmSMInputMaterialType
                 Call LoadChildMaterialType(nH)
                 nH.ExpandAll()
             End If
-            mPositionLevel = mPositionLevel + 1
+            mBuildCounter = mBuildCounter + 1
             ' The counter covers every node across all levels. Once it passes 10000, each level
             ' stops at its next check, so the tree stays partly filled and False is returned.
-            If mPositionLevel > 10000 Then 'check for break
+            If mBuildCounter > 10000 Then 'check for break
                 Return False
             End If
         Next vData
@@ -92,8 +92,8 @@ Public Class frmSMInputMaterialType
                 nHChild.SelectedImageIndex = 2
                 nH.Nodes.Add(nHChild)
                 Call LoadChildMaterialType(nHChild)
-                mPositionLevel = mPositionLevel + 1
-                If mPositionLevel > 10000 Then 'check for break
+                mBuildCounter = mBuildCounter + 1
+                If mBuildCounter > 10000 Then 'check for break
                     Exit Sub
                 End If
             End If
@@ -113,7 +113,7 @@ Public Class frmSMInputMaterialType
 
     
 
-    Private Sub Form_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub Form_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         Call Me.Refresh()
     End Sub
 End Class

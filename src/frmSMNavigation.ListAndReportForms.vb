@@ -286,7 +286,7 @@ Partial Public Class frmSMNavigation
         End If
     End Sub
 
-    Private Sub HandleLogout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub SnapToEdgesOnResizeEnd(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         ' The form passed here is this panel itself.
         Call AppUtilities.WarehouseHelpers.SnapFormToEdges(Me)
     End Sub

@@ -6,7 +6,7 @@ Partial Public Class frmSMNavigation
 
 
 #Region "tien trong - tien trong quy - gui ngan hang"
-    Private Sub OpenMoneyInOutList(ByVal e As Object, ByVal m As EventArgs) Handles SecondPicture.Click
+    Private Sub OpenMoneyInOutList(ByVal sender As Object, ByVal e As EventArgs) Handles SecondPicture.Click
         ' On a false result the user only gets a warning and nothing is opened or activated.
         If Security.FlagTable.ReadFlag("fMoneyInOut_view") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -32,7 +32,7 @@ Partial Public Class frmSMNavigation
 
 
 #Region "Thu chi"
-    Private Sub OpenMoneyReceive(ByVal e As Object, ByVal m As EventArgs) Handles labelReceiveMoney.Click
+    Private Sub OpenMoneyReceive(ByVal sender As Object, ByVal e As EventArgs) Handles labelReceiveMoney.Click
         ' Receipts and payments take the money edit permission, not the view permission of the plain
         ' cash and deposit list.
         If Security.FlagTable.ReadFlag("fMoneyInOut_edit") = False Then
@@ -52,7 +52,7 @@ Partial Public Class frmSMNavigation
         ' just opened or was already open and only brought forward.
         AppUtilities.WarehouseHelpers.MoneyInOutListForm.Money_Receive_new()
     End Sub
-    Private Sub OpenMoneyPay(ByVal e As Object, ByVal m As EventArgs) Handles labelPayMoney.Click
+    Private Sub OpenMoneyPay(ByVal sender As Object, ByVal e As EventArgs) Handles labelPayMoney.Click
         If Security.FlagTable.ReadFlag("fMoneyInOut_edit") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
@@ -73,7 +73,7 @@ Partial Public Class frmSMNavigation
 
 
 #Region "công nợ phải thu"
-    Private Sub OpenPayableReceivable(ByVal e As Object, ByVal m As EventArgs) Handles btnMoney_payableReceivable.Click
+    Private Sub OpenPayableReceivable(ByVal sender As Object, ByVal e As EventArgs) Handles btnMoney_payableReceivable.Click
         If Security.FlagTable.ReadFlag("fMoneyInOut_report") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
@@ -88,7 +88,7 @@ Partial Public Class frmSMNavigation
             AppUtilities.WarehouseHelpers.HideWaitingForm()
         End If
     End Sub
-    Private Sub OpenPayableReceivableDetail(ByVal e As Object, ByVal m As EventArgs) Handles btnMoneyInOut_detail.Click
+    Private Sub OpenPayableReceivableDetail(ByVal sender As Object, ByVal e As EventArgs) Handles btnMoneyInOut_detail.Click
         ' Like the payable and receivable list, the detail takes the money report permission.
         If Security.FlagTable.ReadFlag("fMoneyInOut_report") = False Then
             MessageBox.Show("bạn không được cấp quyền truy cập vào danh mục này.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -109,14 +109,14 @@ Partial Public Class frmSMNavigation
 #End Region
 
 #Region "trợ giúp - liên hệ"
-    Private Sub OpenFirstNavigationItem(ByVal e As Object, ByVal m As EventArgs) Handles labelNewUserGuide.Click
+    Private Sub OpenUserGuidePage(ByVal sender As Object, ByVal e As EventArgs) Handles labelNewUserGuide.Click
         ' Page names are passed exactly as written, including the mixed underscores and hyphens.
         AppUtilities.WarehouseHelpers.OpenWebPage("Hướng_dẫn_sử_dụng_phần_mềm_Kế_toán_cho_doanh_nghiệp_nhỏ")
     End Sub
-    Private Sub OpenSecondNavigationItem(ByVal e As Object, ByVal m As EventArgs) Handles labelFAQ.Click
+    Private Sub OpenFaqPage(ByVal sender As Object, ByVal e As EventArgs) Handles labelFAQ.Click
         AppUtilities.WarehouseHelpers.OpenWebPage("Hỏi-Đáp_về_phần_mềm_Kế-toán-cho-doanh-nghiệp-nhỏ")
     End Sub
-    Private Sub OpenThirdNavigationItem(ByVal e As Object, ByVal m As EventArgs) Handles labelContactUs.Click
+    Private Sub OpenContactUsPage(ByVal sender As Object, ByVal e As EventArgs) Handles labelContactUs.Click
         AppUtilities.WarehouseHelpers.OpenWebPage("Liên_hệ_về_phần_mềm_Kế_toán-cho-doanh-nghiệp_nhỏ")
     End Sub
 #End Region

@@ -23,7 +23,7 @@ Public Class frmSMNote
         End If
     End Sub
 
-    Private Sub sm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSMNote_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         WarehouseHelpers.RestoreFormLocation(Me)
         ' Lets pending messages run so the repositioned form can draw before the blocking database
         ' load.
@@ -195,9 +195,9 @@ Public Class frmSMNote
             dgvCurrent = CType(sender, System.Windows.Forms.DataGridView)
             ' e.Location is relative to the header cell, so the column's left edge is added. A
             ' column at 120 clicked at X 30 puts the menu at 152.
-            Dim Left As Long = dgvCurrent.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = dgvCurrent.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             CreateContextMenuDGV(Me.Name, dgvCurrent.Name)
-            ContextMenuDGV.Show(dgvCurrent, CInt(Left + e.Location.X + 2), (e.Location.Y + 2))
+            ContextMenuDGV.Show(dgvCurrent, CInt(columnLeft + e.Location.X + 2), (e.Location.Y + 2))
         End If
     End Sub
 
@@ -381,7 +381,7 @@ Public Class frmSMNote
                         .Item("内容") = strContent.Text
                         .Item("期日") = dtmDueDate.Value
                         ' A non-empty name that is not an existing path is the stored file name
-                        ' loaded at 447, so the attachment columns are left as they are. Only a
+                        ' loaded by dgvDBList_RowEnter, so the attachment columns are left as they are. Only a
                         ' freshly picked path replaces them, and an empty name clears all three.
                         If txtFileName.TextLength > 0 Then
                             If FileHelper.FileExists(txtFileName.Text) = True Then
@@ -429,7 +429,7 @@ Public Class frmSMNote
         End Try
     End Sub
 
-    Private Sub lblButtonIcon_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpen.Click, labelBoxIcon.Click
+    Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpen.Click, labelBoxIcon.Click
         ' The icon label shares this handler. btnOpen is disabled whenever txtFileName is empty,
         ' so this also covers the no-attachment case.
         If btnOpen.Enabled = False Then Exit Sub

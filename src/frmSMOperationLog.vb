@@ -8,16 +8,16 @@ Public Class frmSMOperationLog
     Dim oTable As DataTable
     Dim oAdapter As OleDb.OleDbDataAdapter
 
-    Private Sub frmITTBDOClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click, txtRemark.Click, dgvDBList.Click
+    Private Sub frmSMOperationLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click, txtRemark.Click, dgvDBList.Click
         Activate()
     End Sub
-    Private Sub frmITTBDOClose_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmSMOperationLog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         WarehouseHelpers.SaveGridChanges(Me, dgvDBList)
 
         ' Only normal-state bounds are saved, so maximized or minimized sizes are never restored.
         If Me.WindowState = FormWindowState.Normal Then WarehouseHelpers.SaveFormLocation(Me)
     End Sub
-    Private Sub frmITTBDOClose_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmSMOperationLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Cursor = Cursors.WaitCursor
         WarehouseHelpers.RestoreFormLocation(Me)
         Application.DoEvents()
@@ -54,7 +54,7 @@ Public Class frmSMOperationLog
     Private Sub dgvDBList_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvDBList.CellPainting
         WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
-    Private Sub btnClear_ITTBDO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         ' Export is skipped when no entries were loaded.
         If oTable.Rows.Count() <= 0 Then
             MessageBox.Show("查無資料 !", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -115,14 +115,14 @@ Public Class frmSMOperationLog
                 obj.Text = row("fieldC")
                 obj.Tag = row("sn")
 
-                AddHandler obj.CheckedChanged, AddressOf oObj_CheckedChanged
+                AddHandler obj.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
 
                 ContextMenuDGV.Items.Add(obj)
             Next
         Catch
         End Try
     End Sub
-    Private Sub oObj_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim menu As ToolStripMenuItem = sender
 
@@ -143,12 +143,12 @@ Public Class frmSMOperationLog
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' Header click coordinates are relative to the clicked cell, so the column's left edge
             ' is added to place the menu at the pointer.
-            Dim rectangle As Long = dgvDBList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = dgvDBList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             Add_ToolStripMenuItemDGV(Me.Name, dgvDBList.Name)
-            ContextMenuDGV.Show(dgvDBList, rectangle + e.Location.X + 2, e.Location.Y + 2)
+            ContextMenuDGV.Show(dgvDBList, columnLeft + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
-    Private Sub frmITTBDOClose_ResizeEnd(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd, dgvDBList.Scroll
+    Private Sub frmSMOperationLog_ResizeEnd(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd, dgvDBList.Scroll
         Me.Refresh()
     End Sub
     Private Sub dgvDBList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDBList.DataError

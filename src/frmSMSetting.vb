@@ -352,7 +352,7 @@ Public Class frmSMSetting
             e.Handled = True
         End If
     End Sub
-    Private Sub clear(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClearPicture.Click
+    Private Sub btnClearPicture_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClearPicture.Click
         ' The empty path clears the preview through TextChanged. It is stored on the next Save.
         txtDesktopBackgroundPicture.Text = ""
     End Sub

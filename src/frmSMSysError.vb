@@ -119,9 +119,7 @@ Public Class frmSMSysError
 
 #Region "DataGridView Method"
     Private Sub BuildColumnMenu(ByVal iCurrentMenuName As String, ByVal iGridName As String)
-        ' This local array of rows hides the form's DataSet field of the same name within this
-        ' method.
-        Dim iDs As DataRow()
+        Dim rows As DataRow()
 
         Try
             Dim i As Short
@@ -132,16 +130,16 @@ Public Class frmSMSysError
                 Me.ContextMenuDGV.Items.RemoveAt(0)
             Next
             '
-            iDs = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(252296) & iCurrentMenuName & StringResources.StringTable.GetString(252326) & iGridName & StringResources.StringTable.GetString(252374))
+            rows = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(252296) & iCurrentMenuName & StringResources.StringTable.GetString(252326) & iGridName & StringResources.StringTable.GetString(252374))
             '
-            For i = 0 To iDs.Length - 1
+            For i = 0 To rows.Length - 1
                 Dim itm As ToolStripMenuItem = New ToolStripMenuItem
 
-                itm.Name = CStr(iDs(i)(StringResources.StringTable.GetString(252432)))
+                itm.Name = CStr(rows(i)(StringResources.StringTable.GetString(252432)))
                 itm.CheckOnClick = True
-                itm.Checked = CBool(iDs(i)(StringResources.StringTable.GetString(252462)))
-                itm.Text = CType(iDs(i)(StringResources.StringTable.GetString(252482)), String)
-                itm.Tag = iDs(i)(StringResources.StringTable.GetString(252514))
+                itm.Checked = CBool(rows(i)(StringResources.StringTable.GetString(252462)))
+                itm.Text = CType(rows(i)(StringResources.StringTable.GetString(252482)), String)
+                itm.Tag = rows(i)(StringResources.StringTable.GetString(252514))
                 '
                 AddHandler itm.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
 
@@ -154,18 +152,18 @@ Public Class frmSMSysError
 
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim iItem As ToolStripMenuItem
-        Dim iDs As DataRow()
+        Dim rows As DataRow()
 
         Try
             iItem = CType(sender, ToolStripMenuItem)
-            ' If no row matches, iDs(0) throws, the Catch swallows it, and the column keeps its
+            ' If no row matches, rows(0) throws, the Catch swallows it, and the column keeps its
             ' current visibility.
-            iDs = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(252530) & iItem.Tag)
-            iDs(0)(StringResources.StringTable.GetString(252548)) = iItem.Checked
+            rows = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(252530) & iItem.Tag)
+            rows(0)(StringResources.StringTable.GetString(252548)) = iItem.Checked
             ' This saves the new visibility flag, so the choice is kept for the next time the
             ' window opens.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
-            iDs(0).AcceptChanges()
+            rows(0).AcceptChanges()
             dgvDBList.Columns(iItem.Name).Visible = iItem.Checked
         Catch
 

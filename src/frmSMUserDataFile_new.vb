@@ -173,7 +173,7 @@ Public Class frmSMUserDataFile_new
         End If : ErrorProvider1.SetError(txtFileName, "")
     End Sub
 
-    Private Sub frmEmpMaster_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
+    Private Sub frmSMUserDataFile_new_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         Dim currentWindowButton(1) As Control
         ' Re-centres OK and Cancel as a pair after a resize.
         currentWindowButton(0) = btnOK : currentWindowButton(1) = btnCancel : AppUtilities.WarehouseHelpers.CenterControlsHorizontally(currentWindowButton)

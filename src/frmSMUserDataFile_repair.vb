@@ -28,16 +28,16 @@ Private Const gcFilter As String = "'"""
         ' passes that same text, so from there the two always match. Any other caller must keep
         ' them equal, or the file that is copied is not the file that is filled.
         Try
-            Dim sOldDataFile As String
+            Dim sTemplateFile As String
             ' This is the template file, found under the application's startup folder. It is
             ' copied to the chosen target and is never opened itself. The user's old file arrives
             ' as sOldDataFileName.
-            sOldDataFile = Application.StartupPath & GetString(328766)
+            sTemplateFile = Application.StartupPath & GetString(328766)
 
             sNewDataFile = Me.txtNewDataFile.Text
             ' On this path the copy is the first change made to disk. If it fails, nothing has
             ' been written yet.
-            My.Computer.FileSystem.CopyFile(sOldDataFile, sNewDataFile)
+            My.Computer.FileSystem.CopyFile(sTemplateFile, sNewDataFile)
         Catch
             MessageBox.Show("ļʧ!", AppInfo.AppConfig.AppTitle, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -908,7 +908,7 @@ Private Const gcFilter As String = "'"""
     ''' This handler is attached to ResizeEnd, so it runs once when the user stops resizing, not on
     ''' every size change.
     ''' </summary>
-    Private Sub frmSMUserDataFile_repair_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
+    Private Sub frmSMUserDataFile_repair_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         WarehouseHelpers.CenterControlsHorizontally(New Control() {Me.btnOK, Me.btnExit})
     End Sub
 End Class

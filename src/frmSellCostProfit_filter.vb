@@ -53,7 +53,7 @@ Public Class frmSellCostProfit_filter
     ''' Restores the saved position, then lets pending messages run so the moved form can paint
     ''' before the database queries below.
     ''' </summary>
-    Private Sub frmEditStockItem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSellCostProfit_filter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AppUtilities.WarehouseHelpers.RestoreFormLocation(Me)
         Application.DoEvents()
 

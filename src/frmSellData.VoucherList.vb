@@ -147,7 +147,7 @@ Partial Public Class frmSellData
     Private Sub BindVoucherList()
 
         Call WarehouseHelpers.ApplyReadOnlyGridStyle(dgvVoucherList)
-        _isReady = True
+        _isBinding = True
         _bindingSource.DataSource = mDT_voucherMain
         _bindingSource.Sort = "Voucher_Date DESC"
         dgvVoucherList.DataSource = _bindingSource
@@ -156,7 +156,7 @@ Partial Public Class frmSellData
 
         Call WarehouseHelpers.SaveGridChanges(Me, dgvVoucherList)
 
-        _isReady = False
+        _isBinding = False
         If (mDT_voucherMain.Rows.Count > 0) Then
             dgvVoucherList.CurrentCell = dgvVoucherList.Rows(0).Cells("Voucher_ID")
             Call ShowVoucherDetails(CStr(dgvVoucherList.CurrentCell.Value))
@@ -171,8 +171,8 @@ Partial Public Class frmSellData
         e.Cancel = True
     End Sub
 
-    Private Sub HandleVoucherListCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
-        If _isReady Then Exit Sub
+    Private Sub HandleVoucherListRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
+        If _isBinding Then Exit Sub
 
         Call ShowVoucherDetails(CStr(dgvVoucherList.Rows(e.RowIndex).Cells("Voucher_ID").Value))
 

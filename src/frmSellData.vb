@@ -11,7 +11,7 @@ Partial Public Class frmSellData
     Friend WithEvents btnSC2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnDesignMethod As System.Windows.Forms.ToolStripMenuItem
 
-    Dim _isReady As Boolean
+    Dim _isBinding As Boolean
 
     Public mDA_voucherMain As OleDbDataAdapter
     ''' <summary>

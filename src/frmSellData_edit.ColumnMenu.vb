@@ -46,14 +46,14 @@ Partial Public Class frmSellData_edit
         End Try
     End Sub
 
-    Private Sub OnGridCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
+    Private Sub OnColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick
         If e.Button = Windows.Forms.MouseButtons.Right Then
             _currentGrid = dgvVoucherContent
             ' e.Location is relative to the clicked header cell, so the column's left edge is
             ' added. For example, left 120 and X 15 place the menu at 137.
-            Dim A As Long = _currentGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
+            Dim columnLeft As Long = _currentGrid.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
             PopulateColumnMenu(Me.Name, _currentGrid.Name)
-            Me.ContextMenuDGV.Show(_currentGrid, CInt(A + e.Location.X + 2), e.Location.Y + 2)
+            Me.ContextMenuDGV.Show(_currentGrid, CInt(columnLeft + e.Location.X + 2), e.Location.Y + 2)
         End If
     End Sub
 
@@ -64,7 +64,7 @@ Partial Public Class frmSellData_edit
     Private Sub OpenContactDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoreOutTarget.Click
         Dim m As New frmContact
         m.ShowDialog(Me)
-        AppServices.ContactRefresher.bu()
+        AppServices.ContactRefresher.ReloadTables()
     End Sub
 
     Private Sub OpenColumnSelectDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click

@@ -94,9 +94,9 @@ Partial Public Class frmSellData_edit
 
                     ' Searching writes a score into each row of this copy, so the shared stock
                     ' table is not changed.
-                    _contactTable2 = WarehouseData.InventoryData.StockTable.Copy
+                    _materialTable = WarehouseData.InventoryData.StockTable.Copy
 
-                    _materialBindingSource.DataSource = _contactTable2
+                    _materialBindingSource.DataSource = _materialTable
                     dgvMaterialList.DataSource = _materialBindingSource
                     ' The sort is set after binding. Scores that Searching writes later then
                     ' reorder the list in place.
@@ -139,7 +139,7 @@ Partial Public Class frmSellData_edit
             If Global.Text.StringHelper.HasMultiByteChars(fstrText) = True Then
                 Dim fstrCode As String = ""
 
-                For Each r As DataRow In _contactTable2.Rows
+                For Each r As DataRow In _materialTable.Rows
                     fstrCode = DataHelpers.ConversionUtilities.ToStringOrEmpty(r.Item(ResourceStrings.StringTable.GetString(704706))) + DataHelpers.ConversionUtilities.ToStringOrEmpty(r.Item(ResourceStrings.StringTable.GetString(704740))) + DataHelpers.ConversionUtilities.ToStringOrEmpty(r.Item(ResourceStrings.StringTable.GetString(704776)))
                     r.Item(ResourceStrings.StringTable.GetString(704796)) = Global.Text.StringHelper.ComputeSimilarity(fstrCode, fstrText)
                     ' Accepting each change keeps the copied table from piling up modified row
@@ -147,7 +147,7 @@ Partial Public Class frmSellData_edit
                     r.AcceptChanges()
                 Next
             Else
-                For Each r As DataRow In _contactTable2.Rows
+                For Each r As DataRow In _materialTable.Rows
                     r.Item(ResourceStrings.StringTable.GetString(704842)) = Global.Text.StringHelper.ComputeSimilarity(CStr(r.Item(ResourceStrings.StringTable.GetString(704888))), fstrText)
                     r.AcceptChanges()
                 Next

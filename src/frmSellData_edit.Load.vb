@@ -7,7 +7,7 @@ Partial Public Class frmSellData_edit
     Inherits System.Windows.Forms.Form
 
 #Region "//FORM CLOSING CONTROLLER"
-    Private Sub HandleFormClosing(ByVal e As Object, ByVal m As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' On closing, the column layout of all three grids and the form position are saved.
         WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
         WarehouseHelpers.SaveGridChanges(Me, dgvMaterialList)
@@ -306,7 +306,7 @@ Partial Public Class frmSellData_edit
         dgvMaterialList.Visible = False
     End Sub
 
-    Private Sub HideContactListOnLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub HideContactListOnGridFocus(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles dgvVoucherContent.GotFocus
         dgvContactList.Visible = False
     End Sub

@@ -9,7 +9,7 @@ Partial Public Class frmSellData_edit
 
     'Biến toàn cục
 
-    Private Sub VoucherCellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.CellEndEdit
+    Private Sub VoucherCellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherContent.CellEndEdit
         ' The grid's placeholder row for new entries is not yet committed, so edits on it are
         ' ignored here.
         If e.RowIndex = Me.dgvVoucherContent.NewRowIndex Then Exit Sub

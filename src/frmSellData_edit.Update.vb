@@ -146,73 +146,73 @@ Partial Public Class frmSellData_edit
                 ' before the rows change.
                 btnFindMaterialID.Visible = False
                 dgvMaterialList.Visible = False
-                Dim iUpline As Integer = dgvVoucherContent.CurrentRow.Index
+                Dim row As Integer = dgvVoucherContent.CurrentRow.Index
                 ' For example, with the caret on row 3, row 3 and row 2 exchange values and the
                 ' caret moves to row 2.
-                Dim iDownline As Integer = dgvVoucherContent.CurrentRow.Index - 1
+                Dim rowUp As Integer = dgvVoucherContent.CurrentRow.Index - 1
                 Dim stemp As Object
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_MaterialID).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_MaterialID).Value = dgvVoucherContent.Rows(iDownline).Cells(col_MaterialID).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_MaterialID).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_MaterialID).Value
+                dgvVoucherContent.Rows(row).Cells(col_MaterialID).Value = dgvVoucherContent.Rows(rowUp).Cells(col_MaterialID).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_MaterialID).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_MaterialName).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_MaterialName).Value = dgvVoucherContent.Rows(iDownline).Cells(col_MaterialName).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_MaterialName).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_MaterialName).Value
+                dgvVoucherContent.Rows(row).Cells(col_MaterialName).Value = dgvVoucherContent.Rows(rowUp).Cells(col_MaterialName).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_MaterialName).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_MaterialAreaName1).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_MaterialAreaName1).Value = dgvVoucherContent.Rows(iDownline).Cells(col_MaterialAreaName1).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_MaterialAreaName1).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_MaterialAreaName1).Value
+                dgvVoucherContent.Rows(row).Cells(col_MaterialAreaName1).Value = dgvVoucherContent.Rows(rowUp).Cells(col_MaterialAreaName1).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_MaterialAreaName1).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_Specification).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_Specification).Value = dgvVoucherContent.Rows(iDownline).Cells(col_Specification).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_Specification).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_Specification).Value
+                dgvVoucherContent.Rows(row).Cells(col_Specification).Value = dgvVoucherContent.Rows(rowUp).Cells(col_Specification).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_Specification).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_MeasureUnit).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_MeasureUnit).Value = dgvVoucherContent.Rows(iDownline).Cells(col_MeasureUnit).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_MeasureUnit).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_MeasureUnit).Value
+                dgvVoucherContent.Rows(row).Cells(col_MeasureUnit).Value = dgvVoucherContent.Rows(rowUp).Cells(col_MeasureUnit).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_MeasureUnit).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_Amount).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_Amount).Value = dgvVoucherContent.Rows(iDownline).Cells(col_Amount).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_Amount).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_Amount).Value
+                dgvVoucherContent.Rows(row).Cells(col_Amount).Value = dgvVoucherContent.Rows(rowUp).Cells(col_Amount).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_Amount).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_UnitPrice).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_UnitPrice).Value = dgvVoucherContent.Rows(iDownline).Cells(col_UnitPrice).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_UnitPrice).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_UnitPrice).Value
+                dgvVoucherContent.Rows(row).Cells(col_UnitPrice).Value = dgvVoucherContent.Rows(rowUp).Cells(col_UnitPrice).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_UnitPrice).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_TotalAmount).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_TotalAmount).Value = dgvVoucherContent.Rows(iDownline).Cells(col_TotalAmount).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_TotalAmount).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_TotalAmount).Value
+                dgvVoucherContent.Rows(row).Cells(col_TotalAmount).Value = dgvVoucherContent.Rows(rowUp).Cells(col_TotalAmount).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_TotalAmount).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_BarCode).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_BarCode).Value = dgvVoucherContent.Rows(iDownline).Cells(col_BarCode).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_BarCode).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_BarCode).Value
+                dgvVoucherContent.Rows(row).Cells(col_BarCode).Value = dgvVoucherContent.Rows(rowUp).Cells(col_BarCode).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_BarCode).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_SimpleBarCode).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_SimpleBarCode).Value = dgvVoucherContent.Rows(iDownline).Cells(col_SimpleBarCode).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_SimpleBarCode).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_SimpleBarCode).Value
+                dgvVoucherContent.Rows(row).Cells(col_SimpleBarCode).Value = dgvVoucherContent.Rows(rowUp).Cells(col_SimpleBarCode).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_SimpleBarCode).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_ProduceDate).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_ProduceDate).Value = dgvVoucherContent.Rows(iDownline).Cells(col_ProduceDate).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_ProduceDate).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_ProduceDate).Value
+                dgvVoucherContent.Rows(row).Cells(col_ProduceDate).Value = dgvVoucherContent.Rows(rowUp).Cells(col_ProduceDate).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_ProduceDate).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_GUARANTEEPERIOD).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_GUARANTEEPERIOD).Value = dgvVoucherContent.Rows(iDownline).Cells(col_GUARANTEEPERIOD).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_GUARANTEEPERIOD).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_GUARANTEEPERIOD).Value
+                dgvVoucherContent.Rows(row).Cells(col_GUARANTEEPERIOD).Value = dgvVoucherContent.Rows(rowUp).Cells(col_GUARANTEEPERIOD).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_GUARANTEEPERIOD).Value = stemp
 
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_EFFECTIVEDATE).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_EFFECTIVEDATE).Value = dgvVoucherContent.Rows(iDownline).Cells(col_EFFECTIVEDATE).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_EFFECTIVEDATE).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_EFFECTIVEDATE).Value
+                dgvVoucherContent.Rows(row).Cells(col_EFFECTIVEDATE).Value = dgvVoucherContent.Rows(rowUp).Cells(col_EFFECTIVEDATE).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_EFFECTIVEDATE).Value = stemp
 
                 ' The voucher ID is swapped along with the other fields, so each line keeps its
                 ' own ID after the move.
-                stemp = dgvVoucherContent.Rows(iUpline).Cells(col_StockVoucherID).Value
-                dgvVoucherContent.Rows(iUpline).Cells(col_StockVoucherID).Value = dgvVoucherContent.Rows(iDownline).Cells(col_StockVoucherID).Value
-                dgvVoucherContent.Rows(iDownline).Cells(col_StockVoucherID).Value = stemp
+                stemp = dgvVoucherContent.Rows(row).Cells(col_StockVoucherID).Value
+                dgvVoucherContent.Rows(row).Cells(col_StockVoucherID).Value = dgvVoucherContent.Rows(rowUp).Cells(col_StockVoucherID).Value
+                dgvVoucherContent.Rows(rowUp).Cells(col_StockVoucherID).Value = stemp
 
                 Try
                     ' The caret follows the moved line. If the caret cannot be placed, that
                     ' failure is ignored.
-                    dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(iDownline).Cells(col_MaterialID)
+                    dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(rowUp).Cells(col_MaterialID)
                 Catch ex As Exception
 
                 End Try

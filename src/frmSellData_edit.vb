@@ -38,7 +38,7 @@ Partial Public Class frmSellData_edit
         InitializeComponent()
     End Sub
 
-    Private _contactTable2 As DataTable
+    Private _materialTable As DataTable
     ''' <summary>
     ''' Field initializers run before InitializeComponent, so both binding sources already exist
     ''' when controls are built.

@@ -163,7 +163,7 @@ Public Class frmSellData_filter
         Calendar.ShowDialog(Me)
     End Sub
 
-    Private Sub rbSelected_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Private Sub rbAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
     Handles rbAll.CheckedChanged
 
         If Me.rbAll.Checked = True Then
@@ -198,7 +198,7 @@ Public Class frmSellData_filter
 #End Region
 
 #Region " Các hàm lệnh không đổi "
-    Private Sub ClsTextBox_ex_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
+    Private Sub Control_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
    Handles comboRelateEmployee.KeyPress, comboOutStock.KeyPress, comboOutTarget.KeyPress, txtStartDate.KeyPress, txtEndDate.KeyPress, txtRemark.KeyPress
         ' Sét ENTER là dấu TAB
         AppUtilities.WarehouseHelpers.SendTabOnEnter(e)

@@ -12,7 +12,7 @@ Namespace EasyWareHouseManagement
 Public Class frmStockCurrentInventory
     ' Dates are kept as text in this format: SQLite stores dates as "yyyy-MM-dd HH:mm:ss", so the
     ' text comparison in the history query holds, and CDate reads it back in any culture.
-    Private Const DateFormat_DDMMYY As String = "yyyy-MM-dd"
+    Private Const DateFormat_YYYYMMDD As String = "yyyy-MM-dd"
     ' The "no date" value (01/01/1900), used when no working date is set.
     Private Const gs_DateNULL_Value As String = "1900-01-01"
     Private Const gs_LastTransactionDate_stock As String = gs_DateNULL_Value
@@ -57,12 +57,12 @@ Public Class frmStockCurrentInventory
             If dtb.Rows.Count > 0 Then
                 ' Only the first row of the distinct dates is used. With no working date, the
                 ' null-date value is used instead.
-                TodayDay = CDate(dtb.Rows(0).Item("Date")).ToString(DateFormat_DDMMYY)
+                TodayDay = CDate(dtb.Rows(0).Item("Date")).ToString(DateFormat_YYYYMMDD)
             Else
                 TodayDay = gs_DateNULL_Value
             End If
 
-            ' TodayDay is spliced into the SQL as text in DateFormat_DDMMYY, so only rows dated
+            ' TodayDay is spliced into the SQL as text in DateFormat_YYYYMMDD, so only rows dated
             ' before the working day are read, newest first.
             SQLString = "SELECT * FROM [DM_STOCK_HISTORY] WHERE Date<'" & TodayDay & _
             "'ORDER BY Date DESC"
@@ -213,7 +213,7 @@ Public Class frmStockCurrentInventory
         ' Totals are summed from the visible grid rows, so they follow the current filter.
         CalcShowTotalRow()
     End Sub
-    Private Sub frmStockMonthlyDetail_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmStockCurrentInventory_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Grid layout and control states are saved before the form closes. The location is stored
         ' only in Normal state, so maximized or minimized bounds are never saved.
         WarehouseHelpers.SaveGridChanges(Me, dgvDataList)
@@ -222,7 +222,7 @@ Public Class frmStockCurrentInventory
             Call WarehouseHelpers.SaveFormLocation(Me)
         End If
     End Sub
-    Private Sub frmStockMonthlyDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmStockCurrentInventory_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         WarehouseHelpers.RestoreFormLocation(Me)
         WarehouseHelpers.RestoreControlStates(Me)
         Application.DoEvents()
@@ -314,7 +314,7 @@ Public Class frmStockCurrentInventory
             Call WarehouseHelpers.HideWaitingForm()
         End If
         ' The range runs from TodayDay to the last day of that month.
-        WarehouseHelpers.StockInOutDetailForm.CalcShowResult(False, TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_DDMMYY), _
+        WarehouseHelpers.StockInOutDetailForm.CalcShowResult(False, TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_YYYYMMDD), _
                                           "", "", dr.Cells("MaVatTu").Value, "", "")
     End Sub
     Private Sub btnStockSubsidiaryLedger_Click(sender As System.Object, e As System.EventArgs) Handles btnStockSubsidiaryLedger.Click
@@ -334,7 +334,7 @@ Public Class frmStockCurrentInventory
             WarehouseHelpers.StockSubsidiaryLedgerForm.Show()
             Call WarehouseHelpers.HideWaitingForm()
         End If
-        WarehouseHelpers.StockSubsidiaryLedgerForm.CalcShowResult(TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_DDMMYY), _
+        WarehouseHelpers.StockSubsidiaryLedgerForm.CalcShowResult(TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_YYYYMMDD), _
                                           "", dr.Cells("MaVatTu").Value)
     End Sub
     Private Sub btnHelpTip_Click(sender As System.Object, e As System.EventArgs) Handles btnHelpTip.Click
@@ -367,13 +367,13 @@ Public Class frmStockCurrentInventory
                 ContextMenuItem.Text = dr(i).Item("ColumnsCaption")
                 ' The Serial stored in Tag is how the toggle handler finds the settings row again.
                 ContextMenuItem.Tag = dr(i).Item("Serial")
-                AddHandler ContextMenuItem.CheckedChanged, AddressOf ColumnVisable_Click
+                AddHandler ContextMenuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 ContextMenuDGV.Items.Add(ContextMenuItem)
             Next
         Catch
         End Try
     End Sub
-    Private Sub ColumnVisable_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         Try
             Dim ColVi As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             ' The visibility change is saved to the database at once, before the column is shown
@@ -400,25 +400,25 @@ Public Class frmStockCurrentInventory
     End Sub
     'Ham tinh cac ket qua dong
     Private Sub CalcShowTotalRow()
-        Dim aa As Double = 0
-        Dim bb As Double = 0
-        Dim ca As String = ""
+        Dim totalExport As Double = 0
+        Dim totalImport As Double = 0
+        Dim summaryText As String = ""
         Try
             Dim dgvr As DataGridViewRow
             For Each dgvr In dgvDataList.Rows
-                aa = aa + ConversionUtilities.ToDoubleOrZero(dgvr.Cells("Qty_Export").Value)
-                bb = bb + ConversionUtilities.ToDoubleOrZero(dgvr.Cells("Qty_Import").Value)
+                totalExport = totalExport + ConversionUtilities.ToDoubleOrZero(dgvr.Cells("Qty_Export").Value)
+                totalImport = totalImport + ConversionUtilities.ToDoubleOrZero(dgvr.Cells("Qty_Import").Value)
             Next
-            ca = "Summary - "
+            summaryText = "Summary - "
             ' Export uses CStr and import uses "#,###.######". For example, 1234.5 shows as
             ' "1234.5" for export and "1,234.5" for import, and an import total of 0 shows as an
             ' empty string.
-            ca = ca & "Total Export: " & CStr(aa) & "   |   Total Import: " & bb.ToString("#,###.######")
+            summaryText = summaryText & "Total Export: " & CStr(totalExport) & "   |   Total Import: " & totalImport.ToString("#,###.######")
         Catch
             ' This text is used when a Qty_Export or Qty_Import column is not present in the grid.
-            ca = "Total Export: 0.0  |   Total Import : 0.0"
+            summaryText = "Total Export: 0.0  |   Total Import : 0.0"
         End Try
-        txtTotalRow.Text = ca
+        txtTotalRow.Text = summaryText
     End Sub
     Private Sub dgvDataList_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDataList.CellDoubleClick
         If dgvDataList.RowCount = 0 Then
@@ -442,7 +442,7 @@ Public Class frmStockCurrentInventory
             WarehouseHelpers.StockSubsidiaryLedgerForm.Show()
             Call WarehouseHelpers.HideWaitingForm()
         End If
-        WarehouseHelpers.StockSubsidiaryLedgerForm.CalcShowResult(TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_DDMMYY), _
+        WarehouseHelpers.StockSubsidiaryLedgerForm.CalcShowResult(TodayDay, DateHelper.GetEndOfMonth(CDate(TodayDay)).ToString(DateFormat_YYYYMMDD), _
                                           "", dr.Cells("MaVatTu").Value)
     End Sub
     Private Sub dgvDataList_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvDataList.CellFormatting
@@ -456,7 +456,7 @@ Public Class frmStockCurrentInventory
                     strShowDate = "[Not Set]"
                 Else
                     dt = CDate(e.Value)
-                    strShowDate = dt.ToString(DateFormat_DDMMYY)
+                    strShowDate = dt.ToString(DateFormat_YYYYMMDD)
                 End If
                 e.Value = strShowDate
             ElseIf dgvDataList.Columns(e.ColumnIndex).Name = "MaKho" Then

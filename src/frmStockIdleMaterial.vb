@@ -9,7 +9,7 @@ Imports WarehouseData
 
 Namespace EasyWareHouseManagement
 Public Class frmStockIdleMaterial
-    Dim _nReferentce As Long
+    Dim _idleDays As Long
     Dim dtbLst As DataTable
     Dim adatLst As OleDb.OleDbDataAdapter
     Dim bsrcLst As New BindingSource
@@ -21,7 +21,7 @@ Public Class frmStockIdleMaterial
             WarehouseHelpers.ApplyReadOnlyGridStyle(dgvDataList)
             DatabaseHelper.InsertRecord("Xem cảnh báo hàng NVL tồn lâu")
             Application.DoEvents()
-            _nReferentce = lngIdleDay
+            _idleDays = lngIdleDay
 
             Dim dtbStock As DataTable
             Dim adatStock As OleDb.OleDbDataAdapter
@@ -54,7 +54,7 @@ Public Class frmStockIdleMaterial
             adatLst.Fill(dtbLst)
 
             Dim dteNearestTransaction As Date = DateAdd(DateInterval.Day, _
-                -1 * _nReferentce, Today)
+                -1 * _idleDays, Today)
 
             sqlSelect = "SELECT Distinct Material From Stock " & _
                         "Where VoucherDate >= '" & dteNearestTransaction.ToString("yyyy/MM/dd") & "'"
@@ -189,7 +189,7 @@ Public Class frmStockIdleMaterial
         Catch
             bsrcLst.Filter = ""
         End Try
-        pnShowGridViewData()
+        ShowTotalRow()
     End Sub
 
     Private Sub frmStockIdleMaterial_FormClosing(ByVal sender As Object, _
@@ -227,7 +227,7 @@ Public Class frmStockIdleMaterial
     Private Sub btnFilter_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles btnFilter.Click
 
-        Dim f As New frmStockIdleMaterial_filter(_nReferentce)
+        Dim f As New frmStockIdleMaterial_filter(_idleDays)
         f.ShowDialog(Me)
 
     End Sub
@@ -269,12 +269,12 @@ Public Class frmStockIdleMaterial
     Private Sub btnRefresh_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles btnRefresh.Click
         WarehouseHelpers.ShowWaitingForm("Reload dữ liệu...")
-        CalcShowResult(Me._nReferentce)
+        CalcShowResult(Me._idleDays)
         WarehouseHelpers.HideWaitingForm()
     End Sub
 
 
-    Private Sub CheckedChangeAddedMenu(ByVal FormName As String, ByVal DataGridViewName As String)
+    Private Sub BuildColumnMenu(ByVal FormName As String, ByVal DataGridViewName As String)
         Try
             Dim intforLoops As Int16
             For intforLoops = 0 To Me.ContextMenuDGV.Items.Count - 1
@@ -319,12 +319,12 @@ Public Class frmStockIdleMaterial
         If e.Button = Windows.Forms.MouseButtons.Right Then
 
             Dim x As Long = dgvDataList.GetColumnDisplayRectangle(e.ColumnIndex, True).Left
-            CheckedChangeAddedMenu(Me.Name, dgvDataList.Name)
+            BuildColumnMenu(Me.Name, dgvDataList.Name)
             Me.ContextMenuDGV.Show(dgvDataList, x + e.Location.X + 2, e.Location.Y + 2)
         End If
     End Sub
 
-    Private Sub pnShowGridViewData()
+    Private Sub ShowTotalRow()
         Dim dblTotalColumn1 As Double = 0
         Dim dblTotalColumn2 As Double = 0
         Dim strTotalRow As String = ""

@@ -40,7 +40,7 @@ Public Class frmStockIdleMaterial_filter
             ' Setting the same text as the designer default ("90") raises no TextChanged, so the
             ' description is refreshed explicitly.
             txtIdleDay.Text = lngCurrentIdleDay
-            Call UpdateAccountingComboBoxEvent()
+            Call UpdateIdleDescription()
         Catch ex As Exception
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".load", MessageBoxIcon.Exclamation, False)
         End Try
@@ -84,10 +84,10 @@ Public Class frmStockIdleMaterial_filter
     End Sub
 
     Private Sub txtIdleDay_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtIdleDay.TextChanged
-        Call UpdateAccountingComboBoxEvent()
+        Call UpdateIdleDescription()
     End Sub
 
-    Private Sub UpdateAccountingComboBoxEvent()
+    Private Sub UpdateIdleDescription()
         If IsNumeric(txtIdleDay.Text) = False Then Exit Sub
         ' Counts back N days from today. Example: 90 on 31-03-2024 gives 01-01-2024. A fractional
         ' entry is rounded by CInt.

@@ -448,12 +448,12 @@ Public Class frmStockInOutDetail_filter
     End Sub
 
     '---------------------------------------------------------------------------------------
-    ' Procedure : KeyPress
+    ' Procedure : ClearFieldOnEscape
     ' Date      : 1/5/2008
     ' Purpose   : 將輸入的資料清空
     '---------------------------------------------------------------------------------------
     '
-    Private Sub KeyPress( _
+    Private Sub ClearFieldOnEscape( _
                     ByVal sender As Object, _
                     ByVal e As System.Windows.Forms.KeyPressEventArgs) _
                     Handles txtMaterialID.KeyPress, _

@@ -13,7 +13,7 @@ Public Class frmStockInfo
 
     ' The code column of the stock table (the grid's column 0), the names that the log and the
     ' export give the list, and the messages.
-    Private Const InputCodePaneList As String = "StockName"
+    Private Const StockNameColumn As String = "StockName"
     Private Const SQLTable_033Stock_info As String = "StockInfo"
     Private Const STR033Stock_info As String = "Stock info"
     Private Const _msgAccessDenial As String = "You do not have permission to do this."
@@ -110,21 +110,21 @@ Public Class frmStockInfo
         ' Without this check CurrentRow would be Nothing on an empty grid.
         If Me.dgvDBList.RowCount = 0 Then Exit Sub
 
-        ' Column 0 holds the code that is matched against the InputCodePaneList column of the
+        ' Column 0 holds the code that is matched against the StockNameColumn column of the
         ' loaded table.
-        Dim nDelUnitCodeIDX As String = Me.dgvDBList.CurrentRow.Cells(0).Value
-        Dim nWhrUnitCodeIDX As String = OleDbLoader.ConcatenateColumnValues(nDelUnitCodeIDX)
+        Dim deletedStockName As String = Me.dgvDBList.CurrentRow.Cells(0).Value
+        Dim referencingRecords As String = OleDbLoader.ConcatenateColumnValues(deletedStockName)
 
         ' A non-empty list means other records still refer to this code, so the delete stops here
         ' and the message names those records.
-        If nWhrUnitCodeIDX.Length > 0 Then
-            MessageBox.Show("Please delete stock info: [" & nDelUnitCodeIDX & "] from " & nWhrUnitCodeIDX, _
+        If referencingRecords.Length > 0 Then
+            MessageBox.Show("Please delete stock info: [" & deletedStockName & "] from " & referencingRecords, _
                                                 AppInfo.AppConfig.AppTitle, _
                                                  MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (MessageBox.Show("Are you sure to delete stock_info: [" & nDelUnitCodeIDX & "]", _
+        If (MessageBox.Show("Are you sure to delete stock_info: [" & deletedStockName & "]", _
                          AppInfo.AppConfig.AppTitle, _
                          MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No) Then
             Exit Sub
@@ -135,7 +135,7 @@ Public Class frmStockInfo
         Try
 
             For Each row In OleDbLoader.Table.Rows
-                If row.Item(InputCodePaneList) = nDelUnitCodeIDX Then
+                If row.Item(StockNameColumn) = deletedStockName Then
                     row.Delete()
                 End If
             Next
@@ -147,7 +147,7 @@ Public Class frmStockInfo
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & _MsgTitleCustomer_Unit_info, MessageBoxIcon.Error, False)
         End Try
 
-        Call DatabaseHelper.InsertRecord(_MsgHintDeleteOK & "=> [" & nDelUnitCodeIDX & "]")
+        Call DatabaseHelper.InsertRecord(_MsgHintDeleteOK & "=> [" & deletedStockName & "]")
     End Sub
 
     Private Sub btnExportToExcel_Click(ByVal sender As System.Object, _
@@ -175,7 +175,7 @@ Public Class frmStockInfo
                 ColMnu.Checked = drArray(i)("Visible")
                 ColMnu.Text = drArray(i)("ColumnTextName")
                 ColMnu.Tag = drArray(i)("ColumnNo")
-                AddHandler ColMnu.CheckedChanged, AddressOf RightMenu_Click
+                AddHandler ColMnu.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 Me.ContextMenuDGV.Items.Add(ColMnu)     ' Assign the toolstrip menu 
             Next i
         Catch
@@ -184,7 +184,7 @@ Public Class frmStockInfo
 
     End Sub
 
-    Private Sub RightMenu_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         '       Need change record in setting table
         Try
             Dim ColMnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
@@ -204,7 +204,7 @@ Public Class frmStockInfo
         End Try
 
     End Sub
-    Private Sub dgvDBList_ContextMenuPopup(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvDBList.ColumnHeaderMouseClick
+    Private Sub dgvDBList_ColumnHeaderMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvDBList.ColumnHeaderMouseClick
         '
         ' Bind DataGridView Header to Setting File
         '

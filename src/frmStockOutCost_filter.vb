@@ -260,7 +260,7 @@ Public Class frmStockOutCost_filter
     ''' Escape in the item code box or stock combo moves focus to the next control and is marked
     ''' handled.
     ''' </summary>
-    Private Sub comboStartDate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaterialID.KeyPress, comboStockName.KeyPress
+    Private Sub txtMaterialID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaterialID.KeyPress, comboStockName.KeyPress
         If e.KeyChar = Chr(27) Then
             SendKeys.Send("{TAB}")
             e.Handled = True

@@ -27,11 +27,11 @@ Module ContactRefresher
         InSourceAdapter = New OleDbDataAdapter("SELECT ContactName AS [_NAME_] FROM Contact ORDER BY PastUsedCount DESC, ContactName", AppInfo.AppConfig.GetConnection())
         OutTargetTable = New DataTable
         OutTargetAdapter = New OleDbDataAdapter("SELECT ContactName AS [_NAME_] FROM Contact ORDER BY PastUsedCount DESC, ContactName", AppInfo.AppConfig.GetConnection())
-        bu()
+        ReloadTables()
     End Sub
 
     ''' <summary>Reloads the contacts and both name lists from the database.</summary>
-    Public Sub bu()
+    Public Sub ReloadTables()
         ContactTable.Clear()
         ContactAdapter.Fill(ContactTable)
         ' A new contact takes the number after the highest one.
@@ -42,11 +42,11 @@ Module ContactRefresher
         idColumn.AutoIncrementStep = 1
         InSourceTable.Clear()
         InSourceAdapter.Fill(InSourceTable)
-        Refresh_Out_Stock_Type_Description()
+        ReloadOutTargetTable()
     End Sub
 
     ''' <summary>Reloads the out-target list.</summary>
-    Public Sub Refresh_Out_Stock_Type_Description()
+    Public Sub ReloadOutTargetTable()
         OutTargetTable.Clear()
         OutTargetAdapter.Fill(OutTargetTable)
     End Sub

@@ -7,11 +7,11 @@ Module OleDbLoader
 
     Private Delegate Sub LoadHandler()
     Public Sub LoadDataAsync()
-        Dim RanThread As New LoadHandler(AddressOf LoadData)
-        RanThread.BeginInvoke(Nothing, Nothing)
+        Dim loader As New LoadHandler(AddressOf LoadData)
+        loader.BeginInvoke(Nothing, Nothing)
     End Sub
     Private Sub LoadData()
-        Dim command As OleDbCommandBuilder = New OleDbCommandBuilder
+        Dim builder As OleDbCommandBuilder = New OleDbCommandBuilder
 
         Dim query As String = StringResources.StringTable.GetString(23074)
 
@@ -19,16 +19,16 @@ Module OleDbLoader
 
         Adapter = New OleDbDataAdapter(query, AppInfo.AppConfig.GetConnection())
 
-        command = New OleDbCommandBuilder(Adapter)
+        builder = New OleDbCommandBuilder(Adapter)
 
         Adapter.Fill(Table)
     End Sub
     Public Function RowExists(ByVal value As String) As Boolean
 
-        Dim m_index As System.Data.DataRow() = Table.Select(StringResources.StringTable.GetString(23336) &
+        Dim rows As System.Data.DataRow() = Table.Select(StringResources.StringTable.GetString(23336) &
                                                  value & StringResources.StringTable.GetString(23368))
 
-        If m_index.Length > 0 Then Return True
+        If rows.Length > 0 Then Return True
 
         Return False
 

@@ -10,8 +10,8 @@ Module AccessTableLoader
     ''' filling when TableContains is called.
     ''' </summary>
     Public Sub StartLoad()
-        Dim TIMERS As New LoadCallback(AddressOf LoadTable)
-        TIMERS.BeginInvoke(Nothing, Nothing)
+        Dim loader As New LoadCallback(AddressOf LoadTable)
+        loader.BeginInvoke(Nothing, Nothing)
     End Sub
     Private Sub LoadTable()
         Dim builder As New OleDb.OleDbCommandBuilder
