@@ -49,9 +49,7 @@ Public Class clsCalculator
 
     ' Tính giá trị của biểu thức
     Public Shared Function Eval(ByVal expression As String, ByVal dataProvider As System.Collections.Specialized.NameValueCollection) As Decimal()
-        Dim calc As New clsCalculator(expression, dataProvider)
-        Dim result As Decimal() = calc.Calculate()
-        Return result
+        Return New clsCalculator(expression, dataProvider).Calculate()
     End Function
 
     ' Khởi tạo
@@ -243,8 +241,7 @@ Public Class clsCalculator
                 GetFirstFunction(nextFunc, firstFunc, firstParameter, nextFunc) ' Thực hiện lặp đi lặp lại như thế ....lấy từng phần tử một đưa vào biểu thức
                 exp += firstFunc
             End While
-            Dim calc As New clsCalculator(exp, fx) ' tính riêng biểu thức vế phải có độ ưu tiên cao hơn
-            paramValues = calc.Calculate()
+            paramValues = New clsCalculator(exp, fx).Calculate() ' tính riêng biểu thức vế phải có độ ưu tiên cao hơn
             out = CalculateImplement(strParameter, strFunction, paramValues(paramValues.Length - 1).ToString())
             ' trả lại out  và bắt đầu đưa kết quả trả về như tham số vế trái của hàm tiếp theo nó trong mảng out .....
         End If

@@ -74,8 +74,7 @@ Partial Public Class frmAssembleDismountData_edit
                     ' The list is placed directly above the cell: its top sits 150 px over the
                     ' cell and its height is 150. For example, a cell top of 40 in a grid at top
                     ' 200 gives a list top of 90, with its bottom at 240.
-                    Dim GridTops As Integer = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Top + dgv.Top - 150
-                    dgvMaterialList_after.Top = GridTops
+                    dgvMaterialList_after.Top = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Top + dgv.Top - 150
                     dgvMaterialList_after.Height = 150
                     WarehouseHelpers.ApplyCompactGridStyle(dgvMaterialList_after)
                     WarehouseHelpers.FormatGridColumns(Me, dgvMaterialList_after)

@@ -68,8 +68,7 @@ Partial Public Class frmAssembleDismountData_edit
                     dgvMaterialList_before.Width = 600
                     ' Places the list just under the cell: a cell top of 40, plus a grid top of
                     ' 100, plus a row height of 22 gives 162.
-                    Dim dgvMaterialListBefore_YPos As Integer = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Top + dgv.Top + dgv.CurrentRow.Height
-                    dgvMaterialList_before.Top = dgvMaterialListBefore_YPos
+                    dgvMaterialList_before.Top = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Top + dgv.Top + dgv.CurrentRow.Height
                     dgvMaterialList_before.Height = 200
                     AppUtilities.WarehouseHelpers.ApplyCompactGridStyle(dgvMaterialList_before)
                     AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvMaterialList_before)

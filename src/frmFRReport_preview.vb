@@ -245,9 +245,7 @@ ExitHere:
             dlg.InitialDirectory = Environment2.PathHelper.GetDirectory(False)
             dlg.Filter = "EWHM Report Format (*.erf)|*.erf|All files|*.*"
             If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim s As String
-                s = dlg.FileName
-                strFileName = s
+                strFileName = dlg.FileName
             Else
                 GoTo MyExit1
             End If

@@ -12,8 +12,7 @@ Public Class frmFRVoucher_design
         ' loaded from, which frmFRVoucher_preview wrote and reads back when this dialog closes.
         Select Case MessageBox.Show("Do you want to save changes?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNoCancel)
             Case System.Windows.Forms.DialogResult.Yes
-                Dim fl As String = Application.StartupPath & "\English\Report\" & mReportName & ".frx"
-                Me.DesignerControl1.Report.Save(fl)
+                Me.DesignerControl1.Report.Save(Application.StartupPath & "\English\Report\" & mReportName & ".frx")
             Case System.Windows.Forms.DialogResult.No
             Case System.Windows.Forms.DialogResult.Cancel
                 e.Cancel = True

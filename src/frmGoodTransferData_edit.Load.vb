@@ -166,7 +166,6 @@ Partial Public Class frmGoodTransferData_edit
 
     '儲存單據內容
     Private Sub SaveVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Dim mStrOperation As String
 
         Try
             ' Pending grid and control edits are committed before validating and saving.
@@ -184,8 +183,7 @@ Partial Public Class frmGoodTransferData_edit
 
         ' The operation belongs to the calling form and selects add or edit handling. Any other
         ' value saves nothing.
-        mStrOperation = WarehouseHelpers.GoodTransferDataForm.mOperation   '取得目前的作業
-        Select Case mStrOperation
+        Select Case WarehouseHelpers.GoodTransferDataForm.mOperation
             Case ResourceStrings.StringTable.GetString(468910)
                 ' Both add and edit validate first, and nothing is saved when validation fails.
                 If ValidateVoucherInput() = True Then

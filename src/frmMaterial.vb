@@ -666,9 +666,7 @@ Public Class frmMaterial
             ' A press in the top 30 pixels of the grid never starts a drag. The row travels as a
             ' DataGridViewRow, which the tree's DragDrop accepts.
             If e.Button = Windows.Forms.MouseButtons.Left And e.Location.Y > 30 And dgvDBList.SelectedRows Is Nothing = False Then
-                Dim dragrow As DataGridViewRow
-                dragrow = dgvDBList.CurrentRow
-                Me.DoDragDrop(dragrow, DragDropEffects.Move)
+                Me.DoDragDrop(dgvDBList.CurrentRow, DragDropEffects.Move)
             End If
         Catch
         End Try
@@ -940,8 +938,7 @@ Public Class frmMaterial
             For ii = 0 To ContextMenuDGV.Items.Count - 1
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
-            Dim settingsTable As DataTable = AppUtilities.WarehouseHelpers.MainDataTable
-            columnRows = settingsTable.Select("窗体名称='" & formName & "' and 控件名称='" & gridName & "'")
+            columnRows = AppUtilities.WarehouseHelpers.MainDataTable.Select("窗体名称='" & formName & "' and 控件名称='" & gridName & "'")
             For ii = 0 To columnRows.Length - 1
                 menuItem = New ToolStripMenuItem
                 menuItem.Name = columnRows(ii)("列名称")

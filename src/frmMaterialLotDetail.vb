@@ -194,8 +194,7 @@ Public Class frmMaterialLotDetail
                 Me.ContextMenuDGV.Items.RemoveAt(0)
             Next
 
-            Dim dtTemp As DataTable = AppUtilities.WarehouseHelpers.MainDataTable
-            Dim RowTemp() As DataRow = dtTemp.Select("FormName = '" & strFormName & "' AND DgvName = '" & strDgvName & "'")
+            Dim RowTemp() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("FormName = '" & strFormName & "' AND DgvName = '" & strDgvName & "'")
 
             Dim newItem As ToolStripMenuItem
             For iIndex As Int16 = 0 To RowTemp.Length - 1

@@ -91,7 +91,7 @@ Public Class frmMaterial_find
         For idx As Integer = 0 To childTypeRows.Length - 1
             ' A child type's ID is 5 characters longer than its parent's, e.g. a 10-character ID
             ' under a 5-character one.
-            If childTypeRows(idx)("parentCode") <> parentMaterialNode.Name And (childTypeRows(idx)("materialTypeID").ToString.Length - 5) = parentMaterialNode.Name.ToString.Length Then
+            If childTypeRows(idx)("parentCode") <> parentMaterialNode.Name And (childTypeRows(idx)("materialTypeID").ToString.Length - 5) = parentMaterialNode.Name.Length Then
                 Dim tNode As New TreeNode
                 tNode.Name = childTypeRows(idx)("materialTypeID")
                 tNode.Text = childTypeRows(idx)("materialTypeName")

@@ -205,8 +205,7 @@ Public Class frmMoney_payableReceivable
             For i As Short = 0 To ContextMenuDGV.Items.Count - 1
                 ContextMenuDGV.Items.RemoveAt(0)
             Next
-            Dim dt As DataTable = WarehouseHelpers.MainDataTable
-            Dim dr() As DataRow = dt.Select("UI_form = '" & uiform & "' and UI_name = '" & uiname & "' ")
+            Dim dr() As DataRow = WarehouseHelpers.MainDataTable.Select("UI_form = '" & uiform & "' and UI_name = '" & uiname & "' ")
             For i3 As Short = 0 To dr.Length - 1
                 Dim mnu As New ToolStripMenuItem
                 mnu.Name = CStr(dr(i3).Item("UI_columns_name"))
@@ -283,8 +282,7 @@ Public Class frmMoney_payableReceivable
             WarehouseHelpers.HideWaitingForm()
         End If
         ' The identifier is read from CurrentRow, not from SelectedRows.
-        Dim OM_ID As String = CStr(dgvDataList.CurrentRow.Cells("Số đối tượng").Value)
-        WarehouseHelpers.MoneyPayableReceivableDetailForm.ShowContactDetail(OM_ID)
+        WarehouseHelpers.MoneyPayableReceivableDetailForm.ShowContactDetail(CStr(dgvDataList.CurrentRow.Cells("Số đối tượng").Value))
     End Sub
 
     Private Sub dgvDataList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDataList.CellDoubleClick
@@ -298,8 +296,7 @@ Public Class frmMoney_payableReceivable
             WarehouseHelpers.MoneyPayableReceivableDetailForm.Show()
             WarehouseHelpers.HideWaitingForm()
         End If
-        Dim OM_ID As String = CStr(dgvDataList.CurrentRow.Cells("Số đối tượng").Value)
-        WarehouseHelpers.MoneyPayableReceivableDetailForm.ShowContactDetail(OM_ID)
+        WarehouseHelpers.MoneyPayableReceivableDetailForm.ShowContactDetail(CStr(dgvDataList.CurrentRow.Cells("Số đối tượng").Value))
     End Sub
 
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click

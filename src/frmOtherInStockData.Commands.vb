@@ -99,8 +99,7 @@ Partial Public Class frmOtherInStockData
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
 
-        Dim tmpStatus As String = VoucherService.GetRecordStatus(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597258)).Value)
-        Select Case tmpStatus
+        Select Case VoucherService.GetRecordStatus(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597258)).Value)
             Case StringTable.GetString(597296)
                 MessageBox.Show(StringTable.GetString(597306) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597316)).Value & StringTable.GetString(597354), AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -128,8 +127,7 @@ Partial Public Class frmOtherInStockData
         End If
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
 
-        Dim tmpStatus As String = VoucherService.GetRecordStatus(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597804)).Value)
-        Select Case tmpStatus
+        Select Case VoucherService.GetRecordStatus(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597804)).Value)
             Case StringTable.GetString(597842)
                 MessageBox.Show(StringTable.GetString(597850) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597860)).Value & StringTable.GetString(597898), AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub

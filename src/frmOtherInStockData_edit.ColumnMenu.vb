@@ -82,7 +82,7 @@ Partial Public Class frmOtherInStockData_edit
             Dim mContextMenu As ToolStripMenuItem
             Dim i As Int16
             ' If no settings rows match, the loop does not run and the menu stays empty.
-            For i = 0 To CInt(drMenu.Length - 1)
+            For i = 0 To drMenu.Length - 1
                 mContextMenu = New ToolStripMenuItem
                 mContextMenu.Name = drMenu(i).Item("Column")
                 mContextMenu.CheckOnClick = True

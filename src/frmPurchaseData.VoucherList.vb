@@ -99,8 +99,7 @@ Partial Public Class frmPurchaseData
         _isLoading = False
         If mDT_voucherMain.Rows.Count > 0 Then
             Me.dgvVoucherList.CurrentCell = Me.dgvVoucherList.Rows(0).Cells(StringResources.StringTable.GetString(651070))
-            Dim strVoucherID As String = CStr(Me.dgvVoucherList.CurrentCell.Value)
-            Call ShowVoucherDetail(strVoucherID)
+            Call ShowVoucherDetail(CStr(Me.dgvVoucherList.CurrentCell.Value))
         Else
             Call ClearVoucherDetail()
         End If
@@ -112,8 +111,7 @@ Partial Public Class frmPurchaseData
     End Sub
     Private Sub VoucherListRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter
         If _isLoading = True Then Exit Sub
-        Dim strVoucherID As String = CStr(Me.dgvVoucherList.Rows(e.RowIndex).Cells(StringResources.StringTable.GetString(651162)).Value)
-        Call ShowVoucherDetail(strVoucherID)
+        Call ShowVoucherDetail(CStr(Me.dgvVoucherList.Rows(e.RowIndex).Cells(StringResources.StringTable.GetString(651162)).Value))
     End Sub
 
     Private Sub ShowVoucherDetail(ByVal strVoucherID As String)

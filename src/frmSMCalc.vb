@@ -65,14 +65,14 @@ Public Class frmSMCalc
                     ' gives 2.36.
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
                     txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(txtValue_Round2.Text)
                 Else
                     ' If the evaluator returns text that is not a number, CDec below throws and
                     ' the Catch blanks all four boxes.
                     txtValue.Text = (ConversionUtilities.EvaluateExpressionOrText(txtFormula.Text))
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
                     txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(txtValue_Round2.Text)
                 End If
             End If
         Catch ex As Exception
@@ -247,12 +247,12 @@ Public Class frmSMCalc
                     txtValue.Text = txtFormula.Text
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
                     txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(txtValue_Round2.Text)
                 Else
                     txtValue.Text = (ConversionUtilities.EvaluateExpressionOrText(txtFormula.Text))
                     txtValue_Round2.Text = Math.Round(CDec(txtValue.Text), 2)
                     txtRMBUpperCase.Text = NumberWordConverter.SpellAmountByDigits(txtValue_Round2.Text)
-                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(CType(txtValue_Round2.Text, String))
+                    txtRMBUpperCase_E.Text = NumberWordConverter.SpellAmountByGroups(txtValue_Round2.Text)
                 End If
             End If
             Exit Sub

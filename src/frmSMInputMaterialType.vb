@@ -83,7 +83,7 @@ Public Class frmSMInputMaterialType
             ' A direct child's code is exactly five characters longer than its parent's, so a
             ' 5-character parent takes 10-character codes only. Deeper codes are added by the
             ' recursive call.
-            If vData(i)("LocationNo") <> nH.Name And CInt(vData(i)("LocationNo").ToString.Length - 5) = nH.Name.ToString.Length Then
+            If vData(i)("LocationNo") <> nH.Name And vData(i)("LocationNo").ToString.Length - 5 = nH.Name.Length Then
                 'Level nHChild
                 nHChild = New TreeNode
                 nHChild.Name = vData(i)("LocationNo")

@@ -124,8 +124,8 @@ Partial Public Class frmSMNavigation
                 xe.SetProp("CoReport", Messages.I230522)
                 xe.SetProp("ViewReport", Messages.I230566)
                 xe.SetProp("MdiReport", Messages.I230628)
-                xe.SetProp("hDistant", CType(0, Int32))
-                xe.SetProp("vDistant", CType(0, Int32))
+                xe.SetProp("hDistant", 0)
+                xe.SetProp("vDistant", 0)
                 xe.SetProp("Memo1", Messages.I230700)
             Catch
             End Try

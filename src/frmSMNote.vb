@@ -422,8 +422,7 @@ Public Class frmSMNote
             Dim dr As DialogResult
             dr = open.ShowDialog(Me)
             If dr = Windows.Forms.DialogResult.OK Then
-                Dim tmpFilename As String = open.FileName
-                txtFileName.Text = tmpFilename
+                txtFileName.Text = open.FileName
             End If
         Catch
         End Try

@@ -238,8 +238,7 @@ Public Class frmSMSetting
                 dlg.InitialDirectory = FileHelper.TruncateAfterLastSeparator(txtDesktopBackgroundPicture.Text)
             Else : dlg.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
             End If
-            Dim strExtension As String = "Picture files (*.bmp, *.jpg, *.gif, *.png)|*.BMP;*.JPG;*.GIF;*.PNG"
-            dlg.Filter = strExtension
+            dlg.Filter = "Picture files (*.bmp, *.jpg, *.gif, *.png)|*.BMP;*.JPG;*.GIF;*.PNG"
             If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 txtDesktopBackgroundPicture.Text = dlg.FileName
             End If

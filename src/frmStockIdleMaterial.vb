@@ -183,8 +183,7 @@ Public Class frmStockIdleMaterial
                 strSelectNodeTag = StringHelper.TakeRight(strSelectNodeTag, strSelectNodeTag.Length - 4)
                 bsrcLst.Filter = "[MaterialID] = '" & strSelectNodeTag & "'"
             Else
-                Dim strSelectedNodeName As String = e.Node.Name
-                bsrcLst.Filter = "[MaterialTypeID] like '" & strSelectedNodeName & "%'"
+                bsrcLst.Filter = "[MaterialTypeID] like '" & e.Node.Name & "%'"
             End If
         Catch
             bsrcLst.Filter = ""
@@ -280,8 +279,7 @@ Public Class frmStockIdleMaterial
             For intforLoops = 0 To Me.ContextMenuDGV.Items.Count - 1
                 Me.ContextMenuDGV.Items.RemoveAt(0)
             Next
-            Dim dtbTemp As DataTable = WarehouseHelpers.MainDataTable
-            Dim dtrTemp() As DataRow = dtbTemp.Select("[FormName] = '" & FormName & _
+            Dim dtrTemp() As DataRow = WarehouseHelpers.MainDataTable.Select("[FormName] = '" & FormName & _
                     "' and [DataGridViewName] = '" & DataGridViewName & "'")
             Dim mnuTemp As ToolStripMenuItem
             For intforLoops = 0 To dtrTemp.Length - 1

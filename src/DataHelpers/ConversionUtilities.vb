@@ -122,8 +122,7 @@ Module ConversionUtilities
     ''' </summary>
     Public Function EvaluateExpressionOrText(ByVal ExpChuoi As String) As Object
         Try
-            Dim Kq As Decimal() = clsCalculator.Eval(ExpChuoi, Nothing)
-            Return Kq(0)
+            Return clsCalculator.Eval(ExpChuoi, Nothing)(0)
         Catch
             Return ExpChuoi
         End Try

@@ -24,7 +24,6 @@ Module DateHelper
         Dim dFirstDate As Date
         Dim iDayOfFirstDate As Int32
         Dim iDayDiff As Int32
-        Dim iWeek As Int32
         Dim strTemp As String
 
         strTemp = Format(dDate, StringTable.GetString(8948))
@@ -33,8 +32,7 @@ Module DateHelper
         iDayDiff = DateDiff(DateInterval.Day, dFirstDate, dDate)
         ' Weeks start on Monday, and week 1 is the week that holds dFirstDate. If dFirstDate is a
         ' Wednesday (3), a date 5 days later gives (3+5-1)\7+1 = 2.
-        iWeek = (iDayOfFirstDate + iDayDiff - 1) \ 7 + 1
-        Return iWeek
+        Return (iDayOfFirstDate + iDayDiff - 1) \ 7 + 1
     End Function
     Public Function GetDaysInMonth(ByVal dDate As Date) As Int32
         Return DateTime.DaysInMonth(Year(dDate), Month(dDate))

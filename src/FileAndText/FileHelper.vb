@@ -44,23 +44,17 @@ Module FileHelper
     End Function
     Public Function FileExists(ByVal sPath As String) As Boolean
         Dim fi As FileInfo
-        Dim result As Boolean
 
         If sPath.Length <= 0 Then Return False
         fi = New FileInfo(sPath)
-        result = fi.Exists
-
-        Return result
+        Return fi.Exists
     End Function
     Public Function DirectoryExists(ByVal sPath As String) As Boolean
         Dim dir As DirectoryInfo
-        Dim result As Boolean
 
         If sPath.Length <= 0 Then Return False
         dir = New DirectoryInfo(sPath)
-        result = dir.Exists
-
-        Return result
+        Return dir.Exists
     End Function
     Public Function ReadFileBytes(ByVal sPath As String) As Byte()
         Dim stream As FileStream

@@ -337,11 +337,9 @@ Module InventoryData
             Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim table As DataTable = New DataTable
             adapter.Fill(table)
-            Dim lastDate As Date
             Dim lastDateText As String
             If table.Rows.Count > 0 Then
-                lastDate = CDate(table.Rows(0)(StringResources.StringTable.GetString(16446)))
-                lastDateText = lastDate.ToString(StringResources.StringTable.GetString(16468))
+                lastDateText = CDate(table.Rows(0)(StringResources.StringTable.GetString(16446))).ToString(StringResources.StringTable.GetString(16468))
             Else
                 lastDateText = StringResources.StringTable.GetString(16474)
 
