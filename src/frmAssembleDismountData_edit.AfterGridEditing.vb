@@ -287,9 +287,9 @@ Partial Public Class frmAssembleDismountData_edit
                 Catch
                 End Try
 
-                handled = 1
+                handled = True
             Else
-                handled = 0
+                handled = False
             End If
         Catch
         End Try
@@ -310,9 +310,9 @@ Partial Public Class frmAssembleDismountData_edit
 
                 Catch
                 End Try
-                handled = 1
+                handled = True
             Else
-                handled = 0
+                handled = False
             End If
         Catch
         End Try

@@ -172,7 +172,7 @@ Partial Public Class frmAssembleDismountData_edit
 strCheckPerson.KeyPress
         ' Chr(13) is Enter. It is turned into Tab to move to the next field, and Handled stops the
         ' key from reaching the control.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             System.Windows.Forms.SendKeys.Send("{Tab}")
             e.Handled = True
         End If
@@ -182,7 +182,7 @@ strCheckPerson.KeyPress
         HidePickerControls()
     End Sub
     Private Sub strStockName_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles strStockName.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Try
                 ' Enter in the stock field jumps to the first row's MaterialID. Row 0 may not
                 ' exist, so a failure is ignored.

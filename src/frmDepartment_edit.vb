@@ -12,7 +12,7 @@ Public Class frmDepartment_edit
     ''' The single quote and double quote characters; a department name containing either is
     ''' rejected on save.
     ''' </summary>
-    Const cStrListSpecialChacracterNotAllow As String = "'" & Chr(34)
+    Const cStrListSpecialChacracterNotAllow As String = "'" & ControlChars.Quote
     ''' <summary>Where a failed save is logged, after the form's name.</summary>
     Const ClsNVL_Error As String = " > EDIT BOPHAN > SAVE"
     Private Sub frmDepartment_edit_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load

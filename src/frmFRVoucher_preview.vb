@@ -294,7 +294,7 @@ Public Class frmFRVoucher_preview
         End If
 
         '========print file below===========
-        Me.Text = dtPrintFormat.Rows(0)("PrintFormatCaption") & " - " & strID.Replace(Chr(10), "")
+        Me.Text = dtPrintFormat.Rows(0)("PrintFormatCaption") & " - " & strID.Replace(ControlChars.Lf, "")
         Dim strPath As String = Application.StartupPath & "\English\Report\" & strPrintFormat & ".frx"
         If FileHelper.FileExists(strPath) Then
             Try

@@ -931,8 +931,7 @@ Public Class frmInitialData_edit
     End Sub
 
     Private Sub dgvVoucherContent_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvVoucherContent.KeyDown
-        ' Key code 27 is Escape.
-        If e.KeyCode = 27 Then Me.dgvMaterialList.Visible = False
+        If e.KeyCode = Keys.Escape Then Me.dgvMaterialList.Visible = False
     End Sub
 
     Private Sub dgvVoucherContent_EnterKeyDown() Handles dgvVoucherContent.EnterKeyDown

@@ -3,7 +3,7 @@ Public Class frmInventoryLossData_edit
     '============================================
     Private mDT_VoucherSUB_Temp As DataTable
     '============================================
-    Const mStrSplitWord = "'" & Chr(34)
+    Const mStrSplitWord = "'" & ControlChars.Quote
     '===============volist
     Private mBS_DataVoLookup As DataTable
     Private mBS_DataVoLookup_BS As BindingSource = New BindingSource()

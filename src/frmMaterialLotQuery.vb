@@ -483,7 +483,7 @@ Public Class frmMaterialLotQuery
             '將數值金額等資料依格式呈現
             If dgvDataList.Columns(e.ColumnIndex).Name = "材料批號" Then
                 ' The lot is shown with a tab and then its full description.
-                e.Value = e.Value & Chr(9) & InventoryData.GetFullDescription(e.Value)
+                e.Value = e.Value & ControlChars.Tab & InventoryData.GetFullDescription(e.Value)
             ElseIf dgvDataList.Columns(e.ColumnIndex).Name = "異動人員" Then
                 e.Value = InventoryData.LookupMaterial(e.Value)
             ElseIf dgvDataList.Columns(e.ColumnIndex).Name = "入庫" OrElse dgvDataList.Columns(e.ColumnIndex).Name = "出庫" Then

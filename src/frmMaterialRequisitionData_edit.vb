@@ -145,7 +145,7 @@ Public Class frmMaterialRequisitionData_edit
 
     End Sub
     Private Sub _Control_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dtmVoucherDate.KeyPress, strOutTarget.KeyPress, strRelateEmployee.KeyPress
-        If CStr(e.KeyChar) = ChrW(13) Then
+        If CStr(e.KeyChar) = ChrW(Keys.Enter) Then
             'Enter
             SendKeys.Send("{TAB}")
             ' The date box is multiline, so without Handled the Enter would add a line break
@@ -163,7 +163,7 @@ Public Class frmMaterialRequisitionData_edit
     End Sub
 
     Private Sub strOutStockName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles strOutStockName.KeyPress
-        If CStr(e.KeyChar) = ChrW(13) Then
+        If CStr(e.KeyChar) = ChrW(Keys.Enter) Then
             'Enter
             Try
                 ' Enter on the stock field jumps straight to the product cell of the first grid

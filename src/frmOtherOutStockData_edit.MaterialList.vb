@@ -148,7 +148,7 @@ Partial Public Class frmOtherOutStockData_edit
             txtTotalRow.Text = VoucherService.BuildGridSummary(Me.dgvVoucherContent)
 
         Catch
-            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvVoucherContent_CellEndEdit", MessageBoxIcon.Exclamation, 1)
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvVoucherContent_CellEndEdit", MessageBoxIcon.Exclamation, True)
         End Try
     End Sub
 

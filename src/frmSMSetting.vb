@@ -346,7 +346,7 @@ Public Class frmSMSetting
     Private Sub txtTaxRate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTaxRate.KeyPress, txtCompanyName.KeyPress
         ' Both boxes are multiline. Marking Enter as handled stops it from adding a line break,
         ' and sending Tab moves focus to the next control.
-        If CStr(e.KeyChar) = Chr(13) Then
+        If CStr(e.KeyChar) = Chr(Keys.Enter) Then
             SendKeys.Send(vbTab)
             e.Handled = True
         End If

@@ -461,7 +461,7 @@ Public Class frmStockInOutDetail_filter
 
         ' Esc (27) clears the field. Home, then Shift+End, selects all the text and Del removes
         ' it. Handled stops the key from being processed further.
-        If e.KeyChar = Chr(27) Then
+        If e.KeyChar = Chr(Keys.Escape) Then
             SendKeys.Send("{Home}+{end}{DEL}")
             e.Handled = True
         End If

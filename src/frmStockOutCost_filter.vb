@@ -261,7 +261,7 @@ Public Class frmStockOutCost_filter
     ''' handled.
     ''' </summary>
     Private Sub txtMaterialID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaterialID.KeyPress, comboStockName.KeyPress
-        If e.KeyChar = Chr(27) Then
+        If e.KeyChar = Chr(Keys.Escape) Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If
