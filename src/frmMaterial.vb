@@ -122,7 +122,7 @@ Public Class frmMaterial
             ' The length test expects each level to add five characters. For example, a node Name
             ' of 5 characters pairs with a 物料代码 of 10.
             If SubNodes(ii)("上级id") <> CurrentNode.Name _
-                And SubNodes(ii)("物料代码").ToString.Length - 5 = CurrentNode.Name.ToString.Length Then
+                And SubNodes(ii)("物料代码").ToString.Length - 5 = CurrentNode.Name.Length Then
                 Dim addnode As New TreeNode
                 addnode.Name = SubNodes(ii)("id")
                 addnode.Text = SubNodes(ii)("物料名称")
@@ -286,7 +286,7 @@ Public Class frmMaterial
             Next
             ' The two names together may not exceed 45 characters, the same cap
             ' btnAddNextLevelTreeNode_Click puts on codes.
-            If dragNode.Name.ToString.Length + target.Name.ToString.Length > 45 Then
+            If dragNode.Name.Length + target.Name.Length > 45 Then
                 MessageBox.Show("物料结构过长，不能操作！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
@@ -310,7 +310,7 @@ Public Class frmMaterial
             For Each drow As DataRow In WarehouseData.InventoryData.MaterialTable.Rows
                 If InStr(drow("上级id"), dragNode.Name, CompareMethod.Text) = 1 Then
                     drow("上级id") = newMaterialCode & _
-                     Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").ToString.Length - dragNode.Name.ToString.Length))
+                     Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").ToString.Length - dragNode.Name.Length))
                     WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
                     WarehouseData.InventoryData.MaterialTable.AcceptChanges()
                 End If
@@ -414,7 +414,7 @@ Public Class frmMaterial
                 MessageBox.Show("请选择一个父节点，以便添加子节点", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            If treeMaterialType.SelectedNode.Name.ToString.Length > 45 Then
+            If treeMaterialType.SelectedNode.Name.Length > 45 Then
                 MessageBox.Show("不能再添加下级节点，物料代码总长不能超出45位", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If

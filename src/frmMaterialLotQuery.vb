@@ -231,7 +231,7 @@ Public Class frmMaterialLotQuery
         ds = InventoryData.MaterialTable.Select("父類別='" & iNode.Name & "'")
         For i As Integer = 0 To ds.Length - 1
             If ds(i)!材料類別代號 <> iNode.Name And _
-                ds(i)!材料類別代號.ToString.Length - 5 = iNode.Name.ToString.Length Then
+                ds(i)!材料類別代號.ToString.Length - 5 = iNode.Name.Length Then
                 Dim subNode As New System.Windows.Forms.TreeNode
                 With subNode
                     .Name = ds(i)!材料類別代號

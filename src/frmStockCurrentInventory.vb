@@ -181,7 +181,7 @@ Public Class frmStockCurrentInventory
         For i = 0 To FindDataRow_KeyID.Length - 1
             ' The only test for a child is that its MaLoai is exactly 5 characters longer than the
             ' parent's. For example, a 5-character parent takes every 10-character code.
-            If FindDataRow_KeyID(i).Item("MaLoai") <> ParentNode.Name And FindDataRow_KeyID(i).Item("MaLoai").ToString.Length - 5 = ParentNode.Name.ToString.Length Then
+            If FindDataRow_KeyID(i).Item("MaLoai") <> ParentNode.Name And FindDataRow_KeyID(i).Item("MaLoai").ToString.Length - 5 = ParentNode.Name.Length Then
                 Dim newTreeNode As TreeNode = New TreeNode
                 newTreeNode.Name = FindDataRow_KeyID(i).Item("MaLoai")
                 newTreeNode.Text = FindDataRow_KeyID(i).Item("Description")

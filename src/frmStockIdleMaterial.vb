@@ -135,7 +135,7 @@ Public Class frmStockIdleMaterial
         Dim temp() As DataRow = InventoryData.MaterialTable.Select("[ParentID] = '" & nodeParent.Name & "'")
         For i As Integer = 0 To temp.Length - 1
             If temp(i)("MaterialTypeID") <> nodeParent.Name And temp(i)("MaterialTypeID").ToString.Length - 5 = _
-                                           nodeParent.Name.ToString.Length Then
+                                           nodeParent.Name.Length Then
                 Dim nodeTemp As New TreeNode
                 nodeTemp.Name = temp(i)("MaterialTypeID")
                 nodeTemp.Text = temp(i)("MaterialTypeName")
