@@ -170,7 +170,7 @@ Partial Public Class frmAssembleDismountData_edit
     Private Sub HandleEnterKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
  dtmVoucherDate.KeyPress, strRelateEmployee.KeyPress, _
 strCheckPerson.KeyPress
-        ' Chr(13) is Enter. It is turned into Tab to move to the next field, and Handled stops the
+        ' ControlChars.Cr is Enter. It is turned into Tab to move to the next field, and Handled stops the
         ' key from reaching the control.
         If e.KeyChar = ControlChars.Cr Then
             System.Windows.Forms.SendKeys.Send("{Tab}")

@@ -22,7 +22,7 @@ Public Class frmMaterialRequisitionData_edit
 
 #Region " Private Variables "
     Dim mdtVoucher As DataTable
-    Private Const GSCREGEXPATTERN As String = "'" & Chr(34) ' 處理欄位內容 過濾掉特殊符號字元
+    Private Const GSCREGEXPATTERN As String = "'" & ControlChars.Quote ' 處理欄位內容 過濾掉特殊符號字元
     Private mdtMaterialList As DataTable
 
     Private mbs As New BindingSource

@@ -46,9 +46,9 @@ Partial Public Class frmOtherInStockData_edit
 
     Private _voucherTable As DataTable
     ''' <summary>
-    ''' Holds the single quote and the double quote (Chr(34)).
+    ''' Holds the single quote and the double quote (ControlChars.Quote).
     ''' </summary>
-    Private Const _quoteChars As String = "'" & Chr(34)
+    Private Const _quoteChars As String = "'" & ControlChars.Quote
     Private _materialTable As DataTable
     ''' <summary>
     ''' Field initializers run before the constructor body, so this BindingSource already exists

@@ -1,7 +1,7 @@
 Namespace EasyWareHouseManagement
 Public Class frmSMUserDataFile_new
 
-    Private Const FILTER_CHARACTER As String = "'" & Chr(34)
+    Private Const FILTER_CHARACTER As String = "'" & ControlChars.Quote
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click, labelCancel.Click
         Me.Close()

@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Namespace EasyWareHouseManagement
 Public Class frmSMUserPermission_new
 #Region "define"
-    Const Chr_Disply As String = "'" & Chr(34)
+    Const Chr_Disply As String = "'" & ControlChars.Quote
 #End Region
 
     Private Sub frmUserPermission_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -59,8 +59,8 @@ Public Class frmSMUserPermission_new
                 txtUserName.Focus()
                 Return False
             End If
-            If Global.Text.StringHelper.ContainsAnyChar(txtUserName.Text, Chr(34)) Then
-                MessageBox.Show("Not Allow Special char" & Chr(34) & "In", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            If Global.Text.StringHelper.ContainsAnyChar(txtUserName.Text, ControlChars.Quote) Then
+                MessageBox.Show("Not Allow Special char" & ControlChars.Quote & "In", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtUserName.Focus()
                 Return False
             End If
