@@ -12,7 +12,7 @@ PRAGMA application_id = 20140923;
 -- Users and permissions
 ------------------------------------------------------------------------------------------------
 
--- USER_LIST: frmSMLogin.vb, Security/FlagTable.vb (ReadFlag callers: frmSMNavigation.3/.4, frmDepartment, frmContact, frmStockInfo, frmPeriodList, frmMaterial*, frmGoodTransferData.3, Common/VoucherService and others)
+-- USER_LIST: frmSMLogin.vb, Security/FlagTable.vb (ReadFlag callers: frmSMNavigation.ListAndReportForms/.MoneyForms, frmDepartment, frmContact, frmStockInfo, frmPeriodList, frmMaterial*, frmGoodTransferData.Commands, Common/VoucherService and others)
 CREATE TABLE USER_LIST (
     -- The logged-in user's row is the snapshot that ReadFlag reads: every flag name that plain
     -- code passes to ReadFlag is one of the permission columns below.
@@ -491,7 +491,7 @@ CREATE TABLE Stock_Voucher (
     Voucher_Maker TEXT,
     Voucher_Poster TEXT,
     dataGridViewTextBoxColumn2 DATETIME,
-    -- Written by frmSellData_edit.4 (ExpandSaveAsNew, the edit save) under SellEditConstants' col_* names.
+    -- Written by frmSellData_edit.Update (ExpandSaveAsNew, the edit save) under SellEditConstants' col_* names.
     OutStockTypeName TEXT,
     CreateDateTime DATETIME
 );
@@ -505,7 +505,7 @@ CREATE TABLE Stock_Voucher_Detail (
     Quantity_Plan DOUBLE,
     Quantity_Imported DOUBLE,
     Note TEXT,
-    -- Written by frmSellData_edit.4 (ExpandSaveAsNew) under SellEditConstants' col_* names.
+    -- Written by frmSellData_edit.Update (ExpandSaveAsNew) under SellEditConstants' col_* names.
     Voucher_Date DATETIME,
     Voucher_Based_On_Customer TEXT,
     OutStockTypeName TEXT,
@@ -520,8 +520,8 @@ CREATE TABLE Stock_Voucher_Detail (
     CreateDateTime DATETIME
 );
 
--- frmSellData_edit.4 saves a line's material under the list's line name (Input_Item_Code); the list
--- (frmSellData.2) joins the line to its material by Item_Code.
+-- frmSellData_edit.Update saves a line's material under the list's line name (Input_Item_Code); the list
+-- (frmSellData.VoucherList) joins the line to its material by Item_Code.
 CREATE TRIGGER Stock_Voucher_Detail_item_code AFTER INSERT ON Stock_Voucher_Detail
 WHEN NEW.Item_Code IS NULL
 BEGIN
@@ -558,8 +558,8 @@ CREATE TABLE Customer_Data (
 
 -- tblStockVoucherMain: frmFinishGoodData.VoucherList.vb, frmFinishGoodData.Commands.vb, frmFinishGoodData_filter.vb, frmFinishGoodData_edit.Save.vb
 CREATE TABLE tblStockVoucherMain (
-    -- colSerial: list grid (frmFinishGoodData.3); STATUS ... RELATE: the filter's WHERE text;
-    -- voucherDate ... strOperateDate: written into the list rows by frmFinishGoodData_edit.4.
+    -- colSerial: list grid (frmFinishGoodData.Commands); STATUS ... RELATE: the filter's WHERE text;
+    -- voucherDate ... strOperateDate: written into the list rows by frmFinishGoodData_edit.Save.
     StockVoucherID TEXT PRIMARY KEY,
     InVoucherDate DATETIME,
     InVoucherIndex INT,
@@ -587,8 +587,8 @@ CREATE TABLE tblStockVoucherMain (
     strOperateDate DATETIME
 );
 
--- frmFinishGoodData_edit.4 saves a voucher under its own names (voucherDate ... strEmployee); the list
--- (frmFinishGoodData.2) shows and its filter selects the same voucher under theirs.
+-- frmFinishGoodData_edit.Save saves a voucher under its own names (voucherDate ... strEmployee); the list
+-- (frmFinishGoodData.VoucherList) shows and its filter selects the same voucher under theirs.
 CREATE TRIGGER tblStockVoucherMain_list_names AFTER INSERT ON tblStockVoucherMain
 WHEN NEW.voucherDate IS NOT NULL
 BEGIN
@@ -631,7 +631,7 @@ CREATE TABLE tblStockVoucherSub (
     totalPrice CURRENCY,
     matterRemark TEXT,
     strEmployee TEXT,
-    -- The line columns frmFinishGoodData_edit.6 names (its colVoucherSerial ... colVerify fields).
+    -- The line columns frmFinishGoodData_edit.MaterialList names (its colVoucherSerial ... colVerify fields).
     colVoucherSerial TEXT,
     colPONumber TEXT,
     colBuffalo TEXT,
@@ -647,7 +647,7 @@ CREATE TABLE tblStockVoucherSub (
     colQty_Over DOUBLE,
     colUnitPrice_Std CURRENCY,
     colVerify TEXT,
-    -- The other line columns that frmFinishGoodData_edit.4 saves.
+    -- The other line columns that frmFinishGoodData_edit.Save saves.
     voucherDate DATETIME,
     stockSpaceName TEXT,
     inOutQtyCode TEXT,
@@ -829,7 +829,7 @@ END;
 
 -- StockVoucher_13_VAT_OutStock_Main: frmMaterialRequisitionData.VoucherList/.Commands.vb, frmMaterialRequisitionData_edit.vb
 CREATE TABLE StockVoucher_13_VAT_OutStock_Main (
-    -- LaguTranNo: list grid (frmMaterialRequisitionData.3); strStockVoucherID ... dtmDateTime:
+    -- LaguTranNo: list grid (frmMaterialRequisitionData.Commands); strStockVoucherID ... dtmDateTime:
     -- written into the list rows by frmMaterialRequisitionData_edit.
     VoucherID TEXT PRIMARY KEY,
     MaterialRequisitionReceiptVoucherID TEXT,
@@ -883,7 +883,7 @@ CREATE TABLE StockVoucher_14_VAT_OutStock_Sub (
 );
 
 -- frmMaterialRequisitionData_edit saves a voucher under its own names (strStockVoucherID ...); the list
--- (frmMaterialRequisitionData.2) reads the same voucher under its names (VoucherID ...).
+-- (frmMaterialRequisitionData.VoucherList) reads the same voucher under its names (VoucherID ...).
 CREATE TRIGGER StockVoucher_13_VAT_OutStock_Main_list_names AFTER INSERT ON StockVoucher_13_VAT_OutStock_Main
 WHEN NEW.strStockVoucherID IS NOT NULL
 BEGIN
@@ -1488,27 +1488,27 @@ CREATE TABLE FIFOData (
 -- employee and poster (a posted voucher has a poster).
 ------------------------------------------------------------------------------------------------
 CREATE VIEW StockMovement AS
--- purchase in-stock (frmPurchaseData_edit.2)
+-- purchase in-stock (frmPurchaseData_edit.Save)
 SELECT 'PURCHASE' AS VoucherType, d.strStockVoucherID AS VoucherID, d.dtmQTDate AS VoucherDate,
     d.strInStockName AS StockName, d.QTNO AS MaterialID, d.ProductName AS MaterialName, d.Unit AS Unit,
     d.Quantity AS InQty, 0 AS OutQty, 0 AS Price, 0 AS Amount,
     m.strInSource AS InSource, '' AS OutTarget, m.strRelateEmployee AS Employee, m.VoucherPoster AS Poster
 FROM tb_StockVoucherDetail d LEFT JOIN tb_voucherMain m ON m.strStockVoucherID = d.strStockVoucherID
 UNION ALL
--- finished-goods in-stock (frmFinishGoodData_edit.4): inOutQtyCode tells the side
+-- finished-goods in-stock (frmFinishGoodData_edit.Save): inOutQtyCode tells the side
 SELECT 'FINISHGOOD', d.stockVoucherID, d.voucherDate, d.stockSpaceName, d.sparePartID, d.sparePartName, d.unitID,
     CASE WHEN d.inOutQtyCode = 'IN' THEN d.qty ELSE 0 END, CASE WHEN d.inOutQtyCode = 'IN' THEN 0 ELSE d.qty END,
     d.unitPrice, d.totalPrice, m.supplier, '', m.ResignEmployee, m.VoucherPoster
 FROM tblStockVoucherSub d LEFT JOIN tblStockVoucherMain m ON m.StockVoucherID = d.stockVoucherID
 UNION ALL
--- sell out-stock (frmSellData_edit.4; columns Constants/VoucherFormConstants.vb: the out-stock is
+-- sell out-stock (frmSellData_edit.Update; columns Constants/VoucherFormConstants.vb: the out-stock is
 -- Voucher_Based_On_Customer, the quantity Quantity_Plan)
 SELECT 'SELL', d.Voucher_ID, COALESCE(d.Voucher_Date, h.Voucher_Date), d.Voucher_Based_On_Customer,
     COALESCE(NULLIF(d.Input_Item_Code, ''), d.Item_Code), d.Input_Item_Name, d.Input_Item_Unit,
     0, d.Quantity_Plan, d.UnitPrice, d.TotalAmount, '', h.Voucher_Sell_Target, h.Voucher_Relate_Employee_Name, h.Voucher_Poster
 FROM Stock_Voucher_Detail d LEFT JOIN Stock_Voucher h ON h.Voucher_ID = d.Voucher_ID
 UNION ALL
--- other out-stock (frmOtherOutStockData_edit.4; columns Constants/OtherOutStockNames.vb)
+-- other out-stock (frmOtherOutStockData_edit.Save; columns Constants/OtherOutStockNames.vb)
 SELECT 'OTHEROUT', d.strStockVoucherID, d.dtmVoucherDate, d.strOutStockName, d.strStockCode, '', d.strOutUint,
     0, d.dblOutStockQuantity, d.dblWHTaxUnitPrice, d.dblOutStockQuantity * d.dblWHTaxUnitPrice,
     '', m.strOutTarget, m.strRelateEmployee, m.strVoucherPoster
@@ -1520,7 +1520,7 @@ SELECT 'MATERIALREQ', v.strStockVoucherID, v.dtmVoucherDate, v.strOutStockName, 
     v.intIn_Count, v.intOut_Count, v.curOutPrice, v.curOutTotalPrice, '', m.strOutTarget, m.strRelateEmployee, m.VoucherPoster
 FROM StockVoucher_14_VAT_OutStock_Sub v LEFT JOIN StockVoucher_13_VAT_OutStock_Main m ON m.strStockVoucherID = v.strStockVoucherID
 UNION ALL
--- goods transfer (frmGoodTransferData_edit.4): each line is written as 支出 from the out-stock and 收入 into the in-stock
+-- goods transfer (frmGoodTransferData_edit.Save): each line is written as 支出 from the out-stock and 收入 into the in-stock
 SELECT 'TRANSFER', b.voucherID, b.voucherDate, CASE WHEN b.transType = '收入' THEN b.inStockName ELSE b.outStockName END,
     b.goodID, b.goodName, b.unit,
     CASE WHEN b.transType = '收入' THEN b.quantity ELSE 0 END, CASE WHEN b.transType = '收入' THEN 0 ELSE b.quantity END,
@@ -1533,7 +1533,7 @@ SELECT 'INVENTORYPROFIT', s.stockVoucherID, s.accountVoucherID, s.inStockName, s
     s.stockCardQuantity, 0, s.stockCardPrice, s.subTotal, '', '', m.personA, m.strVoucherPoster
 FROM dataStockCardInfoSub s LEFT JOIN voucherMain m ON m.stockVoucherID = s.stockVoucherID
 UNION ALL
--- assemble / dismount (frmAssembleDismountData_edit.4): "before" lines leave the stock, "after" lines enter it
+-- assemble / dismount (frmAssembleDismountData_edit.VoucherGrids): "before" lines leave the stock, "after" lines enter it
 SELECT 'ASSEMBLE', c.strStockVoucherID, c.dtmVoucherDate, c.strStockName, c.strMaterialID, c.strMaterialName, c.strItemUnit,
     CASE WHEN c.strCustom01 = 'after' THEN c.monQuantity ELSE 0 END, CASE WHEN c.strCustom01 = 'after' THEN 0 ELSE c.monQuantity END,
     c.monItemPrice, c.monItemPrice * c.monQuantity, '', '', h.strRelateEmployee, NULL
