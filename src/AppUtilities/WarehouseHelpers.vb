@@ -275,8 +275,8 @@ Module WarehouseHelpers
             Dim dgv As DataGridView = CType(sender, DataGridView)
 
             If e.RowIndex = -1 Then 'Handle column header's painting, 
-                Dim g As Graphics = Graphics.FromHwnd(dgv.Handle) 'Create a graphic from the DataGridView
-                g.FillRectangle(New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.BackColor), e.CellBounds) 'Clear the header's cell
+                Using g As Graphics = Graphics.FromHwnd(dgv.Handle), backBrush As New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.BackColor), foreBrush As New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.ForeColor), gridPen As New Pen(dgv.GridColor) 'Create a graphic from the DataGridView
+                g.FillRectangle(backBrush, e.CellBounds) 'Clear the header's cell
 
                 Dim r As New Rectangle
                 r.X = e.CellBounds.X - 1
@@ -284,7 +284,7 @@ Module WarehouseHelpers
                 r.Width = e.CellBounds.Width
                 r.Height = e.CellBounds.Height - 1
 
-                g.DrawRectangle(New Pen(dgv.GridColor), r) 'Redraw the grid irregularly
+                g.DrawRectangle(gridPen, r) 'Redraw the grid irregularly
 
                 Dim sf As New StringFormat
                 sf.Alignment = StringAlignment.Center
@@ -292,30 +292,31 @@ Module WarehouseHelpers
                 ' Nothing compares equal to "" here, so columns with no Tag also take the
                 ' single-line branch.
                 If e.ColumnIndex >= 0 AndAlso dgv.Columns(e.ColumnIndex).Tag = "" Then
-                    Dim f As New Font(GetString(25598), 14, FontStyle.Regular, GraphicsUnit.Pixel, CType(0, Byte))
+                    Using f As New Font(GetString(25598), 14, FontStyle.Regular, GraphicsUnit.Pixel, CType(0, Byte))
                     r.Y = r.Y + 2
-                    g.DrawString(e.Value, f, New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.ForeColor), r, sf)
+                    g.DrawString(e.Value, f, foreBrush, r, sf)
+                    End Using
                 ElseIf e.ColumnIndex >= 0 AndAlso dgv.Columns(e.ColumnIndex).Tag <> "" Then '第二行
                     ' Starting at 9999 and -1 lets any matching visible column narrow the range.
-                    ' If none is visible, left stays above right and painting stops. Int16 limits
+                    ' If none is visible, right stays -1 and painting stops. Int16 limits
                     ' this to 32767 columns.
                     Dim iLeft As Int16 = 9999
                     Dim iRight As Int16 = -1
                     For Each col As DataGridViewColumn In dgv.Columns '查找匹配的多列, 判断并得到范围
                         If col.Tag = dgv.Columns(e.ColumnIndex).Tag AndAlso col.Visible = True Then
-                            If iLeft > col.Index Then iLeft = col.Index
-                            If iRight < col.Index Then iRight = col.Index
+                            If iLeft = 9999 OrElse dgv.Columns(iLeft).DisplayIndex > col.DisplayIndex Then iLeft = col.Index
+                            If iRight = -1 OrElse dgv.Columns(iRight).DisplayIndex < col.DisplayIndex Then iRight = col.Index
                         End If
                     Next
-                    If iLeft > iRight Then
+                    If iRight = -1 Then
                         e.Handled = True
                         Return
                     End If
 
                     ' The shared caption is drawn only when the rightmost visible member is
                     ' painted, because each member clears its own full bounds first and would
-                    ' otherwise wipe a caption drawn earlier. Group members are found by Index, so
-                    ' they should sit next to each other in Index order.
+                    ' otherwise wipe a caption drawn earlier. Group members are ordered by DisplayIndex, so
+                    ' they should sit next to each other on screen.
                     If iRight = e.ColumnIndex Then '该列是匹配多列的最后列, 绘制多列标题
                         r = New Rectangle
                         r.X = dgv.GetCellDisplayRectangle(iLeft, -1, True).Left '设置多列的左侧位置
@@ -326,12 +327,12 @@ Module WarehouseHelpers
                         r.Width = dgv.GetCellDisplayRectangle(iRight, -1, True).Left + dgv.Columns(iRight).Width - r.X - 1 '计算多列的宽度
                         r.Height = e.CellBounds.Height / 2 '设置高度为单行的一半
 
-                        g.FillRectangle(New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.BackColor), r)
+                        g.FillRectangle(backBrush, r)
                         ' The divider's y is r.Height and the caption's y is 2, both measured from
                         ' the grid's top, so this assumes the column header band starts at y 0.
-                        g.DrawLine(New Pen(dgv.GridColor), r.X, r.Height, r.X + r.Width, r.Height) '加横线
+                        g.DrawLine(gridPen, r.X, r.Height, r.X + r.Width, r.Height) '加横线
                         r.Y = 2 '设置y坐标值
-                        g.DrawString(dgv.Columns(e.ColumnIndex).Tag, dgv.ColumnHeadersDefaultCellStyle.Font, New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.ForeColor), r, sf)
+                        g.DrawString(dgv.Columns(e.ColumnIndex).Tag, dgv.ColumnHeadersDefaultCellStyle.Font, foreBrush, r, sf)
                     End If
 
                     r = New Rectangle '单列总会绘制
@@ -341,8 +342,9 @@ Module WarehouseHelpers
                     r.Y = e.CellBounds.Height / 2 + 2
                     r.Width = e.CellBounds.Width
                     r.Height = e.CellBounds.Height / 2 - 2
-                    g.DrawString(e.Value, dgv.ColumnHeadersDefaultCellStyle.Font, New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.ForeColor), r, sf)
+                    g.DrawString(e.Value, dgv.ColumnHeadersDefaultCellStyle.Font, foreBrush, r, sf)
                 End If
+                End Using
                 ' Marking the event handled keeps the default header painting from drawing over
                 ' the custom one.
                 e.Handled = True
@@ -805,7 +807,7 @@ Module WarehouseHelpers
                 If dgv.Columns(dr.Item(GetString(28360))).Tag = "" Then
                     StrTemp = ToColumnLetters(dr.Item(GetString(28400))) & iRow & GetString(28434) & ToColumnLetters(dr.Item(GetString(28440))) & (iRow + 1)
                     xlApp.ActiveSheet.Range(StrTemp).Merge() '合并单元格, 解决导出有IGNORE时的问题
-                ElseIf dgv.Columns(dr.Item(GetString(28514))).Tag = dgv.Columns(dgv.Columns(dr.Item(GetString(28578))).Index - 1).Tag Then
+                ElseIf dgv.Columns(dr.Item(GetString(28578))).Index > 0 AndAlso dgv.Columns(dr.Item(GetString(28514))).Tag = dgv.Columns(dgv.Columns(dr.Item(GetString(28578))).Index - 1).Tag Then
                     xlApp.ActiveSheet.Cells(iRow, dr.Item(GetString(28646))) = ""
                     StrTemp = ToColumnLetters(dr.Item(GetString(28680)) - 1) & iRow & GetString(28714) & ToColumnLetters(dr.Item(GetString(28720))) & iRow
                     xlApp.ActiveSheet.Range(StrTemp).Merge() '合并上下标题行中相同的单元格, 解决导出有IGNORE时的问题
