@@ -254,7 +254,7 @@ Module ConversionUtilities
             Dim nameApp As String = Reflection.Assembly.GetExecutingAssembly.Location.Replace(".vshost.", ".")
 
             For Each otherProcess As Process In Process.GetProcessesByName(currentProcess.ProcessName)
-                If otherProcess.Id <> currentProcess.Id AndAlso nameApp = currentProcess.MainModule.FileName Then
+                If otherProcess.Id <> currentProcess.Id AndAlso nameApp = otherProcess.MainModule.FileName.Replace(".vshost.", ".") Then
                     Return True
                 End If
             Next
