@@ -8,8 +8,8 @@ Module FileHelper
 
         sTemp = sPath.Replace(StringTable.GetString(8830), StringTable.GetString(8836))
         ' InStrRev is 1-based, so subtracting 1 gives the length before the last separator. With
-        ' no separator this becomes Substring(0, -1), which throws.
-        sTemp = sTemp.Substring(0, InStrRev(sTemp, StringTable.GetString(8842)) - 1)
+        ' no separator the result is an empty string.
+        sTemp = sTemp.Substring(0, Math.Max(0, InStrRev(sTemp, StringTable.GetString(8842)) - 1))
         Return sTemp
     End Function
     Public Function GetLastPathSegment(ByVal sPath As String) As String
@@ -57,14 +57,13 @@ Module FileHelper
         Return dir.Exists
     End Function
     Public Function ReadFileBytes(ByVal sPath As String) As Byte()
-        Dim stream As FileStream
+        Dim stream As FileStream = Nothing
         Dim bytes() As Byte
 
         Try
             stream = New FileStream(sPath, FileMode.Open, FileAccess.Read)
-            ' The VB bound is the upper index, so the array is one byte longer than the file and
-            ' its last byte stays zero.
-            bytes = New Byte(stream.Length) {}
+            ' The VB bound is the upper index, so it is the file length minus one.
+            bytes = New Byte(stream.Length - 1) {}
             stream.Read(bytes, 0, stream.Length)
             stream.Close()
 
@@ -75,15 +74,17 @@ Module FileHelper
 
             bytesError(0) = 0
             Return bytesError
+        Finally
+            If stream IsNot Nothing Then stream.Close()
         End Try
     End Function
 
     Public Function WriteFileBytes(ByVal sPath As String, ByVal pBytes() As Byte) As Boolean
         Dim stream As FileStream
         Try
-            ' File.Create replaces an existing file. An empty array gives a buffer size of 0,
-            ' which throws, so the result is False.
-            stream = File.Create(sPath, pBytes.Length)
+            ' File.Create replaces an existing file. The buffer size is at least 1, so an empty
+            ' array writes an empty file.
+            stream = File.Create(sPath, Math.Max(1, pBytes.Length))
             stream.Write(pBytes, 0, pBytes.Length)
             stream.Close()
 
