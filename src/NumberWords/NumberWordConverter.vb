@@ -13,7 +13,7 @@ Namespace NumberWords
                 amount = Trim(amount)
                 If amount = "" Then SpellAmountByDigits = "" : Exit Function
                 If IsNumeric(amount) = False Then SpellAmountByDigits = "" : Exit Function
-                If CDbl(amount) > CDbl(StringTable.GetString(7196)) Then SpellAmountByDigits = StringTable.GetString(7226) : Exit Function
+                If Math.Abs(CDbl(amount)) > CDbl(StringTable.GetString(7196)) Then SpellAmountByDigits = StringTable.GetString(7226) : Exit Function
                 ' Rounding to two places here means SpellByDigits only sees whole hundredths.
                 SpellAmountByDigits = CStr(SpellByDigits(CStr(Math.Round(Math.Abs(CDbl(amount)), 2))))
             Catch ex As Exception
@@ -357,7 +357,7 @@ Namespace NumberWords
                 amount = Trim(amount)
                 If amount = "" Then SpellAmountByGroups = "" : Exit Function
                 If IsNumeric(amount) = False Then SpellAmountByGroups = "" : Exit Function
-                If CDbl(amount) > CDbl(StringTable.GetString(8380)) Then SpellAmountByGroups = StringTable.GetString(8410) : Exit Function
+                If Math.Abs(CDbl(amount)) > CDbl(StringTable.GetString(8380)) Then SpellAmountByGroups = StringTable.GetString(8410) : Exit Function
                 SpellAmountByGroups = CStr(SpellByGroups(CStr(Math.Round(Math.Abs(CDbl(amount)), 2))))
             Catch ex As Exception
                 Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, StringTable.GetString(8448), MessageBoxIcon.Exclamation, False)
