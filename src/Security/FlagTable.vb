@@ -8,6 +8,7 @@ Module FlagTable
     snapshot = New DataTable
     ' Copied, so later edits to the caller's table don't change answers.
     snapshot = e.Copy()
+    Return True
   End Function
   Public Function ReadFlag(ByVal e As String) As Boolean
     Try
