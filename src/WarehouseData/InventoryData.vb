@@ -44,7 +44,7 @@ Module InventoryData
     Public Function ExistsInDatabase(ByVal code As String) As Boolean
         Try
             Dim sql = ""
-            sql = StringResources.StringTable.GetString(11886) & code & StringResources.StringTable.GetString(11998)
+            sql = StringResources.StringTable.GetString(11886) & code.Replace("'", "''") & StringResources.StringTable.GetString(11998)
             Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim table As DataTable = New DataTable
             adapter.Fill(table)
@@ -74,7 +74,7 @@ Module InventoryData
         End Try
     End Function
     Public Function GetCodeByName(ByVal name As String) As String
-        Dim query As String = StringResources.StringTable.GetString(12196) & name & StringResources.StringTable.GetString(12338)
+        Dim query As String = StringResources.StringTable.GetString(12196) & name.Replace("'", "''") & StringResources.StringTable.GetString(12338)
         Try
             Dim adapter As New OleDb.OleDbDataAdapter(query, AppInfo.AppConfig.GetConnection())
             Dim table As DataTable = New DataTable
@@ -234,8 +234,9 @@ Module InventoryData
         Try
             Dim result(0) As String
             result(0) = ""
-            Dim finder As New EasyWareHouseManagement.frmMaterial_find(result)
-            finder.ShowDialog(frm)
+            Using finder As New EasyWareHouseManagement.frmMaterial_find(result)
+                finder.ShowDialog(frm)
+            End Using
             Return result(0)
         Catch
             Return ""
