@@ -13,7 +13,7 @@ Public Class clsCalculator
     ''' </summary>
     Private Shared tblFuncPriority(,) As Object = {
         {"+", 0},      'cộng
-        {"-", 1},      'trừ
+        {"-", 0},      'trừ
         {"*", 1},      'nhân
         {"/", 1},      'Chia lấy phần thương
         {"%", 1},      'Chia lấy phần dư
@@ -76,6 +76,8 @@ Public Class clsCalculator
     End Sub
     ' Lấy độ ưu tiên của hàm trong mảng hàm 
     Private Shared Function GetFuncPriority(ByVal funcString As String) As Integer
+        ' Unary minus binds tighter than any operator but not than a function name.
+        If funcString = "NEGATIVE" Then Return MAX_LEVEL - 1
         For i As Integer = 0 To tblFuncPriority.GetLength(0) - 1
             If CStr(tblFuncPriority(i, 0)) = funcString Then
                 Return CInt(tblFuncPriority(i, 1))
@@ -135,12 +137,13 @@ Public Class clsCalculator
             Return New Decimal(0) {value}
         End If
         If GetFuncPriority(strParameter) <> MAX_LEVEL Then ' là các phép toán tử 
-            ' An operator with empty text on its left is rejected here.
-            If strParameter <> "POWER" And strFunction = String.Empty Then ' nếu tìm được phép toán tử mà phía trước lại không có biểu thức thì sẽ có lỗi xảy ra
+            ' An operator other than "-" with empty text on its left is rejected here.
+            If strParameter <> "-" And strFunction = String.Empty Then ' nếu tìm được phép toán tử mà phía trước lại không có biểu thức thì sẽ có lỗi xảy ra
                 Throw New Exception("Error when expression """ & strExpression & """ - " & strParameter & " must have right parameter!")
             Else
                 If strParameter = "-" And strFunction = String.Empty Then 'Nếu là "-" thì ...bởi vì trước nó phần tử là số dương 
                     strParameter = "NEGATIVE"
+                    strFunction = "0"
                 End If
                 ' An operator with nothing on its right is rejected too.
                 If strInitialFunction = String.Empty Then
