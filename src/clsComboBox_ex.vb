@@ -21,7 +21,9 @@ Public Class clsComboBox_ex
                 ' Width - 1 and Height - 1 are needed because DrawRectangle with a pen covers one
                 ' extra pixel. On a 100 x 20 control the outline runs 0..99 and 0..19, so all four
                 ' edges stay inside the client area.
-                .DrawRectangle(New Pen(AppUtilities.WarehouseHelpers.PrimaryThemeColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                Using p As New Pen(AppUtilities.WarehouseHelpers.PrimaryThemeColor)
+                    .DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                End Using
             End With
             g.Dispose()
         End If
