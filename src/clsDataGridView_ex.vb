@@ -15,7 +15,9 @@ Public Class clsDataGridView_ex
             Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
 
             With g
-                .DrawRectangle(New Pen(AppUtilities.WarehouseHelpers.PrimaryThemeColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                Using p As New Pen(AppUtilities.WarehouseHelpers.PrimaryThemeColor)
+                    .DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                End Using
             End With
 
             g.Dispose()
@@ -138,7 +140,7 @@ Public Class clsDataGridView_ex
             Return MyBase.ProcessTabKey(keyData)
         ElseIf (keyData And Keys.KeyCode) = Keys.Escape Then
             RaiseEvent EscKeyDown()
-            Return MyBase.ProcessTabKey(keyData)
+            Return MyBase.ProcessEscapeKey(keyData)
         Else
             Return MyBase.ProcessDialogKey(keyData)
         End If
