@@ -11,7 +11,9 @@ Public Class clsTreeView_ex
         If m.Msg = 15 Then
             Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
             With g
-                .DrawRectangle(New Pen(AppUtilities.WarehouseHelpers.PrimaryThemeColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                Using p As New Pen(AppUtilities.WarehouseHelpers.PrimaryThemeColor)
+                    .DrawRectangle(p, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                End Using
             End With
             g.Dispose()
         End If
