@@ -38,61 +38,61 @@ Partial Public Class frmAssembleDismountData
 
         Try
             Dim oFileStream As New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(392864), System.IO.FileMode.Open)
-            _image1 = System.Drawing.Image.FromStream(oFileStream)
+            _image1 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(392922), System.IO.FileMode.Open)
-            _image2 = System.Drawing.Image.FromStream(oFileStream)
+            _image2 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(392980), System.IO.FileMode.Open)
-            _image3 = System.Drawing.Image.FromStream(oFileStream)
+            _image3 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393038), System.IO.FileMode.Open)
-            _image4 = System.Drawing.Image.FromStream(oFileStream)
+            _image4 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393096), System.IO.FileMode.Open)
-            _image5 = System.Drawing.Image.FromStream(oFileStream)
+            _image5 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393154), System.IO.FileMode.Open)
-            _image6 = System.Drawing.Image.FromStream(oFileStream)
+            _image6 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393212), System.IO.FileMode.Open)
-            _image7 = System.Drawing.Image.FromStream(oFileStream)
+            _image7 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393270), System.IO.FileMode.Open)
-            _image8 = System.Drawing.Image.FromStream(oFileStream)
+            _image8 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393328), System.IO.FileMode.Open)
-            _image9 = System.Drawing.Image.FromStream(oFileStream)
+            _image9 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393386), System.IO.FileMode.Open)
-            _image10 = System.Drawing.Image.FromStream(oFileStream)
+            _image10 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393446), System.IO.FileMode.Open)
-            _image11 = System.Drawing.Image.FromStream(oFileStream)
+            _image11 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
             oFileStream = New System.IO.FileStream(Application.StartupPath & StringResources.StringTable.GetString(393506), System.IO.FileMode.Open)
-            _image12 = System.Drawing.Image.FromStream(oFileStream)
+            _image12 = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(oFileStream))
 
             oFileStream.Close()
 
@@ -168,11 +168,11 @@ Partial Public Class frmAssembleDismountData
 
         Try
 
-            Dim rowArray() As DataRow = mDT_voucherMain.Select(StringResources.StringTable.GetString(394722) & strVoucherID & StringResources.StringTable.GetString(394764))
+            Dim rowArray() As DataRow = mDT_voucherMain.Select(StringResources.StringTable.GetString(394722) & Replace(strVoucherID, "'", "''") & StringResources.StringTable.GetString(394764))
             If rowArray.Length <> 1 Then Exit Sub
 
             strStockVoucherID.Text = CStr(rowArray(0).Item(StringResources.StringTable.GetString(394770)))
-            dtmVoucherDate.Text = CStr(rowArray(0).Item(StringResources.StringTable.GetString(394808)))
+            dtmVoucherDate.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(rowArray(0).Item(StringResources.StringTable.GetString(394808)))
             strStockName.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(rowArray(0).Item(StringResources.StringTable.GetString(394840)))
             strRelateEmployee.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(rowArray(0).Item(StringResources.StringTable.GetString(394872)))
             strCheckPerson.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(rowArray(0).Item(StringResources.StringTable.GetString(394910)))
