@@ -57,9 +57,11 @@ Partial Public Class frmAssembleDismountData
             End If
 
         Catch ex As Exception
-            ' A query error is only logged. Execution carries on into the Excel steps with
-            ' whatever tblData holds.
+            ' A query error is logged, the user is warned, and the method ends before Excel is
+            ' opened.
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Name & StringTable.GetString(401160), MessageBoxIcon.Exclamation, False)
+            MessageBox.Show(ex.Message, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         End Try
 
         Try
