@@ -195,8 +195,9 @@ strCheckPerson.KeyPress
     End Sub
     Private Sub HandleDateButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputDate.Click
 
-        Dim fDate As New frmSMInputDate(Me.dtmVoucherDate)
-        fDate.ShowDialog(Me)
+        Using fDate As New frmSMInputDate(Me.dtmVoucherDate)
+            fDate.ShowDialog(Me)
+        End Using
         ' Focus goes back to the header after the dialog. The explicit call hides the pickers even
         ' when focus does not change.
         Me.strStockName.Focus()
