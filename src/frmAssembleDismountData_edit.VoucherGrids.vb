@@ -204,10 +204,10 @@ Partial Public Class frmAssembleDismountData_edit
 
     End Sub
 
-    Private Sub SetBeforeSide(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent_after.GotFocus
+    Private Sub SetBeforeSide(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent_before.GotFocus
         _activeGridName = "dgvVoucherContent_before"
-        Me.btnFindMaterialID_before.Visible = False
-        Me.dgvMaterialList_before.Visible = False
+        Me.btnFindMaterialID_after.Visible = False
+        Me.dgvMaterialList_after.Visible = False
     End Sub
 
     Private WithEvents mdgvTextBox_before As DataGridViewTextBoxEditingControl
@@ -218,10 +218,10 @@ Partial Public Class frmAssembleDismountData_edit
             RemoveHandler mdgvTextBox_before.KeyDown, AddressOf OnEditingKeyDown
         Catch : End Try
     End Sub
-    Private Sub SetAfterSide(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent_before.GotFocus
+    Private Sub SetAfterSide(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvVoucherContent_after.GotFocus
         _activeGridName = "dgvVoucherContent_after"
-        Me.btnFindMaterialID_after.Visible = False
-        Me.dgvMaterialList_after.Visible = False
+        Me.btnFindMaterialID_before.Visible = False
+        Me.dgvMaterialList_before.Visible = False
     End Sub
 
 
