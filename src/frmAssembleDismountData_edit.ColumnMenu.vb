@@ -33,10 +33,10 @@ Partial Public Class frmAssembleDismountData_edit
     Private Sub OnVoucherGridScroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles dgvVoucherContent_before.Scroll
         Try
             ' Places the picker button over the current row, with its right edge on the right edge
-            ' of the material name cell. For example, a cell left of 200, grid left of 10, column
+            ' of the material ID cell. For example, a cell left of 200, grid left of 10, column
             ' width of 150 and button width of 20 give a left of 340.
-            btnFindMaterialID_before.Top = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns(colMaterialID_before).Index, dgvVoucherContent_before.CurrentRow.Index, True).Top + dgvVoucherContent_before.Top
-            btnFindMaterialID_before.Left = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns(colMaterialName_before).Index, dgvVoucherContent_before.CurrentRow.Index, True).Left + dgvVoucherContent_before.Left + dgvVoucherContent_before.Columns(colMaterialName_before).Width - btnFindMaterialID_before.Width
+            btnFindMaterialID_before.Top = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns(colMaterialName_before).Index, dgvVoucherContent_before.CurrentRow.Index, True).Top + dgvVoucherContent_before.Top
+            btnFindMaterialID_before.Left = dgvVoucherContent_before.GetCellDisplayRectangle(dgvVoucherContent_before.Columns(colMaterialID_before).Index, dgvVoucherContent_before.CurrentRow.Index, True).Left + dgvVoucherContent_before.Left + dgvVoucherContent_before.Columns(colMaterialID_before).Width - btnFindMaterialID_before.Width
             btnFindMaterialID_before.Refresh()
             ' Hides the button once the row scrolls under the column header or past the bottom of
             ' the grid.
