@@ -60,6 +60,11 @@ Public Class frmContact
     End Sub
 
     Private Sub dgvDBList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDBList.CellDoubleClick
+        If Not FlagTable.ReadFlag("fContact_edit") Then
+            Call MessageBox.Show("You do not have permission for this operation.", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return
+        End If
+
         mOperation = "Edit"
         Dim frm As New frmContact_edit
         frm.ShowDialog(Me)
@@ -144,9 +149,11 @@ Public Class frmContact
             ContactRefresher.ContactTable.AcceptChanges()
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnDelete_Click:", MessageBoxIcon.Error, False)
+            ContactRefresher.ContactTable.RejectChanges()
+            Return
         End Try
 
-        ' Written even when the delete failed and the Catch logged the error.
+        ' Written only after the delete reached the database.
         DatabaseHelper.InsertRecord("Contact " + Contact_ID + " Deleted!")
     End Sub
 
@@ -211,7 +218,7 @@ Public Class frmContact
     End Sub
 
     Private Sub dgvDBList_DataError(sender As Object, e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDBList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvDBList_DataError:", MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".dgvDBList_DataError:", MessageBoxIcon.Exclamation, True)
         ' The error is logged here instead of being raised by the grid.
         e.Cancel = True
     End Sub
