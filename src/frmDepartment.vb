@@ -50,6 +50,10 @@ Public Class frmDepartment
     End Sub
 
     Private Sub dgvDBList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDBList.CellDoubleClick
+        If Not FlagTable.ReadFlag("fDepartment_edit") Then
+            MessageBox.Show(My.Resources.Language.Message_You_do_not_allow_to_edit, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         mOperation = "EDIT"
         Dim obj As New frmDepartment_edit
         obj.ShowDialog(Me)
@@ -185,7 +189,7 @@ Public Class frmDepartment
     End Sub
 
     Private Sub dgvDBList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDBList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ": dgvDBList_DataError", MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ": dgvDBList_DataError", MessageBoxIcon.Exclamation, True)
         ' Cancelling stops the grid from raising its default error dialog after logging.
         e.Cancel = True
     End Sub
