@@ -35,11 +35,11 @@ Public Class frmDepartment_edit
                 ' unchanged in EDIT mode.
                 strDepartmentName.ReadOnly = True : strDepartmentName.TabStop = False
                 strDepartmentName.Text = DROW.Cells("strDepartmentName").Value
-                strLocation.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strLocation").Value, "")
-                strResponsiblePerson.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strResponsiblePerson").Value, "")
-                strPhone.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strPhone").Value, "")
-                strRemark.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strRemark").Value, "")
-                dtmRecordSetupTime.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("dtmRecordSetupTime").Value, "")
+                strLocation.Text = Convert.ToString(DROW.Cells("strLocation").Value)
+                strResponsiblePerson.Text = Convert.ToString(DROW.Cells("strResponsiblePerson").Value)
+                strPhone.Text = Convert.ToString(DROW.Cells("strPhone").Value)
+                strRemark.Text = Convert.ToString(DROW.Cells("strRemark").Value)
+                dtmRecordSetupTime.Text = Convert.ToString(DROW.Cells("dtmRecordSetupTime").Value)
                 strLocation.Focus()
                 Me.Text = "HIỆU CHỈNH BỘ PHẬN"
             Case "VIEW"
