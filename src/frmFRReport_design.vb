@@ -10,6 +10,7 @@ Namespace EasyWareHouseManagement
 ''' </summary>
 Public Class frmFRReport_design
     Dim strTemplateName As String
+    Dim blnReportLoaded As Boolean = False
     ''' <summary>
     ''' The layout that frmFRReport_preview writes out before it opens this designer
     ''' (Resource\_TEMP_CRP_&lt;name&gt;.frx); the designer opens it.
@@ -33,7 +34,7 @@ Public Class frmFRReport_design
             Case DialogResult.Yes
                 ' Saved where frmFRReport_preview reads the designed format when this dialog closes.
                 Dim strPath As String = Application.StartupPath & "\Resource\ReportFormat\" & strTemplateName & ".txt"
-                DesignerControl1.Report.Save(strPath)
+                If blnReportLoaded Then DesignerControl1.Report.Save(strPath)
             Case DialogResult.No
             Case DialogResult.Cancel
                 ' Cancel keeps the form open; No closes it without saving.
@@ -101,6 +102,7 @@ Public Class frmFRReport_design
             report.ReportInfo.Name = ""
             'Đặt báo cáo vào trình thiết kế
             DesignerControl1.Report = report
+            blnReportLoaded = True
 
         Catch
             Call Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, " " & Err.Description, Me.Name & "", MessageBoxIcon.Error, False)
