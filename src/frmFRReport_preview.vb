@@ -23,6 +23,11 @@ Public Class frmFRReport_preview
     ''' </summary>
     Private strQueryName As String
 
+    ''' <summary>
+    ''' Report currently shown in the preview control.
+    ''' </summary>
+    Private objPreviewReport As FastReport.Report
+
 #End Region
 
 #Region "Screen Close & Load Event"
@@ -72,6 +77,7 @@ Public Class frmFRReport_preview
 
         dlg = New frmFRReport_design(strQueryName)
         dlg.ShowDialog()
+        dlg.Dispose()
 
         Dim strFormatFile As String
         ' The design dialog's result is read from this per-report text file. If it is absent,
@@ -365,9 +371,8 @@ MyExit1:
 
         Dim strReportFormatFile As String
 
-        ' The temporary file is written in append mode below, so any earlier copy must be deleted
-        ' first. If the delete fails because the file is still open, the new metadata is added
-        ' after the old content.
+        ' Any earlier copy of the temporary file is deleted first. If the delete fails because the
+        ' file is still open, the write below replaces the old content rather than adding to it.
         strReportFormatFile = Application.StartupPath & "\Resource\_TEMP_CRP_" & strQueryName & ".frx"
 
         If FileHelper.FileExists(strReportFormatFile) Then
@@ -381,17 +386,16 @@ MyExit1:
         'Get the SQL String and MetaData
         Dim SQLMySQL As String, SQLMetaData As String
 
-        ' CStr throws on a database null, so an empty QueryMySQL or MetaData column stops the
-        ' method here, outside any Try.
-        SQLMySQL = CStr(objDT.Rows(0).Item("QueryMySQL"))
-        SQLMetaData = CStr(objDT.Rows(0).Item("MetaData"))
+        ' Convert.ToString turns a database null into an empty string, so an empty QueryMySQL or
+        ' MetaData column does not stop the method here, outside any Try.
+        SQLMySQL = Convert.ToString(objDT.Rows(0).Item("QueryMySQL"))
+        SQLMetaData = Convert.ToString(objDT.Rows(0).Item("MetaData"))
 
         'Create Format File Temporarily
 
         Try
-            ' The True argument appends rather than overwrites, which is why the delete above
-            ' comes first.
-            My.Computer.FileSystem.WriteAllText(strReportFormatFile, SQLMetaData, True)
+            ' The False argument overwrites rather than appends, so no earlier content remains.
+            My.Computer.FileSystem.WriteAllText(strReportFormatFile, SQLMetaData, False)
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, "Can not create temporary format file " & Err.Description, Me.Name & " ShowReport", MessageBoxIcon.Error, False)
         End Try
@@ -418,6 +422,8 @@ MyExit1:
             ' control instead of a separate window.
             objReport.Preview = PreviewControl1
             objReport.Show()
+            If objPreviewReport IsNot Nothing Then objPreviewReport.Dispose()
+            objPreviewReport = objReport
 
             '--------------------------------------
         Catch ex As Exception

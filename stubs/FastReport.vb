@@ -22,6 +22,8 @@ Public Enum PreviewButtons
 End Enum
 
 Public Class Report
+    Inherits Component
+
     Private document As XmlDocument
     Private ReadOnly reportDictionary As New Global.FastReport.Data.Dictionary(Me)
     Private ReadOnly info As New ReportInfo(Me)
