@@ -2,6 +2,7 @@ Imports FastReport
 Namespace EasyWareHouseManagement
 Public Class frmFRVoucher_design
     Dim mReportName As String
+    Dim mLoaded As Boolean
     '---------------------------------------------------------------------------------------------------
     Sub New(ByVal strReportName As String)
         InitializeComponent()
@@ -10,6 +11,7 @@ Public Class frmFRVoucher_design
     Private Sub frmFRVoucher_design_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancel keeps the designer open; Yes overwrites the template at the same path it was
         ' loaded from, which frmFRVoucher_preview wrote and reads back when this dialog closes.
+        If Not mLoaded Then Exit Sub
         Select Case MessageBox.Show("Do you want to save changes?", AppInfo.AppConfig.AppTitle, MessageBoxButtons.YesNoCancel)
             Case System.Windows.Forms.DialogResult.Yes
                 Me.DesignerControl1.Report.Save(Application.StartupPath & "\English\Report\" & mReportName & ".frx")
@@ -38,10 +40,10 @@ Public Class frmFRVoucher_design
             Me.Close()
             Exit Sub
         End If
-        Me.Text = CStr(mtblRpt.Rows(0)("Subject"))
+        Me.Text = Convert.ToString(mtblRpt.Rows(0)("Subject"))
         Dim cFile As String = Application.StartupPath & "\English\Report\" & mReportName & ".frx"
-        ' A missing template only warns; the load below then fails inside the Try and is just
-        ' logged.
+        ' A missing template only warns; the load below then fails inside the Try and is logged
+        ' and reported.
         If Not FileAndText.FileHelper.FileExists(cFile) Then
             MessageBox.Show("Report Formate not exists.Plzz Reinstall Software.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
@@ -57,8 +59,10 @@ Public Class frmFRVoucher_design
             rpt.RegisterData(mtblData, "TblDB")
             rpt.ReportInfo.Name = ""
             DesignerControl1.Report = rpt
+            mLoaded = True
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, "Designing Report Voucher Error : " & Err.Description, Me.Name & ".DesignReport", MessageBoxIcon.Error, False)
+            MessageBox.Show("Unable to load report design: " & ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
