@@ -41,40 +41,40 @@ Partial Public Class frmFinishGoodData
         End Try
         Try
             Dim fsIcon As New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_01, IO.FileMode.Open)
-            _buttonIcon1 = Image.FromStream(fsIcon)
+            _buttonIcon1 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_02, IO.FileMode.Open)
-            _buttonIcon2 = Image.FromStream(fsIcon)
+            _buttonIcon2 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_03, IO.FileMode.Open)
-            _buttonIcon3 = Image.FromStream(fsIcon)
+            _buttonIcon3 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_04, IO.FileMode.Open)
-            _buttonIcon4 = Image.FromStream(fsIcon)
+            _buttonIcon4 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_05, IO.FileMode.Open)
-            _buttonIcon5 = Image.FromStream(fsIcon)
+            _buttonIcon5 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_06, IO.FileMode.Open)
-            _buttonIcon6 = Image.FromStream(fsIcon)
+            _buttonIcon6 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_07, IO.FileMode.Open)
-            _buttonIcon7 = Image.FromStream(fsIcon)
+            _buttonIcon7 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_08, IO.FileMode.Open)
-            _buttonIcon8 = Image.FromStream(fsIcon)
+            _buttonIcon8 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_09, IO.FileMode.Open)
-            _buttonIcon9 = Image.FromStream(fsIcon)
+            _buttonIcon9 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_10, IO.FileMode.Open)
-            _buttonIcon10 = Image.FromStream(fsIcon)
+            _buttonIcon10 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_11, IO.FileMode.Open)
-            _buttonIcon11 = Image.FromStream(fsIcon)
+            _buttonIcon11 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
             fsIcon = New System.IO.FileStream(Application.StartupPath & My.Resources.resImageMonth_12, IO.FileMode.Open)
-            _buttonIcon12 = Image.FromStream(fsIcon)
+            _buttonIcon12 = New Bitmap(Image.FromStream(fsIcon))
             fsIcon.Close()
         Catch ex As Exception
         End Try
@@ -119,7 +119,7 @@ Partial Public Class frmFinishGoodData
     End Sub
 
     Private Sub OnVoucherListDataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvStockList_DataError", MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".dgvStockList_DataError", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 
@@ -135,8 +135,8 @@ Partial Public Class frmFinishGoodData
             drSelected = mDT_voucherMain.Select("StockVoucherID='" & strVoucherID & "'")
             If drSelected.Length <> 1 Then Exit Sub
 
-            strStockVoucherID.Text = drSelected(0)("StockVoucherID")
-            dtmVoucherDate.Text = drSelected(0)("InVoucherDate")
+            strStockVoucherID.Text = ConversionUtilities.ToStringOrEmpty(drSelected(0)("StockVoucherID"))
+            dtmVoucherDate.Text = ConversionUtilities.ToStringOrEmpty(drSelected(0)("InVoucherDate"))
             strInStockName.Text = ConversionUtilities.ToStringOrEmpty(drSelected(0)("InStockName"))
             strInSource.Text = ConversionUtilities.ToStringOrEmpty(drSelected(0)("InSource"))
             strRelateEmployee.Text = ConversionUtilities.ToStringOrEmpty(drSelected(0)("StaffName"))
@@ -210,8 +210,9 @@ Partial Public Class frmFinishGoodData
     End Function
 
     Private Sub OnFilterClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
-        Dim frmFilter As New frmFinishGoodData_filter
-        frmFilter.ShowDialog(Me)
+        Using frmFilter As New frmFinishGoodData_filter
+            frmFilter.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub OnVoucherContentCellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
