@@ -47,9 +47,11 @@ Partial Public Class frmFinishGoodData
                 Exit Sub
             End If
         Catch ex As Exception
-            ' Query errors are only logged. Execution goes on to start Excel with whatever tbExcel
-            ' holds.
+            ' Query errors are logged and shown to the user, and the export stops before Excel
+            ' is started.
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringTable.GetString(431832), MessageBoxIcon.Warning, False)
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         End Try
 
         Try
@@ -106,14 +108,13 @@ Partial Public Class frmFinishGoodData
                     MyExcel.ActiveSheet.Cells(k, 7) = .Rows(i).Item(StringTable.GetString(432804))
                     MyExcel.ActiveSheet.Cells(k, 8) = .Rows(i).Item(StringTable.GetString(432840))
                     MyExcel.ActiveSheet.Cells(k, 9) = .Rows(i).Item(StringTable.GetString(432888))
-                    ' CStr throws on a DBNull value, which ends the loop through the handler
-                    ' below.
-                    MyExcel.ActiveSheet.Cells(k, 10) = .Rows(i).Item(StringTable.GetString(432938)) & StringTable.GetString(432968) & WarehouseData.InventoryData.GetFullDescription(CStr(.Rows(i).Item(StringTable.GetString(432974))))
+                    ' Appending "" turns a DBNull value into an empty string before CStr.
+                    MyExcel.ActiveSheet.Cells(k, 10) = .Rows(i).Item(StringTable.GetString(432938)) & StringTable.GetString(432968) & WarehouseData.InventoryData.GetFullDescription(CStr(.Rows(i).Item(StringTable.GetString(432974)) & ""))
                     MyExcel.ActiveSheet.Cells(k, 11) = .Rows(i).Item(StringTable.GetString(433018))
                     MyExcel.ActiveSheet.Cells(k, 12) = .Rows(i).Item(StringTable.GetString(433058))
                     MyExcel.ActiveSheet.Cells(k, 13) = .Rows(i).Item(StringTable.GetString(433112))
-                    MyExcel.ActiveSheet.Cells(k, 17) = .Rows(i).Item(StringTable.GetString(433162))
-                    MyExcel.ActiveSheet.Cells(k, 18) = .Rows(i).Item(StringTable.GetString(433196))
+                    MyExcel.ActiveSheet.Cells(k, 14) = .Rows(i).Item(StringTable.GetString(433162))
+                    MyExcel.ActiveSheet.Cells(k, 15) = .Rows(i).Item(StringTable.GetString(433196))
                 End With
                 MyExcel.ActiveSheet.Cells(k, 1).Activate()
                 ' DoEvents lets the user close this form mid-export. Once the form is hidden, a
