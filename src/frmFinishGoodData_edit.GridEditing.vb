@@ -238,8 +238,10 @@ Skip:
                     row.AcceptChanges()
                 Next
             Else
-                For Each row In _materialTable.Rows
-                    row("UnsignedSearchString") = Global.Text.StringHelper.ComputeSimilarity(CStr(row("UnsignedSearchString")), NewString)
+                Dim sourceRows As DataRowCollection = WarehouseData.InventoryData.StockTable.Rows
+                For i As Integer = 0 To _materialTable.Rows.Count - 1
+                    row = _materialTable.Rows(i)
+                    row("UnsignedSearchString") = Global.Text.StringHelper.ComputeSimilarity(CStr(sourceRows(i)("UnsignedSearchString")), NewString)
                     row.AcceptChanges()
                 Next
             End If
