@@ -128,8 +128,8 @@ Partial Public Class frmFinishGoodData_edit
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "._dgvVoucherContent_CellEndEdit", MessageBoxIcon.Exclamation, False)
         End Try
         Try
-            If Not ConversionUtilities.IsNullOrEmptyValue(row.Cells.Item(Me.colItemNameVi.Name)) And Not row.IsNewRow Then
-                Dim mStrDesc As String = InventoryData.GetFullDescription(CType(ConversionUtilities.ToDecimalOrDefault(row.Cells.Item(Me.colItemNameVi.Name).Value, ""), String))
+            If Not ConversionUtilities.IsNullOrEmptyValue(row.Cells.Item(Me.colItemNameVi.Name).Value) And Not row.IsNewRow Then
+                Dim mStrDesc As String = InventoryData.GetFullDescription(CStr(row.Cells.Item(Me.colItemNameVi.Name).Value))
                 ' An empty lookup shows "Empty" rather than a blank, as the Catch below does for
                 ' any failure.
                 If mStrDesc.Length = 0 Then
@@ -284,6 +284,7 @@ Partial Public Class frmFinishGoodData_edit
                 If Me.dgvVoucherContent.NewRowIndex = 0 Then
                     Me._contentTable.Rows.InsertAt(Me._contentTable.NewRow, 0)
                     Me.dgvVoucherContent.Rows.Item(0).Cells.Item(Me.colItemCode.Name).Value = str
+                    Me.dgvVoucherContent.Rows.Item(0).Cells.Item(Me.colItemNameEn.Name).Value = InventoryData.GetFullDescription(str)
                     Me.dgvVoucherContent.CurrentCell = Me.dgvVoucherContent.Rows.Item(0).Cells.Item(Me.colItemCode.Name)
                 Else
                     Me.dgvVoucherContent.CurrentRow.Cells.Item(Me.colItemCode.Name).Value = str
