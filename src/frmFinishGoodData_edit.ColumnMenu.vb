@@ -6,19 +6,28 @@ Partial Public Class frmFinishGoodData_edit
     Inherits System.Windows.Forms.Form
 
     Private Sub ToggleColumnVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim thisToolStripMenuItem As ToolStripMenuItem = Nothing
+        Dim R() As DataRow = Nothing
         Try
-            Dim thisToolStripMenuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            Dim R() As DataRow = WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(449014) & thisToolStripMenuItem.Tag)
+            thisToolStripMenuItem = CType(sender, ToolStripMenuItem)
+            R = WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(449014) & thisToolStripMenuItem.Tag)
 
             ' The settings row is saved to the database before the grid changes, so if the save
             ' throws, the column keeps its old visibility. If no row matches the Tag filter, R(0)
-            ' throws, and the error is also caught silently.
+            ' throws; on any error the row change is rejected, the menu check restored and the error shown.
             R(0)(StringResources.StringTable.GetString(449032)) = thisToolStripMenuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
             R(0).AcceptChanges()
             ' The menu item's Name must equal the grid column's Name.
             dgvVoucherContent.Columns(thisToolStripMenuItem.Name).Visible = thisToolStripMenuItem.Checked
-        Catch
+        Catch ex As Exception
+            If R IsNot Nothing AndAlso R.Length > 0 Then R(0).RejectChanges()
+            If thisToolStripMenuItem IsNot Nothing Then
+                RemoveHandler thisToolStripMenuItem.CheckedChanged, AddressOf ToggleColumnVisibility
+                thisToolStripMenuItem.Checked = Not thisToolStripMenuItem.Checked
+                AddHandler thisToolStripMenuItem.CheckedChanged, AddressOf ToggleColumnVisibility
+            End If
+            MessageBox.Show(Me, ex.Message)
         End Try
     End Sub
 
@@ -47,8 +56,9 @@ Partial Public Class frmFinishGoodData_edit
     End Sub
 
     Private Sub ShowColumnSelector(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim frm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        frm.ShowDialog(Me)
+        Using frm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
