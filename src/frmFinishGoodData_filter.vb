@@ -67,8 +67,8 @@ Public Class frmFinishGoodData_filter
             Me.comboInStock.DisplayMember = "NAME"
             Me.comboInStock.ValueMember = "ID"
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
