@@ -37,6 +37,8 @@ Partial Public Class frmGoodTransferData
             End If
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringTable.GetString(462158), MessageBoxIcon.Exclamation, False)
+            MessageBox.Show(ex.Message, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         End Try
 
         Dim objXLApp As Excel.Application
