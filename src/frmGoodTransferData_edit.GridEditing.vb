@@ -58,6 +58,9 @@ Partial Public Class frmGoodTransferData_edit
             Me.dgvVoucherContent.Rows(iTargetRowIndex).Cells("ActualResidualQuantity").Value = Me.dgvVoucherContent.Rows(iUpTargetRow).Cells("ActualResidualQuantity").Value
             Me.dgvVoucherContent.Rows(iUpTargetRow).Cells("ActualResidualQuantity").Value = iValue
 
+            iValue = Me.dgvVoucherContent.Rows(iTargetRowIndex).Cells("Quantity").Value
+            Me.dgvVoucherContent.Rows(iTargetRowIndex).Cells("Quantity").Value = Me.dgvVoucherContent.Rows(iUpTargetRow).Cells("Quantity").Value
+            Me.dgvVoucherContent.Rows(iUpTargetRow).Cells("Quantity").Value = iValue
 
             iValue = Me.dgvVoucherContent.Rows(iTargetRowIndex).Cells("Notes").Value
             Me.dgvVoucherContent.Rows(iTargetRowIndex).Cells("Notes").Value = Me.dgvVoucherContent.Rows(iUpTargetRow).Cells("Notes").Value
