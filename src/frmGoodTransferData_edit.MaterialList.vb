@@ -112,11 +112,10 @@ Partial Public Class frmGoodTransferData_edit
 
         '---Cat khoang trong trong MaterialCode
         Try
-            If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(row1.Cells(StringResources.StringTable.GetString(479320))) = False And row1.IsNewRow = False Then
-                ' The code goes through a decimal conversion before the lookup, so the lookup uses
-                ' the numeric text form rather than the raw cell text; CStr of a decimal drops
-                ' leading zeros and spaces.
-                Dim s1 = WarehouseData.InventoryData.GetFullDescription(CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(row1.Cells(StringResources.StringTable.GetString(479354)).Value, "")))
+            If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(row1.Cells(StringResources.StringTable.GetString(479320)).Value) = False And row1.IsNewRow = False Then
+                ' The code is trimmed of surrounding spaces before the lookup, so the lookup uses
+                ' the cell text as entered, leading zeros included.
+                Dim s1 = WarehouseData.InventoryData.GetFullDescription(Trim(CStr(row1.Cells(StringResources.StringTable.GetString(479354)).Value)))
                 ' An empty description is replaced by a fixed text, so a code that is not found
                 ' never leaves the cell blank.
                 If s1.Length = 0 Then s1 = StringResources.StringTable.GetString(479384)
@@ -259,10 +258,11 @@ Partial Public Class frmGoodTransferData_edit
             ' An empty result from the picker means nothing was chosen, and the grid is left
             ' untouched.
             If s.Length <= 0 Then Exit Sub
-            ' In the empty-grid branch only the code cell of the inserted row is filled.
+            ' In the empty-grid branch the code and description cells of the inserted row are filled.
             If dgvVoucherContent.NewRowIndex = 0 Then
                 _voucherTable.Rows.InsertAt(_voucherTable.NewRow, 0)
                 dgvVoucherContent.Rows(0).Cells(StringResources.StringTable.GetString(480082)).Value = s
+                dgvVoucherContent.Rows(0).Cells(StringResources.StringTable.GetString(480168)).Value = WarehouseData.InventoryData.GetFullDescription(s)
                 dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(StringResources.StringTable.GetString(480112))
             Else
                 dgvVoucherContent.CurrentRow.Cells(StringResources.StringTable.GetString(480138)).Value = s
