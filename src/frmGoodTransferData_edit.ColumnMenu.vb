@@ -7,14 +7,17 @@ Partial Public Class frmGoodTransferData_edit
     Inherits Form
 
 #Region "Set properties for columns in dgvVoucherContent"
+    Private _isRevertingToggle As Boolean
+
     Private Sub OnColumnVisibilityToggled(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If _isRevertingToggle Then Return
+        Dim drSettings() As DataRow = Nothing
         Try
             'Get and set the column settings.
             Dim mnuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            Dim drSettings() As DataRow
 
             drSettings = WarehouseHelpers.MainDataTable.Select(StringTable.GetString(480970) & mnuItem.Tag)
-            ' With no matching settings row, this index throws and the empty Catch ignores the
+            ' With no matching settings row, this index throws and the Catch reverts the
             ' toggle.
             drSettings(0).Item(StringTable.GetString(480988)) = mnuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
@@ -24,6 +27,17 @@ Partial Public Class frmGoodTransferData_edit
             ' column as it was.
             Me.dgvVoucherContent.Columns(mnuItem.Name).Visible = mnuItem.Checked
         Catch ex As Exception
+            If drSettings IsNot Nothing AndAlso drSettings.Length > 0 Then drSettings(0).RejectChanges()
+            Dim revertItem As ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
+            If revertItem IsNot Nothing Then
+                _isRevertingToggle = True
+                Try
+                    revertItem.Checked = Not revertItem.Checked
+                Finally
+                    _isRevertingToggle = False
+                End Try
+            End If
+            MessageBox.Show(Me, ex.Message)
         End Try
     End Sub
 
@@ -53,8 +67,9 @@ Partial Public Class frmGoodTransferData_edit
     End Sub
 
     Private Sub ShowColumnSelector(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim frmColumnSelect As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        frmColumnSelect.ShowDialog(Me)
+        Using frmColumnSelect As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            frmColumnSelect.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
