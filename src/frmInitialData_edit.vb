@@ -715,6 +715,7 @@ Public Class frmInitialData_edit
                     r.AcceptChanges()
                 Next
             End If
+            mdgvBindingSource.Sort = mdgGrdColHeaderTextLOGICTOSEARCH & " DESC"
             ' The first list row becomes the selection that CellEndEdit and the arrow keys start
             ' from.
             dgvMaterialList.Rows(0).Selected = True
@@ -826,7 +827,7 @@ Public Class frmInitialData_edit
         End Try
 
         Try
-            If Not ConversionUtilities.IsNullOrEmptyValue(dgvr.Cells(strVoucherSub_4_MaterialID)) And Not dgvr.IsNewRow Then
+            If Not ConversionUtilities.IsNullOrEmptyValue(dgvr.Cells(strVoucherSub_4_MaterialID).Value) And Not dgvr.IsNewRow Then
                 ' Qty is reformatted through GetFullDescription. An empty result shows as "0", and
                 ' any failure puts "0.00" in the cell.
                 Dim strFormatedValue As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(dgvr.Cells(strVoucherSub_8_Qty).Value, "")))
