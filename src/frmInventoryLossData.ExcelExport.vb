@@ -46,8 +46,10 @@ Partial Public Class frmInventoryLossData
                 Exit Sub
             End If
         Catch ex As Exception
-            ' After logging, execution still goes on to the Excel step with whatever dtb holds.
+            ' After logging, the user is warned and the export stops before the Excel step.
             Call Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(515548), MessageBoxIcon.Warning, False)
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
         End Try
         Try
             ' If Excel cannot be created, the method stops here, before the waiting form is shown,
