@@ -128,7 +128,7 @@ Partial Class frmInventoryLossData_edit
         Me.Label4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Label4.AutoSize = True
         Me.Label4.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label4.Location = New System.Drawing.Point(4, 461)
+        Me.Label4.Location = New System.Drawing.Point(4, 435)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(35, 14)
         Me.Label4.TabIndex = 16
@@ -232,7 +232,7 @@ Partial Class frmInventoryLossData_edit
         Me.Label8.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Label8.AutoSize = True
         Me.Label8.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label8.Location = New System.Drawing.Point(5, 435)
+        Me.Label8.Location = New System.Drawing.Point(5, 461)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(49, 14)
         Me.Label8.TabIndex = 30
