@@ -19,6 +19,7 @@ Partial Public Class frmInventoryProfitData
         ' This is set before ShowDialog, which blocks until the edit form closes.
         mOperation = MODE_ADD_VOUCHER
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub DeleteVoucher_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteVoucher.Click
