@@ -53,9 +53,11 @@ Partial Public Class frmInventoryProfitData
                 Exit Sub
             End If
         Catch ex As Exception
-            ' The error is logged without a message box, and the method then goes on to start
-            ' Excel.
+            ' The error is logged and shown to the user, and the method exits before Excel is
+            ' started.
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ResourceStrings.StringTable.GetString(542222), MessageBoxIcon.Exclamation, False)
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         End Try
         Dim ObjExcel As Excel.Application
         Dim dem As Long
