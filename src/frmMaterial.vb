@@ -1,3 +1,5 @@
+Imports System.Collections.Generic
+
 Namespace EasyWareHouseManagement
 Public Class frmMaterial
 
@@ -5,6 +7,7 @@ Public Class frmMaterial
     Private mFlagTreeExpended As Boolean
     Private mCurrentMaterialNodeName As String
     Public mOperation As String ' 传递给子窗体的参数：New=新增、Edit=编辑、Info=查看
+    Private mPinYinCodes As New Dictionary(Of DataRow, Object)
 
 
     Private Sub frmMaterial_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -121,7 +124,7 @@ Public Class frmMaterial
         For ii As Integer = 0 To SubNodes.Length - 1
             ' The length test expects each level to add five characters. For example, a node Name
             ' of 5 characters pairs with a 物料代码 of 10.
-            If SubNodes(ii)("上级id") <> CurrentNode.Name _
+            If SubNodes(ii)("上级id") = CurrentNode.Name _
                 And SubNodes(ii)("物料代码").ToString.Length - 5 = CurrentNode.Name.Length Then
                 Dim addnode As New TreeNode
                 addnode.Name = SubNodes(ii)("id")
@@ -269,6 +272,7 @@ Public Class frmMaterial
             Dim clientPoint As Point = New Point(e.X, e.Y)
             Dim targetPoint As Point = tree.PointToClient(clientPoint) '转换为窗体坐标，以进行下一步的定位
             Dim target As TreeNode = CType(sender, TreeView).GetNodeAt(targetPoint) ' 获取此点TreeNode实例
+            If target Is Nothing Then Exit Sub
             Dim dragNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
             If target.Name = dragNode.Name Then Exit Sub '目的地与原位置相同，无需操作
             ' is_MoveableMaterialNode returns True when the target's name begins with the dragged
@@ -332,6 +336,7 @@ Public Class frmMaterial
             Dim targetPoint As Point = tree.PointToClient(clientPoint) '转换为窗体坐标，以进行下一步的定位
             '获取此点TreeNode实例
             Dim target As TreeNode = CType(sender, TreeView).GetNodeAt(targetPoint)
+            If target Is Nothing Then Exit Sub
             ' Materials cannot be filed directly under the root node.
             If target.Name = "0" Then
                 Exit Sub '不得改变代码为0的目录的内容
@@ -362,7 +367,8 @@ Public Class frmMaterial
         '将中间表也做更改
         drUpdate = WarehouseData.InventoryData.StockTable.Select("物料名称='" & v_materialname & "'")
         Try
-            drUpdate(0).Item("上级名称") = v_parentid
+            drUpdate(0).Item("上级id") = v_parentid
+            drUpdate(0).Item("上级名称") = Parentname
             drUpdate(0).AcceptChanges()
         Catch
             drUpdate(0).RejectChanges()
@@ -421,9 +427,8 @@ Public Class frmMaterial
             newCode = WarehouseData.InventoryData.GenerateNextCode(treeMaterialType.SelectedNode.Name)
             dr = WarehouseData.InventoryData.MaterialTable.NewRow
             dr("物料代码") = newCode
-            ' The placeholder begins with "ts--", the same prefix the move passes scan for as
-            ' their temporary marker.
-            dr("上级id") = "ts--new_node_title--"
+            ' The new row is filed under the selected node.
+            dr("上级id") = treeMaterialType.SelectedNode.Name
             WarehouseData.InventoryData.MaterialTable.Rows.Add(dr)
             WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
             WarehouseData.InventoryData.MaterialTable.AcceptChanges()
@@ -464,6 +469,7 @@ Public Class frmMaterial
             Logging.DatabaseHelper.InsertRecord("删除了物料资料：" & treeMaterialType.SelectedNode.Text)
             treeMaterialType.SelectedNode.Remove()
         Catch ex As Exception
+            Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & " 发生一个意外的错误，请与系统管理员联系", MessageBoxIcon.Exclamation, True)
             Try
                 ' On failure the in-memory deletions are undone, and the node stays in the tree.
                 WarehouseData.InventoryData.MaterialTable.RejectChanges()
@@ -508,7 +514,7 @@ Public Class frmMaterial
         For Each drow As DataRow In WarehouseData.InventoryData.MaterialTable.Rows
             If InStr(drow("上级id"), "ts--", CompareMethod.Text) = 1 Then
                 drow("上级id") = previousNode.Name & _
-                       Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").Length - 1))
+                       Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").Length - 4))
             End If
         Next
         WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
@@ -547,7 +553,7 @@ Public Class frmMaterial
         For Each drow As DataRow In WarehouseData.InventoryData.MaterialTable.Rows
             If InStr(drow("上级id"), "ts--", CompareMethod.Text) = 1 Then
                 drow("上级id") = nextNode.Name & _
-                       Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").Length - 1))
+                       Global.Text.StringHelper.TakeRight(drow("上级id"), (drow("上级id").Length - 4))
             End If
         Next
         WarehouseData.InventoryData.MaterialAdapter.Update(WarehouseData.InventoryData.MaterialTable)
@@ -613,7 +619,7 @@ Public Class frmMaterial
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvDBList)
         bindingsourceMaterial.DataSource = WarehouseData.InventoryData.StockTable
         bindingsourceMaterial.Filter = "上级id='" & treeMaterialType.SelectedNode.Name & "'"
-        bindingsourceMaterial.Sort = "物料名称 collate chinese_prc_ci_ai"
+        bindingsourceMaterial.Sort = "物料名称"
         dgvDBList.DataSource = bindingsourceMaterial
         AppUtilities.WarehouseHelpers.FormatGridColumns(Me, dgvDBList)
     End Function
@@ -764,7 +770,7 @@ Public Class frmMaterial
         ' 先进行分账录入表中的数据的删除
         Try  'Transcation事务处理
             conn = AppInfo.AppConfig.GetConnection()
-            ' Only the three deletes below share this transaction. The ledger cleanup after it
+            ' Only the four deletes below share this transaction. The ledger cleanup after it
             ' runs on separate connections and is not rolled back with it.
             trans = conn.BeginTransaction
         Catch
@@ -804,6 +810,10 @@ Public Class frmMaterial
             Next
             dAdptr.Update(dt_tmp)
             '
+            Dim delCmd As New OleDb.OleDbCommand("DELETE FROM materials WHERE id = ?", conn, trans)
+            delCmd.Parameters.AddWithValue("?", id)
+            delCmd.ExecuteNonQuery()
+            '
             trans.Commit()
             Logging.DatabaseHelper.InsertRecord("在删除物料资料：" & id & " 时，一并删除了所有相关的分账明细、库存余量记录，以及仓储记录")
         Catch
@@ -820,9 +830,9 @@ Public Class frmMaterial
         Try
             msg = ""
             For Each dRow In dt.Rows
-                ' Only codes whose count is 0 go into the IN list. A failed count returns 9999 and
-                ' keeps the code out.
-                If (CheckMaterialSubsidiaryLedger(dRow("分类账代码"))) = 0 Then
+                ' Only codes not used by ledger rows of other materials go into the IN list. A
+                ' failed count returns 9999 and keeps the code out.
+                If (CheckMaterialSubsidiaryLedger(dRow("分类账代码"))) = dt.Select("分类账代码='" & Replace(dRow("分类账代码").ToString, "'", "''") & "'").Length Then
                     msg = msg & "'" & Replace(dRow("分类账代码").ToString, "'", "''") & "',"
                 End If
             Next
@@ -905,10 +915,11 @@ Public Class frmMaterial
             ' Every row's 拼音码 is overwritten with the ComputeSimilarity result for the typed text,
             ' and the grid is then sorted by that column.
             If WarehouseData.InventoryData.StockTable.Rows.Count = 0 Then Exit Sub
-            If Me.txtPinYinFind.Text.Length <= 0 Then Exit Sub
+            If Me.txtPinYinFind.Text.Length <= 0 Then RestorePinYinCodes() : Exit Sub
             Dim drow As DataRow
             For Each drow In WarehouseData.InventoryData.StockTable.Rows
-                drow("拼音码") = Global.Text.StringHelper.ComputeSimilarity(drow("拼音码"), Me.txtPinYinFind.Text)
+                If Not mPinYinCodes.ContainsKey(drow) Then mPinYinCodes.Add(drow, drow("拼音码"))
+                drow("拼音码") = Global.Text.StringHelper.ComputeSimilarity(mPinYinCodes(drow), Me.txtPinYinFind.Text)
                 ' AcceptChanges keeps these overwrites from being seen as pending edits by an
                 ' adapter.
                 drow.AcceptChanges()
@@ -923,6 +934,15 @@ Public Class frmMaterial
         Catch
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & " 发生一个意外的错误，请与系统管理员联系", MessageBoxIcon.Exclamation, True)
         End Try
+    End Sub
+    Private Sub RestorePinYinCodes()
+        For Each kv As KeyValuePair(Of DataRow, Object) In mPinYinCodes
+            If kv.Key.RowState <> DataRowState.Deleted AndAlso kv.Key.RowState <> DataRowState.Detached Then
+                kv.Key("拼音码") = kv.Value
+                kv.Key.AcceptChanges()
+            End If
+        Next
+        mPinYinCodes.Clear()
     End Sub
     Private Sub frmMaterial_RefreshView(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd, Splitter1.SplitterMoved, dgvDBList.Scroll
         Me.Refresh()
