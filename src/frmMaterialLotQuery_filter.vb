@@ -164,6 +164,8 @@ Public Class frmMaterialLotQuery_filter
     Private Sub txtMaterialID_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMaterialID.TextChanged
         If txtMaterialID.Text.Length > 0 Then
             labelMaterialName.Text = InventoryData.GetFullDescription(txtMaterialID.Text)
+        Else
+            labelMaterialName.Text = ""
         End If
         setupLot()
     End Sub
