@@ -137,7 +137,7 @@ Public Class frmMaterialRequisitionCost_filter
 
             Dim rowData As DataRow
             For Each rowData In dtSource.Rows
-                If rowData.Item("StockYear") = CDate("2000") Then
+                If CInt(rowData.Item("StockYear")) = 2000 Then
                     row = dtStartDate.NewRow
                     row.Item("Date") = "最早"
                     dtStartDate.Rows.Add(row)
@@ -148,11 +148,11 @@ Public Class frmMaterialRequisitionCost_filter
 
                 Else
                     row = dtStartDate.NewRow
-                    row.Item("Date") = CDate(rowData.Item("StockYear")).ToString("yyyy年MM月组")
+                    row.Item("Date") = New Date(CInt(rowData.Item("StockYear")), CInt(rowData.Item("StockMonth")), 1).ToString("yyyy-MM-dd")
                     dtStartDate.Rows.Add(row)
 
                     row = dtEndDate.NewRow
-                    row.Item("Date") = DateHelper.GetEndOfMonth(CDate(rowData.Item("StockYear"))).ToString("yyyy年MM月组")
+                    row.Item("Date") = DateHelper.GetEndOfMonth(New Date(CInt(rowData.Item("StockYear")), CInt(rowData.Item("StockMonth")), 1)).ToString("yyyy-MM-dd")
                     dtEndDate.Rows.Add(row)
 
                 End If
@@ -268,10 +268,10 @@ Public Class frmMaterialRequisitionCost_filter
     End Sub
 
     Private Sub comboStockName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles comboStockName.KeyPress, txtMaterialID.KeyPress
-        ' Enter is turned into a PageDown keystroke. Marking it handled stops the multiline
+        ' Enter is turned into a Tab keystroke. Marking it handled stops the multiline
         ' material box from taking a line break.
         If e.KeyChar = Chr(Keys.Enter) Then
-            SendKeys.Send(Chr(Keys.PageDown))
+            SendKeys.Send("{TAB}")
             e.Handled = True
         End If
     End Sub
