@@ -71,7 +71,8 @@ Public Class frmMaterialRequisitionData_filter
             Me.comboOutStock.DataSource = _newtable
             Me.comboOutStock.DisplayMember = StringResources.StringTable.GetString(588808)
             Me.comboOutStock.ValueMember = StringResources.StringTable.GetString(588836)
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
     End Sub
@@ -162,11 +163,13 @@ Public Class frmMaterialRequisitionData_filter
         ' The date picker gets the text box itself and is shown modally with this form as owner.
         Dim loF_InputDate As New frmSMInputDate(CType(txtStartDate, Control))
         loF_InputDate.ShowDialog(Me)
+        loF_InputDate.Dispose()
     End Sub
 
     Private Sub btnInputEndDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputEndDate.Click
         Dim loF_InputDate As New frmSMInputDate(CType(txtEndDate, Control))
         loF_InputDate.ShowDialog(Me)
+        loF_InputDate.Dispose()
     End Sub
 
     ''' <summary>
