@@ -182,8 +182,9 @@ Partial Public Class frmMaterial_edit
     Private Sub btnFindMaterialType_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindMaterialType.Click
         ' The picker is handed the code text box itself. Any change it makes to that box raises
         ' TextChanged, which refreshes the type name.
-        Dim Criteria As New frmSMInputMaterialType(Me.intMaterialTypeCode)
-        Criteria.ShowDialog(Me)
+        Using Criteria As New frmSMInputMaterialType(Me.intMaterialTypeCode)
+            Criteria.ShowDialog(Me)
+        End Using
     End Sub
 End Class
 End Namespace
