@@ -55,6 +55,7 @@ Partial Public Class frmMaterial_edit
 
           Else
             WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(70286))
+            Try
 
             If InsertMaterial() = True Then
               '更新 Material Unit Table
@@ -110,7 +111,9 @@ Partial Public Class frmMaterial_edit
 
             End If
 
-            WarehouseHelpers.HideWaitingForm()
+            Finally
+              WarehouseHelpers.HideWaitingForm()
+            End Try
 
           End If
 
@@ -124,6 +127,7 @@ Partial Public Class frmMaterial_edit
 
           Else
             WarehouseHelpers.ShowWaitingForm(StringResources.StringTable.GetString(70344))
+            Try
 
             If UpdateMaterial() = True Then
               '更新 Material Unit Table
@@ -135,7 +139,9 @@ Partial Public Class frmMaterial_edit
 
             End If
 
-            WarehouseHelpers.HideWaitingForm()
+            Finally
+              WarehouseHelpers.HideWaitingForm()
+            End Try
 
           End If
 
