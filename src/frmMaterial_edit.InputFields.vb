@@ -134,10 +134,15 @@ Partial Public Class frmMaterial_edit
             If strPhotoPath.Text.Length > 0 AndAlso FileHelper.FileExists(strPhotoPath.Text) Then
                 ' If the file exists but cannot be loaded as an image, the exception is swallowed
                 ' and the previous image stays shown.
-                pictureMaterial.BackgroundImage = Image.FromFile(strPhotoPath.Text)
+                Dim newImage As Image = Image.FromFile(strPhotoPath.Text)
+                Dim oldImage As Image = pictureMaterial.BackgroundImage
+                pictureMaterial.BackgroundImage = newImage
                 pictureMaterial.BackgroundImageLayout = ImageLayout.Zoom
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Else
+                Dim oldImage As Image = pictureMaterial.BackgroundImage
                 pictureMaterial.BackgroundImage = Nothing
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         Catch
         End Try
