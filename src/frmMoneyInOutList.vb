@@ -148,14 +148,14 @@ Public Class frmMoneyInOutList
     Private Sub mnuItem_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim Mnu As System.Windows.Forms.ToolStripMenuItem = sender
-            Dim dr() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("[ColumnName] = '" & Mnu.Tag)
+            Dim dr() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("[ColumnName] = '" & Mnu.Tag & "'")
             ' The stored flag is written to the database before the grid column changes. Any
             ' failure is swallowed, leaving the column as it was.
             dr(0).Item("Visible") = Mnu.Checked
 
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             dr(0).AcceptChanges()
-            Me.dgvDataList.Columns(Mnu.Name).Visible = Mnu.Checked
+            Me.dgvDataList.Columns(CInt(Mnu.Name)).Visible = Mnu.Checked
         Catch
         End Try
     End Sub
@@ -178,7 +178,7 @@ Public Class frmMoneyInOutList
     End Sub
 
     Private Sub dgvDataList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        Call Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & " -> dgvDataList DataError", MessageBoxIcon.Exclamation, True)
+        Call Global.Diagnostics.ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & " -> dgvDataList DataError", MessageBoxIcon.Exclamation, True)
         ' Cancelling after logging stops the grid from raising its own error dialog.
         e.Cancel = True
     End Sub
