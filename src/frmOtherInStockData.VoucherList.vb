@@ -174,7 +174,7 @@ Partial Public Class frmOtherInStockData
         e As DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError,
                 dgvVoucherContent.DataError
         Diagnostics.ActivityLogger.WriteLogEntry(
-            Err.Number, Err.Description, Me.Name & "->dgvVouchers_DataError", MessageBoxIcon.Exclamation, True)
+            e.Exception.HResult, e.Exception.Message, Me.Name & "->dgvVouchers_DataError", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
     Private Sub HandleVoucherListRowEnter(
@@ -295,7 +295,7 @@ Partial Public Class frmOtherInStockData
         Try
             If e.ColumnIndex < 0 And e.RowIndex >= 0 Then
 
-                Select Case Month(CDate(dgvVoucherList.Rows(e.RowIndex).Cells("NVID").Value))
+                Select Case Month(CDate(dgvVoucherList.Rows(e.RowIndex).Cells("Format").Value))
                     Case 1
                         e.Graphics.DrawImage(_monthIcon01, New Point(3, e.CellBounds.Top + 6))
                     Case 2
