@@ -47,6 +47,7 @@ Partial Public Class frmOtherInStockData
          End If
       Catch
          Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(600040), MessageBoxIcon.Exclamation, False)
+         Exit Sub
       End Try
       ' Tao doi tuong Excel moi
       Try
@@ -105,8 +106,8 @@ Partial Public Class frmOtherInStockData
                xlsBook.ActiveSheet.Cells(rowNumber, 7) = .Rows(i).Item(StringResources.StringTable.GetString(601088))
                xlsBook.ActiveSheet.Cells(rowNumber, 8) = .Rows(i).Item(StringResources.StringTable.GetString(601124))
                xlsBook.ActiveSheet.Cells(rowNumber, 9) = .Rows(i).Item(StringResources.StringTable.GetString(601172))
-               ' CStr throws on a DBNull value, which ends the loop through the Catch below.
-               xlsBook.ActiveSheet.Cells(rowNumber, 10) = .Rows(i).Item(StringResources.StringTable.GetString(601222)) & StringResources.StringTable.GetString(601252) & WarehouseData.InventoryData.GetFullDescription(CStr(.Rows(i).Item(StringResources.StringTable.GetString(601258))))
+               ' Convert.ToString turns a DBNull value into an empty string.
+               xlsBook.ActiveSheet.Cells(rowNumber, 10) = .Rows(i).Item(StringResources.StringTable.GetString(601222)) & StringResources.StringTable.GetString(601252) & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(.Rows(i).Item(StringResources.StringTable.GetString(601258))))
                xlsBook.ActiveSheet.Cells(rowNumber, 11) = .Rows(i).Item(StringResources.StringTable.GetString(601302))
                xlsBook.ActiveSheet.Cells(rowNumber, 12) = .Rows(i).Item(StringResources.StringTable.GetString(601342))
                xlsBook.ActiveSheet.Cells(rowNumber, 13) = .Rows(i).Item(StringResources.StringTable.GetString(601396))
