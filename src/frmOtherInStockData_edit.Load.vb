@@ -227,7 +227,7 @@ Partial Public Class frmOtherInStockData_edit
                 strStockVoucherID.Focus()
                 Return False
             End If
-            If Global.Text.StringHelper.ContainsAnyChar(strStockVoucherID.Text, "MaindataStockInOthers") = True Then
+            If AppUtilities.WarehouseHelpers.OtherInStockDataForm.mOperation = "开始添加" AndAlso Common.VoucherService.RecordExists(strStockVoucherID.Text) = True Then
                 MessageBox.Show("单号已存在，请分配一个新单号！", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 strStockVoucherID.Focus()
                 Return False
