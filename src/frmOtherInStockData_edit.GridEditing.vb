@@ -167,7 +167,7 @@ Partial Public Class frmOtherInStockData_edit
                     _materialListTable = WarehouseData.InventoryData.StockTable.Copy
                     _materialBindingSource.DataSource = _materialListTable
                     dgvMaterialList.DataSource = _materialBindingSource
-                    _materialBindingSource.Sort = "MaterialName Asc"
+                    _materialBindingSource.Sort = "SearchField Desc, MaterialName Asc"
                     Dim dataGridviewOwner As DataGridView = dgvOwner
                     ' Cell rectangles are relative to the grid, so adding the grid's Left and Top
                     ' puts the pop-up in the coordinates of the grid's parent. This assumes both
