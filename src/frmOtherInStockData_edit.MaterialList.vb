@@ -91,7 +91,7 @@ Partial Public Class frmOtherInStockData_edit
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvVoucherContent_CellEndEdit", MessageBoxIcon.Exclamation, False)
         End Try
         Try
-            If Not ConversionUtilities.IsNullOrEmptyValue(dgvRowEdit.Cells(cstrMaterialName)) And Not dgvRowEdit.IsNewRow Then
+            If Not ConversionUtilities.IsNullOrEmptyValue(dgvRowEdit.Cells(cstrMaterialClassName).Value) And Not dgvRowEdit.IsNewRow Then
                 Dim strBuf As String = InventoryData.GetFullDescription(ConversionUtilities.ToDecimalOrDefault(dgvRowEdit.Cells(cstrMaterialClassName).Value, ""))
                 If strBuf.Length = 0 Then strBuf = ""
                 dgvRowEdit.Cells(cstrMaterialName).Value = strBuf
@@ -118,7 +118,7 @@ Partial Public Class frmOtherInStockData_edit
             ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(cstrVATValue).Index Then
                 ' Editing VAT rebuilds real value from money and rate at 6 places, then money from
                 ' real value at 2 places.
-                dgvRowEdit.Cells(cstrRealValue).Value = System.Math.Round((dgvRowEdit.Cells(cstrMoney).Value * ((dgvRowEdit.Cells(cstrTaxRate).Value / 100) + 1)), 6)
+                dgvRowEdit.Cells(cstrRealValue).Value = System.Math.Round((dgvRowEdit.Cells(cstrMoney).Value / ((dgvRowEdit.Cells(cstrTaxRate).Value / 100) + 1)), 6)
                 dgvRowEdit.Cells(cstrMoney).Value = System.Math.Round((dgvRowEdit.Cells(cstrRealValue).Value * ((dgvRowEdit.Cells(cstrTaxRate).Value / 100) + 1)), 2)
             End If
         Catch
@@ -261,9 +261,9 @@ Partial Public Class frmOtherInStockData_edit
     End Sub
     Private Sub RepositionFindButton(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles dgvVoucherContent.Scroll
         Try
-            ' While scrolling, the button follows the current row's material code column.
-            btnFindMaterialID.Top = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialCode).Index, dgvVoucherContent.CurrentRow.Index, True).Top + dgvVoucherContent.Top
-            btnFindMaterialID.Left = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialCode).Index, dgvVoucherContent.CurrentRow.Index, True).Left + dgvVoucherContent.Left + dgvVoucherContent.Columns(cstrMaterialCode).Width - btnFindMaterialID.Width - 1
+            ' While scrolling, the button follows the current row's material name column.
+            btnFindMaterialID.Top = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialName).Index, dgvVoucherContent.CurrentRow.Index, True).Top + dgvVoucherContent.Top
+            btnFindMaterialID.Left = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialName).Index, dgvVoucherContent.CurrentRow.Index, True).Left + dgvVoucherContent.Left + dgvVoucherContent.Columns(cstrMaterialName).Width - btnFindMaterialID.Width - 1
             btnFindMaterialID.Refresh()
             ' The button is hidden once it moves above the header band or past the grid's bottom
             ' edge.
