@@ -64,7 +64,8 @@ Partial Public Class frmOtherInStockData_edit
             drSettings(0).AcceptChanges()
             ' The menu item's Name came from Column, so it must match a column name in this grid.
             dgvVoucherContent.Columns(mContextMenu.Name).Visible = mContextMenu.Checked
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
