@@ -28,41 +28,41 @@ Partial Public Class frmOtherOutStockData
 
 
             Dim stream As New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621042), FileMode.Open)
-            _toolbarImage1 = Image.FromStream(stream)
+            _toolbarImage1 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621100), FileMode.Open)
-            _toolbarImage2 = Image.FromStream(stream)
+            _toolbarImage2 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621158), FileMode.Open)
-            _toolbarImage3 = Image.FromStream(stream)
+            _toolbarImage3 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621216), FileMode.Open)
-            _toolbarImage4 = Image.FromStream(stream)
+            _toolbarImage4 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621274), FileMode.Open)
-            _toolbarImage5 = Image.FromStream(stream)
+            _toolbarImage5 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621332), FileMode.Open)
-            _toolbarImage6 = Image.FromStream(stream)
+            _toolbarImage6 = New Bitmap(Image.FromStream(stream))
             stream.Close()
 
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621390), FileMode.Open)
-            _toolbarImage7 = Image.FromStream(stream)
+            _toolbarImage7 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621448), FileMode.Open)
-            _toolbarImage8 = Image.FromStream(stream)
+            _toolbarImage8 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621506), FileMode.Open)
-            _toolbarImage9 = Image.FromStream(stream)
+            _toolbarImage9 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621564), FileMode.Open)
-            _toolbarImage10 = Image.FromStream(stream)
+            _toolbarImage10 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621624), FileMode.Open)
-            _toolbarImage11 = Image.FromStream(stream)
+            _toolbarImage11 = New Bitmap(Image.FromStream(stream))
             stream.Close()
             stream = New FileStream(Application.StartupPath + ResourceStrings.StringTable.GetString(621684), FileMode.Open)
-            _toolbarImage12 = Image.FromStream(stream)
+            _toolbarImage12 = New Bitmap(Image.FromStream(stream))
             stream.Close()
         Catch
         End Try
@@ -108,7 +108,7 @@ Partial Public Class frmOtherOutStockData
 
 
     Private Sub OnVoucherListDataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        Call Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, _
+        Call Diagnostics.ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, _
         Me.Name + ResourceStrings.StringTable.GetString(622798), MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
@@ -279,7 +279,7 @@ Partial Public Class frmOtherOutStockData
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        Dim frmOpen As New frmOtherOutStockData_edit
+        Using frmOpen As New frmOtherOutStockData_edit
         If dgvVoucherList.RowCount = 0 Then Exit Sub
         If Common.VoucherService.GetRecordStatus( _
         dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(624578)).Value) = ResourceStrings.StringTable.GetString(624616) Then
@@ -290,6 +290,7 @@ Partial Public Class frmOtherOutStockData
         End If
         mOperation = ResourceStrings.StringTable.GetString(624740)
         frmOpen.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
