@@ -131,7 +131,7 @@ Partial Public Class frmOtherOutStockData
         ' database without a reload.
         If Common.VoucherService.PostVoucher(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(625908)).Value) Then
             ' rows(0) assumes the filter matches exactly one row of mDT_voucherMain.
-            Dim rows() As DataRow = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(625946) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(625988)).Value & ResourceStrings.StringTable.GetString(626026))
+            Dim rows() As DataRow = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(625946) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(625988)).Value), "'", "''") & ResourceStrings.StringTable.GetString(626026))
             rows(0)(ResourceStrings.StringTable.GetString(626032)) = Security.FlagTable.Status
             mDT_voucherMain.AcceptChanges()
             Logging.DatabaseHelper.InsertRecord(ResourceStrings.StringTable.GetString(626068) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626078)).Value & ResourceStrings.StringTable.GetString(626116))
@@ -167,7 +167,7 @@ Partial Public Class frmOtherOutStockData
 
         AppUtilities.WarehouseHelpers.ShowWaitingForm(ResourceStrings.StringTable.GetString(626440))
         If Common.VoucherService.UnpostVoucher(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626456)).Value) Then
-            Dim rows() As DataRow = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(626494) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626536)).Value & ResourceStrings.StringTable.GetString(626574))
+            Dim rows() As DataRow = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(626494) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626536)).Value), "'", "''") & ResourceStrings.StringTable.GetString(626574))
             ' Unposting clears the field that posting set to Security.FlagTable.Status.
             rows(0)(ResourceStrings.StringTable.GetString(626580)) = ""
             mDT_voucherMain.AcceptChanges()
