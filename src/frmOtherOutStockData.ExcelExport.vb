@@ -59,6 +59,7 @@ Namespace EasyWareHouseManagement
 				End If
 			Catch
 				Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringTable.GetString(628472), MessageBoxIcon.Exclamation, False)
+				Exit Sub
 			End Try
 
 			' Excel is started before the waiting form is shown, so a failed start can exit
