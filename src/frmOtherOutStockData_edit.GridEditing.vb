@@ -29,7 +29,7 @@ Partial Public Class frmOtherOutStockData_edit
             intPreviousrowIndex = intSelectedRowIndex - 1
 
             ' Lines move by swapping cell values column by column, not by moving the row. Columns
-            ' not listed here, such as Notes, StockVoucherID and vat, stay at their position. A
+            ' not listed here, such as StockVoucherID and vat, stay at their position. A
             ' new column that should travel with the line needs its own swap.
             Dim strTemp As Object
             strTemp = dgvVoucherContent.Rows(intSelectedRowIndex).Cells("MaterialID").Value
@@ -87,6 +87,10 @@ Partial Public Class frmOtherOutStockData_edit
             strTemp = dgvVoucherContent.Rows(intSelectedRowIndex).Cells("ExportPrice").Value
             dgvVoucherContent.Rows(intSelectedRowIndex).Cells("ExportPrice").Value = dgvVoucherContent.Rows(intPreviousrowIndex).Cells("ExportPrice").Value
             dgvVoucherContent.Rows(intPreviousrowIndex).Cells("ExportPrice").Value = strTemp
+
+            strTemp = dgvVoucherContent.Rows(intSelectedRowIndex).Cells("Notes").Value
+            dgvVoucherContent.Rows(intSelectedRowIndex).Cells("Notes").Value = dgvVoucherContent.Rows(intPreviousrowIndex).Cells("Notes").Value
+            dgvVoucherContent.Rows(intPreviousrowIndex).Cells("Notes").Value = strTemp
 
 
             ' The swap is already done at this point. Moving the current cell only makes the
@@ -199,7 +203,7 @@ Partial Public Class frmOtherOutStockData_edit
 
                     MaterialBindingSource.DataSource = MaterialTable
                     dgvMaterialList.DataSource = MaterialBindingSource
-                    MaterialBindingSource.Sort = "MaterialID Asc"
+                    MaterialBindingSource.Sort = "InputByNoSign Desc, MaterialID Asc"
 
                     'Set up MaterialID Find
                     dgvMaterialList.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
