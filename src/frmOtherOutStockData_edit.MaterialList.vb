@@ -100,7 +100,7 @@ Partial Public Class frmOtherOutStockData_edit
         End Try
 
         Try
-            If Not ConversionUtilities.IsNullOrEmptyValue(r.Cells(clsColumnName.MaterialID)) And Not r.IsNewRow Then
+            If Not ConversionUtilities.IsNullOrEmptyValue(r.Cells(clsColumnName.MaterialID).Value) And Not r.IsNewRow Then
                 Dim value As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(r.Cells(clsColumnName.MaterialID).Value, "")))
                 ' An empty description is replaced with a fixed placeholder, so a row with an ID
                 ' never shows a blank name. Any lookup failure clears the name instead.
@@ -123,13 +123,13 @@ Partial Public Class frmOtherOutStockData_edit
                 ' amounts keep their previous values.
                 If ConversionUtilities.IsNullOrEmptyValue(dgvVoucherContent.CurrentCell.Value) Then Exit Try
                 r.Cells(clsColumnName.VATAmount).Value = 0
-                r.Cells(clsColumnName.VATAmount).Value = Math.Round(r.Cells(clsColumnName.AfterTradeDiscount).Value * r.Cells(clsColumnName.VATRate).Value, 2)
+                r.Cells(clsColumnName.VATAmount).Value = Math.Round(r.Cells(clsColumnName.AfterTradeDiscount).Value * r.Cells(clsColumnName.VATRate).Value / 100, 2)
                 ' After-VAT is rounded to 6 places, and the discount below is rounded to 2. For
                 ' example, 1000 at VAT 10 gives 1100.
                 r.Cells(clsColumnName.AfterVAT).Value = Math.Round(r.Cells(clsColumnName.AfterTradeDiscount).Value * (r.Cells(clsColumnName.VATRate).Value / 100 + 1), 6)
                 ' This must follow the after-VAT line because it reads that cell. For example,
                 ' 1100 with discount rate 2 gives 1122.00.
-                r.Cells(clsColumnName.AmountDiscount).Value = Math.Round(r.Cells(clsColumnName.AfterVAT).Value * (r.Cells(clsColumnName.DiscountRate).Value / 100 + 1), 2)
+                r.Cells(clsColumnName.AmountDiscount).Value = Math.Round(r.Cells(clsColumnName.AfterVAT).Value * (If(ConversionUtilities.IsNullOrEmptyValue(r.Cells(clsColumnName.DiscountRate).Value), 0, r.Cells(clsColumnName.DiscountRate).Value) / 100 + 1), 2)
             ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(clsColumnName.DiscountRate).Index Then
                 ' After-VAT is recomputed before the discount amount, so a discount-rate change
                 ' uses the current VAT rate.
@@ -241,9 +241,8 @@ Partial Public Class frmOtherOutStockData_edit
             ' so the picked material lands in a real row.
             If dgvVoucherContent.NewRowIndex = 0 Then _voucherTable.Rows.InsertAt(_voucherTable.NewRow, 0)
             dgvVoucherContent.CurrentCell.Value = dgvMaterialList.Rows(e.RowIndex).Cells(clsColumnName.MaterialName).Value
-            ' The MaterialID cell receives whatever GetFullDescription returns for the ID of the
-            ' clicked list row.
-            dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialID).Value = InventoryData.GetFullDescription(CStr(dgvMaterialList.Rows(e.RowIndex).Cells(clsColumnName.MaterialID).Value))
+            ' The MaterialID cell receives the ID of the clicked list row.
+            dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialID).Value = dgvMaterialList.Rows(e.RowIndex).Cells(clsColumnName.MaterialID).Value
             dgvMaterialList.Rows(e.RowIndex).Selected = True
             dgvMaterialList.Visible = False
             dgvVoucherContent.CurrentCell = dgvVoucherContent.CurrentRow.Cells(clsColumnName.UnitName)
@@ -266,8 +265,8 @@ Partial Public Class frmOtherOutStockData_edit
                     dgvVoucherContent.Rows(0).Cells(clsColumnName.MaterialName).Value = strMatID
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(clsColumnName.UnitName)
                 Else
-                    dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialName).Value = strMatID
-                    dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialID).Value = InventoryData.GetFullDescription(strMatID)
+                    dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialName).Value = InventoryData.GetFullDescription(strMatID)
+                    dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialID).Value = strMatID
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.CurrentRow.Cells(clsColumnName.UnitName)
                 End If
                 dgvVoucherContent.Focus()
