@@ -72,17 +72,25 @@ Partial Public Class frmOtherOutStockData_edit
     End Sub
 
     Private Sub ColumnMenuItemCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim ts As ToolStripMenuItem = sender
+        Dim dataRow() As DataRow = Nothing
         Try
-            Dim ts As ToolStripMenuItem = sender
-            ' Only the first matching row is used. If nothing matches, the exception is swallowed
-            ' and the column keeps its visibility.
-            Dim dataRow() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select(ResourceStrings.StringTable.GetString(645968) & ts.Tag)
+            ' Only the first matching row is used. If nothing matches, the error is reported, the
+            ' menu item's check state is restored and the column keeps its visibility.
+            dataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select(ResourceStrings.StringTable.GetString(645968) & ts.Tag)
             dataRow(0)(ResourceStrings.StringTable.GetString(645986)) = ts.Checked
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             dataRow(0).AcceptChanges()
             ' The column's visibility changes only after the save above succeeds.
             Me.dgvVoucherContent.Columns(ts.Name).Visible = ts.Checked
-        Catch
+        Catch ex As Exception
+            If dataRow Is Nothing OrElse dataRow.Length = 0 OrElse dataRow(0).RowState <> DataRowState.Unchanged Then
+                If dataRow IsNot Nothing AndAlso dataRow.Length > 0 Then dataRow(0).RejectChanges()
+                RemoveHandler ts.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
+                ts.Checked = Not ts.Checked
+                AddHandler ts.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
