@@ -42,9 +42,9 @@ Partial Public Class frmPurchaseData
                 Exit Sub
             End If
         Catch ex As Exception
-            ' A failure here is only logged. The Excel part below still runs with whatever rows tb
-            ' holds; if tb is empty, only the title and headings are written.
+            ' A failure here is logged and the export stops before Excel is started.
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number(), Err.Description(), Me.Name & StringResources.StringTable.GetString(656962), MessageBoxIcon.Warning, False)
+            Exit Sub
         End Try
 
         Try
