@@ -71,8 +71,8 @@ Partial Public Class frmPurchaseData_edit
                 ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(cls.clsCONST.TableCol_Name_VAT).Index Then
                     ' Editing VAT recomputes the same two VAT cells from the current MoneyAmount
                     ' and VAT.
-                    drv.Cells(cls.clsCONST.TableCol_Name_VATMoney_InList).Value = System.Math.Round(drv.Cells(cls.clsCONST.TableCol_Name_MoneyAmount).Value * (drv.Cells(cls.clsCONST.TableCol_Name_VAT).Value / 100 + 1), 6)
-                    drv.Cells(cls.clsCONST.TableCol_Name_VAT_InList).Value = System.Math.Round(drv.Cells(cls.clsCONST.TableCol_Name_MoneyAmount).Value * (drv.Cells(cls.clsCONST.TableCol_Name_VAT).Value / 100 + 1), 2)
+                    drv.Cells(cls.clsCONST.TableCol_Name_VATMoney_InList).Value = System.Math.Round(drv.Cells(cls.clsCONST.TableCol_Name_MoneyAmount).Value * (drv.Cells(cls.clsCONST.TableCol_Name_VAT).Value / 100 + 1), 2)
+                    drv.Cells(cls.clsCONST.TableCol_Name_VAT_InList).Value = System.Math.Round(drv.Cells(cls.clsCONST.TableCol_Name_MoneyAmount).Value * (drv.Cells(cls.clsCONST.TableCol_Name_VAT).Value / 100 + 1), 6)
                 End If
             Catch
             End Try
@@ -186,7 +186,7 @@ Partial Public Class frmPurchaseData_edit
                 InventoryData.ShowCostRange(CStr(dgvVoucherContent.CurrentRow.Cells(cls.clsCONST.TableCol_Name_UnitName_Tiny).Value))
             Catch
             End Try
-            dgvVoucherContent.CurrentRow.Cells(cls.clsCONST.TableCol_Name_MaterialName).Value = InventoryData.GetFullDescription(CStr(dgvMaterialList.Rows(e.RowIndex).Cells(1).Value))
+            dgvVoucherContent.CurrentRow.Cells(cls.clsCONST.TableCol_Name_MaterialName).Value = InventoryData.GetFullDescription(CStr(dgvMaterialList.Rows(e.RowIndex).Cells(0).Value))
             dgvMaterialList.Rows(e.RowIndex).Selected = True
             dgvMaterialList.Visible = False
             ' Focus returns to the first cell of the row, and the list is hidden and handed back
@@ -210,6 +210,7 @@ Partial Public Class frmPurchaseData_edit
                 If dgvVoucherContent.NewRowIndex = 0 Then
                     _voucherLineTable.Rows.InsertAt(_voucherLineTable.NewRow, 0)
                     dgvVoucherContent.Rows(0).Cells(cls.clsCONST.TableCol_Name_MaterialID).Value = aMaterialID
+                    dgvVoucherContent.Rows(0).Cells(cls.clsCONST.TableCol_Name_MaterialName).Value = InventoryData.GetFullDescription(aMaterialID)
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(0)
                 Else
                     dgvVoucherContent.CurrentRow.Cells(cls.clsCONST.TableCol_Name_MaterialID).Value = aMaterialID
