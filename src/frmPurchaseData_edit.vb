@@ -129,7 +129,7 @@ Partial Public Class frmPurchaseData_edit
     Private Sub HandleContactListKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles strInSource.KeyDown
         If e.KeyCode = Keys.Enter Then
             If dgvContactList.Visible Then
-                strInSource.Text = dgvContactList.CurrentRow.Cells("contactName").Value
+                If dgvContactList.CurrentRow IsNot Nothing Then strInSource.Text = dgvContactList.CurrentRow.Cells("contactName").Value
                 dgvContactList.Visible = False
                 e.Handled = True
             End If
@@ -140,6 +140,7 @@ Partial Public Class frmPurchaseData_edit
             End If
         ElseIf e.KeyCode = Keys.Up Then
             Try
+                If Not dgvContactList.Visible Then Exit Try
                 ' At the top row the index becomes -1, and with no selected row SelectedRows(0)
                 ' fails. Either throws and is swallowed, so e.Handled stays False and the combo
                 ' gets the key.
@@ -152,6 +153,7 @@ Partial Public Class frmPurchaseData_edit
             End Try
         ElseIf e.KeyCode = Keys.Down Then
             Try
+                If Not dgvContactList.Visible Then Exit Try
                 ' Past the last row the index is out of range and the key falls through to the
                 ' combo, as with Up.
                 Dim tmpcrtrow As Long = dgvContactList.SelectedRows(0).Index
@@ -191,7 +193,7 @@ Partial Public Class frmPurchaseData_edit
             If StringHelper.HasMultiByteChars(strInSource.Text) Then
                 '是中文
                 For Each drv As DataRow In _contactListTable.Rows
-                    drv("ReMark") = StringHelper.ComputeSimilarity(CType(drv("ReMark"), String), strInSource.Text)
+                    drv("ReMark") = StringHelper.ComputeSimilarity(CType(drv("contactName"), String), strInSource.Text)
                     ' Each row is accepted right away so the copy never holds pending edits from
                     ' scoring.
                     drv.AcceptChanges()
@@ -199,7 +201,7 @@ Partial Public Class frmPurchaseData_edit
             Else
                 '不是中文
                 For Each drv As DataRow In _contactListTable.Rows
-                    drv("ReMark") = StringHelper.ComputeSimilarity(ConversionUtilities.TransliterateToLatin(CType(drv("ReMark"), String)), ConversionUtilities.TransliterateToLatin(strInSource.Text))
+                    drv("ReMark") = StringHelper.ComputeSimilarity(ConversionUtilities.TransliterateToLatin(CType(drv("contactName"), String)), ConversionUtilities.TransliterateToLatin(strInSource.Text))
                     drv.AcceptChanges()
                 Next
             End If
@@ -213,6 +215,7 @@ Partial Public Class frmPurchaseData_edit
     ''' After a pick, focus moves on to the next field.
     ''' </summary>
     Private Sub SelectContactOnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvContactList.CellMouseClick
+        If e.RowIndex < 0 Then Exit Sub
         strInSource.Text = dgvContactList.Rows(e.RowIndex).Cells("contactName").Value
         dgvContactList.Visible = False
         strRelateEmployee.Focus()
@@ -252,6 +255,7 @@ Partial Public Class frmPurchaseData_edit
         ' and every floating list or button is hidden.
         Dim frm As New frmSMInputDate(dtmVoucherDate)
         frm.ShowDialog(Me)
+        frm.Dispose()
         Me.strInStockName.Focus()
         dgvMaterialList.Visible = False
         dgvContactList.Visible = False
