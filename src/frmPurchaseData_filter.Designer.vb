@@ -206,7 +206,7 @@ Partial Class frmPurchaseData_filter
         Me.ClsLabel_underLine4.Name = "ClsLabel_underLine4"
         Me.ClsLabel_underLine4.Size = New System.Drawing.Size(79, 18)
         Me.ClsLabel_underLine4.TabIndex = 17
-        Me.ClsLabel_underLine4.Text = "Kho"
+        Me.ClsLabel_underLine4.Text = "Nhà cung cấp"
         '
         'comboInStock
         '
@@ -248,7 +248,7 @@ Partial Class frmPurchaseData_filter
         Me.ClsLabel_underLine3.Name = "ClsLabel_underLine3"
         Me.ClsLabel_underLine3.Size = New System.Drawing.Size(79, 18)
         Me.ClsLabel_underLine3.TabIndex = 16
-        Me.ClsLabel_underLine3.Text = "Nhà cung cấp"
+        Me.ClsLabel_underLine3.Text = "Kho"
         '
         'comboInSource
         '
