@@ -30,10 +30,12 @@ Public Class frmSMCalc
             Else
                 ' Replaces the saved selection with the input. Example: "12+3" with position 2 and
                 ' length 1 plus "*" gives "12*3" and position 3.
+                ' The text may have been shortened without a key or mouse event (context menu), so
+                ' the saved position and length are kept within the current text.
+                curFPos = Math.Min(curFPos, Len(txtFormula.Text))
+                curFLength = Math.Min(curFLength, Len(txtFormula.Text) - curFPos)
                 Dim limit = txtFormula.Text.Substring(0, curFPos)
                 limit = limit & gsCalc
-                ' Throws if the saved position and length run past the text. The Catch then blanks
-                ' only txtValue.
                 limit = limit & txtFormula.Text.Substring(curFPos + curFLength, Len(txtFormula.Text) - curFPos - curFLength)
                 txtFormula.Text = limit
                 curFPos = curFPos + Len(gsCalc)
@@ -99,6 +101,9 @@ Public Class frmSMCalc
     Private Sub frmSMCalc_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         ' Pairs with RestoreFormLocation in Load, so the dialog reopens where it was left.
         WarehouseHelpers.SaveFormLocation(Me)
+        If btnExit.Image IsNot Nothing Then
+            btnExit.Image.Dispose()
+        End If
     End Sub
    
     Private Sub frmSMCalc_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
