@@ -8,7 +8,7 @@ Public Class frmSMCheckVersion
         ' The text is set before the image loads, so a missing ud.jpg still leaves the description
         ' shown.
         Try
-            If (RemoteConfig.ParsedFirstValue = "") Then
+            If (RemoteConfig.ParsedFirstValue <> "") Then
                 txtSoftWareDesc.Text = "Phiên bản mới: " & RemoteConfig.ParsedFirstValue & vbCrLf & RemoteConfig.ParsedSecondValue
             Else
                 txtSoftWareDesc.Text = "Bạn đang sử dụng phiên bản mới nhất của phần mềm " & RemoteConfig.ParsedFirstValue & vbCrLf & RemoteConfig.ParsedSecondValue
