@@ -16,7 +16,9 @@ Partial Public Class frmSMInputDate
             Dim P2 As Point = New Point((BottomArrowLabel.Width / 2) - 5, BottomArrowLabel.Height - 5 - 4)
             Dim P3 As Point = New Point((BottomArrowLabel.Width / 2) + 5, BottomArrowLabel.Height - 5 - 4)
             Arr = New Point() {P1, P2, P3}
-            D.FillPolygon(New SolidBrush(ArrowColorLabel.ForeColor), Arr)
+            Using B As New SolidBrush(ArrowColorLabel.ForeColor)
+                D.FillPolygon(B, Arr)
+            End Using
         Catch ex As Exception
         End Try
 
@@ -32,7 +34,9 @@ Partial Public Class frmSMInputDate
             Dim P2 As Point = New Point((FirstMonthBar.Width / 2) - 7, 6)
             Dim P3 As Point = New Point((FirstMonthBar.Width / 2) + 5, 6)
             Arr = New Point() {P1, P2, P3}
-            D.FillPolygon(New SolidBrush(FirstMonthBar.ForeColor), Arr)
+            Using B As New SolidBrush(FirstMonthBar.ForeColor)
+                D.FillPolygon(B, Arr)
+            End Using
         Catch ex As Exception
         End Try
     End Sub
@@ -47,7 +51,9 @@ Partial Public Class frmSMInputDate
             Dim P2 As Point = New Point(CInt(DownArrowLabel.Width / 2) - 7, DownArrowLabel.Height - 5 - 3)
             Dim P3 As Point = New Point(CInt(DownArrowLabel.Width / 2) + 3, DownArrowLabel.Height - 5 - 3)
             Arr = New Point() {P1, P2, P3}
-            D.FillPolygon(New SolidBrush(DownArrowLabel.ForeColor), Arr)
+            Using B As New SolidBrush(DownArrowLabel.ForeColor)
+                D.FillPolygon(B, Arr)
+            End Using
         Catch ex As Exception
         End Try
     End Sub
