@@ -223,7 +223,7 @@ Partial Class frmSMLogin
         Me.txtPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtPassword.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.txtPassword.Location = New System.Drawing.Point(86, 246)
-        Me.txtPassword.Multiline = True
+        Me.txtPassword.Multiline = False
         Me.txtPassword.Name = "txtPassword"
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(128, 20)
