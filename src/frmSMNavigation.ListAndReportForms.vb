@@ -110,6 +110,7 @@ Partial Public Class frmSMNavigation
         ' owner and blocks it until the dialog closes.
         Dim ob As New frmSMSetting()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenResetPassword(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button56.Click
@@ -144,6 +145,7 @@ Partial Public Class frmSMNavigation
         ' each click builds a fresh instance.
         Dim ob As New frmStockGeneralLedger_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenSubsidiaryLedgerFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button82.Click
@@ -153,6 +155,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmStockSubsidiaryLedger_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenInOutDetailFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button83.Click
@@ -162,6 +165,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmStockInOutDetail_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenSellCostProfitFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button86.Click
@@ -171,6 +175,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmSellCostProfit_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenMaterialRequisitionCostFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button87.Click
@@ -180,6 +185,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmMaterialRequisitionCost_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenStockOutCostFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button88.Click
@@ -189,6 +195,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmStockOutCost_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     ''' <summary>
@@ -233,6 +240,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmMaterialLotQuery_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     ''' <summary>
@@ -258,6 +266,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmStockIdleMaterial_filter()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     ''' <summary>
