@@ -28,7 +28,7 @@ Partial Public Class frmSMNavigation
         Logging.DatabaseHelper.InsertRecord(Messages.I229532)
     End Sub
     ''' <summary>
-    ''' Everything here runs inside one Try whose Catch is empty, so the first exception silently
+    ''' Everything here runs inside one Try whose Catch shows the error, so the first exception
     ''' skips every later step. A missing icon file, for example, means no locale setup, no log
     ''' record and no version or advert items.
     ''' </summary>
@@ -141,7 +141,7 @@ Partial Public Class frmSMNavigation
             End If
 
             ' These remote-config strings must not be Nothing. Reading Length on Nothing throws,
-            ' and the outer Catch then ends the method silently.
+            ' and the outer Catch then shows the error and ends the method.
             If WebConfigFetch.RemoteConfig.ExtractedToken.Length > 0 Then
                 Dim fm As New frmFENRAVIAWebPage
                 fm.MdiParent = My.Forms.frmMain
@@ -166,7 +166,8 @@ Partial Public Class frmSMNavigation
                 My.Forms.frmMain.btnAD4.Text = WebConfigFetch.RemoteConfig.QuaternaryKey
                 My.Forms.frmMain.btnAD4.Visible = True
             End If
-        Catch
+        Catch ex As Exception
+            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, ex.Message, Me.Name & ".OnFormLoad", MessageBoxIcon.Error, True)
         End Try
     End Sub
 #End Region
