@@ -191,7 +191,7 @@ Partial Class frmSMUserDataFile_new
         Me.txtConfirmPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtConfirmPassword.Font = New System.Drawing.Font(StringResources.StringTable.GetString(325398), 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.txtConfirmPassword.Location = New System.Drawing.Point(100, 240)
-        Me.txtConfirmPassword.Multiline = True
+        Me.txtConfirmPassword.Multiline = False
         Me.txtConfirmPassword.Name = StringResources.StringTable.GetString(325406)
         Me.txtConfirmPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtConfirmPassword.Size = New System.Drawing.Size(96, 21)
@@ -211,7 +211,7 @@ Partial Class frmSMUserDataFile_new
         Me.txtPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtPassword.Font = New System.Drawing.Font(StringResources.StringTable.GetString(325500), 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
         Me.txtPassword.Location = New System.Drawing.Point(100, 213)
-        Me.txtPassword.Multiline = True
+        Me.txtPassword.Multiline = False
         Me.txtPassword.Name = StringResources.StringTable.GetString(325508)
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(96, 21)
