@@ -58,7 +58,6 @@ Public Class frmSMUserDataFile_new
                 Else : txtDataFile.Text = folderPath & StringResources.StringTable.GetString(326450)
                 End If
                 If txtDataFile.Text.Length > 0 Then txtFileName.Text = Global.Text.StringHelper.TakeLeft(FileAndText.FileHelper.GetLastPathSegment(txtDataFile.Text), FileAndText.FileHelper.GetLastPathSegment(txtDataFile.Text).Length - 4)
-            Else : Me.Close()
             End If
         Catch
         End Try
@@ -84,7 +83,7 @@ Public Class frmSMUserDataFile_new
                 MessageBox.Show(StringResources.StringTable.GetString(326516) & txtDataFile.Text & StringResources.StringTable.GetString(326526), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 btnBrowseDataFile.Focus() : Exit Sub
             End If
-            If Trim(txtUserName.Text.Length) = 0 Then
+            If Trim(txtUserName.Text).Length = 0 Then
                 MessageBox.Show(StringResources.StringTable.GetString(326564), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtUserName.Focus() : Exit Sub
             End If
@@ -120,6 +119,8 @@ Public Class frmSMUserDataFile_new
             dataRow(StringResources.StringTable.GetString(326960)) = txtDataFile.Text : dataRow(StringResources.StringTable.GetString(326982)) = txtFileName.Text : dataRow(StringResources.StringTable.GetString(327004)) = txtUserName.Text : dataRow(StringResources.StringTable.GetString(327036)) = Now : dataTable.Rows.Add(dataRow) : dataTableAdapter.Update(dataTable) : AppUtilities.WarehouseHelpers.HideWaitingForm() : Me.Close()
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(327070), MessageBoxIcon.Exclamation, False)
+            AppUtilities.WarehouseHelpers.HideWaitingForm()
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try : AppUtilities.WarehouseHelpers.HideWaitingForm()
     End Sub
 
@@ -135,22 +136,33 @@ Public Class frmSMUserDataFile_new
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(327200), MessageBoxIcon.Exclamation, False)
             MessageBox.Show(StringResources.StringTable.GetString(327240), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return False
         End Try
+        Dim dataConn As OleDb.OleDbConnection = Nothing
+        Dim setUp As Boolean = False
         Try
             ' The connection string is built around the new file's path, so every change here
             ' touches the copy and never the template.
             Dim sqlStr As String = StringResources.StringTable.GetString(327278) & createDataFile & StringResources.StringTable.GetString(327456)
             Dim sqlStr1 As String = StringResources.StringTable.GetString(327518)
-            Dim dataConn As New OleDb.OleDbConnection(sqlStr) : dataConn.Open() : Dim dataTableAdapter As New OleDb.OleDbDataAdapter(sqlStr1, dataConn)
+            dataConn = New OleDb.OleDbConnection(sqlStr) : dataConn.Open() : Dim dataTableAdapter As New OleDb.OleDbDataAdapter(sqlStr1, dataConn)
             Dim dataCommandBuilder As New System.Data.OleDb.OleDbCommandBuilder(dataTableAdapter) : Dim dataTable As New DataTable : dataTableAdapter.Fill(dataTable)
             ' The template must hold at least one row; only the first row receives the login name,
             ' encrypted password and third field, and any further rows are left unchanged.
             If dataTable.Rows.Count = 0 Then MessageBox.Show(StringResources.StringTable.GetString(327580), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return False
             ' OleDbCommandBuilder can only generate the update command if the query selects a key
             ' column, so Update depends on the template table's shape.
-            dataTable.Rows(0)(StringResources.StringTable.GetString(327612)) = txtUserName.Text : dataTable.Rows(0)(StringResources.StringTable.GetString(327638)) = Global.Constants.PasswordHasher.EncodePassword(txtPassword.Text, StringResources.StringTable.GetString(327664)) : dataTable.Rows(0)(StringResources.StringTable.GetString(327714)) = StringResources.StringTable.GetString(327736) : dataTableAdapter.Update(dataTable) : dataConn.Close() : Application.DoEvents() : Return True
+            dataTable.Rows(0)(StringResources.StringTable.GetString(327612)) = txtUserName.Text : dataTable.Rows(0)(StringResources.StringTable.GetString(327638)) = Global.Constants.PasswordHasher.EncodePassword(txtPassword.Text, StringResources.StringTable.GetString(327664)) : dataTable.Rows(0)(StringResources.StringTable.GetString(327714)) = StringResources.StringTable.GetString(327736) : dataTableAdapter.Update(dataTable) : dataConn.Close() : Application.DoEvents() : setUp = True : Return True
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(327746), MessageBoxIcon.Exclamation, False)
             MessageBox.Show(StringResources.StringTable.GetString(327786), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error) : Return False
+        Finally
+            If dataConn IsNot Nothing Then dataConn.Close()
+            If Not setUp Then
+                Try
+                    OleDb.OleDbConnection.ReleaseObjectPool()
+                    My.Computer.FileSystem.DeleteFile(createDataFile)
+                Catch
+                End Try
+            End If
         End Try
     End Function
 

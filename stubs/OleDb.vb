@@ -70,6 +70,9 @@ Public Class OleDbConnection
     Public Overrides Sub Close()
         If Inner IsNot Nothing Then Inner.Close()
     End Sub
+    ''' <summary>The provider's pool release; the SQLite connections here are not pooled.</summary>
+    Public Shared Sub ReleaseObjectPool()
+    End Sub
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then Close()
         MyBase.Dispose(disposing)
