@@ -59,6 +59,7 @@ Private Const gcFilter As String = "'"""
         Catch
             MessageBox.Show("ʧ!", AppInfo.AppConfig.AppTitle, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If cnNewBase IsNot Nothing Then cnNewBase.Close()
             Return False
         End Try
 
@@ -111,6 +112,8 @@ Private Const gcFilter As String = "'"""
             WarehouseHelpers.HideWaitingForm()
             MessageBox.Show("ʧ!", AppInfo.AppConfig.AppTitle, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnNewBase.Close()
+            cnOldBase.Close()
             Return False
         End Try
 
@@ -744,8 +747,8 @@ Private Const gcFilter As String = "'"""
             Next
             da2.Update(dtTmp)
 
-            ' The connections are closed and the waiting form is hidden only when every table has
-            ' copied.
+            ' On success the connections are closed and the waiting form is hidden once every
+            ' table has copied.
             cnNewBase.Close()
             cnOldBase.Close()
             WarehouseHelpers.HideWaitingForm()
@@ -756,6 +759,8 @@ Private Const gcFilter As String = "'"""
             ' can see which table or value failed.
             MessageBox.Show("ݳ!" & vbCrLf & Err.Description, AppInfo.AppConfig.AppTitle, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnNewBase.Close()
+            cnOldBase.Close()
             Return False
         End Try
     End Function
