@@ -34,12 +34,18 @@ Partial Public Class frmSMUserPermission
                 Exit Sub
             End If
 
+            ' A right left empty (a user added from frmSMUserPermission_new) shows unchecked, as
+            ' ReadFlag reads it.
+            For Each col As DataColumn In dt.Columns
+                If col.DataType Is GetType(Boolean) AndAlso IsDBNull(dt.Rows(0)(col)) Then dt.Rows(0)(col) = False
+            Next
+
             '“IFCUsers“, Quản trị hệ thống
             fSMSecurityUser.Checked = dt.Rows(0)("fSMSecurityUser")
             ' Each checkbox takes the column of the same name from Users, so renaming a checkbox
             ' or a column means renaming the other too. The Object-to-Boolean assignment needs
-            ' implicit conversion. A NULL column value throws and jumps to the Catch, leaving
-            ' every later checkbox unchanged.
+            ' implicit conversion. A value that is not a Boolean throws and jumps to the Catch,
+            ' leaving every later checkbox unchanged.
             fSMChangePassword.Checked = dt.Rows(0)("fSMChangePassword")
             fSMRegisterPay.Checked = dt.Rows(0)("fSMRegisterPay")
 
