@@ -93,7 +93,7 @@ Partial Class frmSMUserPermission_resetPassword
         Me.txtConfirmPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtConfirmPassword.Location = New System.Drawing.Point(97, 59)
         Me.txtConfirmPassword.MaxLength = 20
-        Me.txtConfirmPassword.Multiline = True
+        Me.txtConfirmPassword.Multiline = False
         Me.txtConfirmPassword.Name = "txtConfirmPassword"
         Me.txtConfirmPassword.PasswordChar = "*"c
         Me.txtConfirmPassword.Size = New System.Drawing.Size(163, 20)
@@ -113,7 +113,7 @@ Partial Class frmSMUserPermission_resetPassword
         Me.txtPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtPassword.Location = New System.Drawing.Point(97, 33)
         Me.txtPassword.MaxLength = 20
-        Me.txtPassword.Multiline = True
+        Me.txtPassword.Multiline = False
         Me.txtPassword.Name = "txtPassword"
         Me.txtPassword.PasswordChar = "*"c
         Me.txtPassword.Size = New System.Drawing.Size(163, 20)
