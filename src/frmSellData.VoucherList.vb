@@ -52,62 +52,62 @@ Partial Public Class frmSellData
             Dim strPathImage As String
             strPathImage = Application.StartupPath & "\Icons\table\green_table_delete.png"
             Dim MyFileStream As New FileStream(strPathImage, FileMode.Open)
-            _image1 = Image.FromStream(MyFileStream)
+            _image1 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\yellow_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image2 = Image.FromStream(MyFileStream)
+            _image2 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\blue_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image3 = Image.FromStream(MyFileStream)
+            _image3 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\red_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image4 = Image.FromStream(MyFileStream)
+            _image4 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\violet_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image5 = Image.FromStream(MyFileStream)
+            _image5 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\blue_sky_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image6 = Image.FromStream(MyFileStream)
+            _image6 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\orange_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image7 = Image.FromStream(MyFileStream)
+            _image7 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\dark_blue_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image8 = Image.FromStream(MyFileStream)
+            _image8 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\pink_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image9 = Image.FromStream(MyFileStream)
+            _image9 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\dark_orange_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image10 = Image.FromStream(MyFileStream)
+            _image10 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\brown_table_delete.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image11 = Image.FromStream(MyFileStream)
+            _image11 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
             strPathImage = Application.StartupPath & "\Icons\table\green_table_add.png"
             MyFileStream = New FileStream(strPathImage, FileMode.Open)
-            _image12 = Image.FromStream(MyFileStream)
+            _image12 = New Bitmap(Image.FromStream(MyFileStream))
             MyFileStream.Close()
 
         Catch
@@ -167,7 +167,7 @@ Partial Public Class frmSellData
     End Sub
 
     Private Sub HandleVoucherListDataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "", MessageBoxIcon.Exclamation, True)
+        Call ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & "", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 
@@ -284,8 +284,9 @@ Partial Public Class frmSellData
     End Function
 
     Private Sub OpenFilterDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
-        Dim newForm As New frmSellData_filter
-        newForm.ShowDialog(Me)
+        Using newForm As New frmSellData_filter
+            newForm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub PaintVoucherCell(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
