@@ -47,6 +47,7 @@ Partial Public Class frmSellData
             End If
         Catch
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Name & StringResources.StringTable.GetString(689396), MessageBoxIcon.Exclamation, False)
+            Return
         End Try
 
         Try
