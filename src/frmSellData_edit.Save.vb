@@ -68,7 +68,7 @@ Partial Public Class frmSellData_edit
 
     Private Sub SaveSellVoucher()
         'BEGIN TRANSACTION
-        Dim sCon As OleDbConnection
+        Dim sCon As OleDbConnection = Nothing
         Dim tran As OleDbTransaction
         ' If the connection or transaction cannot be opened, the error is logged and nothing is
         ' written.
@@ -79,6 +79,7 @@ Partial Public Class frmSellData_edit
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Name & StringResources.StringTable.GetString(697400),
                             MessageBoxIcon.Exclamation, False)
+            If sCon IsNot Nothing Then sCon.Dispose()
             Exit Sub
         End Try
 
@@ -165,6 +166,9 @@ Partial Public Class frmSellData_edit
             ' Returning here leaves every field as entered, so the user can correct it and save
             ' again.
             Exit Sub
+        Finally
+            tran.Dispose()
+            sCon.Dispose()
         End Try
 
         'cai dat log
