@@ -42,15 +42,15 @@ Partial Public Class frmSellData_edit
         End Try
 
         Try
-            If ConversionUtilities.IsNullOrEmptyValue(CurrentRow.Cells("TenHang")) = False And CurrentRow.IsNewRow = False Then
-                Dim MaVT As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(CurrentRow.Cells("MaterialName").Value, "")))
+            If ConversionUtilities.IsNullOrEmptyValue(CurrentRow.Cells("TenHang").Value) = False And CurrentRow.IsNewRow = False Then
+                Dim MaVT As String = InventoryData.GetFullDescription(Convert.ToString(CurrentRow.Cells("MaterialName").Value))
                 ' An empty description becomes "NA" so the code cell is never left blank.
                 If MaVT.Length = 0 Then MaVT = "NA"
                 CurrentRow.Cells("MaterialID").Value = MaVT
             End If
         Catch
             ' Any lookup failure marks the row with "NA" instead of leaving a stale value.
-            CurrentRow.Cells("MaterialName").Value = "NA"
+            CurrentRow.Cells("MaterialID").Value = "NA"
         End Try
         '
         Try
