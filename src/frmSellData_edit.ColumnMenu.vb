@@ -27,6 +27,7 @@ Partial Public Class frmSellData_edit
                 ContextMenuDGV.Items.Add(item)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -43,6 +44,7 @@ Partial Public Class frmSellData_edit
             ' was built.
             dgvVoucherContent.Columns(item.Name).Visible = item.Checked
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -62,14 +64,16 @@ Partial Public Class frmSellData_edit
     End Sub
 
     Private Sub OpenContactDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoreOutTarget.Click
-        Dim m As New frmContact
-        m.ShowDialog(Me)
+        Using m As New frmContact
+            m.ShowDialog(Me)
+        End Using
         AppServices.ContactRefresher.ReloadTables()
     End Sub
 
     Private Sub OpenColumnSelectDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim m As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        m.ShowDialog(Me)
+        Using m As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            m.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub UpdateStockVoucherId(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtmVoucherDate.TextChanged
