@@ -159,7 +159,7 @@ Public Class frmStockIdleMaterial
                 Dim nodeTemp As New TreeNode
                 nodeTemp.Tag = "MT" & dataRowTemp("MaterialID")
                 nodeTemp.Text = dataRowTemp("Code") & " - " & dataRowTemp("Name") & _
-                                " (" & dataRowTemp("Stock")
+                                " (" & dataRowTemp("Stock") & ")"
                 If CBool(dataRowTemp("Inventory")) Then
                     nodeTemp.ImageIndex = 3
                 Else
@@ -179,8 +179,8 @@ Public Class frmStockIdleMaterial
         Try
             Dim strSelectNodeTag As String
             strSelectNodeTag = ConversionUtilities.ToStringOrEmpty(e.Node.Tag)
-            If StringHelper.TakeLeft(strSelectNodeTag, 4) = "MT" Then
-                strSelectNodeTag = StringHelper.TakeRight(strSelectNodeTag, strSelectNodeTag.Length - 4)
+            If StringHelper.TakeLeft(strSelectNodeTag, 2) = "MT" Then
+                strSelectNodeTag = StringHelper.TakeRight(strSelectNodeTag, strSelectNodeTag.Length - 2)
                 bsrcLst.Filter = "[MaterialID] = '" & strSelectNodeTag & "'"
             Else
                 bsrcLst.Filter = "[MaterialTypeID] like '" & e.Node.Name & "%'"
@@ -228,6 +228,7 @@ Public Class frmStockIdleMaterial
 
         Dim f As New frmStockIdleMaterial_filter(_idleDays)
         f.ShowDialog(Me)
+        f.Dispose()
 
     End Sub
 
@@ -390,7 +391,7 @@ Public Class frmStockIdleMaterial
 
     Private Sub dgvDataList_DataError(ByVal sender As System.Object, _
         ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ":dgvDataList_DataError", MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ":dgvDataList_DataError", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 #End Region
