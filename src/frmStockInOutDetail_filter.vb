@@ -429,6 +429,7 @@ Public Class frmStockInOutDetail_filter
         Dim frm As New frmSMInputDate(comboStartDate)
 
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
 
@@ -444,6 +445,7 @@ Public Class frmStockInOutDetail_filter
 
         Dim frm As New frmSMInputDate(comboEndDate)
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
 
