@@ -145,6 +145,8 @@ Public Class frmStockInfo
             OleDbLoader.Table.AcceptChanges()
         Catch
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & _MsgTitleCustomer_Unit_info, MessageBoxIcon.Error, False)
+            OleDbLoader.Table.RejectChanges()
+            Exit Sub
         End Try
 
         Call DatabaseHelper.InsertRecord(_MsgHintDeleteOK & "=> [" & deletedStockName & "]")
@@ -190,7 +192,7 @@ Public Class frmStockInfo
             Dim ColMnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             ' If no setting row matches, drArray(0) throws and the catch leaves the column as it
             ' was.
-            Dim drArray() As DataRow = WarehouseHelpers.MainDataTable.Select(CStr("ColumnNo=" & ColMnu.Tag))
+            Dim drArray() As DataRow = WarehouseHelpers.MainDataTable.Select(CStr("FormName='" & Me.Name & "' and DataGridName='" & Me.dgvDBList.Name & "' and ColumnNo=" & ColMnu.Tag))
 
             drArray(0)("Visible") = ColMnu.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
@@ -225,7 +227,7 @@ Public Class frmStockInfo
     Private Sub dgvDBList_DataError(sender As Object, _
                                     e As System.Windows.Forms.DataGridViewDataErrorEventArgs) _
                                     Handles dgvDBList.DataError
-        Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & _cVar_Column_render_data_error, MessageBoxIcon.Exclamation, True)
+        Call ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & _cVar_Column_render_data_error, MessageBoxIcon.Exclamation, True)
         ' Cancelling stops the grid from raising the bad cell's error again after it is logged.
         e.Cancel = True
     End Sub
