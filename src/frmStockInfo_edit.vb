@@ -63,11 +63,11 @@ Public Class frmStockInfo_edit
                 strStockName.ReadOnly = True
                 strStockName.TabStop = False
                 strStockName.Text = rowCurrent.Cells("StockName").Value
-                strLocation.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("Location").Value, "")
-                strResponsiblePerson.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("ResponsiblePerson").Value, "")
-                strPhone.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("Phone").Value, "")
-                strRemark.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("Remark").Value, "")
-                dtmRecordSetupTime.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("RecordSetupTime").Value, "")
+                strLocation.Text = Convert.ToString(rowCurrent.Cells("Location").Value)
+                strResponsiblePerson.Text = Convert.ToString(rowCurrent.Cells("ResponsiblePerson").Value)
+                strPhone.Text = Convert.ToString(rowCurrent.Cells("Phone").Value)
+                strRemark.Text = Convert.ToString(rowCurrent.Cells("Remark").Value)
+                dtmRecordSetupTime.Text = Convert.ToString(rowCurrent.Cells("RecordSetupTime").Value)
                 strLocation.Focus()
                 Me.Text = "在庫情報の編集"
 
@@ -81,11 +81,11 @@ Public Class frmStockInfo_edit
                 strPhone.ReadOnly = True
                 strRemark.ReadOnly = True
                 strStockName.Text = rowCurrent.Cells("StockName").Value
-                strLocation.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("Location").Value, "")
-                strResponsiblePerson.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("ResponsiblePerson").Value, "")
-                strPhone.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("Phone").Value, "")
-                strRemark.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("Remark").Value, "")
-                dtmRecordSetupTime.Text = ConversionUtilities.ToDecimalOrDefault(rowCurrent.Cells("RecordSetupTime").Value, "")
+                strLocation.Text = Convert.ToString(rowCurrent.Cells("Location").Value)
+                strResponsiblePerson.Text = Convert.ToString(rowCurrent.Cells("ResponsiblePerson").Value)
+                strPhone.Text = Convert.ToString(rowCurrent.Cells("Phone").Value)
+                strRemark.Text = Convert.ToString(rowCurrent.Cells("Remark").Value)
+                dtmRecordSetupTime.Text = Convert.ToString(rowCurrent.Cells("RecordSetupTime").Value)
                 Me.Text = "在庫情報の参照"
             Case Else
                 ' An unknown mode closes the dialog without loading anything.
