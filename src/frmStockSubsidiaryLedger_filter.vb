@@ -177,6 +177,8 @@ Public Class frmStockSubsidiaryLedger_filter
     Private Sub txtMaterialID_TextChanged(sender As Object, e As EventArgs) Handles txtMaterialID.TextChanged
         If txtMaterialID.Text.Length > 0 Then
             labelMaterialName.Text = WarehouseData.InventoryData.GetFullDescription(txtMaterialID.Text)
+        Else
+            labelMaterialName.Text = ""
         End If
     End Sub
 
