@@ -36,51 +36,51 @@ Partial Public Class frmGoodTransferData
         Try
             '----------------------------
             Dim fs As New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_ListenMe", IO.FileMode.Open)
-            _monthIcon01 = Image.FromStream(fs)
+            _monthIcon01 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_Wait", IO.FileMode.Open)
-            _monthIcon02 = Image.FromStream(fs)
+            _monthIcon02 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_ReadThisPlease", IO.FileMode.Open)
-            _monthIcon03 = Image.FromStream(fs)
+            _monthIcon03 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_NoImportant", IO.FileMode.Open)
-            _monthIcon04 = Image.FromStream(fs)
+            _monthIcon04 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_LITTLEimportant", IO.FileMode.Open)
-            _monthIcon05 = Image.FromStream(fs)
+            _monthIcon05 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_Important", IO.FileMode.Open)
-            _monthIcon06 = Image.FromStream(fs)
+            _monthIcon06 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_VeryImportant", IO.FileMode.Open)
-            _monthIcon07 = Image.FromStream(fs)
+            _monthIcon07 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Phone_Call", IO.FileMode.Open)
-            _monthIcon08 = Image.FromStream(fs)
+            _monthIcon08 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Money", IO.FileMode.Open)
-            _monthIcon09 = Image.FromStream(fs)
+            _monthIcon09 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Car", IO.FileMode.Open)
-            _monthIcon10 = Image.FromStream(fs)
+            _monthIcon10 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Hr_Important", IO.FileMode.Open)
-            _monthIcon11 = Image.FromStream(fs)
+            _monthIcon11 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Shopping_Cart", IO.FileMode.Open)
-            _monthIcon12 = Image.FromStream(fs)
+            _monthIcon12 = New Bitmap(Image.FromStream(fs))
             fs.Close()
             '---------------
 

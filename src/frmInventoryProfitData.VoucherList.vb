@@ -41,62 +41,62 @@ Partial Public Class frmInventoryProfitData
         Try
             '' JANUARY
             file = New FileStream(Application.StartupPath & cnJanuary, FileMode.Open)
-            _image1 = Image.FromStream(file)
+            _image1 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' FEBUARY
             file = New FileStream(Application.StartupPath & cnFebuary, FileMode.Open)
-            _image2 = Image.FromStream(file)
+            _image2 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' MARCH
             file = New FileStream(Application.StartupPath & cnMarch, FileMode.Open)
-            _image3 = Image.FromStream(file)
+            _image3 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' APRIL
             file = New FileStream(Application.StartupPath & cnApril, FileMode.Open)
-            _image4 = Image.FromStream(file)
+            _image4 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' May
             file = New FileStream(Application.StartupPath & cnMay, FileMode.Open)
-            _image5 = Image.FromStream(file)
+            _image5 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' JUNE
             file = New FileStream(Application.StartupPath & cnJune, FileMode.Open)
-            _image6 = Image.FromStream(file)
+            _image6 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' JULY
             file = New FileStream(Application.StartupPath & cnJuly, FileMode.Open)
-            _image7 = Image.FromStream(file)
+            _image7 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' AUGUST
             file = New FileStream(Application.StartupPath & cnAugust, FileMode.Open)
-            _image8 = Image.FromStream(file)
+            _image8 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' SEPTEMBER
             file = New FileStream(Application.StartupPath & cnSeptember, FileMode.Open)
-            _image9 = Image.FromStream(file)
+            _image9 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' OCTOBER
             file = New FileStream(Application.StartupPath & cnOctober, FileMode.Open)
-            _image10 = Image.FromStream(file)
+            _image10 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' NOVEMBER
             file = New FileStream(Application.StartupPath & cnNovember, FileMode.Open)
-            _image11 = Image.FromStream(file)
+            _image11 = New Bitmap(Image.FromStream(file))
             file.Close()
 
             '' DECEMBER
             file = New FileStream(Application.StartupPath & cnDecember, FileMode.Open)
-            _image12 = Image.FromStream(file)
+            _image12 = New Bitmap(Image.FromStream(file))
             file.Close()
         Catch ex As Exception
         End Try

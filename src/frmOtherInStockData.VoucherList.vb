@@ -65,51 +65,51 @@ Partial Public Class frmOtherInStockData
             Dim fs As New FileStream(
             Application.StartupPath & g_Invoice_MonthIcon1, FileMode.Open
             )
-            _monthIcon01 = Image.FromStream(fs)
+            _monthIcon01 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon2, FileMode.Open)
-            _monthIcon02 = Image.FromStream(fs)
+            _monthIcon02 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon3, FileMode.Open)
-            _monthIcon03 = Image.FromStream(fs)
+            _monthIcon03 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon4, FileMode.Open)
-            _monthIcon04 = Image.FromStream(fs)
+            _monthIcon04 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon5, FileMode.Open)
-            _monthIcon05 = Image.FromStream(fs)
+            _monthIcon05 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon6, FileMode.Open)
-            _monthIcon06 = Image.FromStream(fs)
+            _monthIcon06 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon7, FileMode.Open)
-            _monthIcon07 = Image.FromStream(fs)
+            _monthIcon07 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon8, FileMode.Open)
-            _monthIcon08 = Image.FromStream(fs)
+            _monthIcon08 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon9, FileMode.Open)
-            _monthIcon09 = Image.FromStream(fs)
+            _monthIcon09 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon10, FileMode.Open)
-            _monthIcon10 = Image.FromStream(fs)
+            _monthIcon10 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon11, FileMode.Open)
-            _monthIcon11 = Image.FromStream(fs)
+            _monthIcon11 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
             fs = New FileStream(Application.StartupPath & g_Invoice_MonthIcon12, FileMode.Open)
-            _monthIcon12 = Image.FromStream(fs)
+            _monthIcon12 = New Bitmap(Image.FromStream(fs))
             fs.Close()
         Catch
         End Try
