@@ -132,7 +132,7 @@ Partial Public Class frmFinishGoodData
         '#displaymain
         Try
             Dim drSelected As DataRow()
-            drSelected = mDT_voucherMain.Select("StockVoucherID='" & strVoucherID & "'")
+            drSelected = mDT_voucherMain.Select("StockVoucherID='" & Replace(strVoucherID, "'", "''") & "'")
             If drSelected.Length <> 1 Then Exit Sub
 
             strStockVoucherID.Text = ConversionUtilities.ToStringOrEmpty(drSelected(0)("StockVoucherID"))

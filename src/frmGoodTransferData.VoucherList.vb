@@ -163,7 +163,7 @@ Partial Public Class frmGoodTransferData
         AppUtilities.WarehouseHelpers.SaveGridChanges(Me, dgvVoucherContent)
 
         Try
-            Dim sr() As DataRow = mDT_voucherMain.Select("strStockVoucherID = " & strVoucherID & "")
+            Dim sr() As DataRow = mDT_voucherMain.Select("strStockVoucherID = '" & Replace(strVoucherID, "'", "''") & "'")
             If sr.Length <> 1 Then Exit Sub
 
             dtmVoucherDate.Text = sr(0)("dtmVoucherDate")

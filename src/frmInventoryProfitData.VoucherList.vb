@@ -172,7 +172,7 @@ Partial Public Class frmInventoryProfitData
 
         ' LOAD MAIN VOUCHER
         Try
-            dtrvoucherMain = mDT_voucherMain.Select("ID ='" & strID & "'")
+            dtrvoucherMain = mDT_voucherMain.Select("ID ='" & Replace(strID, "'", "''") & "'")
 
             If dtrvoucherMain.Length <> 1 Then
                 Exit Sub

@@ -126,7 +126,7 @@ Partial Public Class frmMaterialRequisitionData
         'Truoc tien hieu thi phan phieu xuat kho
         Try
             Dim mRowVoucherMain As DataRow()
-            mRowVoucherMain = mDT_voucherMain.Select("VoucherID = '" & strVoucherID & "'")
+            mRowVoucherMain = mDT_voucherMain.Select("VoucherID = '" & Replace(strVoucherID, "'", "''") & "'")
             If mRowVoucherMain.Length <> 1 Then Exit Sub
             strStockVoucherID.Text = mRowVoucherMain(0)("VoucherID")
             dtmVoucherDate.Text = mRowVoucherMain(0)("VoucherDate")

@@ -191,7 +191,7 @@ Partial Public Class frmOtherInStockData
 
         Try
             Dim oRows As DataRow()
-            oRows = mDT_voucherMain.Select("VoucherID='" & strVoucherID & "'")
+            oRows = mDT_voucherMain.Select("VoucherID='" & Replace(strVoucherID, "'", "''") & "'")
             If oRows.Length <> 1 Then Exit Sub
 
             strStockVoucherID.Text = CType(oRows(0)("VoucherID"), String)

@@ -127,7 +127,7 @@ Partial Public Class frmOtherOutStockData
             Dim reVoucherMain() As DataRow
             reVoucherMain = mDT_voucherMain.Select( _
             ResourceStrings.StringTable.GetString(622890) + _
-            strVoucherID + ResourceStrings.StringTable.GetString(622932))
+            Replace(strVoucherID, "'", "''") + ResourceStrings.StringTable.GetString(622932))
             If reVoucherMain.Length <> 1 Then Exit Sub
             strStockVoucherID.Text = reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622938))
             dtmVoucherDate.Text = reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622976))

@@ -117,7 +117,7 @@ Partial Public Class frmPurchaseData
     Private Sub ShowVoucherDetail(ByVal strVoucherID As String)
         Call WarehouseHelpers.SaveGridChanges(Me, Me.dgvVoucherContent)
         Try
-            Dim DR() As DataRow = mDT_voucherMain.Select(StringResources.StringTable.GetString(651200) & strVoucherID & StringResources.StringTable.GetString(651242))
+            Dim DR() As DataRow = mDT_voucherMain.Select(StringResources.StringTable.GetString(651200) & Replace(strVoucherID, "'", "''") & StringResources.StringTable.GetString(651242))
             If DR.Length <> 1 Then Exit Sub
             Me.strStockVoucherID.Text = CStr(DR(0).Item(StringResources.StringTable.GetString(651248))) : Me.dtmVoucherDate.Text = CStr(DR(0).Item(StringResources.StringTable.GetString(651286)))
             Me.strInStockName.Text = ConversionUtilities.ToStringOrEmpty(DR(0).Item(StringResources.StringTable.GetString(651318)))
