@@ -166,7 +166,7 @@ Partial Public Class frmGoodTransferData
             Dim sr() As DataRow = mDT_voucherMain.Select("strStockVoucherID = '" & Replace(strVoucherID, "'", "''") & "'")
             If sr.Length <> 1 Then Exit Sub
 
-            dtmVoucherDate.Text = sr(0)("dtmVoucherDate")
+            dtmVoucherDate.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(sr(0)("dtmVoucherDate"))
 
             strStockVoucherID.Text = sr(0)("strStockVoucherID")
 

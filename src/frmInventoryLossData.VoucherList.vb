@@ -151,7 +151,7 @@ Partial Public Class frmInventoryLossData
             If drc.Length <> 1 Then Exit Sub
 
             strStockVoucherID.Text = drc(0).Item("StockVoucherID")
-            dtmVoucherDate.Text = drc(0).Item("StockVoucherDate")
+            dtmVoucherDate.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(drc(0).Item("StockVoucherDate"))
 
             strOutStockName.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(drc(0).Item("LossWarehouse"))
             strRelateEmployee.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(drc(0).Item("RelateEmployee"))

@@ -180,7 +180,7 @@ Partial Public Class frmInventoryProfitData
 
 
             strStockVoucherID.Text = dtrvoucherMain(0)("ID")
-            dtmVoucherDate.Text = dtrvoucherMain(0)("ValuedDate")
+            dtmVoucherDate.Text = ConversionUtilities.ToStringOrEmpty(dtrvoucherMain(0)("ValuedDate"))
 
             strInStockName.Text = ConversionUtilities.ToStringOrEmpty(dtrvoucherMain(0)("EmployeeName"))
 

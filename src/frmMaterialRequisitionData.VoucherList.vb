@@ -129,7 +129,7 @@ Partial Public Class frmMaterialRequisitionData
             mRowVoucherMain = mDT_voucherMain.Select("VoucherID = '" & Replace(strVoucherID, "'", "''") & "'")
             If mRowVoucherMain.Length <> 1 Then Exit Sub
             strStockVoucherID.Text = mRowVoucherMain(0)("VoucherID")
-            dtmVoucherDate.Text = mRowVoucherMain(0)("VoucherDate")
+            dtmVoucherDate.Text = ConversionUtilities.ToStringOrEmpty(mRowVoucherMain(0)("VoucherDate"))
             strOutStockName.Text = ConversionUtilities.ToStringOrEmpty(mRowVoucherMain(0)("OutStockName"))
             strOutTarget.Text = ConversionUtilities.ToStringOrEmpty(mRowVoucherMain(0)("OutTarget"))
             strRelateEmployee.Text = ConversionUtilities.ToStringOrEmpty(mRowVoucherMain(0)("EmployeeID"))

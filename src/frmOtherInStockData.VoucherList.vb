@@ -195,7 +195,7 @@ Partial Public Class frmOtherInStockData
             If oRows.Length <> 1 Then Exit Sub
 
             strStockVoucherID.Text = CType(oRows(0)("VoucherID"), String)
-            dtmVoucherDate.Text = CType(oRows(0)("Format"), String)
+            dtmVoucherDate.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(oRows(0)("Format"))
             strInStockName.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(oRows(0)("NVID"))
             strInSource.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(oRows(0)("TPGN"))
             strRelateEmployee.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(oRows(0)("VNDID"))

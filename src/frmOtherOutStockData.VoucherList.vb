@@ -130,7 +130,7 @@ Partial Public Class frmOtherOutStockData
             Replace(strVoucherID, "'", "''") + ResourceStrings.StringTable.GetString(622932))
             If reVoucherMain.Length <> 1 Then Exit Sub
             strStockVoucherID.Text = reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622938))
-            dtmVoucherDate.Text = reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622976))
+            dtmVoucherDate.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty(reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(622976)))
             strOutStockName.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty( _
             reVoucherMain(0).Item(ResourceStrings.StringTable.GetString(623008)))
             strOutTarget.Text = DataHelpers.ConversionUtilities.ToStringOrEmpty( _

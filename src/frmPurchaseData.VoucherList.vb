@@ -119,7 +119,7 @@ Partial Public Class frmPurchaseData
         Try
             Dim DR() As DataRow = mDT_voucherMain.Select(StringResources.StringTable.GetString(651200) & Replace(strVoucherID, "'", "''") & StringResources.StringTable.GetString(651242))
             If DR.Length <> 1 Then Exit Sub
-            Me.strStockVoucherID.Text = CStr(DR(0).Item(StringResources.StringTable.GetString(651248))) : Me.dtmVoucherDate.Text = CStr(DR(0).Item(StringResources.StringTable.GetString(651286)))
+            Me.strStockVoucherID.Text = CStr(DR(0).Item(StringResources.StringTable.GetString(651248))) : Me.dtmVoucherDate.Text = ConversionUtilities.ToStringOrEmpty(DR(0).Item(StringResources.StringTable.GetString(651286)))
             Me.strInStockName.Text = ConversionUtilities.ToStringOrEmpty(DR(0).Item(StringResources.StringTable.GetString(651318)))
             Me.strInSource.Text = ConversionUtilities.ToStringOrEmpty(DR(0).Item(StringResources.StringTable.GetString(651350)))
             Me.strRelateEmployee.Text = ConversionUtilities.ToStringOrEmpty(DR(0).Item(StringResources.StringTable.GetString(651376)))

@@ -188,7 +188,7 @@ Partial Public Class frmSellData
             If (found_rows.Length <> 1) Then Exit Sub
 
             strStockVoucherID.Text = found_rows(0).Item("Voucher_ID")
-            dtmVoucherDate.Text = found_rows(0).Item("Voucher_Date")
+            dtmVoucherDate.Text = ConversionUtilities.ToStringOrEmpty(found_rows(0).Item("Voucher_Date"))
             strOutStockName.Text = ConversionUtilities.ToStringOrEmpty(found_rows(0).Item("Voucher_Based_On_Customer"))
             strOutTarget.Text = ConversionUtilities.ToStringOrEmpty(found_rows(0).Item("Stock_Name"))
             strRelateEmployee.Text = ConversionUtilities.ToStringOrEmpty(found_rows(0).Item("Voucher_Relate_Employee_Name"))
