@@ -92,7 +92,7 @@ Partial Public Class frmAssembleDismountData
     End Sub
 
     Private Sub OnDataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent_after.DataError, dgvVoucherContent_before.DataError
-        Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ":dgvVoucherList_DataError", MessageBoxIcon.Exclamation, True)
+        Diagnostics.ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ":dgvVoucherList_DataError", MessageBoxIcon.Exclamation, True)
         ' Because this handler is attached, the grid's default data-error dialog is not shown.
         e.Cancel = True
     End Sub

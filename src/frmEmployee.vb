@@ -141,7 +141,7 @@ Public Class frmEmployee
     End Sub
 
     Private Sub dgvDBList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDBList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvDBList_DataError", MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".dgvDBList_DataError", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 

@@ -149,7 +149,7 @@ Partial Public Class frmGoodTransferData
     End Sub
 #Region "------2. LOAD DỮ LIỆU LƯỚI DANH MỤC VÀ LƯỚI CHI TIẾT-------------------"
     Private Sub HandleGridDataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->DataGridView_Initialize()", MessageBoxIcon.Exclamation, True)
+        Diagnostics.ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & "->DataGridView_Initialize()", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
     Private Sub HandleRowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVoucherList.RowEnter

@@ -197,7 +197,7 @@ Partial Public Class frmInitialData
     End Sub
 
     Private Sub dgvVoucherList_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".DataError", MessageBoxIcon.Exclamation, False)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".DataError", MessageBoxIcon.Exclamation, False)
         e.Cancel = True
     End Sub
 

@@ -130,7 +130,7 @@ Partial Public Class frmInventoryLossData
     End Sub
 
     Private Sub HandleVoucherListDataError(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".DataError", MessageBoxIcon.Exclamation, True)
+        Diagnostics.ActivityLogger.WriteLogEntry(eventArgs.Exception.HResult, eventArgs.Exception.Message, Me.Name & ".DataError", MessageBoxIcon.Exclamation, True)
         eventArgs.Cancel = True
     End Sub
 

@@ -153,7 +153,7 @@ Partial Public Class frmInventoryProfitData
     End Sub
 
     Private Sub dgvVoucherList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError, dgvVoucherContent.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name, MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name, MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 

@@ -297,7 +297,7 @@ Public Class frmMaterialLotDetail
     End Sub
 
     Private Sub dgvDataList_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".DataError", MessageBoxIcon.Exclamation, True)
+        Global.Diagnostics.ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".DataError", MessageBoxIcon.Exclamation, True)
         ' Cancelling stops the grid from rethrowing the error after it is logged.
         e.Cancel = True
     End Sub

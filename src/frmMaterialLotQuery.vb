@@ -510,7 +510,7 @@ Public Class frmMaterialLotQuery
     End Sub
 
     Private Sub dgv_DataError(sender As System.Object, e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ",dgv_DataError", MessageBoxIcon.Warning, True)
+        Call ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ",dgv_DataError", MessageBoxIcon.Warning, True)
         ' Cancelling keeps the grid from showing its own error dialog after the error is logged.
         e.Cancel = True
     End Sub

@@ -112,7 +112,7 @@ Partial Public Class frmMaterialRequisitionData
 
     'Bao loi del lap
     Private Sub HandleGridDataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvVoucherList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvVoucherList_DataError", MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".dgvVoucherList_DataError", MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 

@@ -254,7 +254,7 @@ Public Class frmMoney_payableReceivable
     End Sub
 
     Private Sub dgvDataList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & dgvDataList.Name, MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & dgvDataList.Name, MessageBoxIcon.Exclamation, True)
         ' Cancel stops the grid from showing its own error dialog after the error is logged.
         e.Cancel = True
     End Sub

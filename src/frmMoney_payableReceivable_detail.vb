@@ -379,7 +379,7 @@ Public Class frmMoney_payableReceivable_detail
     ''' Cancelling stops the grid from raising its default error dialog for a bad cell value.
     ''' </summary>
     Private Sub dgvDataList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringTable.GetString(113760), MessageBoxIcon.Exclamation, True)
+        ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & StringTable.GetString(113760), MessageBoxIcon.Exclamation, True)
         e.Cancel = True
     End Sub
 

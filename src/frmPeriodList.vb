@@ -146,7 +146,7 @@ Public Class frmPeriodList
     End Sub
 
     Private Sub dgvPeriodList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvPeriodList.DataError
-        Call Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".dgvPeriodList_DataError", MessageBoxIcon.Exclamation, True)
+        Call Global.Diagnostics.ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & ".dgvPeriodList_DataError", MessageBoxIcon.Exclamation, True)
         ' Cancel stops the grid's default error dialog; the error is only logged.
         e.Cancel = True
     End Sub

@@ -498,7 +498,7 @@ Public Class frmStockCurrentInventory
         Call WarehouseHelpers.PaintGroupedHeader(sender, e)
     End Sub
     Private Sub dgvDataList_DataError(sender As Object, e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgvDataList.DataError
-        Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & gcInDataGridView, MessageBoxIcon.Exclamation, True)
+        Call ActivityLogger.WriteLogEntry(e.Exception.HResult, e.Exception.Message, Me.Name & gcInDataGridView, MessageBoxIcon.Exclamation, True)
         ' Cancelling the error stops the grid from showing its own error dialog after the error is
         ' logged.
         e.Cancel = True
