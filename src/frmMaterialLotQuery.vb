@@ -344,6 +344,7 @@ Public Class frmMaterialLotQuery
         ' The filter dialog opens modally and starts from the last query's arguments.
         Dim qrForm As New frmMaterialLotQuery_filter(mLotID, mStockName, mMaterialID)
         qrForm.ShowDialog(Me)
+        qrForm.Dispose()
     End Sub
 
     Private Sub btnExportToExcel_Click(sender As System.Object, e As System.EventArgs) Handles btnExportToExcel.Click

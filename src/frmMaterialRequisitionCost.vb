@@ -45,6 +45,7 @@ Partial Class frmMaterialRequisitionCost
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmMaterialRequisitionCost_filter(mStartDate, mEndDate, mOutTarget, mRelateEmployee, mStockName, mMaterialID)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 End Class
 End Namespace

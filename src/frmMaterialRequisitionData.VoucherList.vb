@@ -203,8 +203,9 @@ Partial Public Class frmMaterialRequisitionData
 
     'Lọc phiếu nhập kho
     Private Sub OpenFilterDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
-        Dim mFilter As New frmMaterialRequisitionData_filter
-        mFilter.ShowDialog(Me)
+        Using mFilter As New frmMaterialRequisitionData_filter
+            mFilter.ShowDialog(Me)
+        End Using
     End Sub
 #End Region
 

@@ -168,8 +168,9 @@ Partial Public Class frmPurchaseData
     End Function
 
     Private Sub OpenFilterDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
-        Dim frmF As New frmPurchaseData_filter
-        Call frmF.ShowDialog(Me)
+        Using frmF As New frmPurchaseData_filter
+            Call frmF.ShowDialog(Me)
+        End Using
     End Sub
     Private Sub PaintVoucherContentCell(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvVoucherContent.CellPainting
         Call WarehouseHelpers.PaintGroupedHeader(sender, e)

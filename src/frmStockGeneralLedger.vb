@@ -92,6 +92,7 @@ Partial Class frmStockGeneralLedger
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockGeneralLedger_filter(mStartDate, mEndDate, mStockName, mMaterialID)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 End Class
 End Namespace

@@ -63,6 +63,7 @@ Partial Class frmStockInOutDetail
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockInOutDetail_filter(mIncludeUnpostVoucher, mStartDate, mEndDate, mStockName, mDirection, mMaterialID, mInSource, mOutTarget)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 End Class
 End Namespace

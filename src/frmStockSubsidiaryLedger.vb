@@ -98,6 +98,7 @@ Partial Class frmStockSubsidiaryLedger
     Private Sub btnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFilter.Click
         Dim frm As New frmStockSubsidiaryLedger_filter(mStartDate, mEndDate, mStockName, mMaterialID)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 End Class
 End Namespace
