@@ -151,6 +151,7 @@ Partial Public Class frmFinishGoodData_edit
     Private Sub OpenDatePicker(sender As Object, e As EventArgs) Handles btnInputDate.Click
         Dim frmSMInputDate As New frmSMInputDate(dtmVoucherDate)
         frmSMInputDate.ShowDialog(Me)
+        frmSMInputDate.Dispose()
         ' After the date dialog, input goes on at the warehouse box.
         strInStockName.Focus()
         dgvMaterialList.Visible = False

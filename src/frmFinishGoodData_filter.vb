@@ -172,11 +172,13 @@ Public Class frmFinishGoodData_filter
     Private Sub btnInputStartDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputStartDate.Click
         Dim frmInputDate As New frmSMInputDate(Me.txtStartDate)
         frmInputDate.ShowDialog(Me)
+        frmInputDate.Dispose()
     End Sub
 
     Private Sub btnInputEndDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputEndDate.Click
         Dim frmInputDate As New frmSMInputDate(Me.txtEndDate)
         frmInputDate.ShowDialog(Me)
+        frmInputDate.Dispose()
     End Sub
 
     ''' <summary>

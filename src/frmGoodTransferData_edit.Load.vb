@@ -158,6 +158,7 @@ Partial Public Class frmGoodTransferData_edit
         ' after it closes.
         Dim oForm As New frmSMInputDate(dtmVoucherDate)
         oForm.ShowDialog(Me)                   '單據日期清單
+        oForm.Dispose()
         strOutStockName.Focus()
         dgvMaterialList.Visible = False
         btnFindMaterialID.Visible = False

@@ -138,6 +138,7 @@ Public Class frmInventoryLossData_edit
     Private Sub btnInputDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputDate.Click
         Dim objform = New frmSMInputDate(CType(Me.dtmVoucherDate, System.Windows.Forms.Control))
         objform.ShowDialog(Me)
+        objform.Dispose()
         Me.strOutStockName.Focus()
         Me.dgvMaterialList.Visible = False
         Me.btnFindMaterialID.Visible = False

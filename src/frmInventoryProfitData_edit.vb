@@ -208,6 +208,7 @@ Public Class frmInventoryProfitData_edit
         ' renumbers the voucher.
         Dim newfrm As New frmSMInputDate(Me.dtmVoucherDate)
         newfrm.ShowDialog(Me)
+        newfrm.Dispose()
 
         strInStockName.Focus()
         dgvMaterialList.Visible = False

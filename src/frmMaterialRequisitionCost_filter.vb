@@ -260,11 +260,13 @@ Public Class frmMaterialRequisitionCost_filter
         Dim frmSMInputDateObj As New frmSMInputDate(comboStartDate)
         ' Modal with this form as owner, so filtering cannot run while a date is being picked.
         frmSMInputDateObj.ShowDialog(Me)
+        frmSMInputDateObj.Dispose()
     End Sub
 
     Private Sub btnFindEndDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindEndDate.Click
         Dim frmSMInputDateObj As New frmSMInputDate(comboEndDate)
         frmSMInputDateObj.ShowDialog(Me)
+        frmSMInputDateObj.Dispose()
     End Sub
 
     Private Sub comboStockName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles comboStockName.KeyPress, txtMaterialID.KeyPress

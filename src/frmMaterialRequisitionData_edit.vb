@@ -179,6 +179,7 @@ Public Class frmMaterialRequisitionData_edit
     Private Sub btnInputDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnInputDate.Click
         Dim deli As New frmSMInputDate(dtmVoucherDate)
         deli.ShowDialog(Me)
+        deli.Dispose()
         strOutStockName.Focus()
         dgvMaterialList.Visible = False
         btnFindMaterialID.Visible = False

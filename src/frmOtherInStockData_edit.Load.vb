@@ -143,6 +143,7 @@ Partial Public Class frmOtherInStockData_edit
     Private Sub OpenInputDateDialog(sender As System.Object, e As System.EventArgs) Handles btnInputDate.Click
         Dim frmSm_InputDate As New frmSMInputDate(Me.dtmVoucherDate)
         frmSm_InputDate.ShowDialog(Me)
+        frmSm_InputDate.Dispose()
         Me.strInStockName.Focus()
         Me.dgvMaterialList.Visible = False
         Me.btnFindMaterialID.Visible = False

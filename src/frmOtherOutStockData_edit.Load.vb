@@ -179,6 +179,7 @@ Partial Class frmOtherOutStockData_edit
         ' The dialog is handed the date box and writes the chosen date into it.
         Dim dateDialog As New frmSMInputDate(dtmVoucherDate)
         dateDialog.ShowDialog(Me)
+        dateDialog.Dispose()
         strOutStockName.Focus()
         dgvMaterialList.Visible = False
         btnFindMaterialID.Visible = False

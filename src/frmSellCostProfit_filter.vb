@@ -273,11 +273,13 @@ Public Class frmSellCostProfit_filter
     Private Sub btnFindStartDate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindStartDate.Click
         Dim frmSMInputDate As New frmSMInputDate(comboStartDate)
         frmSMInputDate.ShowDialog(Me)
+        frmSMInputDate.Dispose()
     End Sub
 
     Private Sub btnFindEndDate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindEndDate.Click
         Dim frmSMInputDate As New frmSMInputDate(comboEndDate)
         frmSMInputDate.ShowDialog(Me)
+        frmSMInputDate.Dispose()
     End Sub
 
     ''' <summary>

@@ -333,6 +333,7 @@ Partial Public Class frmSellData_edit
 
         Dim inputDateForm As New frmSMInputDate(dtmVoucherDate)
         inputDateForm.ShowDialog(Me)
+        inputDateForm.Dispose()
         strOutStockName.Focus()
         dgvMaterialList.Visible = False
         dgvContactList.Visible = False

@@ -155,12 +155,14 @@ Public Class frmSellData_filter
         ' Call form giao diện lịch
         Dim Calendar As New frmSMInputDate(Me.txtStartDate)
         Calendar.ShowDialog(Me)
+        Calendar.Dispose()
     End Sub
     Private Sub btnInputEndDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
     Handles btnInputEndDate.Click
         ' Call form giao diện lịch
         Dim Calendar As New frmSMInputDate(Me.txtEndDate)
         Calendar.ShowDialog(Me)
+        Calendar.Dispose()
     End Sub
 
     Private Sub rbAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _

@@ -250,10 +250,12 @@ Public Class frmStockOutCost_filter
     Private Sub btnFindStartDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindStartDate.Click
         Dim form As New frmSMInputDate(comboStartDate)
         form.ShowDialog(Me)
+        form.Dispose()
     End Sub
     Private Sub btnFindEndDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindEndDate.Click
         Dim form As New frmSMInputDate(comboEndDate)
         form.ShowDialog(Me)
+        form.Dispose()
     End Sub
 
     ''' <summary>
