@@ -50,7 +50,7 @@ Partial Public Class frmAssembleDismountData
             MessageBox.Show(ResourceStrings.StringTable.GetString(397148), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
         End If
-        Dim editForm As New frmAssembleDismountData_edit()
+        Using editForm As New frmAssembleDismountData_edit()
         If dgvVoucherList.RowCount = 0 Then
             Return
         End If
@@ -60,6 +60,7 @@ Partial Public Class frmAssembleDismountData
         End If
         mOperation = ResourceStrings.StringTable.GetString(397366)
         editForm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub CopyVoucher(sender As Object, e As EventArgs) Handles btnCopyVoucher.Click
@@ -76,6 +77,7 @@ Partial Public Class frmAssembleDismountData
         Dim editForm As New frmAssembleDismountData_edit()
         mOperation = ResourceStrings.StringTable.GetString(397490)
         editForm.ShowDialog(Me)
+        editForm.Dispose()
     End Sub
 
     Private Sub NewVoucher(sender As Object, e As EventArgs) Handles btnNewVoucher.Click
@@ -89,6 +91,7 @@ Partial Public Class frmAssembleDismountData
         Dim editForm As New frmAssembleDismountData_edit()
         mOperation = ResourceStrings.StringTable.GetString(397614)
         editForm.ShowDialog(Me)
+        editForm.Dispose()
     End Sub
 
     Private Sub DeleteVoucher(sender As Object, e As EventArgs) Handles btnDeleteVoucher.Click

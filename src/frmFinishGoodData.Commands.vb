@@ -45,6 +45,7 @@ Partial Public Class frmFinishGoodData
         Dim cFrm As New frmFinishGoodData_edit
         mOperation = "Add_Voucher"
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -58,6 +59,7 @@ Partial Public Class frmFinishGoodData
         Dim cFrm As New frmFinishGoodData_edit
         mOperation = "Duplicate_Voucher"
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -75,6 +77,7 @@ Partial Public Class frmFinishGoodData
         Dim cFrm As New frmFinishGoodData_edit
         mOperation = "Edit_Voucher"
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class frmGoodTransferData
         End If
         ' The dialog is created before the empty-list check, but it is shown only when a row
         ' exists and is not posted.
-        Dim v_form As New frmGoodTransferData_edit
+        Using v_form As New frmGoodTransferData_edit
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         If Common.VoucherService.GetRecordStatus(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) = "True" Then
             MessageBox.Show("Phiếu số " & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & " đã vào sổ. Không thể sửa được!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -19,6 +19,7 @@ Partial Public Class frmGoodTransferData
         ' Set just before the edit dialog opens: "update" here, "new" when adding.
         mOperation = "update"
         v_form.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub AddVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewVoucher.Click
@@ -35,6 +36,7 @@ Partial Public Class frmGoodTransferData
         Dim v_form As New frmGoodTransferData_edit
         mOperation = "new"
         v_form.ShowDialog(Me)
+        v_form.Dispose()
     End Sub
 
     Private Sub DeleteVoucher(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteVoucher.Click

@@ -143,6 +143,7 @@ Partial Public Class frmInitialData
         mOperation = "NEW"
         Dim cFrm As New frmInitialData_edit
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         mOperation = ""
         ShowCurrentVoucher()
     End Sub
@@ -156,6 +157,7 @@ Partial Public Class frmInitialData
         mOperation = "EDIT"
         Dim cFrm As New frmInitialData_edit
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         mOperation = ""
         ShowCurrentVoucher()
     End Sub

@@ -319,7 +319,7 @@ Partial Public Class frmInventoryLossData
             MessageBox.Show("No permission to this action, please consult head of accounting department.", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        Dim frm As New frmInventoryLossData_edit
+        Using frm As New frmInventoryLossData_edit
         'no data to display
         If dgvVoucherList.RowCount = 0 Then Exit Sub
 
@@ -330,6 +330,7 @@ Partial Public Class frmInventoryLossData
 
         mOperation = "修改"
         frm.ShowDialog(Me)
+        End Using
 
     End Sub
 
@@ -346,6 +347,7 @@ Partial Public Class frmInventoryLossData
         Dim frm As New frmInventoryLossData_edit
         mOperation = "新增"
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
 

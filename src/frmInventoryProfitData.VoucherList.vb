@@ -330,7 +330,7 @@ Partial Public Class frmInventoryProfitData
         If FlagTable.ReadFlag(cnChildForm_Voucher_List_Edit) = False Then
             MessageBox.Show(mAllowMsg, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
-            Dim f As New frmInventoryProfitData_edit
+            Using f As New frmInventoryProfitData_edit
             If dgvVoucherList.RowCount = 0 Then
                 Exit Sub
             End If
@@ -342,6 +342,7 @@ Partial Public Class frmInventoryProfitData
 
                 f.ShowDialog(Me)
             End If
+            End Using
         End If
     End Sub
 End Class

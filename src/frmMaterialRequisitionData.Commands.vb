@@ -43,6 +43,7 @@ Partial Public Class frmMaterialRequisitionData
         Dim cFrm As New frmMaterialRequisitionData_edit
         mOperation = "新增"
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -56,6 +57,7 @@ Partial Public Class frmMaterialRequisitionData
         Dim cFrm As New frmMaterialRequisitionData_edit
         mOperation = "退單"
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -73,6 +75,7 @@ Partial Public Class frmMaterialRequisitionData
         Dim cFrm As New frmMaterialRequisitionData_edit
         mOperation = "更正"
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 

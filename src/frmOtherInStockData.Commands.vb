@@ -23,6 +23,7 @@ Partial Public Class frmOtherInStockData
         Dim cFrm As New frmOtherInStockData_edit
         mOperation = StringTable.GetString(596552)
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
     End Sub
 
     Private Sub OpenSelectedVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditVoucher.Click
@@ -30,7 +31,7 @@ Partial Public Class frmOtherInStockData
             MessageBox.Show(StringTable.GetString(596102), AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        Dim cFrm As New frmOtherInStockData_edit
+        Using cFrm As New frmOtherInStockData_edit
         If Me.dgvVoucherList.RowCount = 0 Then Exit Sub
         If VoucherService.GetRecordStatus(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(596158)).Value) = StringTable.GetString(596196) Then
             MessageBox.Show(StringTable.GetString(596206) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(596218)).Value & StringTable.GetString(596256) & StringTable.GetString(596282) & StringTable.GetString(596290), AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -38,6 +39,7 @@ Partial Public Class frmOtherInStockData
         End If
         mOperation = StringTable.GetString(596320)
         cFrm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub CopyVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopyVoucher.Click
@@ -51,6 +53,7 @@ Partial Public Class frmOtherInStockData
         Dim cFrm As New frmOtherInStockData_edit
         mOperation = StringTable.GetString(596436)
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
     End Sub
 
     Private Sub DeleteVoucher(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteVoucher.Click

@@ -19,6 +19,7 @@ Partial Public Class frmOtherOutStockData
         ' dialog is shown.
         mOperation = ResourceStrings.StringTable.GetString(624858)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub OnNewClick(sender As Object, e As System.EventArgs) Handles btnNewVoucher.Click
@@ -32,6 +33,7 @@ Partial Public Class frmOtherOutStockData
         Dim frm As New frmOtherOutStockData_edit
         mOperation = ResourceStrings.StringTable.GetString(624976)
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub OnDeleteClick(sender As Object, e As System.EventArgs) Handles btnDeleteVoucher.Click

@@ -38,6 +38,7 @@ Partial Public Class frmPurchaseData
         Dim cFrm As New frmPurchaseData_edit
         mOperation = wMode.btnType_Edit_Add_StockVoucherData
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -51,6 +52,7 @@ Partial Public Class frmPurchaseData
         Dim cFrm As New frmPurchaseData_edit
         mOperation = wMode.btnType_Edit_Copy_StockVoucherData
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -68,6 +70,7 @@ Partial Public Class frmPurchaseData
         Dim cFrm As New frmPurchaseData_edit
         mOperation = wMode.btnType_Edit_Edit_StockVoucherData
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 

@@ -41,6 +41,7 @@ Partial Public Class frmSellData
         Dim cFrm As New frmSellData_edit
         mOperation = csCREATE
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -54,6 +55,7 @@ Partial Public Class frmSellData
         Dim cFrm As New frmSellData_edit
         mOperation = csQUICKCLONE
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
@@ -71,6 +73,7 @@ Partial Public Class frmSellData
         Dim cFrm As New frmSellData_edit
         mOperation = csUPDATE
         cFrm.ShowDialog(Me)
+        cFrm.Dispose()
         RefreshVoucherDetail()
     End Sub
 
