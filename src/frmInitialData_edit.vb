@@ -1120,9 +1120,9 @@ Public Class frmInitialData_edit
     End Sub
 
     Private Sub btnSelectColumn_Click(sender As Object, e As EventArgs) Handles btnSelectColumn.Click
-        Dim fSM As frmSMDGVColumnSelect
-        fSM = New frmSMDGVColumnSelect(Me, Me.dgvVoucherContent)
-        fSM.ShowDialog(Me)
+        Using fSM As New frmSMDGVColumnSelect(Me, Me.dgvVoucherContent)
+            fSM.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class

@@ -1070,8 +1070,9 @@ Public Class frmInventoryLossData_edit
     End Sub
 
     Private Sub btnSelectColumn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim ob As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        ob.ShowDialog(Me)
+        Using ob As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            ob.ShowDialog(Me)
+        End Using
     End Sub
 End Class
 End Namespace

@@ -1289,8 +1289,9 @@ Public Class frmInventoryProfitData_edit
     End Sub
 
     Private Sub btnSelectColumn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim newfrm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        newfrm.ShowDialog(Me)
+        Using newfrm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            newfrm.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class

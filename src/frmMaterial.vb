@@ -999,8 +999,9 @@ Public Class frmMaterial
     End Sub
     Private Sub btnSelectColumn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
         ' 打开自定义DataGridView列表头
-        Dim c As New frmSMDGVColumnSelect(Me, Me.dgvDBList)
-        c.ShowDialog(Me)
+        Using c As New frmSMDGVColumnSelect(Me, Me.dgvDBList)
+            c.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class

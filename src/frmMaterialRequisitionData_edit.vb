@@ -1114,8 +1114,9 @@ Public Class frmMaterialRequisitionData_edit
         End If
     End Sub
     Private Sub btnSelectColumn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim frmsmdgvcs As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        frmsmdgvcs.ShowDialog(Me)
+        Using frmsmdgvcs As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            frmsmdgvcs.ShowDialog(Me)
+        End Using
     End Sub
 
 #End Region

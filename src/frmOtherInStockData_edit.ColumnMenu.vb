@@ -117,9 +117,9 @@ Partial Public Class frmOtherInStockData_edit
     End Sub
 
     Private Sub OpenContactDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoreInSource.Click
-        Dim frm_Info As frmContact
-        frm_Info = New frmContact
-        frm_Info.ShowDialog(Me)
+        Using frm_Info As New frmContact
+            frm_Info.ShowDialog(Me)
+        End Using
         AppServices.ContactRefresher.ReloadTables()
 
     End Sub
@@ -133,8 +133,9 @@ Partial Public Class frmOtherInStockData_edit
     End Sub
 
     Private Sub OpenColumnSelectDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim frm_S As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        frm_S.ShowDialog(Me)
+        Using frm_S As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            frm_S.ShowDialog(Me)
+        End Using
     End Sub
 End Class
 End Namespace

@@ -110,8 +110,9 @@ Partial Public Class frmOtherOutStockData_edit
     End Sub
 
     Private Sub OpenContactDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoreOutTarget.Click
-        Dim frm As New frmContact()
-        frm.ShowDialog(Me)
+        Using frm As New frmContact()
+            frm.ShowDialog(Me)
+        End Using
         ' This runs after the dialog closes, so the out-stock list picks up any contact edits.
         AppServices.ContactRefresher.ReloadOutTargetTable()
     End Sub
@@ -125,8 +126,9 @@ Partial Public Class frmOtherOutStockData_edit
     End Sub
 
     Private Sub OpenColumnSelector(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim frm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        frm.ShowDialog(Me)
+        Using frm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class

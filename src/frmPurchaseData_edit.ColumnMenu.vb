@@ -63,14 +63,16 @@ Partial Public Class frmPurchaseData_edit
     End Sub
 
     Private Sub OnContactsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoreInsource.Click
-        Dim frm As New frmContact
-        frm.ShowDialog(Me)
+        Using frm As New frmContact
+            frm.ShowDialog(Me)
+        End Using
         AppServices.ContactRefresher.ReloadTables()
     End Sub
 
     Private Sub OnColumnSelectClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColumn.Click
-        Dim frm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
-        frm.ShowDialog(Me)
+        Using frm As New frmSMDGVColumnSelect(Me, dgvVoucherContent)
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub OnVoucherDateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtmVoucherDate.TextChanged
