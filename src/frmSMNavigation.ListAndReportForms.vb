@@ -120,6 +120,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmSMUserPermission_resetPassword()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     Private Sub OpenCurrentInventory(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button89.Click
@@ -208,6 +209,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmSMRestoreImportData()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     ''' <summary>
@@ -221,6 +223,7 @@ Partial Public Class frmSMNavigation
         End If
         Dim ob As New frmSMUserPermission()
         ob.ShowDialog(Me)
+        ob.Dispose()
     End Sub
 
     ''' <summary>
