@@ -59,6 +59,7 @@ Public Class frmFRVoucher_preview
     Private Sub btnDesignPrintFormat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDesignPrintFormat.Click
         Dim frm As New frmFRVoucher_design(strPrintFormat)
         frm.ShowDialog()
+        frm.Dispose()
         '======save new format for future use=======
         Dim strReportFile As String
         ' Whatever the .frx file holds after the designer dialog closes is stored as the layout.
