@@ -42,15 +42,23 @@ Partial Public Class frmAssembleDismountData
     End Sub
 
     Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
+        Dim toggledItem As ToolStripMenuItem = sender
+        Dim settingRows() As DataRow = Nothing
         Try
-            Dim toggledItem As ToolStripMenuItem = sender
-            Dim settingRows() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & toggledItem.Tag)
+            settingRows = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & toggledItem.Tag)
             settingRows(0).Item("Display") = toggledItem.Checked
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             settingRows(0).AcceptChanges()
             ' _activeGrid was set by the header right-click handler that opened this menu.
             _activeGrid.Columns.Item(toggledItem.Name).Visible = toggledItem.Checked
         Catch ex As Exception
+            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
+                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
+                RemoveHandler toggledItem.CheckedChanged, AddressOf OnColumnToggled
+                toggledItem.Checked = Not toggledItem.Checked
+                AddHandler toggledItem.CheckedChanged, AddressOf OnColumnToggled
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

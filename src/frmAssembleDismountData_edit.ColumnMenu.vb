@@ -151,9 +151,10 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
     End Sub
     Private Sub OnColumnMenuItemChecked(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim ts As ToolStripMenuItem = sender
+        Dim rsList() As DataRow = Nothing
         Try
-            Dim ts As ToolStripMenuItem = sender
-            Dim rsList() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID =" & ts.Tag)
+            rsList = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID =" & ts.Tag)
             rsList(0).Item("Display") = ts.Checked
             ' The database update must run before AcceptChanges, or the adapter would find no
             ' pending change on the row.
@@ -163,7 +164,13 @@ Partial Public Class frmAssembleDismountData_edit
             ' whichever grid was last right-clicked.
             _activeGrid.Columns(ts.Name).Visible = ts.Checked
         Catch ex As Exception
-
+            If rsList Is Nothing OrElse rsList.Length = 0 OrElse rsList(0).RowState <> DataRowState.Unchanged Then
+                If rsList IsNot Nothing AndAlso rsList.Length > 0 Then rsList(0).RejectChanges()
+                RemoveHandler ts.CheckedChanged, AddressOf OnColumnMenuItemChecked
+                ts.Checked = Not ts.Checked
+                AddHandler ts.CheckedChanged, AddressOf OnColumnMenuItemChecked
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub OnAfterGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent_after.ColumnHeaderMouseClick

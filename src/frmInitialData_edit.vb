@@ -1087,18 +1087,25 @@ Public Class frmInitialData_edit
         End Try
     End Sub
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim menu As System.Windows.Forms.ToolStripMenuItem = DirectCast(sender, System.Windows.Forms.ToolStripMenuItem)
+        Dim drs() As DataRow = Nothing
         Try
-            Dim menu As System.Windows.Forms.ToolStripMenuItem = DirectCast(sender, System.Windows.Forms.ToolStripMenuItem)
-
             ' Toggling an item writes the new Checked value back through MainDataAdapter and shows
             ' or hides the column at once.
-            Dim drs() As DataRow = WarehouseHelpers.MainDataTable.Select("Tag=" & menu.Tag)
+            drs = WarehouseHelpers.MainDataTable.Select("Tag=" & menu.Tag)
             drs(0).Item("Checked") = menu.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
             drs(0).AcceptChanges()
 
             Me.dgvVoucherContent.Columns(menu.Name).Visible = menu.Checked
-        Catch
+        Catch ex As Exception
+            If drs Is Nothing OrElse drs.Length = 0 OrElse drs(0).RowState <> DataRowState.Unchanged Then
+                If drs IsNot Nothing AndAlso drs.Length > 0 Then drs(0).RejectChanges()
+                RemoveHandler menu.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+                menu.Checked = Not menu.Checked
+                AddHandler menu.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

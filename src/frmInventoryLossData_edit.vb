@@ -1028,11 +1028,11 @@ Public Class frmInventoryLossData_edit
     '===========================调制列表,以便显示名字==============================
     '====================================================================================
     Private Sub tmMenuItem_CheckChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim tmItem As System.Windows.Forms.ToolStripMenuItem
+        tmItem = CType(sender, System.Windows.Forms.ToolStripMenuItem)
+        Dim tmRow() As DataRow = Nothing
         Try
-            Dim tmItem As System.Windows.Forms.ToolStripMenuItem
-            tmItem = CType(sender, System.Windows.Forms.ToolStripMenuItem)
             '-------------
-            Dim tmRow() As DataRow
             ' Tag goes into the filter without quotes; only a numeric ID value forms a
             ' valid comparison here.
             tmRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID = " & tmItem.Tag)
@@ -1043,7 +1043,14 @@ Public Class frmInventoryLossData_edit
             '-----记录在table中-------------
             tmRow(0).AcceptChanges()
             Me.dgvVoucherContent.Columns(tmItem.Name).Visible = tmItem.Checked
-        Catch
+        Catch ex As Exception
+            If tmRow Is Nothing OrElse tmRow.Length = 0 OrElse tmRow(0).RowState <> DataRowState.Unchanged Then
+                If tmRow IsNot Nothing AndAlso tmRow.Length > 0 Then tmRow(0).RejectChanges()
+                RemoveHandler tmItem.CheckedChanged, AddressOf tmMenuItem_CheckChanged
+                tmItem.Checked = Not tmItem.Checked
+                AddHandler tmItem.CheckedChanged, AddressOf tmMenuItem_CheckChanged
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub dgvMouseRightClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick

@@ -1249,17 +1249,24 @@ Public Class frmInventoryProfitData_edit
     End Sub
 
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim drs() As DataRow = Nothing
         Try
-            Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            Dim drs() As DataRow = WarehouseHelpers.MainDataTable.Select("ID=" & menuItem.Tag)
+            drs = WarehouseHelpers.MainDataTable.Select("ID=" & menuItem.Tag)
             ' The setting is written to the database before the column is shown or hidden. If
             ' Update throws, the grid stays as it was.
             drs(0).Item("Display") = menuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
             drs(0).AcceptChanges()
             dgvVoucherContent.Columns(menuItem.Name).Visible = menuItem.Checked
-        Catch
-
+        Catch ex As Exception
+            If drs Is Nothing OrElse drs.Length = 0 OrElse drs(0).RowState <> DataRowState.Unchanged Then
+                If drs IsNot Nothing AndAlso drs.Length > 0 Then drs(0).RejectChanges()
+                RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+                menuItem.Checked = Not menuItem.Checked
+                AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -976,16 +976,24 @@ Public Class frmMaterial
         End Try
     End Sub
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim columnRows() As DataRow = Nothing
         Try
-            Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             ' The id goes into the filter unquoted, as a number.
-            Dim columnRows() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select("id=" & menuItem.Tag)
+            columnRows = AppUtilities.WarehouseHelpers.MainDataTable.Select("id=" & menuItem.Tag)
             columnRows(0)("是否显示") = menuItem.Checked
             ' The setting is saved to the database before the column is shown or hidden.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             columnRows(0).AcceptChanges()
             dgvDBList.Columns(menuItem.Name).Visible = menuItem.Checked
-        Catch
+        Catch ex As Exception
+            If columnRows Is Nothing OrElse columnRows.Length = 0 OrElse columnRows(0).RowState <> DataRowState.Unchanged Then
+                If columnRows IsNot Nothing AndAlso columnRows.Length > 0 Then columnRows(0).RejectChanges()
+                RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+                menuItem.Checked = Not menuItem.Checked
+                AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub dgvMaterial_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvDBList.ColumnHeaderMouseClick

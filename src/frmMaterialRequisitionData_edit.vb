@@ -1069,17 +1069,25 @@ Public Class frmMaterialRequisitionData_edit
 
     End Sub
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim ADRA() As DataRow = Nothing
         Try
-            Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             ' The menu item's Tag holds the settings row key. The new visibility is saved through
             ' the shared adapter before the column itself is toggled.
-            Dim ADRA() As DataRow = WarehouseHelpers.MainDataTable.Select(_PK & " = " & menuItem.Tag)
+            ADRA = WarehouseHelpers.MainDataTable.Select(_PK & " = " & menuItem.Tag)
             ADRA(0).Item(_Visible) = menuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
             ADRA(0).AcceptChanges()
             dgvVoucherContent.Columns.Item(menuItem.Name).Visible = menuItem.Checked
 
-        Catch
+        Catch ex As Exception
+            If ADRA Is Nothing OrElse ADRA.Length = 0 OrElse ADRA(0).RowState <> DataRowState.Unchanged Then
+                If ADRA IsNot Nothing AndAlso ADRA.Length > 0 Then ADRA(0).RejectChanges()
+                RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+                menuItem.Checked = Not menuItem.Checked
+                AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
+            End If
+            MessageBox.Show(ex.Message, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

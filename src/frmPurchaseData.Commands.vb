@@ -146,14 +146,22 @@ Partial Public Class frmPurchaseData
 
     ' A toggled item hides or shows its column in the grid the menu was opened for, and saves it.
     Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
+        Dim iMe As ToolStripMenuItem = sender
+        Dim sSelect() As DataRow = Nothing
         Try
-            Dim iMe As ToolStripMenuItem = sender
-            Dim sSelect() As DataRow = Global.AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
+            sSelect = Global.AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
             sSelect(0).Item("Display") = iMe.Checked
             Global.AppUtilities.WarehouseHelpers.MainDataAdapter.Update(Global.AppUtilities.WarehouseHelpers.MainDataTable)
             sSelect(0).AcceptChanges()
             _dataGridView.Columns.Item(iMe.Name).Visible = iMe.Checked
         Catch ex As Exception
+            If sSelect Is Nothing OrElse sSelect.Length = 0 OrElse sSelect(0).RowState <> DataRowState.Unchanged Then
+                If sSelect IsNot Nothing AndAlso sSelect.Length > 0 Then sSelect(0).RejectChanges()
+                RemoveHandler iMe.CheckedChanged, AddressOf OnColumnToggled
+                iMe.Checked = Not iMe.Checked
+                AddHandler iMe.CheckedChanged, AddressOf OnColumnToggled
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

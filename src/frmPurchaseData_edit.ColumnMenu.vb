@@ -30,20 +30,26 @@ Partial Public Class frmPurchaseData_edit
         End Try
     End Sub
     Private Sub OnContextMenuItemChecked(ByVal sender As Object, ByVal e As EventArgs)
+        Dim cxms As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim drFilter() As DataRow = Nothing
         Try
-            Dim cxms As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-
-            ' If no row matches the tag, drFilter(0) throws and the Catch ends the handler, so the
-            ' column stays unchanged.
-            Dim drFilter() As DataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(675950) & cxms.Tag)
+            ' If no row matches the tag, drFilter(0) throws; the Catch restores the menu check and
+            ' reports the error, so the column stays unchanged.
+            drFilter = AppUtilities.WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(675950) & cxms.Tag)
             drFilter(0).Item(StringResources.StringTable.GetString(675968)) = cxms.Checked
             ' The table is saved before the column is shown or hidden, so a failed save leaves the
             ' grid as it was.
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
             drFilter(0).AcceptChanges()
             Me.dgvVoucherContent.Columns(cxms.Name).Visible = cxms.Checked
-        Catch
-
+        Catch ex As Exception
+            If drFilter Is Nothing OrElse drFilter.Length = 0 OrElse drFilter(0).RowState <> DataRowState.Unchanged Then
+                If drFilter IsNot Nothing AndAlso drFilter.Length > 0 Then drFilter(0).RejectChanges()
+                RemoveHandler cxms.CheckedChanged, AddressOf OnContextMenuItemChecked
+                cxms.Checked = Not cxms.Checked
+                AddHandler cxms.CheckedChanged, AddressOf OnContextMenuItemChecked
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
