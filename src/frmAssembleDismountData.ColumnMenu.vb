@@ -38,6 +38,7 @@ Partial Public Class frmAssembleDismountData
                 Me.ContextMenuDGV.Items.Add(oToolStripMenuItem)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -148,6 +148,7 @@ Partial Public Class frmAssembleDismountData_edit
                 ContextMenuDGV.Items.Add(newTS)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub OnColumnMenuItemChecked(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -148,6 +148,7 @@ Partial Public Class frmFinishGoodData
                 Me.ContextMenuDGV.Items.Add(oToolStripMenuItem)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

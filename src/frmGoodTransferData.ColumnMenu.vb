@@ -28,6 +28,7 @@ Partial Public Class frmGoodTransferData
                 Me.ContextMenuDGV.Items.Add(oToolStripMenuItem)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -1083,7 +1083,8 @@ Public Class frmInitialData_edit
                 AddHandler obj.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 Me.ContextMenuDGV.Items.Add(obj)
             Next intJ
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)

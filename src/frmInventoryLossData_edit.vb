@@ -1021,7 +1021,8 @@ Public Class frmInventoryLossData_edit
                 AddHandler tmMenuItem.CheckedChanged, AddressOf tmMenuItem_CheckChanged
                 Me.ContextMenuDGV.Items.Add(tmMenuItem)
             Next
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     '====================================================================================

@@ -1243,8 +1243,8 @@ Public Class frmInventoryProfitData_edit
                 AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 ContextMenuDGV.Items.Add(menuItem)
             Next
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

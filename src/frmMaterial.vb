@@ -972,7 +972,8 @@ Public Class frmMaterial
                 AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 ContextMenuDGV.Items.Add(menuItem)
             Next
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)

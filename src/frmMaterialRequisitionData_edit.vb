@@ -1064,7 +1064,8 @@ Public Class frmMaterialRequisitionData_edit
                 ContextMenuDGV.Items.Add(ToolStripMenuItemCheckbox)
             Next
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -25,8 +25,8 @@ Partial Public Class frmPurchaseData_edit
                 ContextMenuDGV.Items.Add(cxms)
 
             Next
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub OnContextMenuItemChecked(ByVal sender As Object, ByVal e As EventArgs)
