@@ -436,7 +436,7 @@ Public Class frmMaterialLotQuery
             Dim ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem = sender
             Dim iDr() As System.Data.DataRow
 
-            iDr = WarehouseHelpers.MainDataTable.Select("intDisplayIndex=" & ToolStripMenuItem1.Tag)
+            iDr = WarehouseHelpers.MainDataTable.Select("strFatherForm='" & Me.Name & "' and strTargerControl='" & dgvDataList.Name & "' and intDisplayIndex=" & ToolStripMenuItem1.Tag)
             iDr(0)("bolDisplay") = ToolStripMenuItem1.Checked
             ' The change is saved first and then accepted, so it is not sent again on the next
             ' Update.
