@@ -73,6 +73,10 @@ Partial Public Class frmMaterialRequisitionData
         Catch ex As Exception
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, _
             Me.Name & lstrfrmAboutInfo_log1, MessageBoxIcon.Warning, False)
+            MessageBox.Show(ex.Message, _
+            AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, _
+            MessageBoxIcon.Warning)
+            Exit Sub
 
         End Try
 
