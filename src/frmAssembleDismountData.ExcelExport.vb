@@ -120,7 +120,7 @@ Partial Public Class frmAssembleDismountData
                         xExcel.ActiveSheet.Cells(intRow, 9) = IIf(.Rows(i)(StringTable.GetString(402224)) = StringTable.GetString(402252), StringTable.GetString(402270), StringTable.GetString(402284))
                         ' Column 10 joins one field with the full description looked up from
                         ' another.
-                        xExcel.ActiveSheet.Cells(intRow, 10) = .Rows(i)(StringTable.GetString(402312)) & StringTable.GetString(402342) & InventoryData.GetFullDescription(.Rows(i)(StringTable.GetString(402348)))
+                        xExcel.ActiveSheet.Cells(intRow, 10) = .Rows(i)(StringTable.GetString(402312)) & StringTable.GetString(402342) & InventoryData.GetFullDescription(Convert.ToString(.Rows(i)(StringTable.GetString(402348))))
                         xExcel.ActiveSheet.Cells(intRow, 11) = .Rows(i)(StringTable.GetString(402392))
                         xExcel.ActiveSheet.Cells(intRow, 12) = .Rows(i)(StringTable.GetString(402432))
                         xExcel.ActiveSheet.Cells(intRow, 13) = .Rows(i)(StringTable.GetString(402486))

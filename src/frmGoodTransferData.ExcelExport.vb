@@ -106,7 +106,7 @@ Partial Public Class frmGoodTransferData
                     objXLApp.ActiveSheet.Cells(rowIndex, 9) = .Rows(i).Item(StringTable.GetString(463224))
                     ' Column 10 joins one field, a separator and the full inventory description of
                     ' another field into a single cell.
-                    objXLApp.ActiveSheet.Cells(rowIndex, 10) = .Rows(i).Item(StringTable.GetString(463274)) & StringTable.GetString(463304) & WarehouseData.InventoryData.GetFullDescription(.Rows(i).Item(StringTable.GetString(463310)))
+                    objXLApp.ActiveSheet.Cells(rowIndex, 10) = .Rows(i).Item(StringTable.GetString(463274)) & StringTable.GetString(463304) & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(.Rows(i).Item(StringTable.GetString(463310))))
                     objXLApp.ActiveSheet.Cells(rowIndex, 11) = .Rows(i).Item(StringTable.GetString(463354))
                     objXLApp.ActiveSheet.Cells(rowIndex, 12) = .Rows(i).Item(StringTable.GetString(463394))
                     objXLApp.ActiveSheet.Cells(rowIndex, 13) = .Rows(i).Item(StringTable.GetString(463448))

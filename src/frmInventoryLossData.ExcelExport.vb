@@ -98,7 +98,7 @@ Partial Public Class frmInventoryLossData
                 xlApp.ActiveSheet.Cells(startRowIndex, 8) = dtb.Rows(n).Item(StringResources.StringTable.GetString(516540))
                 ' Column 9 joins one field, a separator and the full description looked up from
                 ' another field.
-                xlApp.ActiveSheet.Cells(startRowIndex, 9) = dtb.Rows(n).Item(StringResources.StringTable.GetString(516590)) & StringResources.StringTable.GetString(516620) & WarehouseData.InventoryData.GetFullDescription(CStr(dtb.Rows(n).Item(StringResources.StringTable.GetString(516626))))
+                xlApp.ActiveSheet.Cells(startRowIndex, 9) = dtb.Rows(n).Item(StringResources.StringTable.GetString(516590)) & StringResources.StringTable.GetString(516620) & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(dtb.Rows(n).Item(StringResources.StringTable.GetString(516626))))
                 xlApp.ActiveSheet.Cells(startRowIndex, 10) = dtb.Rows(n).Item(StringResources.StringTable.GetString(516670))
                 xlApp.ActiveSheet.Cells(startRowIndex, 11) = dtb.Rows(n).Item(StringResources.StringTable.GetString(516710))
                 xlApp.ActiveSheet.Cells(startRowIndex, 12) = dtb.Rows(n).Item(StringResources.StringTable.GetString(516764))

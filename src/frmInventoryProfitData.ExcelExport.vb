@@ -115,7 +115,7 @@ Partial Public Class frmInventoryProfitData
                     ObjExcel.ActiveSheet.Cells(dem, 8) = .Rows(k)(ResourceStrings.StringTable.GetString(543212))
                     ' Column 9 joins one field, a fixed separator, and the full description looked
                     ' up from another field.
-                    ObjExcel.ActiveSheet.Cells(dem, 9) = .Rows(k)(ResourceStrings.StringTable.GetString(543262)) & ResourceStrings.StringTable.GetString(543292) & WarehouseData.InventoryData.GetFullDescription(CStr(.Rows(k)(ResourceStrings.StringTable.GetString(543298))))
+                    ObjExcel.ActiveSheet.Cells(dem, 9) = .Rows(k)(ResourceStrings.StringTable.GetString(543262)) & ResourceStrings.StringTable.GetString(543292) & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(.Rows(k)(ResourceStrings.StringTable.GetString(543298))))
                     ObjExcel.ActiveSheet.Cells(dem, 10) = .Rows(k)(ResourceStrings.StringTable.GetString(543342))
                     ObjExcel.ActiveSheet.Cells(dem, 11) = .Rows(k)(ResourceStrings.StringTable.GetString(543382))
                     ObjExcel.ActiveSheet.Cells(dem, 12) = .Rows(k)(ResourceStrings.StringTable.GetString(543436))

@@ -169,7 +169,7 @@ Partial Public Class frmMaterialRequisitionData
 
                 'fldAvailStock
                 oExcel.ActiveSheet.Cells(row, 9) = dtCreateExcel.Rows(i)("stock") & " - " _
-                & WarehouseData.InventoryData.GetFullDescription(CStr(dtCreateExcel.Rows(i)("hs_name")))
+                & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(dtCreateExcel.Rows(i)("hs_name")))
 
                 'fldReqQty
                 oExcel.ActiveSheet.Cells(row, 10) = dtCreateExcel.Rows(i)("material_out")

@@ -119,7 +119,7 @@ Namespace EasyWareHouseManagement
 						CallByName(MyExcel.ActiveSheet, StringTable.GetString(629524), CallType.Let, Row, 8, .Rows(X)(StringTable.GetString(629538)))
 						' Column 9 joins one field, a separator and the full description that
 						' InventoryData returns for another field of the same line.
-						CallByName(MyExcel.ActiveSheet, StringTable.GetString(629574), CallType.Let, Row, 9, .Rows(X)(StringTable.GetString(629588)) & StringTable.GetString(629618) & InventoryData.GetFullDescription(.Rows(X)(StringTable.GetString(629624))))
+						CallByName(MyExcel.ActiveSheet, StringTable.GetString(629574), CallType.Let, Row, 9, .Rows(X)(StringTable.GetString(629588)) & StringTable.GetString(629618) & InventoryData.GetFullDescription(Convert.ToString(.Rows(X)(StringTable.GetString(629624)))))
 						CallByName(MyExcel.ActiveSheet, StringTable.GetString(629654), CallType.Let, Row, 10, .Rows(X)(StringTable.GetString(629668)))
 						CallByName(MyExcel.ActiveSheet, StringTable.GetString(629694), CallType.Let, Row, 11, .Rows(X)(StringTable.GetString(629708)))
 						CallByName(MyExcel.ActiveSheet, StringTable.GetString(629748), CallType.Let, Row, 12, .Rows(X)(StringTable.GetString(629762)))

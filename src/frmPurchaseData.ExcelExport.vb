@@ -105,9 +105,8 @@ Partial Public Class frmPurchaseData
                         xlapp.ActiveSheet.Cells(i, 7) = .Rows(irow)(StringResources.StringTable.GetString(658172))
                         xlapp.ActiveSheet.Cells(i, 8) = .Rows(irow)(StringResources.StringTable.GetString(658208))
                         xlapp.ActiveSheet.Cells(i, 9) = .Rows(irow)(StringResources.StringTable.GetString(658256))
-                        ' A null value in the looked-up field makes CStr throw, which ends the
-                        ' loop in the Catch below.
-                        xlapp.ActiveSheet.Cells(i, 10) = .Rows(irow)(StringResources.StringTable.GetString(658306)) & StringResources.StringTable.GetString(658336) & WarehouseData.InventoryData.GetFullDescription(CStr(.Rows(irow)(StringResources.StringTable.GetString(658342))))
+                        ' Convert.ToString turns a null value in the looked-up field into an empty string.
+                        xlapp.ActiveSheet.Cells(i, 10) = .Rows(irow)(StringResources.StringTable.GetString(658306)) & StringResources.StringTable.GetString(658336) & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(.Rows(irow)(StringResources.StringTable.GetString(658342))))
                         xlapp.ActiveSheet.Cells(i, 11) = .Rows(irow)(StringResources.StringTable.GetString(658386))
                         xlapp.ActiveSheet.Cells(i, 12) = .Rows(irow)(StringResources.StringTable.GetString(658426))
                         xlapp.ActiveSheet.Cells(i, 13) = .Rows(irow)(StringResources.StringTable.GetString(658480))

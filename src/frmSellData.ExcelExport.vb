@@ -106,7 +106,7 @@ Partial Public Class frmSellData
                     .ActiveSheet.Cells(excelRow, 8) = dt.Rows(i).Item(StringResources.StringTable.GetString(690624))
                     ' Column 9 joins one field, a fixed separator and the full description looked
                     ' up from another field.
-                    .ActiveSheet.Cells(excelRow, 9) = dt.Rows(i).Item(StringResources.StringTable.GetString(690674)) & StringResources.StringTable.GetString(690704) & WarehouseData.InventoryData.GetFullDescription(dt.Rows(i).Item(StringResources.StringTable.GetString(690710)))
+                    .ActiveSheet.Cells(excelRow, 9) = dt.Rows(i).Item(StringResources.StringTable.GetString(690674)) & StringResources.StringTable.GetString(690704) & WarehouseData.InventoryData.GetFullDescription(Convert.ToString(dt.Rows(i).Item(StringResources.StringTable.GetString(690710))))
                     .ActiveSheet.Cells(excelRow, 10) = dt.Rows(i).Item(StringResources.StringTable.GetString(690754))
                     .ActiveSheet.Cells(excelRow, 11) = dt.Rows(i).Item(StringResources.StringTable.GetString(690794))
                     .ActiveSheet.Cells(excelRow, 12) = dt.Rows(i).Item(StringResources.StringTable.GetString(690848))
