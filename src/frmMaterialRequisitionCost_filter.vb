@@ -237,9 +237,10 @@ Public Class frmMaterialRequisitionCost_filter
 
 
     Private Sub txtMaterialID_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMaterialID.TextChanged
-        ' Clearing the code does not reset the shown description.
         If txtMaterialID.Text.Length > 0 Then
             labelMaterialName.Text = InventoryData.GetFullDescription(txtMaterialID.Text)
+        Else
+            labelMaterialName.Text = ""
         End If
     End Sub
 

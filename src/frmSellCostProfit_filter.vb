@@ -256,8 +256,7 @@ Public Class frmSellCostProfit_filter
     End Sub
 
     Private Sub txtMaterialID_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtMaterialID.TextChanged
-        ' An empty ID leaves the label unchanged.
-        If txtMaterialID.Text.Length > 0 Then labelMaterialName.Text = WarehouseData.InventoryData.GetFullDescription(txtMaterialID.Text)
+        If txtMaterialID.Text.Length > 0 Then labelMaterialName.Text = WarehouseData.InventoryData.GetFullDescription(txtMaterialID.Text) Else labelMaterialName.Text = ""
     End Sub
 
     Private Sub btnFindMaterialID_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindMaterialID.Click

@@ -175,9 +175,10 @@ Namespace EasyWareHouseManagement
     End Sub
 
     Private Sub txtMaterialID_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMaterialID.TextChanged
-        ' Clearing the ID keeps the previous material name on the label.
         If txtMaterialID.Text.Length > 0 Then
             labelMaterialName.Text = InventoryData.GetFullDescription(txtMaterialID.Text)
+        Else
+            labelMaterialName.Text = ""
         End If
     End Sub
 

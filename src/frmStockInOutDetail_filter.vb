@@ -384,9 +384,10 @@ Public Class frmStockInOutDetail_filter
                     ByVal sender As System.Object, _
                     ByVal e As System.EventArgs) Handles txtMaterialID.TextChanged
 
-        ' Clearing the ID leaves the previous material name in the label.
         If txtMaterialID.Text.Length > 0 Then
             labelMaterialName.Text = InventoryData.GetFullDescription(txtMaterialID.Text)
+        Else
+            labelMaterialName.Text = ""
         End If
 
     End Sub

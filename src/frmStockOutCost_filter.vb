@@ -235,6 +235,8 @@ Public Class frmStockOutCost_filter
     Private Sub txtMaterialID_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMaterialID.TextChanged
         If txtMaterialID.Text.Length > 0 Then
             labelMaterialName.Text = InventoryData.GetFullDescription(txtMaterialID.Text)
+        Else
+            labelMaterialName.Text = ""
         End If
     End Sub
     Private Sub btnFindMaterialID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindMaterialID.Click
