@@ -19,7 +19,8 @@ Public Class frmPurchaseData_filter
         End Try
         'Load Data
         Try
-            ' If any load fails, the remaining combos stay unbound and the dialog still opens.
+            ' If any load fails, the error is shown, the remaining combos stay unbound and the
+            ' dialog still opens.
             Dim daSource, daEmployee As OleDb.OleDbDataAdapter
             Dim dtSourceList, dtSource, dtEmployeeList, dtEmployee, dtStockList As DataTable
             Dim drSource, drEmployee, drStock As DataRow
@@ -63,7 +64,8 @@ Public Class frmPurchaseData_filter
             Me.comboInStock.DataSource = dtStockList
             Me.comboInStock.DisplayMember = "EmployeeName"
             Me.comboInStock.ValueMember = "EmployeeId"
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
