@@ -104,7 +104,7 @@ Namespace EasyWareHouseManagement
         Me.txtConfirmPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtConfirmPassword.Location = New System.Drawing.Point(97, 59)
         Me.txtConfirmPassword.MaxLength = 20
-        Me.txtConfirmPassword.Multiline = True
+        Me.txtConfirmPassword.Multiline = False
         Me.txtConfirmPassword.Name = "txtConfirmPassword"
         Me.txtConfirmPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtConfirmPassword.Size = New System.Drawing.Size(163, 20)
@@ -124,7 +124,7 @@ Namespace EasyWareHouseManagement
         Me.txtPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtPassword.Location = New System.Drawing.Point(97, 33)
         Me.txtPassword.MaxLength = 20
-        Me.txtPassword.Multiline = True
+        Me.txtPassword.Multiline = False
         Me.txtPassword.Name = "txtPassword"
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(163, 20)
