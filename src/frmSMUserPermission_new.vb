@@ -53,8 +53,8 @@ Public Class frmSMUserPermission_new
 
     Private Function Is_Validate() As Boolean
         Try
-            ' Only empty text fails here; a name made of spaces passes.
-            If Trim(txtUserName.Text.Length) = 0 Then
+            ' An empty name, or one made only of spaces, fails here.
+            If Trim(txtUserName.Text).Length = 0 Then
                 MessageBox.Show("Please Insert UserName First", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtUserName.Focus()
                 Return False
