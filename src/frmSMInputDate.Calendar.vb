@@ -277,7 +277,9 @@ Partial Public Class frmSMInputDate
             Dim p2 As New Point((ArrowColorLabel.Width / 2) - 5, 6)
             Dim p3 As New Point((ArrowColorLabel.Width / 2) + 5, 6)
             p = {p1, p2, p3}
-            g.FillPolygon(New SolidBrush(ArrowColorLabel.ForeColor), p)
+            Using B As New SolidBrush(ArrowColorLabel.ForeColor)
+                g.FillPolygon(B, p)
+            End Using
         Catch : End Try
     End Sub
 End Class

@@ -276,12 +276,12 @@ Public Class frmSMSetting
     ''' </summary>
     Private Sub DrawPreviewBorder()
         If tcSetting.SelectedTab.Name = pageGridView.Name Then
-            Dim myp As New Pen(Color.FromArgb(txtControlBorderColor.Text), 1)
-            Dim G As Graphics = Graphics.FromHwnd(pageGridView.Handle)
+            Using myp As New Pen(Color.FromArgb(txtControlBorderColor.Text), 1), G As Graphics = Graphics.FromHwnd(pageGridView.Handle)
             ' The grid is at (7,82), size 343x115, and the strip below it is 15 high. The frame is
             ' drawn at (6,81) with size 344x130, so it runs one pixel outside the grid on the
             ' left, right and top, and down to y = 211, the last row of the strip.
             G.DrawRectangle(myp, dgvPreview.Left - 1, dgvPreview.Top - 1, dgvPreview.Width + 1, dgvPreview.Height + panelTotalRow.Height)
+            End Using
         End If
     End Sub
     Private Sub txtGridHeaderBackColor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGridHeaderBackColor.TextChanged

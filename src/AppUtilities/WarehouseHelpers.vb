@@ -275,7 +275,7 @@ Module WarehouseHelpers
             Dim dgv As DataGridView = CType(sender, DataGridView)
 
             If e.RowIndex = -1 Then 'Handle column header's painting, 
-                Using g As Graphics = Graphics.FromHwnd(dgv.Handle), backBrush As New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.BackColor), foreBrush As New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.ForeColor), gridPen As New Pen(dgv.GridColor) 'Create a graphic from the DataGridView
+                Using g As Graphics = Graphics.FromHwnd(dgv.Handle), backBrush As New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.BackColor), foreBrush As New SolidBrush(dgv.ColumnHeadersDefaultCellStyle.ForeColor), gridPen As New Pen(dgv.GridColor), sf As New StringFormat 'Create a graphic from the DataGridView
                 g.FillRectangle(backBrush, e.CellBounds) 'Clear the header's cell
 
                 Dim r As New Rectangle
@@ -286,7 +286,6 @@ Module WarehouseHelpers
 
                 g.DrawRectangle(gridPen, r) 'Redraw the grid irregularly
 
-                Dim sf As New StringFormat
                 sf.Alignment = StringAlignment.Center
                 sf.LineAlignment = StringAlignment.Center
                 ' Nothing compares equal to "" here, so columns with no Tag also take the
