@@ -248,11 +248,13 @@ Public Class frmSMSetting
     Private Sub txtDesktopBackgroundPicture_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDesktopBackgroundPicture.TextChanged
         ' Image.FromFile keeps the file open while the image lives. Any path that is not an
         ' existing file clears the preview.
+        Dim oldImage As Image = picturePreview.BackgroundImage
         If txtDesktopBackgroundPicture.Text.Length > 0 AndAlso FileHelper.FileExists(txtDesktopBackgroundPicture.Text) Then
             picturePreview.BackgroundImage = Image.FromFile(txtDesktopBackgroundPicture.Text)
             picturePreview.BackgroundImageLayout = ImageLayout.Zoom
         Else : picturePreview.BackgroundImage = Nothing
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
     ''' <summary>
     ''' This is the only colour handler that catches a failed conversion. The others throw when
