@@ -224,6 +224,10 @@ Public Class frmSMCalc
 
         Dim limit As String
         Try
+            ' The text may have been shortened without a key or mouse event (context menu), so
+            ' the saved position and length are kept within the current text.
+            curFPos = Math.Min(curFPos, Len(txtFormula.Text))
+            curFLength = Math.Min(curFLength, Len(txtFormula.Text) - curFPos)
             If curFLength > 0 Then
                 limit = txtFormula.Text.Substring(0, curFPos)
                 limit = limit & txtFormula.Text.Substring(curFPos + curFLength, Len(txtFormula.Text) - curFPos - curFLength)
