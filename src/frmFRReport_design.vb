@@ -75,7 +75,7 @@ Public Class frmFRReport_design
         'Lấy thông tin lần lượt của tiêu đề, câu truy vấn và vị trí chứa bản báo cáo
         Text = CStr(dt_Info.Rows(0).Item("ReportName"))
         ' The CommandText column holds the query whose result feeds the report.
-        strSqlReport = dt_Info.Rows(0).Item("CommandText")
+        strSqlReport = Convert.ToString(dt_Info.Rows(0).Item("CommandText"))
         Dim strReportPath As String
 
         strReportPath = Application.StartupPath & sReportTemplatePath & strTemplateName & ".frx"

@@ -367,7 +367,7 @@ MyExit1:
         End If
 
         'TITLE
-        Me.Text = CStr(objDT.Rows(0).Item("Description"))
+        Me.Text = Convert.ToString(objDT.Rows(0).Item("Description"))
 
         Dim strReportFormatFile As String
 

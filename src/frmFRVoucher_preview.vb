@@ -307,7 +307,7 @@ Public Class frmFRVoucher_preview
             End Try
         End If
         Dim strReportFile As String
-        strReportFile = dtPrintFormat.Rows(0)("PrintFormatFileString")
+        strReportFile = Convert.ToString(dtPrintFormat.Rows(0)("PrintFormatFileString"))
 
         Try
             ' Append mode writes a fresh file only because the old one was deleted above.
