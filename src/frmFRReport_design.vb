@@ -84,7 +84,7 @@ Public Class frmFRReport_design
             MessageBox.Show(CL_TB_INVALID_REPORT_PATH, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
-        ' Any error here is only logged, and the designer is not given a new report.
+        ' Any error here is logged and shown, and the designer is not given a new report.
         Try
             'Khởi tạo dataadapter cho bản báo cáo theo câu lệnh sql mới và connection chung
             Dim dataAdapter = New OleDbDataAdapter(strSqlReport, AppInfo.AppConfig.GetConnection())
@@ -106,6 +106,7 @@ Public Class frmFRReport_design
 
         Catch
             Call Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, " " & Err.Description, Me.Name & "", MessageBoxIcon.Error, False)
+            MessageBox.Show("Unable to load report design: " & Err.Description, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
