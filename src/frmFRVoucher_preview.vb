@@ -310,8 +310,8 @@ Public Class frmFRVoucher_preview
         strReportFile = Convert.ToString(dtPrintFormat.Rows(0)("PrintFormatFileString"))
 
         Try
-            ' Append mode writes a fresh file only because the old one was deleted above.
-            My.Computer.FileSystem.WriteAllText(strPath, strReportFile, True)
+            ' The False argument overwrites rather than appends, so no earlier content remains.
+            My.Computer.FileSystem.WriteAllText(strPath, strReportFile, False)
         Catch
             ActivityLogger.WriteLogEntry(Err.Number, "ការសរសេរអក្សរនេះ មានបញ្ហាបន្តិចហើយ." & Err.Description, Me.Name & ".ShowVoucher", MessageBoxIcon.Error, False)
         End Try
