@@ -226,7 +226,7 @@ Partial Class frmFinishGoodData_filter
         Me.ClsLabel_underLine4.Name = "ClsLabel_underLine4"
         Me.ClsLabel_underLine4.Size = New System.Drawing.Size(79, 18)
         Me.ClsLabel_underLine4.TabIndex = 17
-        Me.ClsLabel_underLine4.Text = "Kho nhập"
+        Me.ClsLabel_underLine4.Text = "Hình thức"
         '
         'comboInStock
         '
@@ -268,7 +268,7 @@ Partial Class frmFinishGoodData_filter
         Me.ClsLabel_underLine3.Name = "ClsLabel_underLine3"
         Me.ClsLabel_underLine3.Size = New System.Drawing.Size(79, 18)
         Me.ClsLabel_underLine3.TabIndex = 16
-        Me.ClsLabel_underLine3.Text = "Hình thức"
+        Me.ClsLabel_underLine3.Text = "Kho nhập"
         '
         'comboInSource
         '
