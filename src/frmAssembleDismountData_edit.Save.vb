@@ -135,7 +135,7 @@ Partial Public Class frmAssembleDismountData_edit
 	''' </summary>
 	Private Sub SaveVoucherToDatabase()
 		Dim mySTOCK_CARD As DataRow
-		Dim myConnect As OleDbConnection
+		Dim myConnect As OleDbConnection = Nothing
 		Dim headerQuery As String
 		Dim transaction As OleDbTransaction
 		Try
@@ -143,6 +143,7 @@ Partial Public Class frmAssembleDismountData_edit
 			transaction = myConnect.BeginTransaction()
 		Catch ex As Exception
 			ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->update_data", MessageBoxIcon.Exclamation, False)
+			If myConnect IsNot Nothing Then myConnect.Dispose()
 			Exit Sub
 		End Try
 		Try
@@ -247,6 +248,9 @@ Partial Public Class frmAssembleDismountData_edit
 			' Leave the main list and the form untouched, so the entry can be corrected and saved
 			' again.
 			Exit Sub
+		Finally
+			transaction.Dispose()
+			myConnect.Dispose()
 		End Try
 
 		' Logged only after the commit has succeeded.

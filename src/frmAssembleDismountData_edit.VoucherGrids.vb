@@ -15,7 +15,7 @@ Partial Public Class frmAssembleDismountData_edit
 
     Private Sub SaveVoucher()
 
-        Dim mCN As System.Data.OleDb.OleDbConnection
+        Dim mCN As System.Data.OleDb.OleDbConnection = Nothing
         Dim gMyTrans As System.Data.OleDb.OleDbTransaction
 
         Try
@@ -24,6 +24,7 @@ Partial Public Class frmAssembleDismountData_edit
         Catch ex As Exception
             ' Nothing has been written yet, so the method simply returns with the form still open.
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ":建立数据库连接失败", MessageBoxIcon.Warning, False)
+            If mCN IsNot Nothing Then mCN.Dispose()
             Exit Sub
         End Try
 
@@ -151,6 +152,9 @@ Partial Public Class frmAssembleDismountData_edit
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ":数据存储失败", MessageBoxIcon.Warning, False)
             Exit Sub
 
+        Finally
+            gMyTrans.Dispose()
+            mCN.Dispose()
         End Try
 
 

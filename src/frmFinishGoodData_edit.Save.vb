@@ -10,7 +10,7 @@ Partial Public Class frmFinishGoodData_edit
     ''' </summary>
     Private Sub SaveVoucher()
 
-        Dim iCn As OleDbConnection
+        Dim iCn As OleDbConnection = Nothing
         Dim iDa As OleDbDataAdapter
         Dim dt As DataTable
         Dim i As Integer
@@ -27,6 +27,7 @@ Partial Public Class frmFinishGoodData_edit
             iTran = iCn.BeginTransaction
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "/" & "打开数据库失败，未能保存数据", MessageBoxIcon.Exclamation, False)
+            If iCn IsNot Nothing Then iCn.Dispose()
             Exit Sub
         End Try
 
@@ -119,6 +120,9 @@ Partial Public Class frmFinishGoodData_edit
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "/" & "新增入库单发生错误", MessageBoxIcon.Exclamation, False)
             Exit Sub
 
+        Finally
+            iTran.Dispose()
+            iCn.Dispose()
         End Try
 
         '保存到内存表中
@@ -162,7 +166,7 @@ Partial Public Class frmFinishGoodData_edit
     ''' </summary>
     Private Sub UpdateVoucher()
 
-        Dim iCn As OleDbConnection
+        Dim iCn As OleDbConnection = Nothing
         Dim iDa As OleDbDataAdapter
         Dim dt As DataTable
         Dim i As Integer
@@ -177,6 +181,7 @@ Partial Public Class frmFinishGoodData_edit
             iTran = iCn.BeginTransaction
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "/" & "打开数据库失败，未能保存数据", MessageBoxIcon.Exclamation, False)
+            If iCn IsNot Nothing Then iCn.Dispose()
             Exit Sub
         End Try
 
@@ -265,6 +270,9 @@ Partial Public Class frmFinishGoodData_edit
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "/" & "新增入库单发生错误", MessageBoxIcon.Exclamation, False)
             Exit Sub
 
+        Finally
+            iTran.Dispose()
+            iCn.Dispose()
         End Try
 
         '数据更新于临时表中

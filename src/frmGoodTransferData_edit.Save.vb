@@ -7,7 +7,7 @@ Partial Public Class frmGoodTransferData_edit
     ''' all. The voucher list and form reset run only after a successful commit.
     ''' </summary>
     Private Sub SaveTransfer()
-        Dim dbConn_ As OleDb.OleDbConnection
+        Dim dbConn_ As OleDb.OleDbConnection = Nothing
         Dim strSelect_ As String
         Dim dbAdapter_ As OleDb.OleDbDataAdapter
         Dim dlt_a As DataTable
@@ -25,6 +25,7 @@ Partial Public Class frmGoodTransferData_edit
             stmTransaction = dbConn_.BeginTransaction()
         Catch
             Call Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "的保存事件", MessageBoxIcon.Exclamation, False)
+            If dbConn_ IsNot Nothing Then dbConn_.Dispose()
             Exit Sub
         End Try
 
@@ -120,6 +121,9 @@ Partial Public Class frmGoodTransferData_edit
             End Try
             Call Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "的保存事件", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            stmTransaction.Dispose()
+            dbConn_.Dispose()
         End Try
         Call Logging.DatabaseHelper.InsertRecord("新增单号为" & strStockVoucherID.Text & "的出入单" & "，并做支出、收入登记")
         Call AppUtilities.WarehouseHelpers.PlaySoundIfExists(Application.StartupPath & "\ReportTemplate\TMSet.frx")

@@ -6,7 +6,7 @@ Partial Public Class frmGoodTransferData_edit
     Inherits System.Windows.Forms.Form
 
     Private Sub UpdateGoodTransfer()
-        Dim mConnection As OleDbConnection
+        Dim mConnection As OleDbConnection = Nothing
         Dim mAdapter2_Main As OleDbDataAdapter
         Dim mAdapter2_Dtl As OleDbDataAdapter
         Dim mDT_voucherMain As DataTable
@@ -20,6 +20,7 @@ Partial Public Class frmGoodTransferData_edit
             mTransaction_main = mConnection.BeginTransaction
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(472746), MessageBoxIcon.Exclamation, False)
+            If mConnection IsNot Nothing Then mConnection.Dispose()
             Return
         End Try
 
@@ -130,6 +131,9 @@ Partial Public Class frmGoodTransferData_edit
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(475744), MessageBoxIcon.Exclamation, False)
             ' Returning here leaves the form open with its values, so the user can retry.
             Return
+        Finally
+            mTransaction_main.Dispose()
+            mConnection.Dispose()
         End Try
 
         ' The log entry holds both the new ID and the ID the voucher had before the edit.

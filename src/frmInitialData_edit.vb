@@ -209,7 +209,7 @@ Public Class frmInitialData_edit
     End Function
 
     Private Sub Save_NEW()
-        Dim objConn As OleDbConnection
+        Dim objConn As OleDbConnection = Nothing
         Dim objAdapter, objAdapter2 As OleDbDataAdapter
         Dim dt As DataTable
         Dim dt2 As DataTable
@@ -226,6 +226,7 @@ Public Class frmInitialData_edit
 
         Catch ex As Exception
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "：保存", MessageBoxIcon.Exclamation, False)
+            If objConn IsNot Nothing Then objConn.Dispose()
             Exit Sub
         End Try
 
@@ -299,6 +300,9 @@ Public Class frmInitialData_edit
 
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "：保存", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            objTrans.Dispose()
+            objConn.Dispose()
         End Try
 
         ' The activity record and the sound only follow a successful commit, because the catch
@@ -337,7 +341,7 @@ Public Class frmInitialData_edit
     End Sub
 
     Private Sub Update_EDIT()
-        Dim objConn As OleDbConnection
+        Dim objConn As OleDbConnection = Nothing
         Dim objAdapter, objAdapter2 As OleDbDataAdapter
         Dim dt As DataTable
         Dim dt2 As DataTable
@@ -352,6 +356,7 @@ Public Class frmInitialData_edit
 
         Catch ex As Exception
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "：保存", MessageBoxIcon.Exclamation, False)
+            If objConn IsNot Nothing Then objConn.Dispose()
             Exit Sub
         End Try
 
@@ -421,6 +426,9 @@ Public Class frmInitialData_edit
 
             Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "：保存", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            objTrans.Dispose()
+            objConn.Dispose()
         End Try
 
         Call DatabaseHelper.InsertRecord("伝票の編集が完了しました。" & Me.strStockVoucherID.Text & "（変更前：" & WarehouseHelpers.InitialDataForm.strStockVoucherID.Text & "）を変更しました。")

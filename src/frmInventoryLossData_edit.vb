@@ -227,7 +227,7 @@ Public Class frmInventoryLossData_edit
         Dim mRow_, mRowStocked As DataRow
         Dim mSQLSelectCmd As String
         Dim mRowNum As Integer
-        Dim mOleDBCONShipped As OleDb.OleDbConnection
+        Dim mOleDBCONShipped As OleDb.OleDbConnection = Nothing
         Dim mTrans As OleDb.OleDbTransaction
         '-------------------------------
         Try
@@ -237,6 +237,7 @@ Public Class frmInventoryLossData_edit
             mTrans = mOleDBCONShipped.BeginTransaction()
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & gMsgString_Anxu4, MessageBoxIcon.Warning, False)
+            If mOleDBCONShipped IsNot Nothing Then mOleDBCONShipped.Dispose()
             Return
         End Try
         '-------------------------------
@@ -306,6 +307,9 @@ Public Class frmInventoryLossData_edit
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & gMsgString_Anxu5, MessageBoxIcon.Warning, False)
             Exit Sub
+        Finally
+            mTrans.Dispose()
+            mOleDBCONShipped.Dispose()
         End Try
         '-----------------------------
         Logging.DatabaseHelper.InsertRecord("单号:[" + Me.strStockVoucherID.Text + "]已经入库成功.")
@@ -351,7 +355,7 @@ Public Class frmInventoryLossData_edit
         Dim mDT_Voucher_, mDT_SUB_Shipped As DataTable
         Dim mRow_, mRowStocked As DataRow
         Dim mSQLSelectCmd As String
-        Dim mOleDBCONShipped As OleDb.OleDbConnection
+        Dim mOleDBCONShipped As OleDb.OleDbConnection = Nothing
         Dim mTrans As OleDb.OleDbTransaction
         '-------------------------------
         Try
@@ -359,6 +363,7 @@ Public Class frmInventoryLossData_edit
             mTrans = mOleDBCONShipped.BeginTransaction()
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & gMsgString_Anxu4, MessageBoxIcon.Warning, False)
+            If mOleDBCONShipped IsNot Nothing Then mOleDBCONShipped.Dispose()
             Return
         End Try
         '-------------------------------
@@ -427,6 +432,9 @@ Public Class frmInventoryLossData_edit
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & gMsgString_Anxu5, MessageBoxIcon.Warning, False)
             Exit Sub
+        Finally
+            mTrans.Dispose()
+            mOleDBCONShipped.Dispose()
         End Try
         '-----------------------------
         Logging.DatabaseHelper.InsertRecord("单号:[" & Me.strStockVoucherID.Text & "](原单号:[" & AppUtilities.WarehouseHelpers.VoucherProperty.strStockVoucherID.Text & "])已经修改成功.")

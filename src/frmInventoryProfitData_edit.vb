@@ -309,7 +309,7 @@ Public Class frmInventoryProfitData_edit
     ''' leaves the form's data as entered.
     ''' </summary>
     Private Sub F012_addVoucher()
-        Dim cn As OleDb.OleDbConnection
+        Dim cn As OleDb.OleDbConnection = Nothing
         Dim adp_voucherMain, adp_voucherSub As OleDb.OleDbDataAdapter
         Dim dt_voucherMain, dt_voucherSub As DataTable
         Dim i As Integer
@@ -322,6 +322,7 @@ Public Class frmInventoryProfitData_edit
             MyTrans = cn.BeginTransaction()
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "连接数据库时错误", MessageBoxIcon.Exclamation, False)
+            If cn IsNot Nothing Then cn.Dispose()
             Exit Sub
         End Try
 
@@ -395,6 +396,9 @@ Public Class frmInventoryProfitData_edit
 
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "新增凭证时错误", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            MyTrans.Dispose()
+            cn.Dispose()
         End Try
 
         DatabaseHelper.InsertRecord("已保存 盘盈入库单[" & strStockVoucherID.Text & "]")
@@ -437,7 +441,7 @@ Public Class frmInventoryProfitData_edit
     ''' back, logs, and keeps the form open.
     ''' </summary>
     Private Sub F014_updateVoucher()
-        Dim cn As OleDb.OleDbConnection
+        Dim cn As OleDb.OleDbConnection = Nothing
         Dim adp_voucherMain, adp_voucherSub As OleDb.OleDbDataAdapter
         Dim dt_voucherMain, dt_voucherSub As DataTable
         Dim i As Integer
@@ -450,6 +454,7 @@ Public Class frmInventoryProfitData_edit
             MyTrans = cn.BeginTransaction()
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "连接数据库时错误", MessageBoxIcon.Exclamation, False)
+            If cn IsNot Nothing Then cn.Dispose()
             Exit Sub
         End Try
 
@@ -521,6 +526,9 @@ Public Class frmInventoryProfitData_edit
 
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "修改凭证时错误", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            MyTrans.Dispose()
+            cn.Dispose()
         End Try
 
         DatabaseHelper.InsertRecord("保存  盘盈入库凭据[" & strStockVoucherID.Text & "<-" & WarehouseHelpers.InventoryProfitDataForm.strStockVoucherID.Text & "] 成功.")

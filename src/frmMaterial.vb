@@ -735,7 +735,7 @@ Public Class frmMaterial
         Dim dt As DataTable
         Dim msg As String
         Dim dRow As DataRow
-        Dim conn As OleDb.OleDbConnection
+        Dim conn As OleDb.OleDbConnection = Nothing
         Dim trans As OleDb.OleDbTransaction
         Dim drSelected() As DataRow
         ' 使用一个事务来保证始终正确，而且可以删除全部数据
@@ -775,6 +775,7 @@ Public Class frmMaterial
             trans = conn.BeginTransaction
         Catch
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & " 发生一个意外的错误，请与系统管理员联系", MessageBoxIcon.Exclamation, False)
+            If conn IsNot Nothing Then conn.Dispose()
             Exit Sub
         End Try
         Try
@@ -824,6 +825,9 @@ Public Class frmMaterial
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & " 发生一个意外的错误，请与系统管理员联系", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            trans.Dispose()
+            conn.Dispose()
         End Try
         ' 更新分类账表中的数据
         ' -----------------

@@ -276,7 +276,7 @@ Public Class frmMaterialRequisitionData_edit
 
 
     Private Sub Sub_SaveDataContainer()
-        Dim conn As OleDb.OleDbConnection
+        Dim conn As OleDb.OleDbConnection = Nothing
         Dim sTrans As OleDb.OleDbTransaction
         Dim StrSQL As String
 
@@ -285,6 +285,7 @@ Public Class frmMaterialRequisitionData_edit
             sTrans = conn.BeginTransaction()
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "存檔transaction錯誤！", MessageBoxIcon.Exclamation, False)
+            If conn IsNot Nothing Then conn.Dispose()
             Exit Sub
         End Try
 
@@ -362,6 +363,9 @@ Public Class frmMaterialRequisitionData_edit
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "存檔錯誤！", MessageBoxIcon.Exclamation, False)
             Exit Sub
 
+        Finally
+            sTrans.Dispose()
+            conn.Dispose()
         End Try
 
         DatabaseHelper.InsertRecord("編號" & strStockVoucherID.Text & "資料保存完畢!")
@@ -388,7 +392,7 @@ Public Class frmMaterialRequisitionData_edit
     End Sub
 
     Private Sub Update_mDT_voucher()
-        Dim conn As OleDb.OleDbConnection
+        Dim conn As OleDb.OleDbConnection = Nothing
         Dim sTrans As OleDb.OleDbTransaction
         Dim StrSQL As String
 
@@ -398,6 +402,7 @@ Public Class frmMaterialRequisitionData_edit
             sTrans = conn.BeginTransaction
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "存檔transaction錯誤！", MessageBoxIcon.Exclamation, False)
+            If conn IsNot Nothing Then conn.Dispose()
             Exit Sub
         End Try
 
@@ -480,6 +485,9 @@ Public Class frmMaterialRequisitionData_edit
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "更新存檔錯誤！", MessageBoxIcon.Exclamation, False)
             Exit Sub
 
+        Finally
+            sTrans.Dispose()
+            conn.Dispose()
         End Try
 
         DatabaseHelper.InsertRecord("編號" & strStockVoucherID.Text & "之資料已更新!(原編號:" & WarehouseHelpers.MaterialRequisitionDataForm.strStockVoucherID.Text & ")")

@@ -9,7 +9,7 @@ Partial Public Class frmOtherInStockData_edit
     ''' the list refresh run only after a successful commit.
     ''' </summary>
     Private Sub SaveInStock()
-        Dim conn As OleDbConnection
+        Dim conn As OleDbConnection = Nothing
         Dim trans As OleDbTransaction
         Try
             ' If the connection or transaction cannot be opened, the error is logged and nothing
@@ -18,6 +18,7 @@ Partial Public Class frmOtherInStockData_edit
             trans = conn.BeginTransaction
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(607582), MessageBoxIcon.Exclamation, False)
+            If conn IsNot Nothing Then conn.Dispose()
             Exit Sub
         End Try
         ' Header and lines share one transaction, so any failure below rolls both back together.
@@ -90,6 +91,9 @@ Partial Public Class frmOtherInStockData_edit
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(609782), MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            trans.Dispose()
+            conn.Dispose()
         End Try
         Logging.DatabaseHelper.InsertRecord(StringResources.StringTable.GetString(609810) & strStockVoucherID.Text & StringResources.StringTable.GetString(609830))
         AppUtilities.WarehouseHelpers.PlaySoundIfExists(Application.StartupPath & StringResources.StringTable.GetString(609838))
@@ -122,13 +126,14 @@ Partial Public Class frmOtherInStockData_edit
     ''' deleted and a new header is inserted. The new header may carry a different ID.
     ''' </summary>
     Private Sub UpdateInStock()
-        Dim conn As OleDbConnection
+        Dim conn As OleDbConnection = Nothing
         Dim trans As OleDbTransaction
         Try
             conn = AppInfo.AppConfig.GetConnection()
             trans = conn.BeginTransaction
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(610226), MessageBoxIcon.Exclamation, False)
+            If conn IsNot Nothing Then conn.Dispose()
             Exit Sub
         End Try
         Try
@@ -197,6 +202,9 @@ Partial Public Class frmOtherInStockData_edit
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(612422), MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            trans.Dispose()
+            conn.Dispose()
         End Try
         ' The log entry records both the new ID and the old ID, so a renamed voucher can be
         ' traced.

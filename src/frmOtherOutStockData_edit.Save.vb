@@ -7,7 +7,7 @@ Partial Public Class frmOtherOutStockData_edit
     Inherits System.Windows.Forms.Form
 
     Private Sub SaveOutStockVoucher()
-        Dim conDB As OleDb.OleDbConnection
+        Dim conDB As OleDb.OleDbConnection = Nothing
         Dim trans As OleDb.OleDbTransaction
 
         'Try to create DB connection and begin the transaction
@@ -18,6 +18,7 @@ Partial Public Class frmOtherOutStockData_edit
             ' Without a connection and transaction nothing can be saved. The method logs error
             ' 500501 and leaves the form as it is.
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & DevideSymbol & "500501", MessageBoxIcon.Exclamation, False)
+            If conDB IsNot Nothing Then conDB.Dispose()
             Exit Sub
         End Try
 
@@ -104,6 +105,9 @@ Partial Public Class frmOtherOutStockData_edit
 
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & DevideSymbol & "500502", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            trans.Dispose()
+            conDB.Dispose()
         End Try
 
         ' Success is logged only after the commit; the error path exits before this line.
@@ -135,7 +139,7 @@ Partial Public Class frmOtherOutStockData_edit
 
 
     Private Sub UpdateOutStockVoucher()
-        Dim conDB As OleDb.OleDbConnection
+        Dim conDB As OleDb.OleDbConnection = Nothing
         Dim trans As OleDb.OleDbTransaction
 
         'Try to create DB connection and begin the transaction
@@ -145,6 +149,7 @@ Partial Public Class frmOtherOutStockData_edit
         Catch
             ' Same as in the save path, with its own error code 500503.
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & DevideSymbol & "500503", MessageBoxIcon.Exclamation, False)
+            If conDB IsNot Nothing Then conDB.Dispose()
             Exit Sub
         End Try
 
@@ -229,6 +234,9 @@ Partial Public Class frmOtherOutStockData_edit
 
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & DevideSymbol & "500504", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            trans.Dispose()
+            conDB.Dispose()
         End Try
 
 

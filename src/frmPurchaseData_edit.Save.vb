@@ -67,7 +67,7 @@ Partial Public Class frmPurchaseData_edit
     ''' the header to the open voucher list.
     ''' </summary>
     Private Sub SaveVoucher()
-        Dim Cnt As OleDbConnection, mda As OleDbDataAdapter, mdb As OleDbDataAdapter, tableA As DataTable, tableB As DataTable, i As Int32, mdaRow As DataRow, SqlStr As String, SQLTran As OleDbTransaction
+        Dim Cnt As OleDbConnection = Nothing, mda As OleDbDataAdapter, mdb As OleDbDataAdapter, tableA As DataTable, tableB As DataTable, i As Int32, mdaRow As DataRow, SqlStr As String, SQLTran As OleDbTransaction
         ' If no connection or transaction can be obtained, the error is logged and nothing is
         ' saved.
         Try
@@ -75,6 +75,7 @@ Partial Public Class frmPurchaseData_edit
             SQLTran = Cnt.BeginTransaction()
         Catch
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ":cmdUpdate()", MessageBoxIcon.Exclamation, False)
+            If Cnt IsNot Nothing Then Cnt.Dispose()
             Exit Sub
         End Try
 
@@ -146,6 +147,9 @@ Partial Public Class frmPurchaseData_edit
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ":cmdUpdate()", MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            SQLTran.Dispose()
+            Cnt.Dispose()
         End Try
         ' This point is reached only after a commit, because every failure above exits the method.
         Logging.DatabaseHelper.InsertRecord(PurchaseWords.進貨單 & ":" & strStockVoucherID.Text & PurchaseWords.已加入到資料庫)

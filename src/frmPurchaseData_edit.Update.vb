@@ -14,7 +14,7 @@ Partial Public Class frmPurchaseData_edit
     ''' window closes only when every step succeeds.
     ''' </summary>
     Private Sub UpdateVoucher()
-        Dim conn As OleDbConnection, k As Integer
+        Dim conn As OleDbConnection = Nothing, k As Integer
         Dim adp, adp1 As OleDbDataAdapter, Sqlstr As String, dtb, dtb1 As DataTable
         Dim dtr As DataRow
         Dim trans As OleDbTransaction
@@ -27,6 +27,7 @@ Partial Public Class frmPurchaseData_edit
             trans = conn.BeginTransaction
         Catch ex As Exception
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & GetString(667950), MessageBoxIcon.Exclamation, False)
+            If conn IsNot Nothing Then conn.Dispose()
             Exit Sub
         End Try
 
@@ -105,6 +106,9 @@ Partial Public Class frmPurchaseData_edit
             End Try
             Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & GetString(670146), MessageBoxIcon.Exclamation, False)
             Exit Sub
+        Finally
+            trans.Dispose()
+            conn.Dispose()
         End Try
 
         ' The activity log is written only after a successful commit and records both the new and

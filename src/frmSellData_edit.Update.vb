@@ -11,7 +11,7 @@ Partial Public Class frmSellData_edit
     ''' edit is stored or none of it is.
     ''' </summary>
     Private Sub ExpandSaveAsNew()
-        Dim sqlconn As OleDbConnection
+        Dim sqlconn As OleDbConnection = Nothing
         Dim myTran As OleDbTransaction
         Try
             sqlconn = AppInfo.AppConfig.GetConnection()
@@ -20,6 +20,7 @@ Partial Public Class frmSellData_edit
             ' If no connection or transaction can be opened, the failure is logged and nothing is
             ' written.
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & procNamePreText & "ExpandSaveAsNew", MessageBoxIcon.Warning, False)
+            If sqlconn IsNot Nothing Then sqlconn.Dispose()
             Exit Sub
         End Try
 
@@ -91,6 +92,9 @@ Partial Public Class frmSellData_edit
             End Try
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & procNamePreText & "ExpandSaveAsNew", MessageBoxIcon.Warning, False)
             Exit Sub
+        Finally
+            myTran.Dispose()
+            sqlconn.Dispose()
         End Try
 
         ' The change log and the cache refresh run only after a successful save. The log records

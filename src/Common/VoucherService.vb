@@ -199,7 +199,7 @@ Module VoucherService
             Return False
         End If
         Dim tranPointObj As OleDb.OleDbTransaction
-        Dim conn As OleDb.OleDbConnection
+        Dim conn As OleDb.OleDbConnection = Nothing
         WarehouseHelpers.ShowWaitingForm("BEGIN ")
         Dim AutoVRemove As String = ""
         Dim sql As String
@@ -207,6 +207,7 @@ Module VoucherService
             conn = AppConfig.GetConnection()
             tranPointObj = conn.BeginTransaction()
         Catch eX As Exception
+            If conn IsNot Nothing Then conn.Dispose()
             Return False
         End Try
 
@@ -307,6 +308,9 @@ Module VoucherService
                 Return False
             Catch
             End Try
+        Finally
+            tranPointObj.Dispose()
+            conn.Dispose()
         End Try
         Return False
     End Function
@@ -627,11 +631,12 @@ Module VoucherService
         End If
         Dim tranPointObj As OleDb.OleDbTransaction
         WarehouseHelpers.ShowWaitingForm("BEGIN ")
-        Dim conn As OleDb.OleDbConnection
+        Dim conn As OleDb.OleDbConnection = Nothing
         Try
             conn = AppConfig.GetConnection()
             tranPointObj = conn.BeginTransaction()
         Catch eX As Exception
+            If conn IsNot Nothing Then conn.Dispose()
             Return False
         End Try
 
@@ -686,6 +691,9 @@ Module VoucherService
                 Return False
             Catch
             End Try
+        Finally
+            tranPointObj.Dispose()
+            conn.Dispose()
         End Try
         Return False
     End Function
