@@ -162,9 +162,12 @@ Public Class frmInventoryLossData_edit
                 If IsSaveOk() = False Then Exit Sub
                 '--------------------------------------
                 AppUtilities.WarehouseHelpers.ShowWaitingForm("正在保存，请等候......")
+                Try
                 Saving_DataBaseForAdd()
                 '--------------------------------------
-                AppUtilities.WarehouseHelpers.HideWaitingForm()
+                Finally
+                    AppUtilities.WarehouseHelpers.HideWaitingForm()
+                End Try
             Case "修改"
                 If IsSaveOk() = False Then Exit Sub
                 Saving_DataBaseForModify()

@@ -174,6 +174,7 @@ Partial Public Class frmOtherInStockData_edit
                     Exit Sub
                 Else
                     AppUtilities.WarehouseHelpers.ShowWaitingForm("保存基于单头的单身添加。用户")
+                    Try
                     SaveInStock()
                     Me._voucherTable.Clear()
                     Me.txtTotalRow.Text = Common.VoucherService.BuildGridSummary(dgvVoucherContent)
@@ -185,17 +186,22 @@ Partial Public Class frmOtherInStockData_edit
                     ' A fresh number is built after saving, from whatever date is now in the date
                     ' field, so the next receipt does not reuse the saved number.
                     Me.strStockVoucherID.Text = Common.VoucherService.BuildDocumentNumber("BO", CDate(dtmVoucherDate.Text))
-                    AppUtilities.WarehouseHelpers.HideWaitingForm()
+                    Finally
+                        AppUtilities.WarehouseHelpers.HideWaitingForm()
+                    End Try
                 End If
             Case "开始添加"
                 If ValidateVoucherInput() = False Then
                     Exit Sub
                 Else
                     AppUtilities.WarehouseHelpers.ShowWaitingForm("保存开始添加。用户")
+                    Try
                     SaveInStock()
                     ' The form is closed before the waiting form is hidden.
                     Me.Close()
-                    AppUtilities.WarehouseHelpers.HideWaitingForm()
+                    Finally
+                        AppUtilities.WarehouseHelpers.HideWaitingForm()
+                    End Try
                 End If
             Case "继续添加"
                 If ValidateVoucherInput() = False Then

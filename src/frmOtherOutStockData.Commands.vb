@@ -129,6 +129,7 @@ Partial Public Class frmOtherOutStockData
         End If
 
         AppUtilities.WarehouseHelpers.ShowWaitingForm(ResourceStrings.StringTable.GetString(625896))
+        Try
         ' The local row is changed only when the service reports success, so the grid matches the
         ' database without a reload.
         If Common.VoucherService.PostVoucher(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(625908)).Value) Then
@@ -138,7 +139,9 @@ Partial Public Class frmOtherOutStockData
             mDT_voucherMain.AcceptChanges()
             Logging.DatabaseHelper.InsertRecord(ResourceStrings.StringTable.GetString(626068) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626078)).Value & ResourceStrings.StringTable.GetString(626116))
         End If
-        AppUtilities.WarehouseHelpers.HideWaitingForm()
+        Finally
+            AppUtilities.WarehouseHelpers.HideWaitingForm()
+        End Try
 
     End Sub
 
@@ -168,6 +171,7 @@ Partial Public Class frmOtherOutStockData
         End If
 
         AppUtilities.WarehouseHelpers.ShowWaitingForm(ResourceStrings.StringTable.GetString(626440))
+        Try
         If Common.VoucherService.UnpostVoucher(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626456)).Value) Then
             Dim rows() As DataRow = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(626494) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626536)).Value), "'", "''") & ResourceStrings.StringTable.GetString(626574))
             ' Unposting clears the field that posting set to Security.FlagTable.Status.
@@ -175,7 +179,9 @@ Partial Public Class frmOtherOutStockData
             mDT_voucherMain.AcceptChanges()
             Logging.DatabaseHelper.InsertRecord(ResourceStrings.StringTable.GetString(626616) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(626626)).Value & ResourceStrings.StringTable.GetString(626664))
         End If
-        AppUtilities.WarehouseHelpers.HideWaitingForm()
+        Finally
+            AppUtilities.WarehouseHelpers.HideWaitingForm()
+        End Try
     End Sub
 
     Private Sub OnPreviewClick(sender As Object, e As System.EventArgs) Handles btnPrint.Click
