@@ -111,7 +111,7 @@ Partial Public Class frmGoodTransferData
         If Common.VoucherService.PostVoucher(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) Then
             ' The filter quotes the code as text, e.g. code PX01 gives "voucher_code='PX01'". Only
             ' the first matching row is updated.
-            Dim v_DR() As DataRow = mDT_voucherMain.Select("voucher_code='" & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & "'")
+            Dim v_DR() As DataRow = mDT_voucherMain.Select("voucher_code='" & Replace(Convert.ToString(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value), "'", "''") & "'")
             ' The cached row takes the posted status so the list matches the database without
             ' reloading.
             v_DR(0)("post") = Security.FlagTable.Status
@@ -142,7 +142,7 @@ Partial Public Class frmGoodTransferData
         End Select
         AppUtilities.WarehouseHelpers.ShowWaitingForm("GoodTransferData")
         If Common.VoucherService.UnpostVoucher(CStr(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value)) Then
-            Dim v_DR() As DataRow = mDT_voucherMain.Select("voucher_code='" & Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value & "'")
+            Dim v_DR() As DataRow = mDT_voucherMain.Select("voucher_code='" & Replace(Convert.ToString(Me.dgvVoucherList.CurrentRow.Cells("voucher_code").Value), "'", "''") & "'")
             ' An empty "post" value marks the cached row as unposted again.
             v_DR(0)("post") = ""
             mDT_voucherMain.AcceptChanges()

@@ -94,7 +94,7 @@ Partial Public Class frmInventoryLossData
                 ' The local row and history change only when the post reports success.
                 If Common.VoucherService.PostVoucher(Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(512988)).Value) Then
                     Dim RW() As DataRow
-                    RW = Me.mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(513026) & Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(513068)).Value & ResourceStrings.StringTable.GetString(513106))
+                    RW = Me.mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(513026) & Replace(Convert.ToString(Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(513068)).Value), "'", "''") & ResourceStrings.StringTable.GetString(513106))
                     ' The cached row is updated in place, so the list shows the new status without
                     ' a reload.
                     RW(0)(ResourceStrings.StringTable.GetString(513112)) = Security.FlagTable.Status
@@ -131,7 +131,7 @@ Partial Public Class frmInventoryLossData
                 AppUtilities.WarehouseHelpers.ShowWaitingForm(ResourceStrings.StringTable.GetString(513520))
                 If Common.VoucherService.UnpostVoucher(Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(513532)).Value) Then
                     Dim RW() As DataRow
-                    RW = Me.mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(513570) & Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(513612)).Value & ResourceStrings.StringTable.GetString(513650))
+                    RW = Me.mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(513570) & Replace(Convert.ToString(Me.dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(513612)).Value), "'", "''") & ResourceStrings.StringTable.GetString(513650))
                     ' An empty string, not DBNull, marks the voucher as no longer posted in the
                     ' cached table.
                     RW(0)(ResourceStrings.StringTable.GetString(513656)) = ""

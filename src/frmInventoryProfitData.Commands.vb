@@ -112,7 +112,7 @@ Partial Public Class frmInventoryProfitData
 
         If Common.VoucherService.PostVoucher(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) = True Then
             'Get the row index in the mDT_voucherMain
-            Dim mDR() As DataRow = mDT_voucherMain.Select("ID = '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
+            Dim mDR() As DataRow = mDT_voucherMain.Select("ID = '" & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells("ID").Value), "'", "''") & "'")
             ' The cached row is updated so the list shows the new status without re-querying.
             mDR(0)("VoucherPoster") = Security.FlagTable.Status
 
@@ -156,7 +156,7 @@ Partial Public Class frmInventoryProfitData
 
         If Common.VoucherService.UnpostVoucher(CStr(dgvVoucherList.CurrentRow.Cells("ID").Value)) = True Then
             'Get the row index in the mDT_voucherMain
-            Dim mDR() As DataRow = mDT_voucherMain.Select("ID = '" & dgvVoucherList.CurrentRow.Cells("ID").Value & "'")
+            Dim mDR() As DataRow = mDT_voucherMain.Select("ID = '" & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells("ID").Value), "'", "''") & "'")
             ' The status is cleared locally only after UnpostVoucher reports success.
             mDR(0)("VoucherPoster") = ""
 

@@ -114,7 +114,7 @@ Partial Public Class frmOtherInStockData
         WarehouseHelpers.ShowWaitingForm(StringTable.GetString(597468))
         Try
         If VoucherService.PostVoucher(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597480)).Value) Then
-            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select(StringTable.GetString(597518) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597560)).Value & StringTable.GetString(597598))
+            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select(StringTable.GetString(597518) & Replace(Convert.ToString(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597560)).Value), "'", "''") & StringTable.GetString(597598))
             tmpDataRow(0)(StringTable.GetString(597604)) = FlagTable.Status
             Me.mDT_voucherMain.AcceptChanges()
             DatabaseHelper.InsertRecord(StringTable.GetString(597640) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(597650)).Value & StringTable.GetString(597688))
@@ -145,7 +145,7 @@ Partial Public Class frmOtherInStockData
         WarehouseHelpers.ShowWaitingForm(StringTable.GetString(598010))
         Try
         If VoucherService.UnpostVoucher(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(598026)).Value) Then
-            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select(StringTable.GetString(598064) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(598106)).Value & StringTable.GetString(598144))
+            Dim tmpDataRow() As DataRow = Me.mDT_voucherMain.Select(StringTable.GetString(598064) & Replace(Convert.ToString(Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(598106)).Value), "'", "''") & StringTable.GetString(598144))
             tmpDataRow(0)(StringTable.GetString(598150)) = ""
             Me.mDT_voucherMain.AcceptChanges()
             DatabaseHelper.InsertRecord(StringTable.GetString(598186) & Me.dgvVoucherList.CurrentRow.Cells(StringTable.GetString(598196)).Value & StringTable.GetString(598234))
