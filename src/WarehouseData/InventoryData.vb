@@ -35,7 +35,7 @@ Module InventoryData
     End Sub
     Public Function RecordExists(ByVal code As String) As Boolean
         Try
-            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(11846) & code & StringResources.StringTable.GetString(11880))
+            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(11846) & code.Replace("'", "''") & StringResources.StringTable.GetString(11880))
             RecordExists = (rows.Length <> 0)
         Catch
             RecordExists = True
@@ -108,7 +108,7 @@ Module InventoryData
     End Function
     Public Function GetStockFieldText(ByVal code As String) As String
         Try
-            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(12586) & code & StringResources.StringTable.GetString(12620))
+            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(12586) & code.Replace("'", "''") & StringResources.StringTable.GetString(12620))
             Return CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(rows(0)(StringResources.StringTable.GetString(12626)), ""))
         Catch
             Return ""
@@ -116,7 +116,7 @@ Module InventoryData
     End Function
     Public Function GetFullDescription(ByVal code As String) As String
         Try
-            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(12678) & code & StringResources.StringTable.GetString(12712))
+            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(12678) & code.Replace("'", "''") & StringResources.StringTable.GetString(12712))
             Dim result As String = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(rows(0)(StringResources.StringTable.GetString(12718)), ""))
             If DataHelpers.ConversionUtilities.ToStringOrEmpty(rows(0)(StringResources.StringTable.GetString(12752))) <> "" Then
                 result &= StringResources.StringTable.GetString(12788) & DataHelpers.ConversionUtilities.ToStringOrEmpty(rows(0)(StringResources.StringTable.GetString(12794)))
@@ -131,7 +131,7 @@ Module InventoryData
     End Function
     Public Function GetDescription(ByVal code As String) As String
         Try
-            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(12878) & code & StringResources.StringTable.GetString(12912))
+            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(12878) & code.Replace("'", "''") & StringResources.StringTable.GetString(12912))
             Dim result As String = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(rows(0)(StringResources.StringTable.GetString(12918)), ""))
             If DataHelpers.ConversionUtilities.ToStringOrEmpty(rows(0)(StringResources.StringTable.GetString(12952))) <> "" Then
                 result &= StringResources.StringTable.GetString(12988) & DataHelpers.ConversionUtilities.ToStringOrEmpty(rows(0)(StringResources.StringTable.GetString(12994)))
@@ -143,7 +143,7 @@ Module InventoryData
     End Function
     Public Function GetLabel(ByVal code As String) As String
         Try
-            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(13030) & code & StringResources.StringTable.GetString(13064))
+            Dim rows As DataRow() = StockTable.Select(StringResources.StringTable.GetString(13030) & code.Replace("'", "''") & StringResources.StringTable.GetString(13064))
             Return DataHelpers.ConversionUtilities.ToStringOrEmpty(rows(0)(StringResources.StringTable.GetString(13070)))
         Catch
             Return ""
@@ -248,7 +248,7 @@ Module InventoryData
             MaxValue = -999999999
             MinValue = 999999999
             Dim value As Double = 0
-            Dim sql As String = StringResources.StringTable.GetString(14000) & material_id & StringResources.StringTable.GetString(14724)
+            Dim sql As String = StringResources.StringTable.GetString(14000) & material_id.Replace("'", "''") & StringResources.StringTable.GetString(14724)
             Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim table As DataTable = New DataTable
             adapter.Fill(table)
@@ -277,7 +277,7 @@ Module InventoryData
             MaxCost = -999999999
             MinCost = 999999999
             Dim value As Double = 0
-            Dim sql As String = StringResources.StringTable.GetString(15044) & material_id & StringResources.StringTable.GetString(15768)
+            Dim sql As String = StringResources.StringTable.GetString(15044) & material_id.Replace("'", "''") & StringResources.StringTable.GetString(15768)
             Dim adapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim table As DataTable = New DataTable
             adapter.Fill(table)
@@ -345,7 +345,7 @@ Module InventoryData
                 lastDateText = StringResources.StringTable.GetString(16474)
 
             End If
-            sql = StringResources.StringTable.GetString(16498) & lastDateText & StringResources.StringTable.GetString(16892) & material_id & StringResources.StringTable.GetString(16978)
+            sql = StringResources.StringTable.GetString(16498) & lastDateText & StringResources.StringTable.GetString(16892) & material_id.Replace("'", "''") & StringResources.StringTable.GetString(16978)
             Dim lotAdapter As New OleDb.OleDbDataAdapter(sql, AppInfo.AppConfig.GetConnection())
             Dim lotTable As DataTable = New DataTable
             lotAdapter.Fill(lotTable)
