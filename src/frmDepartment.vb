@@ -109,6 +109,7 @@ Public Class frmDepartment
         If MessageBox.Show(My.Resources.Language.Message_Do_you_want_to_remove_the_item & sParentVariableName & My.Resources.Language.Message_Are_you_sure_, AppConfig.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
         ' Every row whose name matches is marked deleted, not only the selected row, so duplicate
         ' names are all removed.
+        Try
         For Each row In AccessTableLoader.LoadedTable.Rows
             If row(My.Resources.Language.Variable_Name) = sParentVariableName Then
                 row.Delete()
@@ -119,6 +120,11 @@ Public Class frmDepartment
         ' the table so the grid no longer shows them.
         AccessTableLoader.TableAdapter.Update(AccessTableLoader.LoadedTable)
         AccessTableLoader.LoadedTable.AcceptChanges()
+        Catch
+            ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & ".btnDelete_Click", MessageBoxIcon.Error, False)
+            AccessTableLoader.LoadedTable.RejectChanges()
+            Exit Sub
+        End Try
         WarehouseHelpers.DepartmentForm.dgvDBList.Refresh()
         DatabaseHelper.InsertRecord(My.Resources.Language.Message_The_item & sParentVariableName & My.Resources.Language.Message_has_been_removed_)
     End Sub
