@@ -171,7 +171,7 @@ Partial Public Class frmSellData_edit
             If dgvContactList.Visible Then
                 ' Enter takes the highlighted contact. Handled keeps the key from reaching the
                 ' combo.
-                strOutTarget.Text = dgvContactList.CurrentRow.Cells(gsColAliace_FormalName).Value
+                If dgvContactList.CurrentRow IsNot Nothing Then strOutTarget.Text = dgvContactList.CurrentRow.Cells(gsColAliace_FormalName).Value
                 dgvContactList.Visible = False
                 e.Handled = True
                 Exit Sub
@@ -186,6 +186,7 @@ Partial Public Class frmSellData_edit
 
         ElseIf e.KeyCode = Keys.Up Then
             Try
+                If Not dgvContactList.Visible Then Exit Try
                 ' At the first or last row, or with no row selected, the index is out of range.
                 ' The Catch then leaves the selection as it was.
                 Dim rowIndex As Long = dgvContactList.SelectedRows(0).Index
@@ -199,6 +200,7 @@ Partial Public Class frmSellData_edit
         Else
             If e.KeyCode = Keys.Down Then
                 Try
+                    If Not dgvContactList.Visible Then Exit Try
                     Dim rowIndex As Long = dgvContactList.SelectedRows(0).Index
                     rowIndex += 1
                     dgvContactList.Rows(rowIndex).Selected = True
@@ -265,6 +267,7 @@ Partial Public Class frmSellData_edit
 
     End Sub
     Private Sub SelectContactOnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvContactList.CellMouseClick
+        If e.RowIndex < 0 Then Exit Sub
         strOutTarget.Text = dgvContactList.Rows(e.RowIndex).Cells(gsColAliace_FormalName).Value
         dgvContactList.Visible = False
         strRelateEmployee.Focus()
