@@ -60,6 +60,7 @@ Private Const gcFilter As String = "'"""
             MessageBox.Show("ʧ!", AppInfo.AppConfig.AppTitle, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
             If cnNewBase IsNot Nothing Then cnNewBase.Close()
+            Try : My.Computer.FileSystem.DeleteFile(sNewDataFile) : Catch : End Try
             Return False
         End Try
 
@@ -114,6 +115,7 @@ Private Const gcFilter As String = "'"""
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
             cnNewBase.Close()
             cnOldBase.Close()
+            Try : My.Computer.FileSystem.DeleteFile(sNewDataFile) : Catch : End Try
             Return False
         End Try
 
@@ -195,7 +197,7 @@ Private Const gcFilter As String = "'"""
                 dtTmp.Rows.Add(drTmp2)
             Next
             ' Each Update is saved on its own. If a later block throws, the tables written before
-            ' it keep their rows, and the new file is left half-filled.
+            ' it keep their rows until the Catch below deletes the half-filled new file.
             da2.Update(dtTmp)
 
             WarehouseHelpers.ShowWaitingForm(GetString(331852))
@@ -761,6 +763,7 @@ Private Const gcFilter As String = "'"""
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
             cnNewBase.Close()
             cnOldBase.Close()
+            Try : My.Computer.FileSystem.DeleteFile(sNewDataFile) : Catch : End Try
             Return False
         End Try
     End Function
@@ -889,8 +892,7 @@ Private Const gcFilter As String = "'"""
             End If
             ' An existing target is refused here because CopyFile in fgUpgradeDataFile is called
             ' without overwrite and throws if the target is already there. A run that fails after
-            ' the copy leaves the new file on disk, so retrying with the same path stops at this
-            ' check.
+            ' the copy deletes the new file again, so the same path can be retried.
             If FileHelper.FileExists(Me.txtNewDataFile.Text) = True Then
                 MsgBox("´ļѾ!Ի!", MsgBoxStyle.Exclamation, AppInfo.AppConfig.AppTitle)
                 Me.btnSelectNewFile.Focus()
