@@ -68,14 +68,18 @@ Public Class EditAndDeleteTests
     <Fact>
     Public Sub IdleMaterialReport_ListsAMaterialThatHasNotMoved_WithItsIdleDays()
         LogInToFreshDataFile()
-        Execute("INSERT INTO Stock (VoucherDate, Type, Material) VALUES ('2026-01-01', 1, 'Bolt'), ('2026-01-10', 1, 'Nut')")
-        Execute("INSERT INTO vReportStockIdleMaterial (Material, VoucherDate, MaterialTypeID) VALUES ('Bolt', '2026-01-01', '00001'), ('Nut', '2026-01-10', '00001')")
+        Execute("INSERT INTO Stock (VoucherDate, Type, Material) VALUES ('2026-01-01', 1, 'Bolt'), ('2025-09-01', 1, 'Screw'), ('2026-01-10', 1, 'Nut')")
+        Execute("INSERT INTO vReportStockIdleMaterial (Material, VoucherDate, MaterialID, MaterialTypeID) VALUES ('Bolt', '2026-01-01', 'M1', '00001'), ('Screw', '2025-09-01', 'M2', '00001'), ('Nut', '2026-01-10', 'M3', '00001')")
         Using driver As New FormDriver(), report As New frmStockIdleMaterial ' the material tree's loader stops at hidden text
             report.Show()
             report.CalcShowResult(90)
-            Dim row As DataGridViewRow = report.dgvDataList.Rows.Cast(Of DataGridViewRow)().Single()
             ' Idle days count to the last movement of all (Nut, which moved last, is not idle).
-            Assert.Equal({"Bolt", "9"}, {row.Cells("Material").Value.ToString(), row.Cells("IdleDay").Value.ToString()})
+            Assert.Equal({"Bolt 9", "Screw 131"}, report.dgvDataList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("Material").Value.ToString() & " " & r.Cells("IdleDay").Value.ToString()).OrderBy(Function(t) t))
+            ' A material's node, tagged "MT" and its ID as the tree's loader tags it, shows that material alone.
+            Dim node As TreeNode = report.treeMaterialType.Nodes.Add("M1 - Bolt")
+            node.Tag = "MTM1"
+            report.treeMaterialType.SelectedNode = node
+            Assert.Equal({"Bolt"}, report.dgvDataList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("Material").Value.ToString()))
         End Using
     End Sub
 End Class

@@ -29,6 +29,8 @@ Public Class ModuleTests
     <Fact>
     Public Sub Calculator_HonoursPriority_AndRefusesAMissingOperand()
         Assert.Equal(14D, EasyWareHouseManagement.clsCalculator.Eval("2+3*4", Nothing)(0))
+        Assert.Equal(-1D, EasyWareHouseManagement.clsCalculator.Eval("5-2*3", Nothing)(0)) ' the product before the difference
+        Assert.Equal(-2D, EasyWareHouseManagement.clsCalculator.Eval("-5+3", Nothing)(0)) ' a leading minus
         Assert.ThrowsAny(Of Exception)(Function() EasyWareHouseManagement.clsCalculator.Eval("2*", Nothing))
     End Sub
 
