@@ -428,13 +428,14 @@ Public Class frmMaterialLotQuery
                 ContextMenuDGV.Items.Add(dc)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     Private Sub ContextMenuDGVItem(sender As System.Object, e As System.EventArgs)
+        Dim ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem = sender
+        Dim iDr() As System.Data.DataRow = Nothing
         Try
-            Dim ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem = sender
-            Dim iDr() As System.Data.DataRow
 
             iDr = WarehouseHelpers.MainDataTable.Select("strFatherForm='" & Me.Name & "' and strTargerControl='" & dgvDataList.Name & "' and intDisplayIndex=" & ToolStripMenuItem1.Tag)
             iDr(0)("bolDisplay") = ToolStripMenuItem1.Checked
@@ -445,6 +446,13 @@ Public Class frmMaterialLotQuery
             dgvDataList.Columns(ToolStripMenuItem1.Name).Visible = ToolStripMenuItem1.Checked
 
         Catch ex As Exception
+            If iDr Is Nothing OrElse iDr.Length = 0 OrElse iDr(0).RowState <> DataRowState.Unchanged Then
+                If iDr IsNot Nothing AndAlso iDr.Length > 0 Then iDr(0).RejectChanges()
+                RemoveHandler ToolStripMenuItem1.CheckedChanged, AddressOf ContextMenuDGVItem
+                ToolStripMenuItem1.Checked = Not ToolStripMenuItem1.Checked
+                AddHandler ToolStripMenuItem1.CheckedChanged, AddressOf ContextMenuDGVItem
+            End If
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

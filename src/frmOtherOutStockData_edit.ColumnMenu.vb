@@ -67,7 +67,8 @@ Partial Public Class frmOtherOutStockData_edit
                 AddHandler tsb.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
                 ContextMenuDGV.Items.Add(tsb)
             Next
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
