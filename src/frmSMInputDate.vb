@@ -40,6 +40,12 @@ Partial Public Class frmSMInputDate
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
+            ' The pictures that Load reads from files belong to the form; a button does not dispose its image.
+            If disposing Then
+                If btnSave.Image IsNot Nothing Then btnSave.Image.Dispose()
+                If btnCancel.Image IsNot Nothing Then btnCancel.Image.Dispose()
+                If labelToday.Image IsNot Nothing Then labelToday.Image.Dispose()
+            End If
             ' disposing is False when the call comes from the finalizer, and other managed objects
             ' must not be touched then. _components stays Nothing if the form has no
             ' designer-created components, so the check also guards against a null reference.
