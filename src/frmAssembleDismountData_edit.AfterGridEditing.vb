@@ -203,7 +203,7 @@ Partial Public Class frmAssembleDismountData_edit
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->dgvVoucherContent_after_CellEndEdit", MessageBoxIcon.Exclamation, False)
         End Try
         Try
-            If ConversionUtilities.IsNullOrEmptyValue(row.Cells("VoucherContentMaterialIDEx")) = False And row.IsNewRow = False Then
+            If ConversionUtilities.IsNullOrEmptyValue(row.Cells("VoucherContentMaterialIDEx").Value) = False And row.IsNewRow = False Then
 
                 ' An empty description is replaced by the placeholder. Any failure of the lookup
                 ' also writes the placeholder.

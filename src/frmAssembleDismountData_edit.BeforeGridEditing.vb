@@ -189,7 +189,7 @@ Partial Public Class frmAssembleDismountData_edit
             Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & gsSEP & "dgvVoucherContent_before_CellEndEdit", MessageBoxIcon.Exclamation, False)
         End Try
         Try
-            If Not DataHelpers.ConversionUtilities.IsNullOrEmptyValue(row.Cells("SerialNumber")) And Not row.IsNewRow Then
+            If Not DataHelpers.ConversionUtilities.IsNullOrEmptyValue(row.Cells("SerialNumber").Value) And Not row.IsNewRow Then
                 Dim ser As String
                 ser = WarehouseData.InventoryData.GetFullDescription(CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(row.Cells("SerialNumber").Value, "")))
                 If ser.Length = 0 Then

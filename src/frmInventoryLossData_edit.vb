@@ -788,7 +788,7 @@ Public Class frmInventoryLossData_edit
             '----------判断是材料清单还是耗材清单,按照种类分配输入路径--------------
             Try
                 '====将TextBox.Text转变成为合适的数字方便数据库储存与运算
-                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(mRowCurrent_.Cells("Category")) = False And mRowCurrent_.IsNewRow = False Then
+                If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(mRowCurrent_.Cells("Category").Value) = False And mRowCurrent_.IsNewRow = False Then
                     Dim mstrText As String = WarehouseData.InventoryData.GetFullDescription(CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(mRowCurrent_.Cells("Category").Value, "")))
                     If mstrText.Length = 0 Then
                         mstrText = "保存输入条目"

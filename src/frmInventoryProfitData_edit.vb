@@ -946,7 +946,7 @@ Public Class frmInventoryProfitData_edit
         Try
             ' diffDays is display text derived from replacementLimited. If the conversion fails,
             ' the cell shows the format-error text instead.
-            If Not ConversionUtilities.IsNullOrEmptyValue(currentRow.Cells("replacementLimited")) And Not currentRow.IsNewRow Then
+            If Not ConversionUtilities.IsNullOrEmptyValue(currentRow.Cells("replacementLimited").Value) And Not currentRow.IsNewRow Then
                 Dim strTmp As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(currentRow.Cells("replacementLimited").Value, "")))
 
                 If strTmp.Length = 0 Then

@@ -838,7 +838,7 @@ Public Class frmMaterialRequisitionData_edit
         End Try
 
         Try
-            If Not ConversionUtilities.IsNullOrEmptyValue(dgvr.Cells(clmProduct_ID)) And Not dgvr.IsNewRow Then
+            If Not ConversionUtilities.IsNullOrEmptyValue(dgvr.Cells(clmProduct_ID).Value) And Not dgvr.IsNewRow Then
                 Dim strProd_Name As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(dgvr.Cells(clmProduct_ID).Value, "")))
                 If strProd_Name.Length = 0 Then
                     strProd_Name = "查無此商品"
