@@ -207,7 +207,7 @@ Partial Public Class frmAssembleDismountData_edit
 
                 ' An empty description is replaced by the placeholder. Any failure of the lookup
                 ' also writes the placeholder.
-                Dim IDEx As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(row.Cells("VoucherContentMaterialIDEx").Value, "")))
+                Dim IDEx As String = InventoryData.GetFullDescription(Convert.ToString(row.Cells("VoucherContentMaterialIDEx").Value))
                 If IDEx.Length = 0 Then
                     IDEx = "<?undefine?>"
                 End If

@@ -31,9 +31,9 @@ Public Class frmContact_edit
                 strContactUnitName.ReadOnly = True
                 strContactUnitName.TabStop = False
                 strContactUnitName.Text = drCurSel.Cells.Item(My.Resources.contact_edit_case2_1).Value
-                strContactPersonMethod.Text = DataHelpers.ConversionUtilities.ToDecimalOrDefault(drCurSel.Cells.Item(My.Resources.contact_edit_case2_2).Value, "")
-                strAddress.Text = DataHelpers.ConversionUtilities.ToDecimalOrDefault(drCurSel.Cells.Item(My.Resources.contact_edit_case2_3).Value, "")
-                strRemark.Text = DataHelpers.ConversionUtilities.ToDecimalOrDefault(drCurSel.Cells.Item(My.Resources.contact_edit_case2_4).Value, "")
+                strContactPersonMethod.Text = Convert.ToString(drCurSel.Cells.Item(My.Resources.contact_edit_case2_2).Value)
+                strAddress.Text = Convert.ToString(drCurSel.Cells.Item(My.Resources.contact_edit_case2_3).Value)
+                strRemark.Text = Convert.ToString(drCurSel.Cells.Item(My.Resources.contact_edit_case2_4).Value)
                 dblReceivable.Text = DataHelpers.ConversionUtilities.ToDoubleOrZero(drCurSel.Cells.Item(My.Resources.contact_edit_case2_5).Value)
                 dblPayable.Text = DataHelpers.ConversionUtilities.ToDoubleOrZero(drCurSel.Cells.Item(My.Resources.contact_edit_case2_6).Value)
                 Me.Text = My.Resources.contact_edit_case2_7
@@ -47,9 +47,9 @@ Public Class frmContact_edit
                 strRemark.ReadOnly = True
                 strContactUnitName.Text = drCurSel.Cells.Item(My.Resources.contact_edit_case3_1).Value
 
-                strContactPersonMethod.Text = DataHelpers.ConversionUtilities.ToDecimalOrDefault(drCurSel.Cells.Item(My.Resources.contact_edit_case3_2).Value, "")
-                strAddress.Text = DataHelpers.ConversionUtilities.ToDecimalOrDefault(drCurSel.Cells.Item(My.Resources.contact_edit_case3_3).Value, "")
-                strRemark.Text = DataHelpers.ConversionUtilities.ToDecimalOrDefault(drCurSel.Cells.Item(My.Resources.contact_edit_case3_4).Value, "")
+                strContactPersonMethod.Text = Convert.ToString(drCurSel.Cells.Item(My.Resources.contact_edit_case3_2).Value)
+                strAddress.Text = Convert.ToString(drCurSel.Cells.Item(My.Resources.contact_edit_case3_3).Value)
+                strRemark.Text = Convert.ToString(drCurSel.Cells.Item(My.Resources.contact_edit_case3_4).Value)
                 dblReceivable.Text = DataHelpers.ConversionUtilities.ToDoubleOrZero(drCurSel.Cells.Item(My.Resources.contact_edit_case3_5).Value)
                 dblPayable.Text = DataHelpers.ConversionUtilities.ToDoubleOrZero(drCurSel.Cells.Item(My.Resources.contact_edit_case3_6).Value)
                 Me.Text = My.Resources.contact_edit_case3_7

@@ -50,11 +50,11 @@ Public Class frmDepartment_edit
                 strPhone.ReadOnly = True
                 strRemark.ReadOnly = True
                 strDepartmentName.Text = DROW.Cells("strDepartmentName").Value
-                strLocation.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strLocation").Value, "")
-                strResponsiblePerson.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strResponsiblePerson").Value, "")
-                strPhone.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strPhone").Value, "")
-                strRemark.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("strRemark").Value, "")
-                dtmRecordSetupTime.Text = ConversionUtilities.ToDecimalOrDefault(DROW.Cells("dtmRecordSetupTime").Value, "")
+                strLocation.Text = Convert.ToString(DROW.Cells("strLocation").Value)
+                strResponsiblePerson.Text = Convert.ToString(DROW.Cells("strResponsiblePerson").Value)
+                strPhone.Text = Convert.ToString(DROW.Cells("strPhone").Value)
+                strRemark.Text = Convert.ToString(DROW.Cells("strRemark").Value)
+                dtmRecordSetupTime.Text = Convert.ToString(DROW.Cells("dtmRecordSetupTime").Value)
                 Me.Text = "TRA CỨU BỘ PHẬN"
             Case Else
                 ' Any operation other than ADD, EDIT or VIEW closes the dialog without showing

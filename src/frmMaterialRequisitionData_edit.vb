@@ -839,7 +839,7 @@ Public Class frmMaterialRequisitionData_edit
 
         Try
             If Not ConversionUtilities.IsNullOrEmptyValue(dgvr.Cells(clmProduct_ID).Value) And Not dgvr.IsNewRow Then
-                Dim strProd_Name As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(dgvr.Cells(clmProduct_ID).Value, "")))
+                Dim strProd_Name As String = InventoryData.GetFullDescription(Convert.ToString(dgvr.Cells(clmProduct_ID).Value))
                 If strProd_Name.Length = 0 Then
                     strProd_Name = "查無此商品"
                 End If

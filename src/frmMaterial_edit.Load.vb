@@ -51,16 +51,16 @@ Partial Public Class frmMaterial_edit
                 ' The ID and type code are read without a default, so a DBNull cell throws in
                 ' CStr. The other text fields fall back to an empty string.
                 Me.strMaterialID.Text = CStr(curRow.Cells(StringResources.StringTable.GetString(68822)).Value)
-                Me.strMaterialName.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(68852)).Value, ""))
-                Me.strSpecification.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(68886)).Value, ""))
+                Me.strMaterialName.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(68852)).Value)
+                Me.strSpecification.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(68886)).Value)
                 Me.intMaterialTypeCode.Text = CStr(curRow.Cells(StringResources.StringTable.GetString(68922)).Value)
-                Me.strBrand.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(68964)).Value, ""))
-                Me.strUnit.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(68984)).Value, ""))
-                Me.strProductionPlace.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69002)).Value, ""))
-                Me.strColor.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69042)).Value, ""))
-                Me.strDimension.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69062)).Value, ""))
-                Me.strBarCode.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69090)).Value, ""))
-                Me.strCostCalculationMethod.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69114)).Value, ""))
+                Me.strBrand.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(68964)).Value)
+                Me.strUnit.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(68984)).Value)
+                Me.strProductionPlace.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69002)).Value)
+                Me.strColor.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69042)).Value)
+                Me.strDimension.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69062)).Value)
+                Me.strBarCode.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69090)).Value)
+                Me.strCostCalculationMethod.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69114)).Value)
                 ' CBool also throws if the valid flag cell is DBNull.
                 Me.fValid.Checked = CBool(curRow.Cells(StringResources.StringTable.GetString(69166)).Value)
                 ' This must run after the ID box is filled, because the lookup uses its text. When
@@ -77,13 +77,13 @@ Partial Public Class frmMaterial_edit
                     Me.dblMaximumPrice_sale.Text = CStr(WarehouseData.InventoryData.MaxCost)
                     Me.dblMinimumPrice_sale.Text = CStr(WarehouseData.InventoryData.MinCost)
                 End If
-                Me.strPinYinAbbr.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69182)).Value, ""))
+                Me.strPinYinAbbr.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69182)).Value)
                 Me.dblMaximumStockQty.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69212)).Value, ""))
                 Me.dblMinimumStockQty.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69252)).Value, ""))
                 Me.lngShelfLife.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69292)).Value, ""))
-                Me.strRemark.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69320)).Value, ""))
-                Me.dtmRecordSetupTime.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69342)).Value, ""))
-                Me.strPhotoPath.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69382)).Value, ""))
+                Me.strRemark.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69320)).Value)
+                Me.dtmRecordSetupTime.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69342)).Value)
+                Me.strPhotoPath.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69382)).Value)
 
                 Me.Text = StringResources.StringTable.GetString(69410)
             ' Read-only view. The unit list is not bound here, so the unit box only shows the
@@ -96,16 +96,16 @@ Partial Public Class frmMaterial_edit
                 Me.btnFindMaterialType.Enabled = False
                 Me.checkAutoID.Enabled = False
                 Me.strMaterialID.Text = CStr(curRow.Cells(StringResources.StringTable.GetString(69438)).Value)
-                Me.strMaterialName.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69468)).Value, ""))
-                Me.strSpecification.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69502)).Value, ""))
+                Me.strMaterialName.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69468)).Value)
+                Me.strSpecification.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69502)).Value)
                 Me.intMaterialTypeCode.Text = CStr(curRow.Cells(StringResources.StringTable.GetString(69538)).Value)
-                Me.strBrand.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69580)).Value, ""))
-                Me.strUnit.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69600)).Value, ""))
-                Me.strProductionPlace.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69618)).Value, ""))
-                Me.strColor.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69658)).Value, ""))
-                Me.strDimension.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69678)).Value, ""))
-                Me.strBarCode.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69706)).Value, ""))
-                Me.strCostCalculationMethod.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69730)).Value, ""))
+                Me.strBrand.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69580)).Value)
+                Me.strUnit.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69600)).Value)
+                Me.strProductionPlace.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69618)).Value)
+                Me.strColor.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69658)).Value)
+                Me.strDimension.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69678)).Value)
+                Me.strBarCode.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69706)).Value)
+                Me.strCostCalculationMethod.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69730)).Value)
                 Me.fValid.Checked = CBool(curRow.Cells(StringResources.StringTable.GetString(69782)).Value)
                 If WarehouseData.InventoryData.LoadStockRange(Me.strMaterialID.Text) Then
                     Me.dblLastPrice_buy.Text = CStr(WarehouseData.InventoryData.FirstValue)
@@ -117,13 +117,13 @@ Partial Public Class frmMaterial_edit
                     Me.dblMaximumPrice_sale.Text = CStr(WarehouseData.InventoryData.MaxCost)
                     Me.dblMinimumPrice_sale.Text = CStr(WarehouseData.InventoryData.MinCost)
                 End If
-                Me.strPinYinAbbr.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69798)).Value, ""))
+                Me.strPinYinAbbr.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69798)).Value)
                 Me.dblMaximumStockQty.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69828)).Value, ""))
                 Me.dblMinimumStockQty.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69868)).Value, ""))
                 Me.lngShelfLife.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69908)).Value, ""))
-                Me.strRemark.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69936)).Value, ""))
-                Me.dtmRecordSetupTime.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69958)).Value, ""))
-                Me.strPhotoPath.Text = CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(curRow.Cells(StringResources.StringTable.GetString(69998)).Value, ""))
+                Me.strRemark.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69936)).Value)
+                Me.dtmRecordSetupTime.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69958)).Value)
+                Me.strPhotoPath.Text = Convert.ToString(curRow.Cells(StringResources.StringTable.GetString(69998)).Value)
 
                 ' After filling, every input and the photo buttons are locked. Combo boxes and the
                 ' check box are disabled rather than made read-only.

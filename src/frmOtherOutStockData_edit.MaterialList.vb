@@ -101,7 +101,7 @@ Partial Public Class frmOtherOutStockData_edit
 
         Try
             If Not ConversionUtilities.IsNullOrEmptyValue(r.Cells(clsColumnName.MaterialID).Value) And Not r.IsNewRow Then
-                Dim value As String = InventoryData.GetFullDescription(CStr(ConversionUtilities.ToDecimalOrDefault(r.Cells(clsColumnName.MaterialID).Value, "")))
+                Dim value As String = InventoryData.GetFullDescription(Convert.ToString(r.Cells(clsColumnName.MaterialID).Value))
                 ' An empty description is replaced with a fixed placeholder, so a row with an ID
                 ' never shows a blank name. Any lookup failure clears the name instead.
                 If value.Length = 0 Then value = "CHUA DAT TEN"
