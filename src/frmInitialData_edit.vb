@@ -986,6 +986,7 @@ Public Class frmInitialData_edit
                 If dgvVoucherContent.NewRowIndex = 0 Then
                     mDT_voucherContent.Rows.InsertAt(mDT_voucherContent.NewRow, 0)
                     dgvVoucherContent.Rows(0).Cells(strVoucherSub_4_MaterialID).Value = strID
+                    dgvVoucherContent.Rows(0).Cells(strVoucherSub_7_DetailName).Value = InventoryData.GetFullDescription(strID)
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(strVoucherSub_7_DetailName)
                 Else
                     dgvVoucherContent.CurrentRow.Cells(strVoucherSub_4_MaterialID).Value = strID

@@ -943,6 +943,7 @@ Public Class frmInventoryLossData_edit
                     Me.mDT_VoucherSUB_Temp.Rows.InsertAt(Me.mDT_VoucherSUB_Temp.NewRow, 0)
                     '设置新插入的的默认值:材料编码
                     Me.dgvVoucherContent.Rows(0).Cells("MaterialsID").Value = tmMaterial_
+                    Me.dgvVoucherContent.Rows(0).Cells("Category").Value = WarehouseData.InventoryData.GetFullDescription(tmMaterial_)
                     '设置cell为当前
                     Me.dgvVoucherContent.CurrentCell = Me.dgvVoucherContent.Rows(0).Cells("type")
                 Else

@@ -1134,6 +1134,7 @@ Public Class frmInventoryProfitData_edit
                 If dgvVoucherContent.NewRowIndex = 0 Then
                     mDT.Rows.InsertAt(mDT.NewRow, 0)
                     dgvVoucherContent.Rows(0).Cells("stockCardName").Value = strResult
+                    dgvVoucherContent.Rows(0).Cells("stockCardMemo").Value = InventoryData.GetFullDescription(strResult)
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells("stockCardPrice")
                 Else
                     dgvVoucherContent.CurrentRow.Cells("stockCardName").Value = strResult

@@ -981,6 +981,7 @@ Public Class frmMaterialRequisitionData_edit
                 If dgvVoucherContent.NewRowIndex = 0 Then
                     mdtVoucher.Rows.InsertAt(mdtVoucher.NewRow, 0)
                     dgvVoucherContent.Rows(0).Cells(clmProduct_ID).Value = strFindID
+                    dgvVoucherContent.Rows(0).Cells(clmProduct_Name).Value = InventoryData.GetFullDescription(strFindID)
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(clmOut_Count)
                 Else
                     dgvVoucherContent.CurrentRow.Cells(clmProduct_ID).Value = strFindID

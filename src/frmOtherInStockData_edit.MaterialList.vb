@@ -241,11 +241,12 @@ Partial Public Class frmOtherInStockData_edit
             If dgvMaterialList.Visible Then dgvMaterialList.Visible = False
             Dim strVal As String = InventoryData.ShowMaterialPicker(Me)
             If strVal.Length > 0 Then
-                ' On an empty grid only the code is set and the name cell is made current; the
-                ' description is filled only when a row already exists.
+                ' On an empty grid a row is inserted first. Either way the code and the
+                ' description are set and the name cell is made current.
                 If dgvVoucherContent.NewRowIndex = 0 Then
                     _voucherTable.Rows.InsertAt(_voucherTable.NewRow, 0)
                     dgvVoucherContent.Rows(0).Cells(cstrMaterialCode).Value = strVal
+                    dgvVoucherContent.Rows(0).Cells(cstrMaterialName).Value = InventoryData.GetFullDescription(strVal)
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(cstrMaterialName)
                 Else
                     dgvVoucherContent.CurrentRow.Cells(cstrMaterialCode).Value = strVal

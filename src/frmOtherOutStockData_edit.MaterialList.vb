@@ -259,10 +259,11 @@ Partial Public Class frmOtherOutStockData_edit
             ' An empty result from the picker leaves the grid untouched.
             If strMatID.Length > 0 Then
                 If dgvVoucherContent.NewRowIndex = 0 Then
-                    ' The same empty-grid case as a list click. Only the name is set here, and
-                    ' focus moves to the unit cell of the inserted row.
+                    ' The same empty-grid case as a list click. The name and ID are set as in the
+                    ' branch below, and focus moves to the unit cell of the inserted row.
                     _voucherTable.Rows.InsertAt(_voucherTable.NewRow, 0)
-                    dgvVoucherContent.Rows(0).Cells(clsColumnName.MaterialName).Value = strMatID
+                    dgvVoucherContent.Rows(0).Cells(clsColumnName.MaterialName).Value = InventoryData.GetFullDescription(strMatID)
+                    dgvVoucherContent.Rows(0).Cells(clsColumnName.MaterialID).Value = strMatID
                     dgvVoucherContent.CurrentCell = dgvVoucherContent.Rows(0).Cells(clsColumnName.UnitName)
                 Else
                     dgvVoucherContent.CurrentRow.Cells(clsColumnName.MaterialName).Value = InventoryData.GetFullDescription(strMatID)

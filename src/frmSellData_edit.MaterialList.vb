@@ -219,6 +219,7 @@ Partial Public Class frmSellData_edit
                 If Me.dgvVoucherContent.NewRowIndex = 0 Then
                     _voucherTable.Rows.InsertAt(_voucherTable.NewRow(), 0)
                     Me.dgvVoucherContent.Rows(0).Cells("MaterialName").Value = MaterialCode
+                    Me.dgvVoucherContent.Rows(0).Cells("MaterialID").Value = InventoryData.GetFullDescription(MaterialCode)
                     Me.dgvVoucherContent.CurrentCell = Me.dgvVoucherContent.Rows(0).Cells("SoLuong")
                 Else
                     Me.dgvVoucherContent.CurrentRow.Cells("MaterialName").Value = MaterialCode
