@@ -66,7 +66,7 @@ Partial Public Class frmAssembleDismountData_edit
                     _materialListAfterTable = InventoryData.StockTable.Copy
                     _materialListAfterSource.DataSource = _materialListAfterTable
                     Me.dgvMaterialList_after.DataSource = _materialListAfterSource
-                    _materialListAfterSource.Sort = "MaterialID ASC"
+                    _materialListAfterSource.Sort = "MaterialIDSearch DESC, MaterialID ASC"
 
                     dgvMaterialList_after.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
 

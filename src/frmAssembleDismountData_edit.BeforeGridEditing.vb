@@ -63,7 +63,7 @@ Partial Public Class frmAssembleDismountData_edit
                     _materialListBeforeTable = WarehouseData.InventoryData.StockTable.Copy
                     _materialListBeforeSource.DataSource = _materialListBeforeTable
                     dgvMaterialList_before.DataSource = _materialListBeforeSource
-                    _materialListBeforeSource.Sort = "MaterialID ASC"
+                    _materialListBeforeSource.Sort = "nPriorityNumber DESC, MaterialID ASC"
                     dgvMaterialList_before.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
                     dgvMaterialList_before.Width = 600
                     ' Places the list just under the cell: a cell top of 40, plus a grid top of

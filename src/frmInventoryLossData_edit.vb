@@ -636,7 +636,7 @@ Public Class frmInventoryLossData_edit
                     Me.mBSMaterialsContain = WarehouseData.InventoryData.StockTable.Copy
                     Me.mBSMaterialsContain_BS.DataSource = Me.mBSMaterialsContain
                     Me.dgvMaterialList.DataSource = Me.mBSMaterialsContain_BS
-                    Me.mBSMaterialsContain_BS.Sort = ("MaterialsID Asc")
+                    Me.mBSMaterialsContain_BS.Sort = ("Consult Desc, MaterialsID Asc")
                     '-------------------------------------------------------
                     Me.dgvMaterialList.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
                     Me.dgvMaterialList.Width = 600

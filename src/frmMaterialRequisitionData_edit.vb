@@ -684,7 +684,7 @@ Public Class frmMaterialRequisitionData_edit
                     mdtMaterialList_filter = InventoryData.StockTable.Copy
                     mbsMaterialList.DataSource = mdtMaterialList_filter
                     dgvMaterialList.DataSource = mbsMaterialList
-                    mbsMaterialList.Sort = clmProduct_ID
+                    mbsMaterialList.Sort = "intSimilarity DESC, " & clmProduct_ID
 
                     'Set the popdgv position and size
                     ' The position of the left upper corner of the poped up DGV

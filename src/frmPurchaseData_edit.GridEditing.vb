@@ -104,7 +104,7 @@ Partial Public Class frmPurchaseData_edit
 
                     _materialBindingSource.DataSource = _materialTable
                     dgvMaterialList.DataSource = _materialBindingSource
-                    _materialBindingSource.Sort = "strMaterialName"
+                    _materialBindingSource.Sort = "ResultIndex DESC, strMaterialName"
 
                     dgvMaterialList.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
                     dgvMaterialList.Width = 600
