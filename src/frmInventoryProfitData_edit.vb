@@ -809,13 +809,17 @@ Public Class frmInventoryProfitData_edit
                 Exit Sub
             End If
 
+            ' The copy's names hold the previous scores, so the text is read from the same row of
+            ' the shared StockTable, which the copy keeps in the same order.
+            Dim sourceRows As DataRowCollection = InventoryData.StockTable.Rows
             ' Multi-byte input is matched against name, price and memo run together. Single-byte
             ' input is matched against the name alone.
             If StringHelper.HasMultiByteChars(rowFilter) Then
                 Dim strMaterialInfo As String = ""
 
-                For Each row As DataRow In mDT_stockCardInfo.Rows
-                    strMaterialInfo = ConversionUtilities.ToStringOrEmpty(row.Item("stockCardName")) & ConversionUtilities.ToStringOrEmpty(row.Item("stockCardPrice")) & ConversionUtilities.ToStringOrEmpty(row.Item("stockCardMemo"))
+                For i As Integer = 0 To mDT_stockCardInfo.Rows.Count - 1
+                    Dim row As DataRow = mDT_stockCardInfo.Rows(i)
+                    strMaterialInfo = ConversionUtilities.ToStringOrEmpty(sourceRows(i).Item("stockCardName")) & ConversionUtilities.ToStringOrEmpty(sourceRows(i).Item("stockCardPrice")) & ConversionUtilities.ToStringOrEmpty(sourceRows(i).Item("stockCardMemo"))
 
                     ' This overwrites the name column of the copy only. AcceptChanges keeps each
                     ' row Unchanged, so the copy never holds pending edits.
@@ -823,8 +827,9 @@ Public Class frmInventoryProfitData_edit
                     row.AcceptChanges()
                 Next
             Else
-                For Each row As DataRow In mDT_stockCardInfo.Rows
-                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(CStr(row.Item("stockCardName")), rowFilter)
+                For i As Integer = 0 To mDT_stockCardInfo.Rows.Count - 1
+                    Dim row As DataRow = mDT_stockCardInfo.Rows(i)
+                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(CStr(sourceRows(i).Item("stockCardName")), rowFilter)
                     row.AcceptChanges()
                 Next
             End If
