@@ -11,11 +11,11 @@ Partial Public Class frmOtherInStockData_edit
         ' button where it was.
         Try
             ' Cell rectangles are relative to the grid, so the grid's own Top and Left are added.
-            btnFindMaterialID.Top = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns("MaterialID").Index, dgvVoucherContent.CurrentRow.Index, True).Top + dgvVoucherContent.Top
-            ' This right-aligns the button inside the MaterialID cell, 1 px from its edge. For
+            btnFindMaterialID.Top = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialName).Index, dgvVoucherContent.CurrentRow.Index, True).Top + dgvVoucherContent.Top
+            ' This right-aligns the button inside the material name cell, 1 px from its edge. For
             ' example, a cell left of 120, a column width of 100 and a button width of 20 give
             ' grid.Left + 199.
-            btnFindMaterialID.Left = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns("MaterialID").Index, dgvVoucherContent.CurrentRow.Index, True).Left + dgvVoucherContent.Left + dgvVoucherContent.Columns("MaterialID").Width - btnFindMaterialID.Width - 1
+            btnFindMaterialID.Left = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialName).Index, dgvVoucherContent.CurrentRow.Index, True).Left + dgvVoucherContent.Left + dgvVoucherContent.Columns(cstrMaterialName).Width - btnFindMaterialID.Width - 1
 
             btnFindMaterialID.Refresh()
             dgvMaterialList.Refresh()
@@ -27,8 +27,8 @@ Partial Public Class frmOtherInStockData_edit
 
     Private Sub RepositionFindButtonAndHideList(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles dgvVoucherContent.ColumnDisplayIndexChanged
         Try
-            btnFindMaterialID.Top = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns("MaterialID").Index, dgvVoucherContent.CurrentRow.Index, True).Top + dgvVoucherContent.Top
-            btnFindMaterialID.Left = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns("MaterialID").Index, dgvVoucherContent.CurrentRow.Index, True).Left + dgvVoucherContent.Left + dgvVoucherContent.Columns("MaterialID").Width - btnFindMaterialID.Width - 1
+            btnFindMaterialID.Top = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialName).Index, dgvVoucherContent.CurrentRow.Index, True).Top + dgvVoucherContent.Top
+            btnFindMaterialID.Left = dgvVoucherContent.GetCellDisplayRectangle(dgvVoucherContent.Columns(cstrMaterialName).Index, dgvVoucherContent.CurrentRow.Index, True).Left + dgvVoucherContent.Left + dgvVoucherContent.Columns(cstrMaterialName).Width - btnFindMaterialID.Width - 1
 
             btnFindMaterialID.Refresh()
             ' Reordering columns also closes the material list.
