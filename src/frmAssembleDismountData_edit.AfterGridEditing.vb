@@ -7,17 +7,17 @@ Partial Public Class frmAssembleDismountData_edit
     Inherits Form
 
     ''' <summary>
-    ''' Routes the error by _activeGridName rather than by sender: "0" marks the before grid and "1"
-    ''' the after grid. Any other value leaves both rows untouched. Cancel keeps the cell in edit
-    ''' mode.
+    ''' Routes the error by _activeGridName rather than by sender: "dgvVoucherContent_before" marks
+    ''' the before grid and "dgvVoucherContent_after" the after grid. Any other value leaves both
+    ''' rows untouched. Cancel keeps the cell in edit mode.
     ''' </summary>
     Private Sub OnVoucherDataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles dgvVoucherContent_after.DataError, dgvVoucherContent_before.DataError
         Try
             Select Case _activeGridName
-                Case "0"
+                Case "dgvVoucherContent_before"
                     dgvVoucherContent_before.Rows(e.RowIndex).ErrorText = e.Exception.Message
                     e.Cancel = True
-                Case "1"
+                Case "dgvVoucherContent_after"
                     dgvVoucherContent_after.Rows(e.RowIndex).ErrorText = e.Exception.Message
                     e.Cancel = True
             End Select
@@ -30,10 +30,13 @@ Partial Public Class frmAssembleDismountData_edit
     ''' the user is still on that row.
     ''' </summary>
     Private Sub ClearCellErrorText(sender As Object, e As DataGridViewCellEventArgs) Handles dgvVoucherContent_after.RowLeave, dgvVoucherContent_before.RowLeave
+        ' A row leave raised by the grid without the focus (for example while its lines are
+        ' cleared) carries that grid's row index, so it is not routed to the other grid.
+        If CType(sender, DataGridView).Name <> _activeGridName Then Exit Sub
         Select Case _activeGridName
-            Case "0"
+            Case "dgvVoucherContent_before"
                 dgvVoucherContent_before.Rows(e.RowIndex).ErrorText = String.Empty
-            Case "1"
+            Case "dgvVoucherContent_after"
                 dgvVoucherContent_after.Rows(e.RowIndex).ErrorText = String.Empty
         End Select
 
