@@ -133,8 +133,8 @@ Partial Public Class frmOtherOutStockData_edit
             ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(clsColumnName.DiscountRate).Index Then
                 ' After-VAT is recomputed before the discount amount, so a discount-rate change
                 ' uses the current VAT rate.
-                r.Cells(clsColumnName.AfterVAT).Value = Math.Round(r.Cells(clsColumnName.AfterTradeDiscount).Value * (r.Cells(clsColumnName.VATRate).Value / 100 + 1), 6)
-                r.Cells(clsColumnName.AmountDiscount).Value = Math.Round(r.Cells(clsColumnName.AfterVAT).Value * (r.Cells(clsColumnName.DiscountRate).Value / 100 + 1), 2)
+                r.Cells(clsColumnName.AfterVAT).Value = Math.Round(r.Cells(clsColumnName.AfterTradeDiscount).Value * (If(ConversionUtilities.IsNullOrEmptyValue(r.Cells(clsColumnName.VATRate).Value), 0, r.Cells(clsColumnName.VATRate).Value) / 100 + 1), 6)
+                r.Cells(clsColumnName.AmountDiscount).Value = Math.Round(r.Cells(clsColumnName.AfterVAT).Value * (If(ConversionUtilities.IsNullOrEmptyValue(r.Cells(clsColumnName.DiscountRate).Value), 0, r.Cells(clsColumnName.DiscountRate).Value) / 100 + 1), 2)
             End If
 
         Catch
