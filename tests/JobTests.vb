@@ -185,6 +185,7 @@ Public Class JobTests
                                                  f.btnSave.PerformClick()
                                                  emptyRefused = f.Visible
                                                  f.strContactUnitName.Text = "Acme"
+                                                 f.strContactPersonMethod.Text = "0912345678" ' a phone number keeps its leading zero through the edit
                                              End If
                                              f.btnSave.PerformClick()
                                          End Sub)
@@ -195,7 +196,7 @@ Public Class JobTests
             Assert.Equal(New Object() {"Acme"}, Column(Query("SELECT ContactName FROM Contact")))
             list.dgvDBList.CurrentCell = list.dgvDBList.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
             list.btnEdit.PerformClick()
-            Assert.Equal(New Object() {"2 Quay Street"}, Column(Query("SELECT Address FROM Contact")))
+            Assert.Equal(New Object() {"2 Quay Street 0912345678"}, Column(Query("SELECT Address || ' ' || ContactPersonMethod FROM Contact")))
             list.btnDelete.PerformClick()
             Assert.Empty(Query("SELECT * FROM Contact").Rows)
         End Using
