@@ -47,6 +47,25 @@ Public Class EditAndDeleteTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The material list is filled by hidden text, so the delete button's look-up answers that the material is in use
+    ''' and hands it to DeleteMaterialInfo, as here; both questions are answered Yes.
+    ''' </summary>
+    <Fact>
+    Public Sub Material_DeletedWithItsLedger_IsGoneFromTheDataFile()
+        LogInToFreshDataFile()
+        Execute("INSERT INTO materials (id) VALUES ('M1'), ('M2')")
+        Execute("INSERT INTO subsidiaryledger (物料代码, 分类账代码) VALUES ('M1', 'L1'), ('M2', 'L2')")
+        Using driver As New FormDriver(), screen As New frmMaterial
+            AppUtilities.WarehouseHelpers.MaterialForm = screen ' as the navigation does
+            WarehouseData.InventoryData.StockTable = Query("SELECT id FROM materials") ' the list the loader holds
+            driver.On("MessageBoxForm", Sub(box) box.DialogResult = DialogResult.Yes)
+            GetType(frmMaterial).GetMethod("DeleteMaterialInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(screen, {"M1"})
+        End Using
+        Assert.Equal("M2", Query("SELECT id FROM materials").Rows.Cast(Of DataRow)().Single()(0))
+        Assert.Equal("L2", Query("SELECT 分类账代码 FROM subsidiaryledger").Rows.Cast(Of DataRow)().Single()(0))
+    End Sub
+
     <Fact>
     Public Sub Registration_AMadeUpOneIsRefused_AndTheLicenceCheckStays()
         LogInToFreshDataFile()
