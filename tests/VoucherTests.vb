@@ -72,6 +72,27 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub OtherInStockEdit_AVatRateEditKeepsTheMoneyAndTakesTheValueBeforeVat()
+        UseFreshDataFile()
+        AfterLogin()
+        Using driver As New FormDriver(), list As New frmOtherInStockData, edit As New frmOtherInStockData_edit
+            AppUtilities.WarehouseHelpers.OtherInStockDataForm = list
+            Dim lines As New DataTable ' the lines the list's hidden query would read
+            For Each name As String In {"MaterialID", "ProductID"} : lines.Columns.Add(name) : Next
+            For Each name As String In {"Money", "TaxRate", "RealValue", "VATValue"} : lines.Columns.Add(name, GetType(Double)) : Next
+            lines.Rows.Add("M1", "Bolt", 110.0, 10.0, 100.0, 10.0)
+            list.mDT_voucherSub = lines
+            list.mOperation = "继续添加" ' as its Copy button sets before it opens the edit form
+            ShowForm(edit)
+            Dim grid As DataGridView = edit.dgvVoucherContent
+            grid.CurrentCell = grid.Rows(0).Cells("VATValue")
+            grid.BeginEdit(False)
+            grid.EndEdit()
+            Assert.Equal({110.0, 100.0}, {CDbl(grid.Rows(0).Cells("Money").Value), CDbl(grid.Rows(0).Cells("RealValue").Value)})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryLossList_ShowsASavedVoucherWithBothLinesAndItsRemark()
         UseFreshDataFile()
         AfterLogin()
