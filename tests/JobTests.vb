@@ -189,7 +189,10 @@ Public Class JobTests
                                              End If
                                              f.btnSave.PerformClick()
                                          End Sub)
-            FormDriver.Click(StartProgram(driver, "admin", "admin").Button48)
+            Dim navigation As frmSMNavigation = StartProgram(driver, "admin", "admin")
+            ' The licence check's registration dialog opens first, as a user sees it, and is closed.
+            Assert.True(FormDriver.WaitFor(Function() driver.Seen.Contains("frmSMRegisterPay")), "no registration dialog")
+            FormDriver.Click(navigation.Button48)
             Dim list As frmContact = WarehouseHelpers.ContactForm
             list.btnNew.PerformClick()
             Assert.True(emptyRefused, "a contact without a name was taken")
