@@ -155,7 +155,7 @@ Partial Public Class frmAssembleDismountData
         End If
         AppUtilities.WarehouseHelpers.ShowWaitingForm(ResourceStrings.StringTable.GetString(398546))
         If Common.VoucherService.PostVoucher(CStr(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(398558)).Value)) Then
-            Dim rows As DataRow() = mDT_voucherMain.Select(CStr(ResourceStrings.StringTable.GetString(398596) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(398638)).Value), "'", "''") & ResourceStrings.StringTable.GetString(398676)))
+            Dim rows As DataRow() = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(398596) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(398638)).Value), "'", "''") & ResourceStrings.StringTable.GetString(398676))
             rows(0)(ResourceStrings.StringTable.GetString(398682)) = Security.FlagTable.Status
             mDT_voucherMain.AcceptChanges()
             Logging.DatabaseHelper.InsertRecord(CStr(ResourceStrings.StringTable.GetString(398718) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(398728)).Value & ResourceStrings.StringTable.GetString(398766)))
@@ -185,7 +185,7 @@ Partial Public Class frmAssembleDismountData
         End If
         AppUtilities.WarehouseHelpers.ShowWaitingForm(ResourceStrings.StringTable.GetString(399096))
         If Common.VoucherService.UnpostVoucher(CStr(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(399112)).Value)) Then
-            Dim rows As DataRow() = mDT_voucherMain.Select(CStr(ResourceStrings.StringTable.GetString(399150) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(399192)).Value), "'", "''") & ResourceStrings.StringTable.GetString(399230)))
+            Dim rows As DataRow() = mDT_voucherMain.Select(ResourceStrings.StringTable.GetString(399150) & Replace(Convert.ToString(dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(399192)).Value), "'", "''") & ResourceStrings.StringTable.GetString(399230))
             rows(0)(ResourceStrings.StringTable.GetString(399236)) = ""
             mDT_voucherMain.AcceptChanges()
             Logging.DatabaseHelper.InsertRecord(CStr(ResourceStrings.StringTable.GetString(399272) & dgvVoucherList.CurrentRow.Cells(ResourceStrings.StringTable.GetString(399282)).Value & ResourceStrings.StringTable.GetString(399320)))

@@ -192,7 +192,7 @@ Public Class frmInventoryLossData_edit
                 Return False
             End If
 
-            If Me.strStockVoucherID.Text.Length > 20 Then
+            If Me.strStockVoucherID.Text.Length > Me.strStockVoucherID.MaxLength Then
                 MessageBox.Show("入库单号不能为大于20个字符串,建议减小字符个数,或者与供应商协商简化编号,谢谢!!", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Me.strStockVoucherID.Focus()
                 Return False

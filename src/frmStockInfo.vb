@@ -192,7 +192,7 @@ Public Class frmStockInfo
             Dim ColMnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
             ' If no setting row matches, drArray(0) throws and the catch leaves the column as it
             ' was.
-            Dim drArray() As DataRow = WarehouseHelpers.MainDataTable.Select(CStr("FormName='" & Me.Name & "' and DataGridName='" & Me.dgvDBList.Name & "' and ColumnNo=" & ColMnu.Tag))
+            Dim drArray() As DataRow = WarehouseHelpers.MainDataTable.Select("FormName='" & Me.Name & "' and DataGridName='" & Me.dgvDBList.Name & "' and ColumnNo=" & ColMnu.Tag)
 
             drArray(0)("Visible") = ColMnu.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
