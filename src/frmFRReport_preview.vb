@@ -386,8 +386,7 @@ MyExit1:
         'Get the SQL String and MetaData
         Dim SQLMySQL As String, SQLMetaData As String
 
-        ' Convert.ToString turns a database null into an empty string, so an empty QueryMySQL or
-        ' MetaData column does not stop the method here, outside any Try.
+        ' Convert.ToString turns a database null (an empty QueryMySQL or MetaData) into an empty string.
         SQLMySQL = Convert.ToString(objDT.Rows(0).Item("QueryMySQL"))
         SQLMetaData = Convert.ToString(objDT.Rows(0).Item("MetaData"))
 

@@ -113,8 +113,7 @@ Partial Public Class frmGoodTransferData_edit
         '---Cat khoang trong trong MaterialCode
         Try
             If DataHelpers.ConversionUtilities.IsNullOrEmptyValue(row1.Cells(StringResources.StringTable.GetString(479320)).Value) = False And row1.IsNewRow = False Then
-                ' The code is trimmed of surrounding spaces before the lookup, so the lookup uses
-                ' the cell text as entered, leading zeros included.
+                ' The code is trimmed of surrounding spaces before the lookup; leading zeros are kept.
                 Dim s1 = WarehouseData.InventoryData.GetFullDescription(Trim(CStr(row1.Cells(StringResources.StringTable.GetString(479354)).Value)))
                 ' An empty description is replaced by a fixed text, so a code that is not found
                 ' never leaves the cell blank.

@@ -296,9 +296,9 @@ Module WarehouseHelpers
                     g.DrawString(e.Value, f, foreBrush, r, sf)
                     End Using
                 ElseIf e.ColumnIndex >= 0 AndAlso dgv.Columns(e.ColumnIndex).Tag <> "" Then '第二行
-                    ' Starting at 9999 and -1 lets any matching visible column narrow the range.
-                    ' If none is visible, right stays -1 and painting stops. Int16 limits
-                    ' this to 32767 columns.
+                    ' 9999 and -1 mean that no member is found yet; the visible members with the
+                    ' lowest and the highest DisplayIndex are kept. If none is visible, right stays
+                    ' -1 and painting stops. Int16 limits this to 32767 columns.
                     Dim iLeft As Int16 = 9999
                     Dim iRight As Int16 = -1
                     For Each col As DataGridViewColumn In dgv.Columns '查找匹配的多列, 判断并得到范围
