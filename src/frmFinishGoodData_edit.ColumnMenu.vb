@@ -7,21 +7,21 @@ Partial Public Class frmFinishGoodData_edit
 
     Private Sub ToggleColumnVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim thisToolStripMenuItem As ToolStripMenuItem = Nothing
-        Dim R() As DataRow = Nothing
+        Dim settingRows() As DataRow = Nothing
         Try
             thisToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            R = WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(449014) & thisToolStripMenuItem.Tag)
+            settingRows = WarehouseHelpers.MainDataTable.Select(StringResources.StringTable.GetString(449014) & thisToolStripMenuItem.Tag)
 
             ' The settings row is saved to the database before the grid changes, so if the save
-            ' throws, the column keeps its old visibility. If no row matches the Tag filter, R(0)
+            ' throws, the column keeps its old visibility. If no row matches the Tag filter, settingRows(0)
             ' throws; on any error the row change is rejected, the menu check restored and the error shown.
-            R(0)(StringResources.StringTable.GetString(449032)) = thisToolStripMenuItem.Checked
+            settingRows(0)(StringResources.StringTable.GetString(449032)) = thisToolStripMenuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
-            R(0).AcceptChanges()
+            settingRows(0).AcceptChanges()
             ' The menu item's Name must equal the grid column's Name.
             dgvVoucherContent.Columns(thisToolStripMenuItem.Name).Visible = thisToolStripMenuItem.Checked
         Catch ex As Exception
-            If R IsNot Nothing AndAlso R.Length > 0 Then R(0).RejectChanges()
+            If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
             If thisToolStripMenuItem IsNot Nothing Then
                 RemoveHandler thisToolStripMenuItem.CheckedChanged, AddressOf ToggleColumnVisibility
                 thisToolStripMenuItem.Checked = Not thisToolStripMenuItem.Checked

@@ -33,20 +33,20 @@ Partial Public Class frmGoodTransferData
     End Sub
 
     Private Sub OnColumnToggled(ByVal sender As Object, ByVal e As EventArgs)
-        Dim iMe As ToolStripMenuItem = sender
-        Dim sSelect() As DataRow = Nothing
+        Dim toggledItem As ToolStripMenuItem = sender
+        Dim settingRows() As DataRow = Nothing
         Try
-            sSelect = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & iMe.Tag)
-            sSelect(0).Item("Display") = iMe.Checked
+            settingRows = AppUtilities.WarehouseHelpers.MainDataTable.Select("ID=" & toggledItem.Tag)
+            settingRows(0).Item("Display") = toggledItem.Checked
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
-            sSelect(0).AcceptChanges()
-            _gridView.Columns.Item(iMe.Name).Visible = iMe.Checked
+            settingRows(0).AcceptChanges()
+            _gridView.Columns.Item(toggledItem.Name).Visible = toggledItem.Checked
         Catch ex As Exception
-            If sSelect Is Nothing OrElse sSelect.Length = 0 OrElse sSelect(0).RowState <> DataRowState.Unchanged Then
-                If sSelect IsNot Nothing AndAlso sSelect.Length > 0 Then sSelect(0).RejectChanges()
-                RemoveHandler iMe.CheckedChanged, AddressOf OnColumnToggled
-                iMe.Checked = Not iMe.Checked
-                AddHandler iMe.CheckedChanged, AddressOf OnColumnToggled
+            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
+                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
+                RemoveHandler toggledItem.CheckedChanged, AddressOf OnColumnToggled
+                toggledItem.Checked = Not toggledItem.Checked
+                AddHandler toggledItem.CheckedChanged, AddressOf OnColumnToggled
             End If
             MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

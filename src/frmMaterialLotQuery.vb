@@ -433,24 +433,24 @@ Public Class frmMaterialLotQuery
     End Sub
 
     Private Sub ContextMenuDGVItem(sender As System.Object, e As System.EventArgs)
-        Dim ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem = sender
-        Dim iDr() As System.Data.DataRow = Nothing
+        Dim menuItem As System.Windows.Forms.ToolStripMenuItem = sender
+        Dim settingRows() As System.Data.DataRow = Nothing
         Try
 
-            iDr = WarehouseHelpers.MainDataTable.Select("strFatherForm='" & Me.Name & "' and strTargerControl='" & dgvDataList.Name & "' and intDisplayIndex=" & ToolStripMenuItem1.Tag)
-            iDr(0)("bolDisplay") = ToolStripMenuItem1.Checked
+            settingRows = WarehouseHelpers.MainDataTable.Select("strFatherForm='" & Me.Name & "' and strTargerControl='" & dgvDataList.Name & "' and intDisplayIndex=" & menuItem.Tag)
+            settingRows(0)("bolDisplay") = menuItem.Checked
             ' The change is saved first and then accepted, so it is not sent again on the next
             ' Update.
             Call WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
-            iDr(0).AcceptChanges()
-            dgvDataList.Columns(ToolStripMenuItem1.Name).Visible = ToolStripMenuItem1.Checked
+            settingRows(0).AcceptChanges()
+            dgvDataList.Columns(menuItem.Name).Visible = menuItem.Checked
 
         Catch ex As Exception
-            If iDr Is Nothing OrElse iDr.Length = 0 OrElse iDr(0).RowState <> DataRowState.Unchanged Then
-                If iDr IsNot Nothing AndAlso iDr.Length > 0 Then iDr(0).RejectChanges()
-                RemoveHandler ToolStripMenuItem1.CheckedChanged, AddressOf ContextMenuDGVItem
-                ToolStripMenuItem1.Checked = Not ToolStripMenuItem1.Checked
-                AddHandler ToolStripMenuItem1.CheckedChanged, AddressOf ContextMenuDGVItem
+            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
+                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
+                RemoveHandler menuItem.CheckedChanged, AddressOf ContextMenuDGVItem
+                menuItem.Checked = Not menuItem.Checked
+                AddHandler menuItem.CheckedChanged, AddressOf ContextMenuDGVItem
             End If
             MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -1080,19 +1080,19 @@ Public Class frmMaterialRequisitionData_edit
     End Sub
     Private Sub ColumnMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim ADRA() As DataRow = Nothing
+        Dim settingRows() As DataRow = Nothing
         Try
             ' The menu item's Tag holds the settings row key. The new visibility is saved through
             ' the shared adapter before the column itself is toggled.
-            ADRA = WarehouseHelpers.MainDataTable.Select(_PK & " = " & menuItem.Tag)
-            ADRA(0).Item(_Visible) = menuItem.Checked
+            settingRows = WarehouseHelpers.MainDataTable.Select(_PK & " = " & menuItem.Tag)
+            settingRows(0).Item(_Visible) = menuItem.Checked
             WarehouseHelpers.MainDataAdapter.Update(WarehouseHelpers.MainDataTable)
-            ADRA(0).AcceptChanges()
+            settingRows(0).AcceptChanges()
             dgvVoucherContent.Columns.Item(menuItem.Name).Visible = menuItem.Checked
 
         Catch ex As Exception
-            If ADRA Is Nothing OrElse ADRA.Length = 0 OrElse ADRA(0).RowState <> DataRowState.Unchanged Then
-                If ADRA IsNot Nothing AndAlso ADRA.Length > 0 Then ADRA(0).RejectChanges()
+            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
+                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
                 RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
                 menuItem.Checked = Not menuItem.Checked
                 AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged

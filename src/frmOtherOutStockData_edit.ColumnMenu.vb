@@ -74,19 +74,19 @@ Partial Public Class frmOtherOutStockData_edit
 
     Private Sub ColumnMenuItemCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim ts As ToolStripMenuItem = sender
-        Dim dataRow() As DataRow = Nothing
+        Dim settingRows() As DataRow = Nothing
         Try
             ' Only the first matching row is used. If nothing matches, the error is reported, the
             ' menu item's check state is restored and the column keeps its visibility.
-            dataRow = AppUtilities.WarehouseHelpers.MainDataTable.Select(ResourceStrings.StringTable.GetString(645968) & ts.Tag)
-            dataRow(0)(ResourceStrings.StringTable.GetString(645986)) = ts.Checked
+            settingRows = AppUtilities.WarehouseHelpers.MainDataTable.Select(ResourceStrings.StringTable.GetString(645968) & ts.Tag)
+            settingRows(0)(ResourceStrings.StringTable.GetString(645986)) = ts.Checked
             AppUtilities.WarehouseHelpers.MainDataAdapter.Update(AppUtilities.WarehouseHelpers.MainDataTable)
-            dataRow(0).AcceptChanges()
+            settingRows(0).AcceptChanges()
             ' The column's visibility changes only after the save above succeeds.
             Me.dgvVoucherContent.Columns(ts.Name).Visible = ts.Checked
         Catch ex As Exception
-            If dataRow Is Nothing OrElse dataRow.Length = 0 OrElse dataRow(0).RowState <> DataRowState.Unchanged Then
-                If dataRow IsNot Nothing AndAlso dataRow.Length > 0 Then dataRow(0).RejectChanges()
+            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
+                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
                 RemoveHandler ts.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
                 ts.Checked = Not ts.Checked
                 AddHandler ts.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
