@@ -273,7 +273,7 @@ Public Class frmMaterialRequisitionCost_filter
     Private Sub comboStockName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles comboStockName.KeyPress, txtMaterialID.KeyPress
         ' Enter is turned into a Tab keystroke. Marking it handled stops the multiline
         ' material box from taking a line break.
-        If e.KeyChar = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

@@ -112,7 +112,7 @@ Partial Public Class frmOtherInStockData_edit
     Private Sub HandleInputKeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles dtmVoucherDate.KeyPress, strInSource.KeyPress, strRelateEmployee.KeyPress, strCheckPerson.KeyPress
         ' Enter acts as Tab in these fields. Setting Handled stops the Enter key from reaching the
         ' control.
-        If e.KeyChar = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             SendKeys.Send("{tab}")
             e.Handled = True
             Exit Sub
@@ -127,7 +127,7 @@ Partial Public Class frmOtherInStockData_edit
     End Sub
 
     Private Sub FocusFirstVoucherCell(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles strInStockName.KeyPress
-        If e.KeyChar = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             Try
                 ' Enter on the receipt type jumps to the 代码 cell of the first row. If the grid has
                 ' no row 0, the exception is swallowed and Enter is still consumed.

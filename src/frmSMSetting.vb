@@ -348,7 +348,7 @@ Public Class frmSMSetting
     Private Sub txtTaxRate_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTaxRate.KeyPress, txtCompanyName.KeyPress
         ' Both boxes are multiline. Marking Enter as handled stops it from adding a line break,
         ' and sending Tab moves focus to the next control.
-        If CStr(e.KeyChar) = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             SendKeys.Send(vbTab)
             e.Handled = True
         End If

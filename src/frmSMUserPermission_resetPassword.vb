@@ -84,7 +84,7 @@ Public Class frmSMUserPermission_resetPassword
     Private Sub txtUserName_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUserName.KeyPress, txtPassword.KeyPress, txtConfirmPassword.KeyPress
         ' The boxes are Multiline, so Enter would insert a line break; it moves to the next
         ' control instead.
-        If CStr(e.KeyChar) = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

@@ -142,7 +142,7 @@ Namespace EasyWareHouseManagement
     Private Sub comboStartPeriod_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles comboStockName.KeyPress, comboStartPeriod.KeyPress, txtMaterialID.KeyPress
         ' Enter moves focus like Tab, and Handled stops the multiline material box from taking a
         ' line break.
-        If e.KeyChar = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             SendKeys.Send("{TAB}")
             e.Handled = True
         End If

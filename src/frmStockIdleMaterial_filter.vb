@@ -48,7 +48,7 @@ Public Class frmStockIdleMaterial_filter
 
     Private Sub txtIdleDay_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIdleDay.KeyPress
         ' Enter moves focus like Tab. Handled stops the key from reaching the combo box.
-        If e.KeyChar = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             System.Windows.Forms.SendKeys.Send(Chr(Keys.Tab))
             e.Handled = True
         End If
