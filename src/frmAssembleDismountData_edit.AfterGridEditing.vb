@@ -210,11 +210,11 @@ Partial Public Class frmAssembleDismountData_edit
 
                 ' An empty description is replaced by the placeholder. Any failure of the lookup
                 ' also writes the placeholder.
-                Dim IDEx As String = InventoryData.GetFullDescription(Convert.ToString(row.Cells("VoucherContentMaterialIDEx").Value))
-                If IDEx.Length = 0 Then
-                    IDEx = "<?undefine?>"
+                Dim description As String = InventoryData.GetFullDescription(Convert.ToString(row.Cells("VoucherContentMaterialIDEx").Value))
+                If description.Length = 0 Then
+                    description = "<?undefine?>"
                 End If
-                row.Cells("VoucherContentMaterialID").Value = IDEx
+                row.Cells("VoucherContentMaterialID").Value = description
             End If
 
         Catch

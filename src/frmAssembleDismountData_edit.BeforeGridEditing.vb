@@ -190,12 +190,12 @@ Partial Public Class frmAssembleDismountData_edit
         End Try
         Try
             If Not DataHelpers.ConversionUtilities.IsNullOrEmptyValue(row.Cells("SerialNumber").Value) And Not row.IsNewRow Then
-                Dim ser As String
-                ser = WarehouseData.InventoryData.GetFullDescription(CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(row.Cells("SerialNumber").Value, "")))
-                If ser.Length = 0 Then
-                    ser = ""
+                Dim description As String
+                description = WarehouseData.InventoryData.GetFullDescription(CStr(DataHelpers.ConversionUtilities.ToDecimalOrDefault(row.Cells("SerialNumber").Value, "")))
+                If description.Length = 0 Then
+                    description = ""
                 End If
-                row.Cells("SerialQP").Value = ser
+                row.Cells("SerialQP").Value = description
             End If
         Catch
             ' Any failure while looking up the serial leaves SerialQP empty.

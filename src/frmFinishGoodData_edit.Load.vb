@@ -149,9 +149,9 @@ Partial Public Class frmFinishGoodData_edit
     End Sub
 
     Private Sub OpenDatePicker(sender As Object, e As EventArgs) Handles btnInputDate.Click
-        Dim frmSMInputDate As New frmSMInputDate(dtmVoucherDate)
-        frmSMInputDate.ShowDialog(Me)
-        frmSMInputDate.Dispose()
+        Dim datePicker As New frmSMInputDate(dtmVoucherDate)
+        datePicker.ShowDialog(Me)
+        datePicker.Dispose()
         ' After the date dialog, input goes on at the warehouse box.
         strInStockName.Focus()
         dgvMaterialList.Visible = False

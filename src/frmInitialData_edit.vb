@@ -645,14 +645,14 @@ Public Class frmInitialData_edit
 
                 mdgvTextBox = New DataGridViewTextBoxEditingControl
                 mdgvTextBox = CType(e.Control, DataGridViewTextBoxEditingControl)
-                RemoveHandler mdgvTextBox.TextChanged, AddressOf CheckTextBoxText
+                RemoveHandler mdgvTextBox.TextChanged, AddressOf ScoreMaterialList
                 RemoveHandler mdgvTextBox.KeyDown, AddressOf ArrowFindMaterialID
 
                 ' The grid reuses one editing control across cells, so both handlers are always
                 ' removed first and added back only for the material ID column. Without the
                 ' removal, editing that column twice would attach them twice.
                 If objDGV.CurrentCell.OwningColumn.Name = strVoucherSub_4_MaterialID Then
-                    AddHandler mdgvTextBox.TextChanged, AddressOf CheckTextBoxText
+                    AddHandler mdgvTextBox.TextChanged, AddressOf ScoreMaterialList
                     AddHandler mdgvTextBox.KeyDown, AddressOf ArrowFindMaterialID
 
                     ' The lookup works on a copy of StockTable, so similarity scores written into
@@ -694,7 +694,7 @@ Public Class frmInitialData_edit
         End Try
     End Sub
 
-    Private Sub CheckTextBoxText(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ScoreMaterialList(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim strSearch As String
         Dim strCriteria As String
         strSearch = mdgvTextBox.Text
@@ -795,7 +795,7 @@ Public Class frmInitialData_edit
             ' Detaches the search handlers when a cell is left, so typing elsewhere does not
             ' rescore the list. Before the first edit mdgvTextBox is Nothing, and that exception
             ' is ignored.
-            RemoveHandler mdgvTextBox.TextChanged, AddressOf CheckTextBoxText
+            RemoveHandler mdgvTextBox.TextChanged, AddressOf ScoreMaterialList
             RemoveHandler mdgvTextBox.KeyDown, AddressOf ArrowFindMaterialID
         Catch
         End Try

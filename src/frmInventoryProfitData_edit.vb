@@ -800,7 +800,7 @@ Public Class frmInventoryProfitData_edit
     End Sub
 
     Private Sub mdgvTextBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        Dim rowFilter As String = mdgvTextBox.Text
+        Dim searchText As String = mdgvTextBox.Text
 
         Try
             ' Filtering only runs once the list is showing. KeyDown shows it before TextChanged
@@ -814,7 +814,7 @@ Public Class frmInventoryProfitData_edit
             Dim sourceRows As DataRowCollection = InventoryData.StockTable.Rows
             ' Multi-byte input is matched against name, price and memo run together. Single-byte
             ' input is matched against the name alone.
-            If StringHelper.HasMultiByteChars(rowFilter) Then
+            If StringHelper.HasMultiByteChars(searchText) Then
                 Dim strMaterialInfo As String = ""
 
                 For i As Integer = 0 To mDT_stockCardInfo.Rows.Count - 1
@@ -823,13 +823,13 @@ Public Class frmInventoryProfitData_edit
 
                     ' This overwrites the name column of the copy only. AcceptChanges keeps each
                     ' row Unchanged, so the copy never holds pending edits.
-                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(strMaterialInfo, rowFilter)
+                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(strMaterialInfo, searchText)
                     row.AcceptChanges()
                 Next
             Else
                 For i As Integer = 0 To mDT_stockCardInfo.Rows.Count - 1
                     Dim row As DataRow = mDT_stockCardInfo.Rows(i)
-                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(CStr(sourceRows(i).Item("stockCardName")), rowFilter)
+                    row.Item("stockCardName") = StringHelper.ComputeSimilarity(CStr(sourceRows(i).Item("stockCardName")), searchText)
                     row.AcceptChanges()
                 Next
             End If

@@ -34,10 +34,10 @@ Public Class frmSMCalc
                 ' the saved position and length are kept within the current text.
                 curFPos = Math.Min(curFPos, Len(txtFormula.Text))
                 curFLength = Math.Min(curFLength, Len(txtFormula.Text) - curFPos)
-                Dim limit = txtFormula.Text.Substring(0, curFPos)
-                limit = limit & gsCalc
-                limit = limit & txtFormula.Text.Substring(curFPos + curFLength, Len(txtFormula.Text) - curFPos - curFLength)
-                txtFormula.Text = limit
+                Dim newFormula = txtFormula.Text.Substring(0, curFPos)
+                newFormula = newFormula & gsCalc
+                newFormula = newFormula & txtFormula.Text.Substring(curFPos + curFLength, Len(txtFormula.Text) - curFPos - curFLength)
+                txtFormula.Text = newFormula
                 curFPos = curFPos + Len(gsCalc)
                 curFLength = 0
             End If
@@ -222,22 +222,22 @@ Public Class frmSMCalc
     ''' </summary>
     Private Sub BackChar()
 
-        Dim limit As String
+        Dim newFormula As String
         Try
             ' The text may have been shortened without a key or mouse event (context menu), so
             ' the saved position and length are kept within the current text.
             curFPos = Math.Min(curFPos, Len(txtFormula.Text))
             curFLength = Math.Min(curFLength, Len(txtFormula.Text) - curFPos)
             If curFLength > 0 Then
-                limit = txtFormula.Text.Substring(0, curFPos)
-                limit = limit & txtFormula.Text.Substring(curFPos + curFLength, Len(txtFormula.Text) - curFPos - curFLength)
-                txtFormula.Text = limit
+                newFormula = txtFormula.Text.Substring(0, curFPos)
+                newFormula = newFormula & txtFormula.Text.Substring(curFPos + curFLength, Len(txtFormula.Text) - curFPos - curFLength)
+                txtFormula.Text = newFormula
                 curFLength = 0
             Else
                 If curFPos > 0 Then
-                    limit = txtFormula.Text.Substring(0, curFPos - 1)
-                    limit = limit & txtFormula.Text.Substring(curFPos, Len(txtFormula.Text) - curFPos)
-                    txtFormula.Text = limit
+                    newFormula = txtFormula.Text.Substring(0, curFPos - 1)
+                    newFormula = newFormula & txtFormula.Text.Substring(curFPos, Len(txtFormula.Text) - curFPos)
+                    txtFormula.Text = newFormula
                     curFPos = curFPos - 1
                     curFLength = 0
                 Else

@@ -141,9 +141,9 @@ Public Class frmSMUserDataFile_new
         Try
             ' The connection string is built around the new file's path, so every change here
             ' touches the copy and never the template.
-            Dim sqlStr As String = StringResources.StringTable.GetString(327278) & createDataFile & StringResources.StringTable.GetString(327456)
+            Dim connectionString As String = StringResources.StringTable.GetString(327278) & createDataFile & StringResources.StringTable.GetString(327456)
             Dim sqlStr1 As String = StringResources.StringTable.GetString(327518)
-            dataConn = New OleDb.OleDbConnection(sqlStr) : dataConn.Open() : Dim dataTableAdapter As New OleDb.OleDbDataAdapter(sqlStr1, dataConn)
+            dataConn = New OleDb.OleDbConnection(connectionString) : dataConn.Open() : Dim dataTableAdapter As New OleDb.OleDbDataAdapter(sqlStr1, dataConn)
             Dim dataCommandBuilder As New System.Data.OleDb.OleDbCommandBuilder(dataTableAdapter) : Dim dataTable As New DataTable : dataTableAdapter.Fill(dataTable)
             ' The template must hold at least one row; only the first row receives the login name,
             ' encrypted password and third field, and any further rows are left unchanged.

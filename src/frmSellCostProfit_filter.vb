@@ -270,15 +270,15 @@ Public Class frmSellCostProfit_filter
     End Sub
 
     Private Sub btnFindStartDate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindStartDate.Click
-        Dim frmSMInputDate As New frmSMInputDate(comboStartDate)
-        frmSMInputDate.ShowDialog(Me)
-        frmSMInputDate.Dispose()
+        Dim datePicker As New frmSMInputDate(comboStartDate)
+        datePicker.ShowDialog(Me)
+        datePicker.Dispose()
     End Sub
 
     Private Sub btnFindEndDate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindEndDate.Click
-        Dim frmSMInputDate As New frmSMInputDate(comboEndDate)
-        frmSMInputDate.ShowDialog(Me)
-        frmSMInputDate.Dispose()
+        Dim datePicker As New frmSMInputDate(comboEndDate)
+        datePicker.ShowDialog(Me)
+        datePicker.Dispose()
     End Sub
 
     ''' <summary>
@@ -286,7 +286,7 @@ Public Class frmSellCostProfit_filter
     ''' and would otherwise take Enter as a line break.
     ''' </summary>
     Private Sub txt_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtMaterialID.KeyPress, comboStockName.KeyPress
-        If CStr(e.KeyChar) = Chr(Keys.Enter) Then
+        If e.KeyChar = ControlChars.Cr Then
             SendKeys.Send(Chr(Keys.Tab))
             e.Handled = True
         End If
