@@ -1,7 +1,7 @@
 Namespace EasyWareHouseManagement
 Public Class clsCalculator
     Private fx As System.Collections.Specialized.NameValueCollection
-    Private strFunction, strParameter, strInitialFunction, strExpression As String
+    Private strLeftOperand, strOperator, strInitialFunction, strExpression As String
 
 
     Protected Const MAX_LEVEL As Integer = 99 ' Thứ tự ưu tiên của các hàm
@@ -71,7 +71,7 @@ Public Class clsCalculator
     ' Lấy các hàm toán tử và giá trị hằng
     Private Sub ParseFunction()
         Dim str As String = ""
-        GetFirstFunction(strInitialFunction, strFunction, strParameter, str)
+        GetFirstFunction(strInitialFunction, strLeftOperand, strOperator, str)
         strInitialFunction = str
     End Sub
     ' Lấy độ ưu tiên của hàm trong mảng hàm 
@@ -120,42 +120,42 @@ Public Class clsCalculator
     Public Function Calculate() As Decimal()
         ' No operator or function name was found, so the whole text must be a number or a variable
         ' name. VB treats an empty string as equal to Nothing here.
-        If strParameter = Nothing Then ' Nếu hàm tìm được không có gì ....tức là có thể là biến 
+        If strOperator = Nothing Then ' Nếu hàm tìm được không có gì ....tức là có thể là biến 
             Dim value As Decimal = 0 ' thì gán value = 0
             Try
                 ' Decimal.Parse follows the current culture, so the accepted decimal and group
                 ' separators depend on it. A missing key makes fx return Nothing, the second parse
                 ' fails, and the error below is raised.
-                value = Decimal.Parse(strFunction) ' rồi lấy giá trị 
+                value = Decimal.Parse(strLeftOperand) ' rồi lấy giá trị 
             Catch
                 Try
-                    value = Decimal.Parse(fx(strFunction)) ' lấy ra giá trị tương ứng với key bên fx 
+                    value = Decimal.Parse(fx(strLeftOperand)) ' lấy ra giá trị tương ứng với key bên fx 
                 Catch
-                    Throw New Exception("Error when expression " & strExpression & ": can not parse parameter " & strFunction)
+                    Throw New Exception("Error when expression " & strExpression & ": can not parse parameter " & strLeftOperand)
                 End Try
             End Try
             Return New Decimal(0) {value}
         End If
-        If GetFuncPriority(strParameter) <> MAX_LEVEL Then ' là các phép toán tử 
+        If GetFuncPriority(strOperator) <> MAX_LEVEL Then ' là các phép toán tử 
             ' An operator other than "-" with empty text on its left is rejected here.
-            If strParameter <> "-" And strFunction = String.Empty Then ' nếu tìm được phép toán tử mà phía trước lại không có biểu thức thì sẽ có lỗi xảy ra
-                Throw New Exception("Error when expression """ & strExpression & """ - " & strParameter & " must have right parameter!")
+            If strOperator <> "-" And strLeftOperand = String.Empty Then ' nếu tìm được phép toán tử mà phía trước lại không có biểu thức thì sẽ có lỗi xảy ra
+                Throw New Exception("Error when expression """ & strExpression & """ - " & strOperator & " must have right parameter!")
             Else
-                If strParameter = "-" And strFunction = String.Empty Then 'Nếu là "-" thì ...bởi vì trước nó phần tử là số dương 
-                    strParameter = "NEGATIVE"
-                    strFunction = "0"
+                If strOperator = "-" And strLeftOperand = String.Empty Then 'Nếu là "-" thì ...bởi vì trước nó phần tử là số dương 
+                    strOperator = "NEGATIVE"
+                    strLeftOperand = "0"
                 End If
                 ' An operator with nothing on its right is rejected too.
                 If strInitialFunction = String.Empty Then
-                    Throw New Exception("Error when expression """ & strExpression & """ - " & strParameter & " must have right parameter!")
+                    Throw New Exception("Error when expression """ & strExpression & """ - " & strOperator & " must have right parameter!")
                 Else
                     Return FunctionExecute() 'còn nếu có vế phải thì thực hiện hàm function excute để xử lý . 
                 End If
             End If
         Else
             ' Text before a function name is not allowed; the function must open its segment.
-            If strFunction <> String.Empty Then
-                Throw New Exception("Error when expression """ & strExpression & """ - can not use expression before """ & strParameter & """!")
+            If strLeftOperand <> String.Empty Then
+                Throw New Exception("Error when expression """ & strExpression & """ - can not use expression before """ & strOperator & """!")
             Else
                 Return FunctionWithParameterProcess() ' Nếu trước nó không có biểu thức thì ...
             End If
@@ -171,7 +171,7 @@ Public Class clsCalculator
         ' When the closing parenthesis is the last character, the function value is the whole
         ' result.
         If nextIndex = strInitialFunction.Length - 1 Then 'Kiem tra neu ham nay la con cuoi thi thoi, ko can xet tiep nua
-            Return FuncExc(strParameter, params)
+            Return FuncExc(strOperator, params)
         Else
             'Có biểu thức đằng sau
             Dim firstFunc As String = ""
@@ -179,17 +179,17 @@ Public Class clsCalculator
             Dim nextFunc As String = ""
             strInitialFunction = strInitialFunction.Substring(nextIndex + 1, strInitialFunction.Length - nextIndex - 1)
             GetFirstFunction(strInitialFunction, firstFunc, firstParameter, nextFunc)
-            ' Must run before strParameter is replaced below, because FuncExc reads the function
+            ' Must run before strOperator is replaced below, because FuncExc reads the function
             ' name from that field.
-            Dim out As Decimal() = FuncExc(strParameter, params)
+            Dim out As Decimal() = FuncExc(strOperator, params)
             ' The function value becomes the left operand of the operator that follows, and
             ' evaluation continues recursively.
-            strFunction = out(out.Length - 1).ToString()
+            strLeftOperand = out(out.Length - 1).ToString()
             ' After the argument list only an operator may follow.
             If (firstParameter = Nothing) Then
                 Throw New Exception("Error when expression """ & strExpression & """ - other function must follow function!")
             Else
-                strParameter = firstParameter
+                strOperator = firstParameter
                 strInitialFunction = nextFunc
                 Return Calculate()
             End If
@@ -225,14 +225,14 @@ Public Class clsCalculator
         ' The operator is applied now when nothing follows or the next operator binds no tighter,
         ' which gives left-to-right order for equal priorities. "2+3*4" takes the other branch:
         ' "3*4" = 12 is evaluated on its own, then 2 + 12 = 14.
-        If firstParameter = Nothing Or GetFuncPriority(strParameter) >= GetFuncPriority(firstParameter) Then ' Kiểm tra xem có tồn tại phép toán tử phía sau hay không hay là độ ưu tiên ( bé hơn so với phepas toán tử đang xét )
-            out = CalculateImplement(strParameter, strFunction, firstFunc) ' thực hiện phép tính tương ứng với toán tử nó 
+        If firstParameter = Nothing Or GetFuncPriority(strOperator) >= GetFuncPriority(firstParameter) Then ' Kiểm tra xem có tồn tại phép toán tử phía sau hay không hay là độ ưu tiên ( bé hơn so với phepas toán tử đang xét )
+            out = CalculateImplement(strOperator, strLeftOperand, firstFunc) ' thực hiện phép tính tương ứng với toán tử nó 
 
         Else ' đang xét phép toán tử lớn hơn phép toán tử đằng trước
             Dim exp As String = firstFunc
             ' Keeps pulling operands into exp while the following operator binds tighter than the
             ' current one and text remains.
-            While GetFuncPriority(strParameter) < GetFuncPriority(firstParameter) And nextFunc <> String.Empty
+            While GetFuncPriority(strOperator) < GetFuncPriority(firstParameter) And nextFunc <> String.Empty
                 exp += firstParameter
                 ' A MAX_LEVEL name is copied together with its text up to its closing parenthesis,
                 ' so its parameters are evaluated with it.
@@ -245,11 +245,11 @@ Public Class clsCalculator
                 exp += firstFunc
             End While
             paramValues = New clsCalculator(exp, fx).Calculate() ' tính riêng biểu thức vế phải có độ ưu tiên cao hơn
-            out = CalculateImplement(strParameter, strFunction, paramValues(paramValues.Length - 1).ToString())
+            out = CalculateImplement(strOperator, strLeftOperand, paramValues(paramValues.Length - 1).ToString())
             ' trả lại out  và bắt đầu đưa kết quả trả về như tham số vế trái của hàm tiếp theo nó trong mảng out .....
         End If
-        strFunction = out(out.Length - 1).ToString()
-        strParameter = firstParameter
+        strLeftOperand = out(out.Length - 1).ToString()
+        strOperator = firstParameter
         strInitialFunction = nextFunc ' còn lại đây là phần chưa xử lý đến và được bắt đầu để xử lý tiếp 
 
         ' đưa lần lượt xử lý kí tự đến sau đồng thời + thêm out 
@@ -277,9 +277,9 @@ Public Class clsCalculator
         Dim param As Decimal = params(params.Length - 1) 'Lấy giá trị truyền vào của tham số cuối cùng tạm thời
         ' Nothing makes this 0, the starting total for SUM and AVG.
         Dim outParam As Decimal = Nothing 'Giá trị trả về
-        ' This switches on the field strParameter, not on strFunc, so callers must run FuncExc
-        ' before they overwrite strParameter. A name with no Case returns 0.
-        Select Case (strParameter)
+        ' This switches on the field strOperator, not on strFunc, so callers must run FuncExc
+        ' before they overwrite strOperator. A name with no Case returns 0.
+        Select Case (strOperator)
             Case "COMMA"
                 outParam = param
 
@@ -474,9 +474,9 @@ Public Class clsCalculator
             End Try
         End Try
 
-        ' Switches on the field strParameter, so that field has to hold the operator being applied
+        ' Switches on the field strOperator, so that field has to hold the operator being applied
         ' when this is called.
-        Select Case strParameter
+        Select Case strOperator
             Case "NEGATIVE"
                 parseValue = -paramValue
             Case "+"
