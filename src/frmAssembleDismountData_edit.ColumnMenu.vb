@@ -165,13 +165,7 @@ Partial Public Class frmAssembleDismountData_edit
             ' whichever grid was last right-clicked.
             _activeGrid.Columns(ts.Name).Visible = ts.Checked
         Catch ex As Exception
-            If rsList Is Nothing OrElse rsList.Length = 0 OrElse rsList(0).RowState <> DataRowState.Unchanged Then
-                If rsList IsNot Nothing AndAlso rsList.Length > 0 Then rsList(0).RejectChanges()
-                RemoveHandler ts.CheckedChanged, AddressOf OnColumnMenuItemChecked
-                ts.Checked = Not ts.Checked
-                AddHandler ts.CheckedChanged, AddressOf OnColumnMenuItemChecked
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AppUtilities.WarehouseHelpers.UndoColumnToggle(ts, rsList, AddressOf OnColumnMenuItemChecked, ex)
         End Try
     End Sub
     Private Sub OnAfterGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent_after.ColumnHeaderMouseClick

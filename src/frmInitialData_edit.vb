@@ -1109,13 +1109,7 @@ Public Class frmInitialData_edit
 
             Me.dgvVoucherContent.Columns(menu.Name).Visible = menu.Checked
         Catch ex As Exception
-            If drs Is Nothing OrElse drs.Length = 0 OrElse drs(0).RowState <> DataRowState.Unchanged Then
-                If drs IsNot Nothing AndAlso drs.Length > 0 Then drs(0).RejectChanges()
-                RemoveHandler menu.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-                menu.Checked = Not menu.Checked
-                AddHandler menu.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            WarehouseHelpers.UndoColumnToggle(menu, drs, AddressOf ColumnMenuItem_CheckedChanged, ex)
         End Try
     End Sub
 

@@ -1057,13 +1057,7 @@ Public Class frmInventoryLossData_edit
             tmRow(0).AcceptChanges()
             Me.dgvVoucherContent.Columns(tmItem.Name).Visible = tmItem.Checked
         Catch ex As Exception
-            If tmRow Is Nothing OrElse tmRow.Length = 0 OrElse tmRow(0).RowState <> DataRowState.Unchanged Then
-                If tmRow IsNot Nothing AndAlso tmRow.Length > 0 Then tmRow(0).RejectChanges()
-                RemoveHandler tmItem.CheckedChanged, AddressOf tmMenuItem_CheckChanged
-                tmItem.Checked = Not tmItem.Checked
-                AddHandler tmItem.CheckedChanged, AddressOf tmMenuItem_CheckChanged
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AppUtilities.WarehouseHelpers.UndoColumnToggle(tmItem, tmRow, AddressOf tmMenuItem_CheckChanged, ex)
         End Try
     End Sub
     Private Sub dgvMouseRightClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvVoucherContent.ColumnHeaderMouseClick

@@ -1274,13 +1274,7 @@ Public Class frmInventoryProfitData_edit
             drs(0).AcceptChanges()
             dgvVoucherContent.Columns(menuItem.Name).Visible = menuItem.Checked
         Catch ex As Exception
-            If drs Is Nothing OrElse drs.Length = 0 OrElse drs(0).RowState <> DataRowState.Unchanged Then
-                If drs IsNot Nothing AndAlso drs.Length > 0 Then drs(0).RejectChanges()
-                RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-                menuItem.Checked = Not menuItem.Checked
-                AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            WarehouseHelpers.UndoColumnToggle(menuItem, drs, AddressOf ColumnMenuItem_CheckedChanged, ex)
         End Try
     End Sub
 

@@ -992,13 +992,7 @@ Public Class frmMaterial
             columnRows(0).AcceptChanges()
             dgvDBList.Columns(menuItem.Name).Visible = menuItem.Checked
         Catch ex As Exception
-            If columnRows Is Nothing OrElse columnRows.Length = 0 OrElse columnRows(0).RowState <> DataRowState.Unchanged Then
-                If columnRows IsNot Nothing AndAlso columnRows.Length > 0 Then columnRows(0).RejectChanges()
-                RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-                menuItem.Checked = Not menuItem.Checked
-                AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AppUtilities.WarehouseHelpers.UndoColumnToggle(menuItem, columnRows, AddressOf ColumnMenuItem_CheckedChanged, ex)
         End Try
     End Sub
     Private Sub dgvMaterial_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvDBList.ColumnHeaderMouseClick

@@ -446,13 +446,7 @@ Public Class frmMaterialLotQuery
             dgvDataList.Columns(menuItem.Name).Visible = menuItem.Checked
 
         Catch ex As Exception
-            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
-                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
-                RemoveHandler menuItem.CheckedChanged, AddressOf ContextMenuDGVItem
-                menuItem.Checked = Not menuItem.Checked
-                AddHandler menuItem.CheckedChanged, AddressOf ContextMenuDGVItem
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            WarehouseHelpers.UndoColumnToggle(menuItem, settingRows, AddressOf ContextMenuDGVItem, ex)
         End Try
     End Sub
 

@@ -1091,13 +1091,7 @@ Public Class frmMaterialRequisitionData_edit
             dgvVoucherContent.Columns.Item(menuItem.Name).Visible = menuItem.Checked
 
         Catch ex As Exception
-            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
-                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
-                RemoveHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-                menuItem.Checked = Not menuItem.Checked
-                AddHandler menuItem.CheckedChanged, AddressOf ColumnMenuItem_CheckedChanged
-            End If
-            MessageBox.Show(ex.Message, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            WarehouseHelpers.UndoColumnToggle(menuItem, settingRows, AddressOf ColumnMenuItem_CheckedChanged, ex)
         End Try
     End Sub
 

@@ -85,13 +85,7 @@ Partial Public Class frmOtherOutStockData_edit
             ' The column's visibility changes only after the save above succeeds.
             Me.dgvVoucherContent.Columns(ts.Name).Visible = ts.Checked
         Catch ex As Exception
-            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
-                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
-                RemoveHandler ts.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
-                ts.Checked = Not ts.Checked
-                AddHandler ts.CheckedChanged, AddressOf ColumnMenuItemCheckedChanged
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AppUtilities.WarehouseHelpers.UndoColumnToggle(ts, settingRows, AddressOf ColumnMenuItemCheckedChanged, ex)
         End Try
     End Sub
 

@@ -156,13 +156,7 @@ Partial Public Class frmPurchaseData
             settingRows(0).AcceptChanges()
             _dataGridView.Columns.Item(toggledItem.Name).Visible = toggledItem.Checked
         Catch ex As Exception
-            If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
-                If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
-                RemoveHandler toggledItem.CheckedChanged, AddressOf OnColumnToggled
-                toggledItem.Checked = Not toggledItem.Checked
-                AddHandler toggledItem.CheckedChanged, AddressOf OnColumnToggled
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Global.AppUtilities.WarehouseHelpers.UndoColumnToggle(toggledItem, settingRows, AddressOf OnColumnToggled, ex)
         End Try
     End Sub
 

@@ -43,13 +43,7 @@ Partial Public Class frmPurchaseData_edit
             drFilter(0).AcceptChanges()
             Me.dgvVoucherContent.Columns(cxms.Name).Visible = cxms.Checked
         Catch ex As Exception
-            If drFilter Is Nothing OrElse drFilter.Length = 0 OrElse drFilter(0).RowState <> DataRowState.Unchanged Then
-                If drFilter IsNot Nothing AndAlso drFilter.Length > 0 Then drFilter(0).RejectChanges()
-                RemoveHandler cxms.CheckedChanged, AddressOf OnContextMenuItemChecked
-                cxms.Checked = Not cxms.Checked
-                AddHandler cxms.CheckedChanged, AddressOf OnContextMenuItemChecked
-            End If
-            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            AppUtilities.WarehouseHelpers.UndoColumnToggle(cxms, drFilter, AddressOf OnContextMenuItemChecked, ex)
         End Try
     End Sub
 

@@ -80,6 +80,22 @@ Module WarehouseHelpers
     Public MainDataTable As DataTable
     Public MainDataAdapter As OleDbDataAdapter
 
+    ''' <summary>
+    ''' Undoes a grid column-menu toggle whose settings row (MainDataTable) could not be read or saved:
+    ''' the row change is rejected, the item's check is restored with its handler detached, so the
+    ''' restore does not toggle again, and the error is shown. A failure after the row was saved (an
+    ''' unknown column) leaves the check as it is.
+    ''' </summary>
+    Public Sub UndoColumnToggle(ByVal item As ToolStripMenuItem, ByVal settingRows() As DataRow, ByVal handler As EventHandler, ByVal ex As Exception)
+        If settingRows Is Nothing OrElse settingRows.Length = 0 OrElse settingRows(0).RowState <> DataRowState.Unchanged Then
+            If settingRows IsNot Nothing AndAlso settingRows.Length > 0 Then settingRows(0).RejectChanges()
+            RemoveHandler item.CheckedChanged, handler
+            item.Checked = Not item.Checked
+            AddHandler item.CheckedChanged, handler
+        End If
+        MessageBox.Show(ex.Message, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Sub
+
     Public GridBackgroundColor As Color = Color.Gainsboro
     Public SelectionHighlightColor As Color = Color.LemonChiffon
     Public SelectionForeColor As Color = Color.Black
