@@ -25,6 +25,18 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub Loaders_ATableReadRightAfterTheLoadStartsIsTheOneItFills()
+        UseFreshDataFile()
+        DataAccess.OleDbLoader.LoadDataAsync()
+        Dim stock As DataTable = DataAccess.OleDbLoader.Table ' read at once, as a screen opened right after the login does
+        DataAccess2.AccessTableLoader.StartLoad()
+        Dim departments As DataTable = DataAccess2.AccessTableLoader.LoadedTable
+        Threading.Thread.Sleep(500)
+        Assert.Same(DataAccess.OleDbLoader.Table, stock)
+        Assert.Same(DataAccess2.AccessTableLoader.LoadedTable, departments)
+    End Sub
+
+    <Fact>
     Public Sub OtherOutStockEdit_DeletesTheOldVoucherWithItsLines()
         UseFreshDataFile()
         Execute("INSERT INTO voucherMain (strStockVoucherID, strRemark) VALUES ('X1', 'old')")

@@ -3,25 +3,32 @@ Imports System.Data.OleDb
 Namespace DataAccess
 Module OleDbLoader
     Public Adapter As OleDbDataAdapter
-    Public Table As DataTable
+    Private filledTable As DataTable, loading As IAsyncResult
+    ''' <summary>The loaded table; a read while the load runs waits for it to finish.</summary>
+    Public ReadOnly Property Table As DataTable
+        Get
+            If loading IsNot Nothing Then loading.AsyncWaitHandle.WaitOne()
+            Return filledTable
+        End Get
+    End Property
 
     Private Delegate Sub LoadHandler()
     Public Sub LoadDataAsync()
         Dim loader As New LoadHandler(AddressOf LoadData)
-        loader.BeginInvoke(Nothing, Nothing)
+        loading = loader.BeginInvoke(Nothing, Nothing)
     End Sub
     Private Sub LoadData()
         Dim builder As OleDbCommandBuilder = New OleDbCommandBuilder
 
         Dim query As String = StringResources.StringTable.GetString(23074)
 
-        Table = New DataTable
+        filledTable = New DataTable
 
         Adapter = New OleDbDataAdapter(query, AppInfo.AppConfig.GetConnection())
 
         builder = New OleDbCommandBuilder(Adapter)
 
-        Adapter.Fill(Table)
+        Adapter.Fill(filledTable)
     End Sub
     Public Function RowExists(ByVal value As String) As Boolean
 

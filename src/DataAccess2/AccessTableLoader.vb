@@ -2,25 +2,31 @@ Imports StringResources
 
 Namespace DataAccess2
 Module AccessTableLoader
-    Public LoadedTable As DataTable
+    Private filledTable As DataTable, loading As IAsyncResult
+    ''' <summary>The loaded table; a read while the load runs waits for it to finish.</summary>
+    Public ReadOnly Property LoadedTable As DataTable
+        Get
+            If loading IsNot Nothing Then loading.AsyncWaitHandle.WaitOne()
+            Return filledTable
+        End Get
+    End Property
     Public TableAdapter As OleDb.OleDbDataAdapter
     Private Delegate Sub LoadCallback()
     ''' <summary>
-    ''' Returns at once and LoadTable runs on a pool thread, so LoadedTable can be Nothing or still
-    ''' filling when TableContains is called.
+    ''' Returns at once and LoadTable runs on a pool thread; LoadedTable waits until it has finished.
     ''' </summary>
     Public Sub StartLoad()
         Dim loader As New LoadCallback(AddressOf LoadTable)
-        loader.BeginInvoke(Nothing, Nothing)
+        loading = loader.BeginInvoke(Nothing, Nothing)
     End Sub
     Private Sub LoadTable()
         Dim builder As New OleDb.OleDbCommandBuilder
         Dim sSQL As String = StringTable.GetString(8490)
 
-        LoadedTable = New DataTable
+        filledTable = New DataTable
         TableAdapter = New OleDb.OleDbDataAdapter(sSQL, AppInfo.AppConfig.GetConnection())
         builder = New OleDb.OleDbCommandBuilder(TableAdapter)
-        TableAdapter.Fill(LoadedTable)
+        TableAdapter.Fill(filledTable)
     End Sub
     ''' <summary>
     ''' sKey goes into the row filter text exactly as given, between the two resource strings. The
