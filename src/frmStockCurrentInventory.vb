@@ -80,11 +80,15 @@ Public Class frmStockCurrentInventory
             Dim total_export_quantity, total_import_quantity As Double
             total_export_quantity = 0.0
             total_import_quantity = 0.0
-            ' Each earlier history row is carried into a new row whose opening balance is the old
-            ' closing balance. For example, a row with Qty_End 40 becomes a new row with Qty_Begin
-            ' 40 and Qty_End 40, keeping its export and import quantities.
+            ' The newest earlier history row of each material (they come newest first) is carried
+            ' into a row of the working day whose opening balance is the old closing balance. For
+            ' example, a row with Qty_End 40 becomes a new row with Qty_Begin 40 and Qty_End 40,
+            ' keeping its export and import quantities. A material the working day holds already
+            ' is not carried again.
             For Each dr As DataRow In dtb_STOCK_HISTORY.Rows
+                If dtb_STOCK_TODAY_HISTORY.Select("MaVatTu = '" & (dr.Item("MaVatTu") & "").Replace("'", "''") & "' AND [Date] = #" & TodayDay & "#").Length > 0 Then Continue For
                 rowToday_Working = dtb_STOCK_TODAY_HISTORY.NewRow
+                rowToday_Working.Item("Date") = CDate(TodayDay)
                 rowToday_Working.Item("MaVatTu") = dr.Item("MaVatTu")
                 rowToday_Working.Item("Description") = dr.Item("Description")
                 rowToday_Working.Item("Qty_Begin") = dr.Item("Qty_End")

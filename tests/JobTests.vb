@@ -265,6 +265,18 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub CurrentInventory_CarriesEachMaterialsLastBalanceIntoTheWorkingDayOnce()
+        Execute("INSERT INTO DM_WORKING ([Date]) VALUES ('2026-01-05 00:00:00')")
+        Execute("INSERT INTO DM_STOCK_HISTORY ([Date], MaVatTu, Description, Qty_End) VALUES ('2026-01-01 00:00:00', 'M1', 'Bolt', 40), ('2025-12-01 00:00:00', 'M1', 'Bolt', 30)")
+        Using driver As New FormDriver()
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button89)
+            My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmStockCurrentInventory)().Single().btnRefresh.PerformClick()
+        End Using
+        Assert.Equal(3, Query("SELECT * FROM DM_STOCK_HISTORY").Rows.Count)
+        Assert.Equal(New Object() {40.0}, Column(Query("SELECT Qty_Begin FROM DM_STOCK_HISTORY WHERE [Date] >= '2026-01-05'")))
+    End Sub
+
+    <Fact>
     Public Sub Settings_ACompanyNameAndVatRateAreStored_AndShownWhenTheScreenOpensAgain()
         Dim shown As String() = Nothing
         Using driver As New FormDriver()
