@@ -57,7 +57,7 @@ Partial Public Class frmGoodTransferData
         Dim v_sql As String
         Dim v_dt As New DataTable
         Try
-            v_sql = "SELECT * FROM [sys_Voucher_GoodTransferDataSub] where voucher_code=?"
+            v_sql = "SELECT * FROM [voucherMain] where voucher_code=?"
             v_dta = New OleDb.OleDbDataAdapter(v_sql, AppInfo.AppConfig.GetConnection())
             ' OLE DB binds "?" placeholders by position, not by name, so this single parameter
             ' must stay the only and first one added.
@@ -66,8 +66,8 @@ Partial Public Class frmGoodTransferData
             ' the table's key columns.
             v_Cmb = New OleDb.OleDbCommandBuilder(v_dta)
             v_dta.Fill(v_dt)
-            ' Only the first matching row is deleted. With no match, Rows(0) throws, and the Catch
-            ' logs it and leaves the grid untouched.
+            ' The list's header row is deleted; the data file's trigger deletes its lines. With no
+            ' match, Rows(0) throws, and the Catch logs it and leaves the grid untouched.
             v_dt.Rows(0).Delete()
             v_dta.Update(v_dt)
         Catch ex As Exception

@@ -56,6 +56,23 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub GoodTransferList_DeletesTheVoucherWithItsLines()
+        UseFreshDataFile()
+        Execute("INSERT INTO voucherMain (voucher_code, strStockVoucherID) VALUES ('T1', '1')")
+        Execute("INSERT INTO voucherSub (strStockVoucherID, MaterialID) VALUES ('1', 'M1'), ('1', 'M2')")
+        AfterLogin()
+        Using driver As New FormDriver(), list As New frmGoodTransferData
+            driver.On("MessageBoxForm", Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text = "Yes").PerformClick()) ' the delete asks first
+            list.Show()
+            list.LoadParameterVoucher("")
+            list.btnDeleteVoucher.PerformClick()
+            Assert.Equal(0, list.dgvVoucherList.RowCount)
+        End Using
+        Assert.Equal(0, Query("SELECT * FROM voucherMain").Rows.Count)
+        Assert.Equal(0, Query("SELECT * FROM voucherSub").Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub FinishedGoods_KeepsEveryLinePickedInTheGrid()
         UseFreshDataFile()
         AfterLogin()

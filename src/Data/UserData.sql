@@ -935,12 +935,6 @@ CREATE TABLE HazmatCodeInfo (
 -- Goods transfer
 ------------------------------------------------------------------------------------------------
 
--- sys_Voucher_GoodTransferDataSub: frmGoodTransferData.Commands.vb
-CREATE TABLE sys_Voucher_GoodTransferDataSub (
-    AutoNumber INTEGER PRIMARY KEY AUTOINCREMENT,
-    voucher_code TEXT
-);
-
 -- BUS_stockVoucher_head_Transfer: frmGoodTransferData_edit.Save.vb
 CREATE TABLE BUS_stockVoucher_head_Transfer (
     voucherID TEXT PRIMARY KEY,
