@@ -391,7 +391,7 @@ Public Class frmSMNote
                             End If
                         Else
                             .Item("ファイル名") = DBNull.Value
-                            .Item("添付") = ""
+                            .Item("添付") = DBNull.Value
                             .Item("サイズ") = 0
                         End If
                     End With

@@ -67,6 +67,21 @@ Public Class EditAndDeleteTests
     End Sub
 
     <Fact>
+    Public Sub Note_AnEditThatClearsTheAttachmentIsSaved()
+        UseFreshDataFile()
+        Execute("INSERT INTO ms_MR ([登録番号]) VALUES ('R1')")
+        Execute("INSERT INTO ms_SimpleNote ([受付番号], [件名], [ファイル名], [添付], [サイズ]) VALUES ('R1', 'old', 'a.txt', x'01', 1)")
+        Using screen As New frmSMNote
+            screen.Show() ' the list's first row is entered and its note shown
+            screen.strSubject.Text = "new" ' typing puts the note in Edit
+            screen.btnClear.PerformClick()
+            screen.btnSave.PerformClick()
+        End Using
+        Dim note As DataRow = Query("SELECT [件名], [添付] FROM ms_SimpleNote").Rows(0)
+        Assert.Equal({"new", "True"}, {CStr(note(0)), CStr(IsDBNull(note(1)))})
+    End Sub
+
+    <Fact>
     Public Sub Registration_AMadeUpOneIsRefused_AndTheLicenceCheckStays()
         LogInToFreshDataFile()
         Using driver As New FormDriver(), dialog As New frmSMRegisterPay
