@@ -1116,12 +1116,12 @@ Public Class frmMaterialRequisitionData_edit
     End Sub
 
     ''' <summary>
-    ''' Any parseable date rebuilds the slip number with the MR prefix, except on a return ("退單").
-    ''' On a return, the MB number built at load is kept. This also fires while Load assigns the
-    ''' date, so it runs before the explicit number assignments that follow.
+    ''' Any parseable date rebuilds the slip number with the MR prefix on a new slip ("新增"). A
+    ''' return keeps the MB number built at load, a correction the slip's own number. This also
+    ''' fires while Load assigns the date.
     ''' </summary>
     Private Sub dtmVoucherDate_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtmVoucherDate.TextChanged
-        If IsDate(dtmVoucherDate.Text) And WarehouseHelpers.MaterialRequisitionDataForm.mOperation <> "退單" Then
+        If IsDate(dtmVoucherDate.Text) And WarehouseHelpers.MaterialRequisitionDataForm.mOperation = "新增" Then
             strStockVoucherID.Text = VoucherService.BuildDocumentNumber("MR", CDate(dtmVoucherDate.Text))
         End If
     End Sub

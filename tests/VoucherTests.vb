@@ -122,6 +122,20 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub RequisitionCorrection_KeepsTheSlipsOwnNumber()
+        UseFreshDataFile()
+        AfterLogin()
+        Using list As New frmMaterialRequisitionData, edit As New frmMaterialRequisitionData_edit
+            AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm = list
+            list.strStockVoucherID.Text = "R1" ' the slip chosen in the list
+            list.dtmVoucherDate.Text = "2026/03/01"
+            list.mOperation = "更正" ' as its Edit button sets before it opens the edit form
+            ShowForm(edit)
+            Assert.Equal("R1", edit.strStockVoucherID.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryLossList_ShowsASavedVoucherWithBothLinesAndItsRemark()
         UseFreshDataFile()
         AfterLogin()
