@@ -175,11 +175,13 @@ Partial Public Class frmPurchaseData_edit
                 dgvContactList.Left = strInSource.Left
                 ' Scores are written into the ReMark column, so the list works on a copy and the
                 ' shared ContactTable bound to strInSource is never altered. The copy is rebuilt
-                ' only when the list opens, not on every keystroke.
+                ' only when the list opens, not on every keystroke. Its score column is numeric.
                 _contactListTable = ContactRefresher.ContactTable.Copy
+                _contactListTable.Columns.Remove("ReMark")
+                _contactListTable.Columns.Add("ReMark", GetType(Double))
                 _contactListBindingSource.DataSource = _contactListTable
-                ' Most-used suppliers come first; equal counts fall back to alphabetical order.
-                _contactListBindingSource.Sort = "PastUsedCount DESC,ContactName ASC"
+                ' The best match comes first; equal scores fall back to the most used, then alphabetical order.
+                _contactListBindingSource.Sort = "ReMark DESC,PastUsedCount DESC,ContactName ASC"
                 dgvContactList.DataSource = _contactListBindingSource
                 WarehouseHelpers.ApplyCompactGridStyle(dgvContactList)
                 Call WarehouseHelpers.FormatGridColumns(Me, dgvContactList)

@@ -220,10 +220,12 @@ Partial Public Class frmSellData_edit
                     dgvContactList.Left = strOutTarget.Left
 
                     ' The scoring writes into this copy, so the table the combo is bound to is
-                    ' left unchanged.
+                    ' left unchanged. Its score column is numeric, so the best match sorts first.
                     _contactTable = AppServices.ContactRefresher.ContactTable.Copy
+                    _contactTable.Columns.Remove(gsCol_Initial)
+                    _contactTable.Columns.Add(gsCol_Initial, GetType(Double))
                     _contactBindingSource.DataSource = _contactTable
-                    _contactBindingSource.Sort = gsColAliace_FormalName & " ASC"
+                    _contactBindingSource.Sort = gsCol_Initial & " DESC," & gsColAliace_FormalName & " ASC"
                     dgvContactList.DataSource = _contactBindingSource
 
                     WarehouseHelpers.ApplyCompactGridStyle(dgvContactList)

@@ -136,6 +136,36 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub SellAndPurchaseEdit_EnterInTheContactListTakesTheBestMatch()
+        UseFreshDataFile()
+        AfterLogin()
+        Execute("INSERT INTO Contact (Contact_ID, ContactName) VALUES (1, 'An'), (2, 'Tra Nam'), (3, 'Tran')")
+        AppServices.ContactRefresher.ReconnectOrCreate()
+        Using driver As New FormDriver(), list As New frmSellData, edit As New frmSellData_edit
+            AppUtilities.WarehouseHelpers.SellDataForm = list
+            list.mDT_voucherSub = Query("SELECT * FROM Stock_Voucher_Detail")
+            list.mOperation = "CREATE" ' as its New button sets before it opens the edit form
+            ShowForm(edit)
+            Dim keyDown As Reflection.MethodInfo = GetType(frmSellData_edit).GetMethod("strOutTarget_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            keyDown.Invoke(edit, {edit.strOutTarget, New KeyEventArgs(Keys.T)}) ' a key opens the list
+            edit.strOutTarget.Text = "Tran" ' the typed text scores the contacts
+            keyDown.Invoke(edit, {edit.strOutTarget, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Tran", edit.strOutTarget.Text)
+        End Using
+        Using driver As New FormDriver(), list As New frmPurchaseData, edit As New frmPurchaseData_edit
+            AppUtilities.WarehouseHelpers.PurchaseDataForm = list
+            list.mDT_voucherSub = Query("SELECT * FROM tb_StockVoucherDetail")
+            list.mOperation = "New" ' as its New button sets before it opens the edit form
+            ShowForm(edit)
+            Dim keyDown As Reflection.MethodInfo = GetType(frmPurchaseData_edit).GetMethod("HandleContactListKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            keyDown.Invoke(edit, {edit.strInSource, New KeyEventArgs(Keys.T)})
+            edit.strInSource.Text = "Tran"
+            keyDown.Invoke(edit, {edit.strInSource, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("Tran", edit.strInSource.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryLossList_ShowsASavedVoucherWithBothLinesAndItsRemark()
         UseFreshDataFile()
         AfterLogin()

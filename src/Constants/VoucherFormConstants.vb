@@ -73,7 +73,7 @@ Module SellEditConstants
     ' Columns of the look-up tables the header combos are bound to (as frmPurchaseData_edit binds them).
     Public Const gsColAliace_ID As String = "commodityWareName"
     Public Const gsColAliace_EmployeeName As String = "EmployeeName"
-    Public Const gsColAliace_FormalName As String = "contactName"
+    Public Const gsColAliace_FormalName As String = "ContactName"
     Public Const gsCol_Initial As String = "ReMark"
 
     ' Columns of the voucher lines the list loads (frmSellData.VoucherList.vb).
