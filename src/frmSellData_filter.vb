@@ -19,7 +19,7 @@ Public Class frmSellData_filter
 
         ' Hiển thị combobox
         Try
-            Dim cSQL As String = ""
+            Dim cSQL As String = "SELECT DISTINCT Voucher_Based_On_Customer AS stock_name, Voucher_Based_On_Customer AS id_stock FROM Stock_Voucher"
             Dim connect As New System.Data.OleDb.OleDbDataAdapter(cSQL, AppInfo.AppConfig.GetConnection())
             Dim data As New DataTable
             connect.Fill(data)
@@ -33,6 +33,7 @@ Public Class frmSellData_filter
             Me.comboOutTarget.ValueMember = "id_stock"
 
             ' Hiển thị combobox nhân viên
+            cSQL = "SELECT DISTINCT Voucher_Relate_Employee_Name AS ten_nv FROM Stock_Voucher"
             Dim connectEmployee As New System.Data.OleDb.OleDbDataAdapter(cSQL, AppInfo.AppConfig.GetConnection())
             Dim dataEmployee As New DataTable
             connectEmployee.Fill(dataEmployee)

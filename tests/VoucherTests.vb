@@ -166,6 +166,18 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub SellFilter_ListsTheVouchersTargetsAndEmployees()
+        UseFreshDataFile()
+        AfterLogin()
+        Execute("INSERT INTO Stock_Voucher (Voucher_ID, Voucher_Based_On_Customer, Voucher_Relate_Employee_Name) VALUES ('S1', 'Main', 'An')")
+        Using driver As New FormDriver(), dialog As New frmSellData_filter
+            ShowForm(dialog)
+            Assert.Equal({" ", "Main"}, dialog.comboOutTarget.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("stock_name"))))
+            Assert.Equal({" ", "An"}, dialog.comboRelateEmployee.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("ten_nv"))))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryLossList_ShowsASavedVoucherWithBothLinesAndItsRemark()
         UseFreshDataFile()
         AfterLogin()
