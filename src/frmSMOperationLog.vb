@@ -93,6 +93,9 @@ Public Class frmSMOperationLog
             DatabaseHelper.InsertRecord("資料清除成功 !")
             ShowContent()
         Catch
+            ' The rows the data file kept are shown again, and the user is told.
+            oTable.RejectChanges()
+            MessageBox.Show(Err.Description, AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
         WarehouseHelpers.HideWaitingForm()

@@ -265,6 +265,23 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub OperationLog_AClearThatTheDataFileRefusesKeepsTheRowsShown_AndSaysSo()
+        Dim boxes As New List(Of String)
+        Using driver As New FormDriver()
+            driver.On("MessageBoxForm", Sub(box)
+                                            boxes.Add(String.Join(" ", box.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(box)))))
+                                            AnswerYes(box)
+                                        End Sub)
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button51)
+            Dim screen As frmSMOperationLog = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmSMOperationLog)().Single()
+            Execute("CREATE TRIGGER KeepLog BEFORE DELETE ON View_OperatorLog BEGIN SELECT RAISE(ABORT, 'locked'); END")
+            screen.btnClear.PerformClick()
+            Assert.Equal(Query("SELECT * FROM View_OperatorLog").Rows.Count, screen.dgvDBList.RowCount)
+            Assert.Contains(boxes, Function(m) m.Contains("locked"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CurrentInventory_CarriesEachMaterialsLastBalanceIntoTheWorkingDayOnce()
         Execute("INSERT INTO DM_WORKING ([Date]) VALUES ('2026-01-05 00:00:00')")
         Execute("INSERT INTO DM_STOCK_HISTORY ([Date], MaVatTu, Description, Qty_End) VALUES ('2026-01-01 00:00:00', 'M1', 'Bolt', 40), ('2025-12-01 00:00:00', 'M1', 'Bolt', 30)")
