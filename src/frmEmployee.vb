@@ -69,7 +69,7 @@ Public Class frmEmployee
                     ' Compares against every other saved row, skipping the edited row so it never
                     ' matches itself. The first match stops the scan and reports a 1-based row
                     ' number, so a clash with index 2 reads "dòng thứ 3".
-                    If ConversionUtilities.ToDecimalOrDefault(row.Cells(0).Value, "") = CObj(strNewValue) And Not (row.Index = e.RowIndex) Then
+                    If ConversionUtilities.ToStringOrEmpty(row.Cells(0).Value) = strNewValue And Not (row.Index = e.RowIndex) Then
                         dgvDBList.Rows(e.RowIndex).Cells(0).ErrorText = "Đã tồn tại giá trị ở dòng thứ " & CStr(row.Index + 1) & "."
                         Exit Sub
                     Else

@@ -231,6 +231,21 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Employees_ATakenNameIsRefusedBesideANumberName()
+        Execute("INSERT INTO Employee (EmployeeName) VALUES ('1'), ('Ann')")
+        Using driver As New FormDriver()
+            FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
+            Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
+            FormDriver.TypeIntoNewRow(screen.dgvDBList, "Ann")
+            driver.Messages.Clear()
+            screen.btnSave.PerformClick()
+            Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0), "no message")
+            Assert.Equal(AppInfo.AppConfig.AppTitle & ": Phát hiện dữ liệu nhập sai", driver.Messages.First().Trim())
+        End Using
+        Assert.Equal(New Object() {"1", "Ann"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+    End Sub
+
+    <Fact>
     Public Sub Employees_ARowDeletedInEditGoesAlone_AndTheGridMovesAfterTheLastIsDeleted()
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Ann'), ('Bob'), ('Cid')")
         Using driver As New FormDriver()
