@@ -110,10 +110,8 @@ Partial Public Class frmAssembleDismountData_edit
 
 				Case constCopy
 
-					' In copy mode an existing number is still accepted when it equals the number
-					' on the main list form. And does not short-circuit, so RecordExists always
-					' runs.
-					If VoucherService.RecordExists(strStockVoucherID.Text) And strStockVoucherID.Text <> WarehouseHelpers.AssembleDismountDataForm.strStockVoucherID.Text Then
+					' A copy is saved as a new voucher, so any existing number blocks it.
+					If VoucherService.RecordExists(strStockVoucherID.Text) Then
 						MessageBox.Show("Số chứng từ " & strStockVoucherID.Text & " đã tồn tại", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						strStockVoucherID.Focus()
 						ValidateInput = False

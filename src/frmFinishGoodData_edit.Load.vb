@@ -243,13 +243,10 @@ Partial Public Class frmFinishGoodData_edit
                     End If
                     '---------------------------------------------------------
                 Case "Duplicate_Voucher"
+                    ' A duplicate is saved as a new voucher, so any existing number blocks it.
                     If Common.VoucherService.RecordExists(strStockVoucherID.Text) = True Then
-                        ' An existing number blocks a duplicate only when it differs from the
-                        ' number of the voucher being duplicated.
-                        If strStockVoucherID.Text <> AppUtilities.WarehouseHelpers.FinishGoodDataForm.strStockVoucherID.Text Then
-                            MessageBox.Show(StringResources.StringTable.GetString(438994) & strStockVoucherID.Text & StringResources.StringTable.GetString(439008), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            strStockVoucherID.Focus() : Return False
-                        End If
+                        MessageBox.Show(StringResources.StringTable.GetString(438994) & strStockVoucherID.Text & StringResources.StringTable.GetString(439008), AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        strStockVoucherID.Focus() : Return False
                     End If
                     '---------------------------------------------------------
             End Select
