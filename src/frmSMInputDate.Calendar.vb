@@ -103,8 +103,8 @@ Partial Public Class frmSMInputDate
             Dim weekEndLabel As Label
             Dim i1 As Byte
             For i1 = 1 To 7 Step 1
-                weekStartLabel = Me.Controls("W" + Format(((i1 - 1) * 7) + 1, "0"))
-                weekEndLabel = Me.Controls("W" + Format(((i1 - 1) * 7) + 7, "0"))
+                weekStartLabel = Me.Controls("D" + Format(((i1 - 1) * 7) + 1, "00"))
+                weekEndLabel = Me.Controls("D" + Format(((i1 - 1) * 7) + 7, "00"))
                 Dim weekStartDate As Date = CDate(weekStartLabel.Tag)
                 Dim weekEndDate As Date = CDate(weekEndLabel.Tag)
                 ' If a row crosses into a new year, the week number comes from the row's last day
