@@ -46,7 +46,7 @@ Partial Public Class frmOtherInStockData
             Exit Sub
          End If
       Catch
-         Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(600040), MessageBoxIcon.Exclamation, False)
+         Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringResources.StringTable.GetString(600040), MessageBoxIcon.Exclamation, True)
          Exit Sub
       End Try
       ' Tao doi tuong Excel moi

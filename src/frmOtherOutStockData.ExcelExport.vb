@@ -58,7 +58,7 @@ Namespace EasyWareHouseManagement
 					Exit Sub
 				End If
 			Catch
-				Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringTable.GetString(628472), MessageBoxIcon.Exclamation, False)
+				Call ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & StringTable.GetString(628472), MessageBoxIcon.Exclamation, True)
 				Exit Sub
 			End Try
 

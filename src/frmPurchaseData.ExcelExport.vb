@@ -42,8 +42,8 @@ Partial Public Class frmPurchaseData
                 Exit Sub
             End If
         Catch ex As Exception
-            ' A failure here is logged and the export stops before Excel is started.
-            Diagnostics.ActivityLogger.WriteLogEntry(Err.Number(), Err.Description(), Me.Name & StringResources.StringTable.GetString(656962), MessageBoxIcon.Warning, False)
+            ' A failure here is logged and shown, and the export stops before Excel is started.
+            Diagnostics.ActivityLogger.WriteLogEntry(Err.Number(), Err.Description(), Me.Name & StringResources.StringTable.GetString(656962), MessageBoxIcon.Warning, True)
             Exit Sub
         End Try
 

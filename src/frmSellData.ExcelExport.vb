@@ -46,7 +46,7 @@ Partial Public Class frmSellData
                 Return
             End If
         Catch
-            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Name & StringResources.StringTable.GetString(689396), MessageBoxIcon.Exclamation, False)
+            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Name & StringResources.StringTable.GetString(689396), MessageBoxIcon.Exclamation, True)
             Return
         End Try
 

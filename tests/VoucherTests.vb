@@ -178,6 +178,26 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
+    Public Sub SellList_AnExportWhoseQueryFailsWritesNoWorkbook_AndSaysSo()
+        UseFreshDataFile()
+        AfterLogin()
+        Execute("INSERT INTO Stock_Fix (Stock_ID) VALUES ('Main')")
+        Execute("INSERT INTO Customer_Data (Customer_ID) VALUES ('C1')")
+        Execute("INSERT INTO Stock_Voucher (Voucher_ID, Voucher_Date, Voucher_Sell_Target, Voucher_Based_On_Customer) VALUES ('S1', '2026-02-01 00:00:00', 'Main', 'C1')")
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Microsoft.Office.Interop.Excel.Application.CsvFolder = folder
+        Using driver As New FormDriver(), list As New frmSellData
+            list.Show()
+            list.LoadSpecialVoucher("S1")
+            list.dgvVoucherList.Rows(0).Selected = True
+            driver.Messages.Clear()
+            list.btnExportToExcel.PerformClick() ' its export query is hidden text, so it fails
+            Assert.False(IO.Directory.Exists(folder))
+            Assert.Single(driver.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryLossList_ShowsASavedVoucherWithBothLinesAndItsRemark()
         UseFreshDataFile()
         AfterLogin()
