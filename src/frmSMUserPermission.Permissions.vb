@@ -6,9 +6,9 @@ Partial Public Class frmSMUserPermission
 
     '10.Event Handle-------------------------------------------------------------------------·-·
     Private Sub ShowSelectedUserPermissions(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvUserList.RowEnter
-        ' Any failure in the load is only logged. Checkboxes already assigned keep the new user's
-        ' values and the rest keep the previously shown user's values, so the screen can show a
-        ' mix of two users.
+        ' A failure in the load is shown and disables the save button: checkboxes already assigned
+        ' keep the new user's values and the rest keep the previously shown user's values, so the
+        ' screen can show a mix of two users, which is not saved.
         Try
             'Kiểm tra tồn tại user:
             Dim thisUserName As String = dgvUserList.Rows(e.RowIndex).Cells("UserName").Value
@@ -169,10 +169,12 @@ Partial Public Class frmSMUserPermission
             ' document groups.
             fMoneyInOut_report.Checked = dt.Rows(0)("fMoneyInOut_report")
             fMoneyInOut_view.Checked = dt.Rows(0)("fMoneyInOut_view")
+            btnSaveThisUserPermission.Enabled = True
         Catch ex As Exception
             ' The log entry is tagged "dgvUserList_RowEnter", not this method's name. Err.Number
             ' and Err.Description hold the exception caught here.
-            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "-dgvUserList_RowEnter", MessageBoxIcon.Hand, False)
+            Global.Diagnostics.ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "-dgvUserList_RowEnter", MessageBoxIcon.Hand, True)
+            btnSaveThisUserPermission.Enabled = False
         End Try
     End Sub
 End Class
