@@ -44,7 +44,7 @@ Partial Public Class frmSellData_edit
         Try
             If ConversionUtilities.IsNullOrEmptyValue(CurrentRow.Cells("TenHang").Value) = False And CurrentRow.IsNewRow = False Then
                 Dim MaVT As String = InventoryData.GetFullDescription(Convert.ToString(CurrentRow.Cells("MaterialName").Value))
-                ' An empty description becomes "NA" so the code cell is never left blank.
+                ' An empty description becomes "NA" so the description cell is never left blank.
                 If MaVT.Length = 0 Then MaVT = "NA"
                 CurrentRow.Cells("MaterialID").Value = MaVT
             End If
