@@ -207,6 +207,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub Employees_TwoTypedIntoTheNewRowAreSaved_ARenameToATakenNameIsRefused()
+        Execute("INSERT INTO Employee (EmployeeName) VALUES ('1')") ' a name that reads as a number is still a name
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Ann')")
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Bob')")
         Using driver As New FormDriver()
@@ -217,7 +218,7 @@ Public Class JobTests
                 FormDriver.TypeIntoNewRow(grid, name)
                 screen.btnSave.PerformClick()
             Next
-            Assert.Equal(New Object() {"Ann", "Bob", "Cid", "Dan"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+            Assert.Equal(New Object() {"1", "Ann", "Bob", "Cid", "Dan"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
             ' Bob's name typed over with Ann's, then Save.
             grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value & "") = "Bob").Cells(0)
             grid.BeginEdit(True)
@@ -226,23 +227,8 @@ Public Class JobTests
             screen.btnSave.PerformClick()
             Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0), "no message")
             Assert.Equal(AppInfo.AppConfig.AppTitle & ": Phát hiện dữ liệu nhập sai", driver.Messages.Single().Trim())
-            Assert.Equal(New Object() {"Ann", "Bob", "Cid", "Dan"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
+            Assert.Equal(New Object() {"1", "Ann", "Bob", "Cid", "Dan"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub Employees_ATakenNameIsRefusedBesideANumberName()
-        Execute("INSERT INTO Employee (EmployeeName) VALUES ('1'), ('Ann')")
-        Using driver As New FormDriver()
-            FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
-            Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
-            FormDriver.TypeIntoNewRow(screen.dgvDBList, "Ann")
-            driver.Messages.Clear()
-            screen.btnSave.PerformClick()
-            Assert.True(FormDriver.WaitFor(Function() driver.Messages.Count > 0), "no message")
-            Assert.Equal(AppInfo.AppConfig.AppTitle & ": Phát hiện dữ liệu nhập sai", driver.Messages.First().Trim())
-        End Using
-        Assert.Equal(New Object() {"1", "Ann"}, Column(Query("SELECT EmployeeName FROM Employee ORDER BY 1")))
     End Sub
 
     <Fact>
