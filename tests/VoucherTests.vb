@@ -135,6 +135,15 @@ Public Class VoucherTests
         End Using
     End Sub
 
+    ''' <summary>Types into a contact combo as a user does (a key opens the list, the text scores it), then Enter; returns the combo's text.</summary>
+    Private Shared Function TypeAndEnter(ByVal edit As Form, ByVal combo As ComboBox, ByVal keyDownHandler As String, ByVal text As String) As String
+        Dim keyDown As Reflection.MethodInfo = edit.GetType().GetMethod(keyDownHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        keyDown.Invoke(edit, {combo, New KeyEventArgs(Keys.T)})
+        combo.Text = text
+        keyDown.Invoke(edit, {combo, New KeyEventArgs(Keys.Enter)})
+        Return combo.Text
+    End Function
+
     <Fact>
     Public Sub SellAndPurchaseEdit_EnterInTheContactListTakesTheBestMatch()
         UseFreshDataFile()
@@ -146,22 +155,14 @@ Public Class VoucherTests
             list.mDT_voucherSub = Query("SELECT * FROM Stock_Voucher_Detail")
             list.mOperation = "CREATE" ' as its New button sets before it opens the edit form
             ShowForm(edit)
-            Dim keyDown As Reflection.MethodInfo = GetType(frmSellData_edit).GetMethod("strOutTarget_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            keyDown.Invoke(edit, {edit.strOutTarget, New KeyEventArgs(Keys.T)}) ' a key opens the list
-            edit.strOutTarget.Text = "Tran" ' the typed text scores the contacts
-            keyDown.Invoke(edit, {edit.strOutTarget, New KeyEventArgs(Keys.Enter)})
-            Assert.Equal("Tran", edit.strOutTarget.Text)
+            Assert.Equal("Tran", TypeAndEnter(edit, edit.strOutTarget, "strOutTarget_KeyDown", "Tran"))
         End Using
         Using driver As New FormDriver(), list As New frmPurchaseData, edit As New frmPurchaseData_edit
             AppUtilities.WarehouseHelpers.PurchaseDataForm = list
             list.mDT_voucherSub = Query("SELECT * FROM tb_StockVoucherDetail")
             list.mOperation = "New" ' as its New button sets before it opens the edit form
             ShowForm(edit)
-            Dim keyDown As Reflection.MethodInfo = GetType(frmPurchaseData_edit).GetMethod("HandleContactListKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            keyDown.Invoke(edit, {edit.strInSource, New KeyEventArgs(Keys.T)})
-            edit.strInSource.Text = "Tran"
-            keyDown.Invoke(edit, {edit.strInSource, New KeyEventArgs(Keys.Enter)})
-            Assert.Equal("Tran", edit.strInSource.Text)
+            Assert.Equal("Tran", TypeAndEnter(edit, edit.strInSource, "HandleContactListKeyDown", "Tran"))
         End Using
     End Sub
 
