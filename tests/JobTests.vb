@@ -211,7 +211,10 @@ Public Class JobTests
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Ann')")
         Execute("INSERT INTO Employee (EmployeeName) VALUES ('Bob')")
         Using driver As New FormDriver()
-            FormDriver.Click(StartProgram(driver, "admin", "admin").Button47)
+            Dim navigation As frmSMNavigation = StartProgram(driver, "admin", "admin")
+            ' The licence check's registration dialog opens first, as a user sees it, and is closed.
+            Assert.True(FormDriver.WaitFor(Function() driver.Seen.Contains("frmSMRegisterPay")), "no registration dialog")
+            FormDriver.Click(navigation.Button47)
             Dim screen As frmEmployee = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmEmployee)().Single()
             Dim grid As DataGridView = screen.dgvDBList
             For Each name As String In {"Cid", "Dan"}
@@ -305,6 +308,8 @@ Public Class JobTests
                                           f.btnSave.PerformClick()
                                       End Sub)
             Dim navigation As frmSMNavigation = StartProgram(driver, "admin", "admin")
+            ' The licence check's registration dialog opens first, as a user sees it, and is closed.
+            Assert.True(FormDriver.WaitFor(Function() driver.Seen.Contains("frmSMRegisterPay")), "no registration dialog")
             FormDriver.Click(navigation.Button53)
             driver.On("frmSMSetting", Sub(dialog)
                                           Dim f As frmSMSetting = CType(dialog, frmSMSetting)
