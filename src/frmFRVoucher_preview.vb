@@ -405,10 +405,10 @@ Public Class frmFRVoucher_preview
                     adocomm_DataConnection.Fill(dt_DataConnection)
                     ' For a VCH voucher, rows whose fld_Ref_Voucher_ID equals the first row's
                     ' voucher ID are dropped.
-                    If dt_DataConnection.Rows.Count > 0 AndAlso dt_DataConnection.Rows(0)("fld_Code") = "VCH" Then
+                    If dt_DataConnection.Rows.Count > 0 AndAlso ConversionUtilities.ToStringOrEmpty(dt_DataConnection.Rows(0)("fld_Code")) = "VCH" Then
                         Dim strParentID As String = CStr(dt_DataConnection.Rows(0)("fld_Voucher_ID"))
                         For Each drDelete As DataRow In dt_DataConnection.Rows
-                            If drDelete("fld_Ref_Voucher_ID") = strParentID Then
+                            If ConversionUtilities.ToStringOrEmpty(drDelete("fld_Ref_Voucher_ID")) = strParentID Then
                                 ' Delete only marks Unchanged rows, so the For Each can continue.
                                 ' They stay in Rows until AcceptChanges.
                                 drDelete.Delete()
@@ -471,10 +471,10 @@ Public Class frmFRVoucher_preview
                             dr("fld_DisplayPageNumber") = CStr(intNumerator) & "/" & CStr(intDenominator)
 
                             ' Totals accumulate over real rows only; padding rows add nothing.
-                            dblTotalUSD_Temp += ConversionUtilities.ToDoubleOrZero(dr("fld_DetailAmountUSD"))
-                            dblTotalKHR_Temp += ConversionUtilities.ToDoubleOrZero(dr("fld_DetailAmountKHR"))
-                            dblTotalTHB_Temp += ConversionUtilities.ToDoubleOrZero(dr("fld_DetailAmountTHB"))
-                            dblTotalVND_Temp += ConversionUtilities.ToDoubleOrZero(dr("fld_DetailAmountVND"))
+                            dblTotalUSD_Temp += ConversionUtilities.ToDoubleOrZero(dt_DataConnection.Rows(intRowCount - 1)("fld_DetailAmountUSD"))
+                            dblTotalKHR_Temp += ConversionUtilities.ToDoubleOrZero(dt_DataConnection.Rows(intRowCount - 1)("fld_DetailAmountKHR"))
+                            dblTotalTHB_Temp += ConversionUtilities.ToDoubleOrZero(dt_DataConnection.Rows(intRowCount - 1)("fld_DetailAmountTHB"))
+                            dblTotalVND_Temp += ConversionUtilities.ToDoubleOrZero(dt_DataConnection.Rows(intRowCount - 1)("fld_DetailAmountVND"))
 
                             dt_CheckAutoNumber.Rows.Add(dr)
                         Else

@@ -207,7 +207,11 @@ CREATE TABLE VoucherPrintView (
     fld_Location_Name TEXT,
     fld_Vat_Series TEXT,
     fld_CurrencySymbolLeft TEXT,
-    fld_CurrencySymbolRight TEXT
+    fld_CurrencySymbolRight TEXT,
+    fld_DetailAmountUSD CURRENCY,
+    fld_DetailAmountKHR CURRENCY,
+    fld_DetailAmountTHB CURRENCY,
+    fld_DetailAmountVND CURRENCY
 );
 
 -- ReportPrintView: frmFRVoucher_preview.vb
