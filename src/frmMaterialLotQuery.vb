@@ -131,6 +131,8 @@ Public Class frmMaterialLotQuery
                 .DataType = GetType(System.Double)
             End With
             dt.Columns.Add(dc)
+            dt.Columns.Add("批號", GetType(System.String))
+            dt.Columns.Add("材料代號", GetType(System.String))
 
             Dim drSearchResult() As System.Data.DataRow
             For Each dr In tmpDataTable.Rows
@@ -141,6 +143,8 @@ Public Class frmMaterialLotQuery
                     nr!流水帳類別 = dr!流水帳類別
                     nr!材料批號 = dr!材料批號
                     nr!異動人員 = dr!異動人員
+                    nr!批號 = dr!批號
+                    nr!材料代號 = dr!材料代號
                     ' A 入庫 ledger type fills 入庫. Every other ledger type fills 出庫.
                     If dr!流水帳類別 = "入庫" Then
                         ' A null 異動量 is counted as 0.

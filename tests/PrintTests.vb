@@ -41,13 +41,28 @@ Public Class PrintTests
     <Fact>
     Public Sub LotQuery_SumsALotReceivedTwice()
         UseFreshDataFile()
-        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'L1', '入庫', 10)")
-        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'L1', '入庫', 5)")
+        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料代號], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'M1', 'L1', '入庫', 10)")
+        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料代號], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'M1', 'L1', '入庫', 5)")
         AppUtilities.WarehouseHelpers.LoadThemeColors() ' as the login does
         Using driver As New FormDriver, query As New frmMaterialLotQuery
             query.Show()
             query.CalcShowResult("L1", "", "")
             Assert.Equal(15.0, query.dgvDataList.Rows(0).Cells("入庫").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LotQuery_TheDetailButtonOpensTheRowsLot()
+        UseFreshDataFile()
+        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料代號], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'M1', 'L1', '入庫', 10)")
+        Execute("INSERT INTO t_MatLotList (Stock, Number, LotID) VALUES ('Main', 'M1', 'L1')")
+        AppUtilities.WarehouseHelpers.LoadThemeColors()
+        Using driver As New FormDriver, query As New frmMaterialLotQuery
+            query.Show()
+            query.CalcShowResult("L1", "", "")
+            query.dgvDataList.CurrentCell = query.dgvDataList.Rows(0).Cells(0)
+            query.btnEnterDetail.PerformClick()
+            Assert.Equal(1, CType(AppUtilities.WarehouseHelpers.MaterialLotDetailForm.dgvDataList.DataSource, BindingSource).Count)
         End Using
     End Sub
 
@@ -81,6 +96,23 @@ Public Class PrintTests
             list.btnPrint.PerformClick()
             Dim ids = PreviewRows(Of frmFRVoucher_preview)().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("fld_Voucher_ID"))).Distinct().OrderBy(Function(x) x)
             Assert.Equal({"R1", "R2"}, ids)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RequisitionPrint_TheLastPageCarriesTheTotalOfLinesThatReferToNoVoucher()
+        UseFreshDataFile()
+        Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (strStockVoucherID, dtmVoucherDate) VALUES ('R1', '2026-03-01 00:00:00')")
+        Execute("INSERT INTO VoucherPrintView (fld_Voucher_ID, fld_Code, fld_DetailAmountUSD) VALUES ('R1', 'VCH', 10), ('R1', 'VCH', 5)")
+        MakeLayoutFolders()
+        AppUtilities.WarehouseHelpers.LoadThemeColors()
+        Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST WHERE USER_NAME = 'admin'"))
+        Using driver As New FormDriver, list As New frmMaterialRequisitionData
+            list.Show()
+            list.LoadParameterVoucher("")
+            list.dgvVoucherList.SelectAll()
+            list.btnPrint.PerformClick()
+            Assert.Equal(15.0, CDbl(PreviewRows(Of frmFRVoucher_preview)().Rows(0)("fld_DetailAmountUSD")))
         End Using
     End Sub
 
