@@ -56,7 +56,7 @@ Public Class frmSMNote
             Dim da As OleDb.OleDbDataAdapter
             Dim dt As DataTable
 
-            Dim sqlSelect As String = "select FID,ms_SimpleNote.受付番号,ms_MR.ERPコード,ms_MR.MR名,ms_SimpleNote.件名 from ms_SimpleNote INNER JOIN ms_MR ON ms_SimpleNote.受付番号=ms_MR.登録番号"
+            Dim sqlSelect As String = "select FID,ms_SimpleNote.受付番号,ms_MR.ERPコード,ms_MR.MR名,ms_SimpleNote.件名,ms_SimpleNote.ファイル名 AS FileName from ms_SimpleNote INNER JOIN ms_MR ON ms_SimpleNote.受付番号=ms_MR.登録番号"
             da = New OleDb.OleDbDataAdapter(sqlSelect, AppConfig.ConnectionString)
             dt = New DataTable()
             da.Fill(dt)

@@ -84,7 +84,12 @@ Public Class frmStockIdleMaterial_filter
     End Sub
 
     Private Sub txtIdleDay_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtIdleDay.TextChanged
-        Call UpdateIdleDescription()
+        ' A count that gives no date (before the year 1, or beyond Integer) leaves the description
+        ' as it is, as a text that is no number does.
+        Try
+            Call UpdateIdleDescription()
+        Catch
+        End Try
     End Sub
 
     Private Sub UpdateIdleDescription()

@@ -82,6 +82,17 @@ Public Class EditAndDeleteTests
     End Sub
 
     <Fact>
+    Public Sub Note_WithAnAttachmentIsMarkedInTheList()
+        UseFreshDataFile()
+        Execute("INSERT INTO ms_MR ([登録番号]) VALUES ('R1')")
+        Execute("INSERT INTO ms_SimpleNote ([受付番号], [件名], [ファイル名], [添付], [サイズ]) VALUES ('R1', 'old', 'a.txt', x'01', 1)")
+        Using screen As New frmSMNote
+            screen.Show()
+            Assert.Equal("有", screen.dgvDBList.Rows(0).Cells("FileName").FormattedValue)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Registration_AMadeUpOneIsRefused_AndTheLicenceCheckStays()
         LogInToFreshDataFile()
         Using driver As New FormDriver(), dialog As New frmSMRegisterPay
@@ -114,6 +125,17 @@ Public Class EditAndDeleteTests
             node.Tag = "MTM1"
             report.treeMaterialType.SelectedNode = node
             Assert.Equal({"Bolt"}, report.dgvDataList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("Material").Value.ToString()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IdleMaterialFilter_ADayCountBeyondTheCalendarLeavesTheDescription()
+        UseFreshDataFile()
+        Using dialog As New frmStockIdleMaterial_filter(90)
+            dialog.Show()
+            Dim shown As String = dialog.rtDescription.Text
+            dialog.txtIdleDay.Text = "1000000"
+            Assert.Equal(shown, dialog.rtDescription.Text)
         End Using
     End Sub
 End Class
