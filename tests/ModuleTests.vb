@@ -22,6 +22,11 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
+    Public Sub ReadFileBytes_AFileThatCannotBeReadIsAnError_NotData()
+        Assert.ThrowsAny(Of IO.IOException)(Function() FileAndText.FileHelper.ReadFileBytes(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))))
+    End Sub
+
+    <Fact>
     Public Sub IncrementTrailingNumber_ReturnsACodeWithoutDigitsUnchanged()
         Assert.Equal("PN-ABC", Text.StringHelper.IncrementTrailingNumber("PN-ABC"))
     End Sub

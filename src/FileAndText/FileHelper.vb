@@ -69,11 +69,8 @@ Module FileHelper
 
             Return bytes
         Catch ex As Exception
-            ' On any failure this returns a two-element zero array rather than Nothing.
-            Dim bytesError(1) As Byte
-
-            bytesError(0) = 0
-            Return bytesError
+            ' A file that cannot be read is the caller's error, not data.
+            Throw
         Finally
             If stream IsNot Nothing Then stream.Close()
         End Try
