@@ -189,7 +189,7 @@ Partial Public Class frmGoodTransferData
         Try
 
             Dim strSSQL As String = "SELECT * FROM voucherSub WHERE " & _
-                                    "strStockVoucherID = " & strVoucherID & ""
+                                    "strStockVoucherID = '" & strVoucherID & "'"
 
             mDA_voucherSub = New OleDb.OleDbDataAdapter(strSSQL, AppInfo.AppConfig.GetConnection())
             mDT_voucherSub.Clear()
