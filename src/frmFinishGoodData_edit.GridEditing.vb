@@ -185,11 +185,14 @@ Skip:
                     AddHandler CellEditor.TextChanged, AddressOf FilterMaterials
                     AddHandler CellEditor.KeyDown, AddressOf HandleEditorKeyDown
                     ' The popup works on a copy, so the scores written into UnsignedSearchString
-                    ' while filtering never reach WarehouseData.InventoryData.StockTable.
+                    ' while filtering never reach WarehouseData.InventoryData.StockTable. Its score
+                    ' column is numeric, so the best match sorts first.
                     _materialTable = WarehouseData.InventoryData.StockTable.Copy
+                    _materialTable.Columns.Remove("UnsignedSearchString")
+                    _materialTable.Columns.Add("UnsignedSearchString", GetType(Double))
                     _materialBindingSource.DataSource = _materialTable
                     dgvMaterialList.DataSource = _materialBindingSource
-                    _materialBindingSource.Sort = "strMaterialID ASC"
+                    _materialBindingSource.Sort = "UnsignedSearchString DESC, strMaterialID ASC"
 
                     dgvMaterialList.Left = dgv.GetCellDisplayRectangle(dgv.CurrentCell.ColumnIndex, dgv.CurrentCell.RowIndex, True).Left + dgv.Left
                     dgvMaterialList.Width = 600

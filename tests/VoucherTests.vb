@@ -58,13 +58,14 @@ Public Class VoucherTests
     <Fact>
     Public Sub GoodTransferList_DeletesTheVoucherWithItsLines()
         UseFreshDataFile()
-        Execute("INSERT INTO voucherMain (voucher_code, strStockVoucherID) VALUES ('T1', '1')")
-        Execute("INSERT INTO voucherSub (strStockVoucherID, MaterialID) VALUES ('1', 'M1'), ('1', 'M2')")
+        Execute("INSERT INTO voucherMain (voucher_code, strStockVoucherID) VALUES ('T1', 'T1')")
+        Execute("INSERT INTO voucherSub (strStockVoucherID, MaterialID) VALUES ('T1', 'M1'), ('T1', 'M2')")
         AfterLogin()
         Using driver As New FormDriver(), list As New frmGoodTransferData
             driver.On("MessageBoxForm", Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text = "Yes").PerformClick()) ' the delete asks first
             list.Show()
             list.LoadParameterVoucher("")
+            Assert.Equal(2, list.mDT_voucherSub.Rows.Count) ' the selected voucher's lines
             list.btnDeleteVoucher.PerformClick()
             Assert.Equal(0, list.dgvVoucherList.RowCount)
         End Using
@@ -98,6 +99,33 @@ Public Class VoucherTests
         End Using
         Assert.Equal({"M1 5", "M2 7"}, Query("SELECT sparePartID || ' ' || CAST(qty AS INTEGER) FROM tblStockVoucherSub ORDER BY sparePartID").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
         Assert.Equal(12.0, CDbl(Query("SELECT SUM(InQty) FROM StockMovement WHERE VoucherType = 'FINISHGOOD' AND VoucherID = 'FG1'").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub FinishedGoodsEdit_TheMaterialListPutsTheBestMatchFirst()
+        UseFreshDataFile()
+        AfterLogin()
+        Dim stock As New DataTable ' the list the material loader holds
+        For Each name As String In {"strMaterialID", "strMaterialName", "strClassify", "UnsignedSearchString"} : stock.Columns.Add(name) : Next
+        stock.Rows.Add("A1", "Bolt", "", "A1")
+        stock.Rows.Add("M2", "Nut", "", "M2")
+        WarehouseData.InventoryData.StockTable = stock
+        Using driver As New FormDriver(), list As New frmFinishGoodData, edit As New frmFinishGoodData_edit
+            AppUtilities.WarehouseHelpers.FinishGoodDataForm = list
+            list.Show()
+            list.LoadParameterVoucher("")
+            list.mOperation = "Add_Voucher" ' as its New button sets before it opens the edit form
+            edit.Show()
+            Dim grid As DataGridView = edit.dgvVoucherContent
+            grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("sparePartID")
+            grid.BeginEdit(True)
+            edit.GetType().GetMethod("HandleEditorKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(edit, {grid.EditingControl, New KeyEventArgs(Keys.M)})
+            grid.EditingControl.Text = "M2"
+            Dim picked As String = CStr(edit.dgvMaterialList.CurrentRow.Cells("strMaterialID").Value)
+            grid.CancelEdit() ' Mono's grid throws when it is disposed with a new row in edit
+            grid.CurrentCell = Nothing
+            Assert.Equal("M2", picked)
+        End Using
     End Sub
 
     <Fact>
@@ -175,7 +203,33 @@ Public Class VoucherTests
             ShowForm(dialog)
             Assert.Equal({" ", "Main"}, dialog.comboOutTarget.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("stock_name"))))
             Assert.Equal({" ", "An"}, dialog.comboRelateEmployee.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("ten_nv"))))
+            Assert.Single(driver.Messages) ' the warehouse list's loader stops at hidden text, and says so
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SellFilter_ADayFirstDateFindsThatDaysVoucher()
+        UseFreshDataFile()
+        AfterLogin()
+        Execute("INSERT INTO Stock_Fix (Stock_ID) VALUES ('Main')")
+        Execute("INSERT INTO Customer_Data (Customer_ID) VALUES ('C1')")
+        Execute("INSERT INTO Stock_Voucher (Voucher_ID, Voucher_Date, Voucher_Sell_Target, Voucher_Based_On_Customer) VALUES ('S1', '2026-02-05 00:00:00', 'Main', 'C1'), ('S2', '2026-05-02 00:00:00', 'Main', 'C1')")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using driver As New FormDriver(), list As New frmSellData, dialog As New frmSellData_filter
+                AppUtilities.WarehouseHelpers.SellDataForm = list
+                list.Show()
+                ShowForm(dialog)
+                dialog.rbSelected.Checked = True
+                dialog.txtStartDate.Text = "05/02/2026"
+                dialog.txtEndDate.Text = "05/02/2026"
+                FormDriver.Click(dialog.btnFilter)
+                Assert.Equal({"S1"}, list.mDT_voucherMain.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Voucher_ID"))))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
