@@ -113,13 +113,13 @@ Public Class frmPurchaseData_filter
         ElseIf Me.rbSelected.Checked Then
             '0. Date
             If Me.txtStartDate.Text.Length > 0 And Me.txtEndDate.Text.Length > 0 Then
-                ' The dates go in as typed between # delimiters, so they must be in a form the
-                ' database reads as a date.
-                strWhere = strWhere & " tbInVoucher.InVoucherDate>=#" & Me.txtStartDate.Text & "# And tbInVoucher.InVoucherDate<=#" & Me.txtEndDate.Text & "# AND "
+                ' The dates go between # delimiters, which the database reads month-first, so the
+                ' typed dates are written year-first.
+                strWhere = strWhere & " tbInVoucher.InVoucherDate>=#" & CDate(Me.txtStartDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# And tbInVoucher.InVoucherDate<=#" & CDate(Me.txtEndDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# AND "
             ElseIf Me.txtStartDate.Text.Length = 0 And Me.txtEndDate.Text.Length > 0 Then
-                strWhere = strWhere & " tbInVoucher.InVoucherDate<=#" & Me.txtEndDate.Text & "# AND "
+                strWhere = strWhere & " tbInVoucher.InVoucherDate<=#" & CDate(Me.txtEndDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# AND "
             ElseIf Me.txtStartDate.Text.Length > 0 And Me.txtEndDate.Text.Length = 0 Then
-                strWhere = strWhere & " tbInVoucher.InVoucherDate>=#" & Me.txtStartDate.Text & "# AND "
+                strWhere = strWhere & " tbInVoucher.InVoucherDate>=#" & CDate(Me.txtStartDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# AND "
             End If
             '1, Source
             If Me.comboInSource.Text <> "tất cả" AndAlso Me.comboInSource.Text.Length > 0 Then

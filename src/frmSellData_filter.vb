@@ -55,7 +55,9 @@ Public Class frmSellData_filter
             Me.comboOutStock.DataSource = aTable_Stock
             Me.comboOutStock.DisplayMember = "stock_name"
             Me.comboOutStock.ValueMember = "id_stock"
-        Catch : End Try
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
     End Sub
 #End Region
@@ -100,15 +102,15 @@ Public Class frmSellData_filter
             ' TH ngày bắt đầu, kết thúc được nhập vào
             If Me.txtStartDate.Text.Length > 0 And Me.txtEndDate.Text.Length > 0 Then
 
-                cSQL &= "Voucher_Date between #" & Me.txtStartDate.Text & "# and #" & Me.txtEndDate.Text & "# AND "
+                cSQL &= "Voucher_Date between #" & CDate(Me.txtStartDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & CDate(Me.txtEndDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# AND "
 
             ElseIf Me.txtStartDate.Text.Length = 0 And Me.txtEndDate.Text.Length > 0 Then
 
-                cSQL &= "Voucher_Date <= " & "#" & Me.txtEndDate.Text & "# AND "
+                cSQL &= "Voucher_Date <= " & "#" & CDate(Me.txtEndDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# AND "
 
             ElseIf Me.txtStartDate.Text.Length > 0 And Me.txtEndDate.Text.Length = 0 Then
 
-                cSQL &= "Voucher_Date >= " & "#" & Me.txtStartDate.Text & "# AND "
+                cSQL &= "Voucher_Date >= " & "#" & CDate(Me.txtStartDate.Text).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# AND "
 
             End If
 
