@@ -208,9 +208,10 @@ Public Class frmStockCurrentInventory
         Dim snode As String
         Try
             snode = treeMaterialType.SelectedNode.Name
-            ' The filter matches MaLoai exactly, so rows of sub-categories are not shown under a
-            ' parent node. Any exception here, such as having no selected node, is ignored.
-            BS.Filter = "MaLoai = '" & snode & "'"
+            ' The root ("0", All Material Type) shows every row. Another node's filter matches
+            ' MaLoai exactly, so rows of sub-categories are not shown under a parent node. Any
+            ' exception here, such as having no selected node, is ignored.
+            If snode = "0" Then BS.Filter = "" Else BS.Filter = "MaLoai = '" & snode & "'"
 
         Catch
         End Try

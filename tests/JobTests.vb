@@ -291,7 +291,9 @@ Public Class JobTests
         Execute("INSERT INTO DM_STOCK_HISTORY ([Date], MaVatTu, Description, Qty_End) VALUES ('2026-01-01 00:00:00', 'M1', 'Bolt', 40), ('2025-12-01 00:00:00', 'M1', 'Bolt', 30)")
         Using driver As New FormDriver()
             FormDriver.Click(StartProgram(driver, "admin", "admin").Button89)
-            My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmStockCurrentInventory)().Single().btnRefresh.PerformClick()
+            Dim screen As frmStockCurrentInventory = My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmStockCurrentInventory)().Single()
+            screen.btnRefresh.PerformClick()
+            Assert.Equal(3, screen.dgvDataList.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)) ' the root node, all materials, shows every row
         End Using
         Assert.Equal(3, Query("SELECT * FROM DM_STOCK_HISTORY").Rows.Count)
         Assert.Equal(New Object() {40.0}, Column(Query("SELECT Qty_Begin FROM DM_STOCK_HISTORY WHERE [Date] >= '2026-01-05'")))
