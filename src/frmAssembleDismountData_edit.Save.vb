@@ -34,28 +34,28 @@ Partial Public Class frmAssembleDismountData_edit
 			Case constCopy
 				If ValidateInput() Then
 					WarehouseHelpers.ShowWaitingForm(constCopy & "chứng từ thành công")
-					SaveVoucherToDatabase()
-					_afterContentTable.Clear()
-					_voucherTable.Clear()
-					RecalculateTotals()
+					If SaveVoucherToDatabase() Then
+						_afterContentTable.Clear()
+						_voucherTable.Clear()
+						RecalculateTotals()
 
-					' Only the remark is cleared. The employee and check person carry over to the
-					' next voucher, with the caret moved to the end of their text.
-					strRemark.Text = ""
-					strRelateEmployee.SelectionStart = strRelateEmployee.Text.Length
-					strCheckPerson.SelectionStart = strCheckPerson.Text.Length
+						' Only the remark is cleared. The employee and check person carry over to the
+						' next voucher, with the caret moved to the end of their text.
+						strRemark.Text = ""
+						strRelateEmployee.SelectionStart = strRelateEmployee.Text.Length
+						strCheckPerson.SelectionStart = strCheckPerson.Text.Length
 
-					dtmVoucherDate.Focus()
+						dtmVoucherDate.Focus()
 
-					strStockVoucherID.Text = VoucherService.BuildDocumentNumber(constSTOCKVOUCHER_ID_PRE, CDate(dtmVoucherDate.Text))
+						strStockVoucherID.Text = VoucherService.BuildDocumentNumber(constSTOCKVOUCHER_ID_PRE, CDate(dtmVoucherDate.Text))
+					End If
 
 					WarehouseHelpers.HideWaitingForm()
 				End If
 			Case constAdd
 				If ValidateInput() Then
 					WarehouseHelpers.ShowWaitingForm(constAdd & "chứng từ thành công")
-					SaveVoucherToDatabase()
-					Me.Close()
+					If SaveVoucherToDatabase() Then Me.Close()
 					WarehouseHelpers.HideWaitingForm()
 				End If
 			Case constEdit
@@ -101,16 +101,16 @@ Partial Public Class frmAssembleDismountData_edit
 
 			Select Case WarehouseHelpers.AssembleDismountDataForm.mOperation
 				Case constEdit
-					If (VoucherService.RecordExists(strStockVoucherID.Text)) Then
+					If VoucherService.RecordExists(strStockVoucherID.Text) And strStockVoucherID.Text <> WarehouseHelpers.AssembleDismountDataForm.strStockVoucherID.Text Then
 						MessageBox.Show("Số chứng từ " & strStockVoucherID.Text & " đã tồn tại", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						strStockVoucherID.Focus()
 						ValidateInput = False
 						Exit Function
 					End If
 
-				Case constCopy
+				Case constAdd, constCopy
 
-					' A copy is saved as a new voucher, so any existing number blocks it.
+					' A new voucher or a copy is saved as a new voucher, so any existing number blocks it.
 					If VoucherService.RecordExists(strStockVoucherID.Text) Then
 						MessageBox.Show("Số chứng từ " & strStockVoucherID.Text & " đã tồn tại", AppInfo.AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 						strStockVoucherID.Focus()
@@ -129,9 +129,10 @@ Partial Public Class frmAssembleDismountData_edit
 	End Function
 	''' <summary>
 	''' Header and content lines are written in one transaction, so a failure leaves neither. The
-	''' log entry, main list row and form reset follow only after a commit.
+	''' log entry, main list row and form reset follow only after a commit, and only then is the
+	''' answer True.
 	''' </summary>
-	Private Sub SaveVoucherToDatabase()
+	Private Function SaveVoucherToDatabase() As Boolean
 		Dim mySTOCK_CARD As DataRow
 		Dim myConnect As OleDbConnection = Nothing
 		Dim headerQuery As String
@@ -142,7 +143,7 @@ Partial Public Class frmAssembleDismountData_edit
 		Catch ex As Exception
 			ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "->update_data", MessageBoxIcon.Exclamation, False)
 			If myConnect IsNot Nothing Then myConnect.Dispose()
-			Exit Sub
+			Exit Function
 		End Try
 		Try
 
@@ -245,7 +246,7 @@ Partial Public Class frmAssembleDismountData_edit
 
 			' Leave the main list and the form untouched, so the entry can be corrected and saved
 			' again.
-			Exit Sub
+			Exit Function
 		Finally
 			transaction.Dispose()
 			myConnect.Dispose()
@@ -290,7 +291,8 @@ Partial Public Class frmAssembleDismountData_edit
 
 		' The next voucher number is built from the prefix and the date still in the form.
 		strStockVoucherID.Text = VoucherService.BuildDocumentNumber(constSTOCKVOUCHER_ID_PRE, CDate(dtmVoucherDate.Text))
-	End Sub
+		Return True
+	End Function
 
 
 End Class
