@@ -201,7 +201,7 @@ Public Class frmMaterialRequisitionData_edit
             Case "新增"
                 If InspectSaveDataContainer() Then
                     Call WarehouseHelpers.ShowWaitingForm("MR")
-                    Call Sub_SaveDataContainer()
+                    If Not Sub_SaveDataContainer() Then Call WarehouseHelpers.HideWaitingForm() : Exit Sub
                     ' After a new slip is saved, the header fields stay for the next slip. The
                     ' lines and remark are cleared, and a fresh number is built from the same
                     ' date.
@@ -217,8 +217,7 @@ Public Class frmMaterialRequisitionData_edit
             Case "退單"
                 If InspectSaveDataContainer() Then
                     Call WarehouseHelpers.ShowWaitingForm("MB")
-                    Call Sub_SaveDataContainer()
-                    Me.Close()
+                    If Sub_SaveDataContainer() Then Me.Close()
                     Call WarehouseHelpers.HideWaitingForm()
                 End If
             Case "更正"
@@ -275,7 +274,7 @@ Public Class frmMaterialRequisitionData_edit
     End Function
 
 
-    Private Sub Sub_SaveDataContainer()
+    Private Function Sub_SaveDataContainer() As Boolean
         Dim conn As OleDb.OleDbConnection = Nothing
         Dim sTrans As OleDb.OleDbTransaction
         Dim StrSQL As String
@@ -286,7 +285,7 @@ Public Class frmMaterialRequisitionData_edit
         Catch ex As Exception
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "存檔transaction錯誤！", MessageBoxIcon.Exclamation, False)
             If conn IsNot Nothing Then conn.Dispose()
-            Exit Sub
+            Return False
         End Try
 
         Try
@@ -361,7 +360,7 @@ Public Class frmMaterialRequisitionData_edit
             Catch
             End Try
             ActivityLogger.WriteLogEntry(Err.Number, Err.Description, Me.Name & "存檔錯誤！", MessageBoxIcon.Exclamation, False)
-            Exit Sub
+            Return False
 
         Finally
             sTrans.Dispose()
@@ -389,7 +388,8 @@ Public Class frmMaterialRequisitionData_edit
             WarehouseHelpers.MaterialRequisitionDataForm.mDT_voucherMain.AcceptChanges()
         Catch
         End Try
-    End Sub
+        Return True
+    End Function
 
     Private Sub Update_mDT_voucher()
         Dim conn As OleDb.OleDbConnection = Nothing
