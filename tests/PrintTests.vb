@@ -80,12 +80,13 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub RequisitionPrint_OpensThePreviewOfTheTwoSelectedVouchers()
+    Public Sub RequisitionPrint_OpensThePreviewOfTheTwoSelectedVouchers_EachWithItsTotal()
         UseFreshDataFile()
         For Each id As String In {"R1", "R2"}
             Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (strStockVoucherID, dtmVoucherDate) VALUES ('" & id & "', '2026-03-01 00:00:00')")
-            Execute("INSERT INTO VoucherPrintView (fld_Voucher_ID, fld_Code, fld_Contact_Name) VALUES ('" & id & "', 'REQ', 'Workshop')")
         Next
+        ' R1's lines are a VCH voucher's that refer to no other voucher
+        Execute("INSERT INTO VoucherPrintView (fld_Voucher_ID, fld_Code, fld_Contact_Name, fld_DetailAmountUSD) VALUES ('R1', 'VCH', 'Workshop', 10), ('R1', 'VCH', 'Workshop', 5), ('R2', 'REQ', 'Workshop', 1)")
         MakeLayoutFolders()
         AppUtilities.WarehouseHelpers.LoadThemeColors() ' as the login does
         Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST WHERE USER_NAME = 'admin'"))
@@ -94,25 +95,9 @@ Public Class PrintTests
             list.LoadParameterVoucher("")
             list.dgvVoucherList.SelectAll()
             list.btnPrint.PerformClick()
-            Dim ids = PreviewRows(Of frmFRVoucher_preview)().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("fld_Voucher_ID"))).Distinct().OrderBy(Function(x) x)
-            Assert.Equal({"R1", "R2"}, ids)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub RequisitionPrint_TheLastPageCarriesTheTotalOfLinesThatReferToNoVoucher()
-        UseFreshDataFile()
-        Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (strStockVoucherID, dtmVoucherDate) VALUES ('R1', '2026-03-01 00:00:00')")
-        Execute("INSERT INTO VoucherPrintView (fld_Voucher_ID, fld_Code, fld_DetailAmountUSD) VALUES ('R1', 'VCH', 10), ('R1', 'VCH', 5)")
-        MakeLayoutFolders()
-        AppUtilities.WarehouseHelpers.LoadThemeColors()
-        Security.FlagTable.LoadSnapshot(Query("SELECT * FROM USER_LIST WHERE USER_NAME = 'admin'"))
-        Using driver As New FormDriver, list As New frmMaterialRequisitionData
-            list.Show()
-            list.LoadParameterVoucher("")
-            list.dgvVoucherList.SelectAll()
-            list.btnPrint.PerformClick()
-            Assert.Equal(15.0, CDbl(PreviewRows(Of frmFRVoucher_preview)().Rows(0)("fld_DetailAmountUSD")))
+            Dim rows = PreviewRows(Of frmFRVoucher_preview)().Rows.Cast(Of DataRow)()
+            Assert.Equal({"R1", "R2"}, rows.Select(Function(r) CStr(r("fld_Voucher_ID"))).Distinct().OrderBy(Function(x) x))
+            Assert.Equal(15.0, CDbl(rows.First(Function(r) CStr(r("fld_Voucher_ID")) = "R1")("fld_DetailAmountUSD")))
         End Using
     End Sub
 
