@@ -16,70 +16,70 @@ Partial Public Class frmGoodTransferData
         Application.DoEvents()
 
         Try
-            btnNewVoucher.Image = Image.FromFile(Application.StartupPath & "Common_AddNewButton")
-            btnEditVoucher.Image = Image.FromFile(Application.StartupPath & "Common_EditButton")
-            btnDeleteVoucher.Image = Image.FromFile(Application.StartupPath & "Common_DeleteButton")
+            btnNewVoucher.Image = Image.FromFile(Application.StartupPath & "\Common_AddNewButton")
+            btnEditVoucher.Image = Image.FromFile(Application.StartupPath & "\Common_EditButton")
+            btnDeleteVoucher.Image = Image.FromFile(Application.StartupPath & "\Common_DeleteButton")
 
-            btnFilter.Image = Image.FromFile(Application.StartupPath & "Common_FilterButton")
+            btnFilter.Image = Image.FromFile(Application.StartupPath & "\Common_FilterButton")
 
-            btnPost.Image = Image.FromFile(Application.StartupPath & "Common_PostButton")
-            btnUnPost.Image = Image.FromFile(Application.StartupPath & "Common_UnPostButton")
-            btnPrint.Image = Image.FromFile(Application.StartupPath & "Common_PrintButton")
+            btnPost.Image = Image.FromFile(Application.StartupPath & "\Common_PostButton")
+            btnUnPost.Image = Image.FromFile(Application.StartupPath & "\Common_UnPostButton")
+            btnPrint.Image = Image.FromFile(Application.StartupPath & "\Common_PrintButton")
 
-            btnExportToExcel.Image = Image.FromFile(Application.StartupPath & "Common_ExportToExcelButton")
-            btnHelpTip.Image = Image.FromFile(Application.StartupPath & "Common_HelpTipButton")
-            btnSelectColumn.Image = Image.FromFile(Application.StartupPath & "Common_ColumnDisplayButton")
+            btnExportToExcel.Image = Image.FromFile(Application.StartupPath & "\Common_ExportToExcelButton")
+            btnHelpTip.Image = Image.FromFile(Application.StartupPath & "\Common_HelpTipButton")
+            btnSelectColumn.Image = Image.FromFile(Application.StartupPath & "\Common_ColumnDisplayButton")
 
         Catch
         End Try
 
         Try
             '----------------------------
-            Dim fs As New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_ListenMe", IO.FileMode.Open)
+            Dim fs As New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_ListenMe", IO.FileMode.Open)
             _monthIcon01 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_Wait", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_Wait", IO.FileMode.Open)
             _monthIcon02 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_ReadThisPlease", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_ReadThisPlease", IO.FileMode.Open)
             _monthIcon03 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_NoImportant", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_NoImportant", IO.FileMode.Open)
             _monthIcon04 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_LITTLEimportant", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_LITTLEimportant", IO.FileMode.Open)
             _monthIcon05 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_Important", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_Important", IO.FileMode.Open)
             _monthIcon06 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Path_VeryImportant", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Path_VeryImportant", IO.FileMode.Open)
             _monthIcon07 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Phone_Call", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Phone_Call", IO.FileMode.Open)
             _monthIcon08 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Money", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Money", IO.FileMode.Open)
             _monthIcon09 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Car", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Car", IO.FileMode.Open)
             _monthIcon10 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Hr_Important", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Hr_Important", IO.FileMode.Open)
             _monthIcon11 = New Bitmap(Image.FromStream(fs))
             fs.Close()
 
-            fs = New System.IO.FileStream(Application.StartupPath & "Data_Column_Image_Shopping_Cart", IO.FileMode.Open)
+            fs = New System.IO.FileStream(Application.StartupPath & "\Data_Column_Image_Shopping_Cart", IO.FileMode.Open)
             _monthIcon12 = New Bitmap(Image.FromStream(fs))
             fs.Close()
             '---------------
@@ -95,7 +95,7 @@ Partial Public Class frmGoodTransferData
     Public Sub LoadSpecialVoucher(ByVal strVoucherID As String)
         Dim strSQL As String = "SELECT *" & _
                                   " FROM voucherMain  " & _
-                                  " WHERE strVoucherID = ?" & _
+                                  " WHERE strStockVoucherID = ?" & _
                                   " ORDER BY dtmVoucherDate DESC "
 
         mDT_voucherMain = New DataTable

@@ -66,6 +66,8 @@ Public Class VoucherTests
             list.Show()
             list.LoadParameterVoucher("")
             Assert.Equal(2, list.mDT_voucherSub.Rows.Count) ' the selected voucher's lines
+            list.LoadSpecialVoucher("T1") ' as a link to the voucher's number opens it
+            Assert.Equal(1, list.dgvVoucherList.RowCount)
             list.btnDeleteVoucher.PerformClick()
             Assert.Equal(0, list.dgvVoucherList.RowCount)
         End Using
