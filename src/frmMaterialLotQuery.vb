@@ -293,8 +293,8 @@ Public Class frmMaterialLotQuery
         Try
             Dim selectNodeName As String = ConversionUtilities.ToStringOrEmpty(e.Node.Tag)
 
-            If StringHelper.TakeLeft(selectNodeName, 4) = "Chr(1)" Then
-                selectNodeName = StringHelper.TakeRight(selectNodeName, selectNodeName.Length - 4)
+            If StringHelper.TakeLeft(selectNodeName, 1) = "M" Then
+                selectNodeName = StringHelper.TakeRight(selectNodeName, selectNodeName.Length - 1)
                 bdsQueryResult.Filter = "材料代號='" & selectNodeName & "'"
                 Exit Sub
             End If
@@ -500,7 +500,7 @@ Public Class frmMaterialLotQuery
                     e.Value = ""
                 End If
             ElseIf dgvDataList.Columns(e.ColumnIndex).Name = "庫存" Then
-                If Math.Round(e.Value) < 0.0000001 Then
+                If Math.Abs(Math.Round(e.Value)) < 0.0000001 Then
                     e.Value = ""
                 ElseIf CDbl(e.Value) < -0.0000001 Then
                     dgvDataList(e.ColumnIndex, e.RowIndex).Style.BackColor = System.Drawing.Color.Red

@@ -39,15 +39,21 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub LotQuery_SumsALotReceivedTwice()
+    Public Sub LotQuery_SumsALotReceivedTwice_ShowsANegativeBalance_AndAMaterialsLots()
         UseFreshDataFile()
         Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料代號], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'M1', 'L1', '入庫', 10)")
         Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料代號], [材料批號], [流水帳類別], [異動量]) VALUES ('L1', 'Main', 'M1', 'L1', '入庫', 5)")
+        Execute("INSERT INTO [批號材料視圖] ([批號], [庫別], [材料代號], [材料批號], [流水帳類別], [異動量]) VALUES ('L2', 'Main', 'M2', 'L2', '出庫', 3)")
         AppUtilities.WarehouseHelpers.LoadThemeColors() ' as the login does
         Using driver As New FormDriver, query As New frmMaterialLotQuery
             query.Show()
-            query.CalcShowResult("L1", "", "")
-            Assert.Equal(15.0, query.dgvDataList.Rows(0).Cells("入庫").Value)
+            query.CalcShowResult("不指定", "", "")
+            Dim lot = Function(id As String) query.dgvDataList.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("批號").Value) = id)
+            Assert.Equal(15.0, lot("L1").Cells("入庫").Value)
+            Assert.Equal("-3", lot("L2").Cells("庫存").FormattedValue)
+            ' a material's leaf in the tree, as its AfterSelect gets it
+            query.GetType().GetMethod("treeMaterialType_AfterSelect", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(query, {query.treeMaterialType, New TreeViewEventArgs(New TreeNode With {.Tag = "MM2"})})
+            Assert.Equal({"L2"}, query.dgvDataList.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("批號").Value)))
         End Using
     End Sub
 
