@@ -76,11 +76,9 @@ Public Class frmMoney_payableReceivable
             ' handlers, so renaming an alias means changing every place that reads it.
             stSql = "Select Distinct (OM.OM_ID) as 'Số đối tượng', " & _
                         "OM.OM_name as 'Tên đối tượng', " & _
-                        "sum(bill_sell.Bill_moneyTotal) as 'Tổng tiền cần thu', " & _
-                        "sum(bill_buy.Bill_moneyTotal) as 'Tổng tiền cần trả' " & _
+                        "(Select sum(bill_sell.Bill_moneyTotal) From bill_sell Where bill_sell.BillS_customer = OM.OM_ID) as 'Tổng tiền cần thu', " & _
+                        "(Select sum(bill_buy.Bill_moneyTotal) From bill_buy Where bill_buy.BillB_provider = OM.OM_id) as 'Tổng tiền cần trả' " & _
                     "From Object_money OM " & _
-                        "left join bill_sell on bill_sell.BillS_customer = OM.OM_ID " & _
-                        "left join bill_buy on bill_buy.BillB_provider = OM.OM_id " & _
                     "group by OM.OM_name, OM.OM_ID"
             Dim adapter As OleDbDataAdapter
             Dim dataTable As DataTable
@@ -93,28 +91,26 @@ Public Class frmMoney_payableReceivable
             Dim dt As DataTable
             stSql = "Select * From Object_money "
             adap = New OleDbDataAdapter(stSql, AppConfig.GetConnection())
-            ' The command builder derives the INSERT from the "Select * From Object_money" text,
+            ' The command builder derives the UPDATE from the "Select * From Object_money" text,
             ' so that query must stay a single-table select that includes the key column.
             Dim commBuil As New OleDbCommandBuilder(adap)
             dt = New DataTable
             adap.Fill(dt)
             Dim r2, r As DataRow
             For Each r In dataTable.Rows
-                r2 = dt.NewRow
+                r2 = dt.Select("OM_ID = '" & Replace(CStr(r("Số đối tượng")), "'", "''") & "'")(0)
                 r2("OM_ID") = r("Số đối tượng")
-                r2("OM_monney_customer") = ConversionUtilities.ToDoubleOrZero(r("Tổng tiền cần thu")) + GetObjectMoney(CStr(r("Số đối tượng")))
-                r2("OM_monney_provider") = ConversionUtilities.ToDoubleOrZero(r("Tổng tiền cần trả")) + GetObjectMoneyProvider(CStr(r("Số đối tượng")))
+                r2("OM_monney_customer") = ConversionUtilities.ToDoubleOrZero(r("Tổng tiền cần thu"))
+                r2("OM_monney_provider") = ConversionUtilities.ToDoubleOrZero(r("Tổng tiền cần trả"))
                 r2("OM_monney_HTKD_customer") = GetMoneyOnHTKD(CStr(r("Số đối tượng")))
                 r2("OM_monney_HTKD_provider") = GetMoneyOnHTKDProvider(CStr(r("Số đối tượng")))
                 ' Owed is the total minus the settled part; a total of 1500 with 400 settled
                 ' leaves 1100 owed.
                 r2("OM_monney_customer_owed") = r2("OM_monney_customer") - r2("OM_monney_HTKD_customer")
                 r2("OM_monney_provider_owed") = r2("OM_monney_provider") - r2("OM_monney_HTKD_provider")
-                dt.Rows.Add(r2)
             Next
-            ' Only rows added in the loop are in the Added state, so Update sends INSERTs for them
-            ' and leaves the loaded rows unchanged. If it throws, the Catch still hides the
-            ' waiting form.
+            ' Each contact's loaded row is changed in the loop, so Update sends an UPDATE for it.
+            ' If it throws, the Catch still hides the waiting form.
             adap.Update(dt)
             WarehouseHelpers.HideWaitingForm()
         Catch

@@ -73,13 +73,17 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub PayablesPrint_OpensThePreviewWithTheWindowsRows()
+    Public Sub Payables_StoreEachContactsBillsOnce_AndThePrintOpensThePreviewWithTheWindowsRows()
         UseFreshDataFile()
         Execute("INSERT INTO Object_money (OM_ID, OM_name) VALUES ('C1', 'Acme')")
+        Execute("INSERT INTO bill_sell (BillS_customer, Bill_moneyTotal, Bill_swap_toMoney, billS_swap_toMoney) VALUES ('C1', 100, 0, 40), ('C1', 200, 0, 0)")
+        Execute("INSERT INTO bill_buy (BillB_provider, Bill_moneyTotal, Bill_swap_toMoney) VALUES ('C1', 50, 10), ('C1', 70, 0), ('C1', 30, 0)")
         MakeLayoutFolders()
         AppUtilities.WarehouseHelpers.LoadThemeColors()
         Using driver As New FormDriver, window As New frmMoney_payableReceivable
             window.Show()
+            ' to collect, to pay, and each less its settled part
+            Assert.Equal(New Object() {300.0, 150.0, 260.0, 140.0}, Query("SELECT OM_monney_customer, OM_monney_provider, OM_monney_customer_owed, OM_monney_provider_owed FROM Object_money").Rows(0).ItemArray.Select(Function(x) CObj(CDbl(x))).ToArray())
             window.btnPrint.PerformClick()
             Assert.Equal({"C1"}, PreviewRows(Of frmFRReport_preview)().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("OM_ID"))))
         End Using
