@@ -66,6 +66,7 @@ Public Class frmFRVoucher_preview
         Dim strReportPath As String = Application.StartupPath & "\English\Report\" & strPrintFormat & ".frx"
         If Not FileHelper.FileExists(strReportPath) Then
             MessageBox.Show("មិនអាចរក្សាទុកទម្រង់បាន។ សូមទាក់ទងអ្នកសរសេរកម្មវិធី", AppConfig.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End If
         strReportFile = My.Computer.FileSystem.ReadAllText(strReportPath)
         Dim strSQL As String = "SELECT * FROM PrintFormat WHERE PrintFormatName=?"

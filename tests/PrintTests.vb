@@ -90,7 +90,7 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub RequisitionPrint_OpensThePreviewOfTheTwoSelectedVouchers_EachWithItsTotal()
+    Public Sub RequisitionPrint_PreviewsTheTwoSelectedVouchersEachWithItsTotal_AndADesignLeavingNoLayoutStops()
         UseFreshDataFile()
         For Each id As String In {"R1", "R2"}
             Execute("INSERT INTO StockVoucher_13_VAT_OutStock_Main (strStockVoucherID, dtmVoucherDate) VALUES ('" & id & "', '2026-03-01 00:00:00')")
@@ -108,6 +108,12 @@ Public Class PrintTests
             Dim rows = PreviewRows(Of frmFRVoucher_preview)().Rows.Cast(Of DataRow)()
             Assert.Equal({"R1", "R2"}, rows.Select(Function(r) CStr(r("fld_Voucher_ID"))).Distinct().OrderBy(Function(x) x))
             Assert.Equal(15.0, CDbl(rows.First(Function(r) CStr(r("fld_Voucher_ID")) = "R1")("fld_DetailAmountUSD")))
+            ' the layout's designer closes and leaves no layout file: the store says so and stops
+            For Each layout As String In IO.Directory.GetFiles(IO.Path.Combine(Application.StartupPath, "English", "Report"))
+                IO.File.Delete(layout)
+            Next
+            driver.On("frmFRVoucher_design", Sub(design) design.Close())
+            My.MyProject.Forms.frmMain.MdiChildren.OfType(Of frmFRVoucher_preview)().Single().btnDesignPrintFormat.PerformClick()
         End Using
     End Sub
 
