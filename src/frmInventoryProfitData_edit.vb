@@ -968,8 +968,7 @@ Public Class frmInventoryProfitData_edit
 
         '输入用户单位
         Try
-            ' The subtotal is recomputed only when a price edit ends; ending a quantity edit
-            ' leaves it as it was.
+            ' The subtotal is recomputed when a price or a quantity edit ends.
             If dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns("stockCardPrice").Index Then
 
                 currentRow.Cells("subTotal").Value = currentRow.Cells("stockCardQuantity").Value
@@ -981,7 +980,7 @@ Public Class frmInventoryProfitData_edit
 
 
             ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns("stockCardQuantity").Index Then
-
+                currentRow.Cells("subTotal").Value = Math.Round(currentRow.Cells("stockCardQuantity").Value * ConversionUtilities.ToDoubleOrZero(currentRow.Cells("stockCardPrice").Value), 2)
             End If
 
         Catch

@@ -853,8 +853,8 @@ Public Class frmMaterialRequisitionData_edit
         Try
             If dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(clmOut_Count).Index Then
                 dgvr.Cells(clmTotal_Price).Value = dgvr.Cells(clmPrice).Value
-                dgvr.Cells(clmPrice).Value = 0
-                dgvr.Cells(clmTotal_Price).Value = Math.Round(dgvr.Cells(clmOut_Count).Value * dgvr.Cells(clmProduct_ID).Value, 2)
+                If ConversionUtilities.IsNullOrEmptyValue(dgvr.Cells(clmPrice).Value) Then dgvr.Cells(clmPrice).Value = 0
+                dgvr.Cells(clmTotal_Price).Value = Math.Round(dgvr.Cells(clmOut_Count).Value * dgvr.Cells(clmPrice).Value, 2)
             ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(clmT_VoucherDate).Index Then
 
 
@@ -958,8 +958,8 @@ Public Class frmMaterialRequisitionData_edit
             If dgvVoucherContent.NewRowIndex = 0 Then
                 mdtVoucher.Rows.InsertAt(mdtVoucher.NewRow, 0)
             End If
-            dgvVoucherContent.CurrentCell.Value = dgvMaterialList.Rows(e.RowIndex).Cells(clmProduct_ID).Value
-            dgvVoucherContent.CurrentRow.Cells(clmProduct_Name).Value = InventoryData.GetFullDescription(CStr(dgvMaterialList.Rows(e.RowIndex).Cells(clmProduct_Name).Value))
+            dgvVoucherContent.CurrentRow.Cells(clmProduct_ID).Value = dgvMaterialList.Rows(e.RowIndex).Cells(clmProduct_ID).Value
+            dgvVoucherContent.CurrentRow.Cells(clmProduct_Name).Value = InventoryData.GetFullDescription(CStr(dgvMaterialList.Rows(e.RowIndex).Cells(clmProduct_ID).Value))
             dgvMaterialList.Rows(e.RowIndex).Selected = True
             dgvMaterialList.Visible = False
             dgvVoucherContent.CurrentCell = dgvVoucherContent.CurrentRow.Cells(clmOut_Count)

@@ -152,16 +152,47 @@ Public Class VoucherTests
     End Sub
 
     <Fact>
-    Public Sub RequisitionCorrection_KeepsTheSlipsOwnNumber()
+    Public Sub RequisitionCorrection_KeepsTheSlipsOwnNumber_AndALinesQuantityAndPickedProduct()
         UseFreshDataFile()
+        Execute("INSERT INTO StockVoucher_14_VAT_OutStock_Sub (VoucherID, strProductID, curOutPrice) VALUES ('R1', 'M1', 2.5)")
         AfterLogin()
         Using list As New frmMaterialRequisitionData, edit As New frmMaterialRequisitionData_edit
             AppUtilities.WarehouseHelpers.MaterialRequisitionDataForm = list
             list.strStockVoucherID.Text = "R1" ' the slip chosen in the list
             list.dtmVoucherDate.Text = "2026/03/01"
+            list.mDT_voucherSub = Query("SELECT * FROM StockVoucher_14_VAT_OutStock_Sub") ' its lines
             list.mOperation = "更正" ' as its Edit button sets before it opens the edit form
             ShowForm(edit)
             Assert.Equal("R1", edit.strStockVoucherID.Text)
+            Dim grid As DataGridView = edit.dgvVoucherContent, line As DataGridViewRow = grid.Rows(0)
+            Dim handler = Function(name As String) edit.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            grid.CurrentCell = line.Cells("intOut_Count")
+            line.Cells("intOut_Count").Value = 4
+            handler("dgvVoucherContent_CellEndEdit").Invoke(edit, {grid, New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0)})
+            Assert.Equal({2.5, 10.0}, {CDbl(line.Cells("curOutPrice").Value), CDbl(line.Cells("curOutTotalPrice").Value)})
+            ' a product clicked in the list that typing in the name cell opens
+            edit.dgvMaterialList.DataSource = Query("SELECT 'M2' AS strProductID, 'Nut' AS strProductName")
+            grid.CurrentCell = line.Cells("strProductName")
+            handler("dgvMaterialList_CellClick").Invoke(edit, {edit.dgvMaterialList, New DataGridViewCellEventArgs(0, 0)})
+            Assert.Equal("M2", line.Cells("strProductID").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InventoryProfitEdit_ANewQuantityRepricesTheLine()
+        UseFreshDataFile()
+        Execute("INSERT INTO TRN_InventoryProfitVoucherSub (InventoryProfitVoucherID, stockCardName, stockCardQuantity, stockCardPrice, subTotal) VALUES ('P1', 'Bolt', 2, 1.5, 3)")
+        AfterLogin()
+        Using list As New frmInventoryProfitData, edit As New frmInventoryProfitData_edit
+            AppUtilities.WarehouseHelpers.InventoryProfitDataForm = list
+            list.mDT_voucherSub = Query("SELECT * FROM TRN_InventoryProfitVoucherSub") ' the voucher's lines
+            list.mOperation = "edit" ' as its Edit button sets before it opens the edit form
+            ShowForm(edit)
+            Dim grid As DataGridView = edit.dgvVoucherContent, line As DataGridViewRow = grid.Rows(0)
+            grid.CurrentCell = line.Cells("stockCardQuantity")
+            line.Cells("stockCardQuantity").Value = 4
+            edit.GetType().GetMethod("dgvVoucherContent_CellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(edit, {grid, New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0)})
+            Assert.Equal(6.0, CDbl(line.Cells("subTotal").Value))
         End Using
     End Sub
 
