@@ -225,11 +225,11 @@ Partial Public Class frmAssembleDismountData_edit
         Try
             ' Only the plus quantity column triggers the calculation. The plus quantity becomes
             ' the calculator value, the minus quantity is zeroed, and the total is price ×
-            ' quantity rounded to 2 places. For example, 12.50 × 3 = 37.50.
+            ' quantity rounded to 2 places (an empty price counts as 0). For example, 12.50 × 3 = 37.50.
             If dgvVoucherContent_after.CurrentCell.ColumnIndex = dgvVoucherContent_after.Columns("VoucherContentMaterialQuantityPlus").Index Then
                 row.Cells("VoucherContentCaculatorValue").Value = row.Cells("VoucherContentMaterialQuantityPlus").Value
                 row.Cells("VoucherContentMaterialQuantityMinus").Value = 0
-                row.Cells("VoucherContentMaterialQuantityTotal").Value = Math.Round(row.Cells("VoucherContentUnitPrice").Value * row.Cells("VoucherContentCaculatorValue").Value, 2)
+                row.Cells("VoucherContentMaterialQuantityTotal").Value = Math.Round(ConversionUtilities.ToDoubleOrZero(row.Cells("VoucherContentUnitPrice").Value) * row.Cells("VoucherContentCaculatorValue").Value, 2)
             ElseIf dgvVoucherContent_after.CurrentCell.ColumnIndex = dgvVoucherContent_after.Columns("VoucherContentCaculatorValue").Index Then
             End If
         Catch

@@ -210,7 +210,7 @@ Partial Public Class frmAssembleDismountData_edit
                 row.Cells("lpAmountTF").Value = 0
                 ' The line total is Amount times MaterialPrice to two places, so 3 × 12.349 =
                 ' 37.047 becomes 37.05. Exact halves round to even, so 0.125 becomes 0.12.
-                row.Cells("MaterialTotal").Value = Math.Round(row.Cells("Amount").Value * row.Cells("MaterialPrice").Value, 2)
+                row.Cells("MaterialTotal").Value = Math.Round(row.Cells("Amount").Value * DataHelpers.ConversionUtilities.ToDoubleOrZero(row.Cells("MaterialPrice").Value), 2)
             ElseIf dgvVoucherContent_before.CurrentCell.ColumnIndex = dgvVoucherContent_before.Columns("lpAmountTF").Index Then
 
 
