@@ -114,9 +114,9 @@ Partial Public Class frmOtherOutStockData_edit
 
 
             If dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(clsColumnName.TradeDiscountRate).Index Then
-                ' The new value is the cell's current value multiplied by (rate / 100 + 1),
-                ' rounded to 2 places. For example, 200 with rate 5 gives 210.00.
-                r.Cells(clsColumnName.AfterTradeDiscount).Value = Math.Round(r.Cells(clsColumnName.AfterTradeDiscount).Value * (r.Cells(clsColumnName.TradeDiscountRate).Value / 100 + 1), 2)
+                ' The new value is quantity × unit price multiplied by (rate / 100 + 1),
+                ' rounded to 2 places. For example, 4 × 50 with rate 5 gives 210.00.
+                r.Cells(clsColumnName.AfterTradeDiscount).Value = Math.Round(r.Cells(clsColumnName.Quantity).Value * r.Cells(clsColumnName.UnitPrice).Value * (r.Cells(clsColumnName.TradeDiscountRate).Value / 100 + 1), 2)
             ElseIf dgvVoucherContent.CurrentCell.ColumnIndex = dgvVoucherContent.Columns(clsColumnName.VATRate).Index Then
 
                 ' An empty VAT rate skips the rest of this block, so VAT, after-VAT and discount
