@@ -33,7 +33,7 @@ Module OleDbLoader
     Public Function RowExists(ByVal value As String) As Boolean
 
         Dim rows As System.Data.DataRow() = Table.Select(StringResources.StringTable.GetString(23336) &
-                                                 value & StringResources.StringTable.GetString(23368))
+                                                 value.Replace("'", "''") & StringResources.StringTable.GetString(23368))
 
         If rows.Length > 0 Then Return True
 

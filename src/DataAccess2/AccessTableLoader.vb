@@ -29,11 +29,11 @@ Module AccessTableLoader
         TableAdapter.Fill(filledTable)
     End Sub
     ''' <summary>
-    ''' sKey goes into the row filter text exactly as given, between the two resource strings. The
-    ''' result is True when at least one row matches.
+    ''' sKey goes into the row filter text, each apostrophe doubled, between the two resource
+    ''' strings. The result is True when at least one row matches.
     ''' </summary>
     Public Function TableContains(ByVal sKey As String) As Boolean
-        Dim theDr() As DataRow = LoadedTable.Select(StringTable.GetString(8782) & sKey & StringTable.GetString(8824))
+        Dim theDr() As DataRow = LoadedTable.Select(StringTable.GetString(8782) & sKey.Replace("'", "''") & StringTable.GetString(8824))
 
         If theDr.Length > 0 Then Return True
         Return False
