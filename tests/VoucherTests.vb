@@ -20,8 +20,9 @@ Public Class VoucherTests
         RemoveHandler Application.ThreadException, handler
     End Sub
 
-    Private Shared Sub Invoke(ByVal target As Object, ByVal method As String)
-        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing).Invoke(target, Nothing)
+    ''' <summary>Calls a form's private method (a save, or a handler as its event calls it) with these arguments.</summary>
+    Private Shared Sub Invoke(ByVal target As Object, ByVal method As String, ParamArray ByVal args As Object())
+        target.GetType().GetMethods(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Single(Function(m) m.Name = method AndAlso m.GetParameters().Length = args.Length).Invoke(target, args)
     End Sub
 
     <Fact>
@@ -121,7 +122,7 @@ Public Class VoucherTests
             Dim grid As DataGridView = edit.dgvVoucherContent
             grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("sparePartID")
             grid.BeginEdit(True)
-            edit.GetType().GetMethod("HandleEditorKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(edit, {grid.EditingControl, New KeyEventArgs(Keys.M)})
+            Invoke(edit, "HandleEditorKeyDown", grid.EditingControl, New KeyEventArgs(Keys.M))
             grid.EditingControl.Text = "M2"
             Dim picked As String = CStr(edit.dgvMaterialList.CurrentRow.Cells("strMaterialID").Value)
             grid.CancelEdit() ' Mono's grid throws when it is disposed with a new row in edit
@@ -165,15 +166,14 @@ Public Class VoucherTests
             ShowForm(edit)
             Assert.Equal("R1", edit.strStockVoucherID.Text)
             Dim grid As DataGridView = edit.dgvVoucherContent, line As DataGridViewRow = grid.Rows(0)
-            Dim handler = Function(name As String) edit.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             grid.CurrentCell = line.Cells("intOut_Count")
             line.Cells("intOut_Count").Value = 4
-            handler("dgvVoucherContent_CellEndEdit").Invoke(edit, {grid, New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0)})
+            Invoke(edit, "dgvVoucherContent_CellEndEdit", grid, New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0))
             Assert.Equal({2.5, 10.0}, {CDbl(line.Cells("curOutPrice").Value), CDbl(line.Cells("curOutTotalPrice").Value)})
             ' a product clicked in the list that typing in the name cell opens
             edit.dgvMaterialList.DataSource = Query("SELECT 'M2' AS strProductID, 'Nut' AS strProductName")
             grid.CurrentCell = line.Cells("strProductName")
-            handler("dgvMaterialList_CellClick").Invoke(edit, {edit.dgvMaterialList, New DataGridViewCellEventArgs(0, 0)})
+            Invoke(edit, "dgvMaterialList_CellClick", edit.dgvMaterialList, New DataGridViewCellEventArgs(0, 0))
             Assert.Equal("M2", line.Cells("strProductID").Value)
         End Using
     End Sub
@@ -191,17 +191,16 @@ Public Class VoucherTests
             Dim grid As DataGridView = edit.dgvVoucherContent, line As DataGridViewRow = grid.Rows(0)
             grid.CurrentCell = line.Cells("stockCardQuantity")
             line.Cells("stockCardQuantity").Value = 4
-            edit.GetType().GetMethod("dgvVoucherContent_CellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(edit, {grid, New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0)})
+            Invoke(edit, "dgvVoucherContent_CellEndEdit", grid, New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, 0))
             Assert.Equal(6.0, CDbl(line.Cells("subTotal").Value))
         End Using
     End Sub
 
     ''' <summary>Types into a contact combo as a user does (a key opens the list, the text scores it), then Enter; returns the combo's text.</summary>
     Private Shared Function TypeAndEnter(ByVal edit As Form, ByVal combo As ComboBox, ByVal keyDownHandler As String, ByVal text As String) As String
-        Dim keyDown As Reflection.MethodInfo = edit.GetType().GetMethod(keyDownHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        keyDown.Invoke(edit, {combo, New KeyEventArgs(Keys.T)})
+        Invoke(edit, keyDownHandler, combo, New KeyEventArgs(Keys.T))
         combo.Text = text
-        keyDown.Invoke(edit, {combo, New KeyEventArgs(Keys.Enter)})
+        Invoke(edit, keyDownHandler, combo, New KeyEventArgs(Keys.Enter))
         Return combo.Text
     End Function
 
